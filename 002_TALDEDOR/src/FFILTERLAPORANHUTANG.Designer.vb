@@ -1,0 +1,263 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FFILTERLAPORANHUTANG
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FFILTERLAPORANHUTANG))
+        Me.NavBarControl1 = New DevExpress.XtraNavBar.NavBarControl()
+        Me.NavBarGroup1 = New DevExpress.XtraNavBar.NavBarGroup()
+        Me.NavBarItem1 = New DevExpress.XtraNavBar.NavBarItem()
+        Me.NavBarItem2 = New DevExpress.XtraNavBar.NavBarItem()
+        Me.NavBarItem5 = New DevExpress.XtraNavBar.NavBarItem()
+        Me.NavBarGroup2 = New DevExpress.XtraNavBar.NavBarGroup()
+        Me.NavBarItem3 = New DevExpress.XtraNavBar.NavBarItem()
+        Me.Button2 = New DevExpress.XtraEditors.SimpleButton()
+        Me.Button1 = New DevExpress.XtraEditors.SimpleButton()
+        Me.LOOKUPSUPPLIER = New DevExpress.XtraEditors.SearchLookUpEdit()
+        Me.LOOKUPSUPPLIERVIEW = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.SAMPAITANGGAL = New System.Windows.Forms.DateTimePicker()
+        Me.DRTANGGAL = New System.Windows.Forms.DateTimePicker()
+        Me.CHSUPPLIER = New System.Windows.Forms.CheckBox()
+        CType(Me.NavBarControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LOOKUPSUPPLIER.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LOOKUPSUPPLIERVIEW, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'NavBarControl1
+        '
+        Me.NavBarControl1.ActiveGroup = Me.NavBarGroup1
+        Me.NavBarControl1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.NavBarControl1.Groups.AddRange(New DevExpress.XtraNavBar.NavBarGroup() {Me.NavBarGroup1, Me.NavBarGroup2})
+        Me.NavBarControl1.Items.AddRange(New DevExpress.XtraNavBar.NavBarItem() {Me.NavBarItem1, Me.NavBarItem2, Me.NavBarItem3, Me.NavBarItem5})
+        Me.NavBarControl1.Location = New System.Drawing.Point(0, 0)
+        Me.NavBarControl1.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.NavBarControl1.Name = "NavBarControl1"
+        Me.NavBarControl1.OptionsNavPane.ExpandedWidth = 576
+        Me.NavBarControl1.Size = New System.Drawing.Size(576, 716)
+        Me.NavBarControl1.TabIndex = 1
+        Me.NavBarControl1.Text = "NavBarControl1"
+        '
+        'NavBarGroup1
+        '
+        Me.NavBarGroup1.Caption = "HUTANG"
+        Me.NavBarGroup1.Expanded = True
+        Me.NavBarGroup1.ItemLinks.AddRange(New DevExpress.XtraNavBar.NavBarItemLink() {New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem1), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem2), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem5)})
+        Me.NavBarGroup1.Name = "NavBarGroup1"
+        '
+        'NavBarItem1
+        '
+        Me.NavBarItem1.Caption = "HUTANG HEADER"
+        Me.NavBarItem1.Name = "NavBarItem1"
+        '
+        'NavBarItem2
+        '
+        Me.NavBarItem2.Caption = "HUTANG DETAIL"
+        Me.NavBarItem2.Name = "NavBarItem2"
+        '
+        'NavBarItem5
+        '
+        Me.NavBarItem5.Caption = "ANALISIS UMUR HUTANG"
+        Me.NavBarItem5.Name = "NavBarItem5"
+        '
+        'NavBarGroup2
+        '
+        Me.NavBarGroup2.Caption = "PEMBAYARAN HUTANG"
+        Me.NavBarGroup2.Expanded = True
+        Me.NavBarGroup2.ItemLinks.AddRange(New DevExpress.XtraNavBar.NavBarItemLink() {New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem3)})
+        Me.NavBarGroup2.Name = "NavBarGroup2"
+        '
+        'NavBarItem3
+        '
+        Me.NavBarItem3.Caption = "PEMBAYARAN HUTANG"
+        Me.NavBarItem3.Name = "NavBarItem3"
+        '
+        'Button2
+        '
+        Me.Button2.ImageOptions.SvgImage = CType(resources.GetObject("Button2.ImageOptions.SvgImage"), DevExpress.Utils.Svg.SvgImage)
+        Me.Button2.Location = New System.Drawing.Point(1277, 512)
+        Me.Button2.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(184, 66)
+        Me.Button2.TabIndex = 84
+        Me.Button2.Text = "KELUAR"
+        '
+        'Button1
+        '
+        Me.Button1.ImageOptions.SvgImage = CType(resources.GetObject("Button1.ImageOptions.SvgImage"), DevExpress.Utils.Svg.SvgImage)
+        Me.Button1.Location = New System.Drawing.Point(675, 512)
+        Me.Button1.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(193, 66)
+        Me.Button1.TabIndex = 83
+        Me.Button1.Text = "PREVIEW"
+        '
+        'LOOKUPSUPPLIER
+        '
+        Me.LOOKUPSUPPLIER.Enabled = False
+        Me.LOOKUPSUPPLIER.Location = New System.Drawing.Point(1034, 45)
+        Me.LOOKUPSUPPLIER.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.LOOKUPSUPPLIER.Name = "LOOKUPSUPPLIER"
+        Me.LOOKUPSUPPLIER.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.LOOKUPSUPPLIER.Properties.NullText = ""
+        Me.LOOKUPSUPPLIER.Properties.PopupView = Me.LOOKUPSUPPLIERVIEW
+        Me.LOOKUPSUPPLIER.Size = New System.Drawing.Size(429, 40)
+        Me.LOOKUPSUPPLIER.TabIndex = 82
+        '
+        'LOOKUPSUPPLIERVIEW
+        '
+        Me.LOOKUPSUPPLIERVIEW.DetailHeight = 547
+        Me.LOOKUPSUPPLIERVIEW.FocusRectStyle = DevExpress.XtraGrid.Views.Grid.DrawFocusRectStyle.RowFocus
+        Me.LOOKUPSUPPLIERVIEW.Name = "LOOKUPSUPPLIERVIEW"
+        Me.LOOKUPSUPPLIERVIEW.OptionsEditForm.PopupEditFormWidth = 1371
+        Me.LOOKUPSUPPLIERVIEW.OptionsSelection.EnableAppearanceFocusedCell = False
+        Me.LOOKUPSUPPLIERVIEW.OptionsSelection.MultiSelect = True
+        Me.LOOKUPSUPPLIERVIEW.OptionsSelection.MultiSelectMode = DevExpress.XtraGrid.Views.Grid.GridMultiSelectMode.CheckBoxRowSelect
+        Me.LOOKUPSUPPLIERVIEW.OptionsView.ColumnAutoWidth = False
+        Me.LOOKUPSUPPLIERVIEW.OptionsView.ShowAutoFilterRow = True
+        Me.LOOKUPSUPPLIERVIEW.OptionsView.ShowGroupPanel = False
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(970, 420)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(26, 25)
+        Me.Label8.TabIndex = 81
+        Me.Label8.Text = "::"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(970, 372)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(26, 25)
+        Me.Label7.TabIndex = 80
+        Me.Label7.Text = "::"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(969, 48)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(26, 25)
+        Me.Label3.TabIndex = 79
+        Me.Label3.Text = "::"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(672, 420)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(183, 25)
+        Me.Label2.TabIndex = 78
+        Me.Label2.Text = "SAMPAI TANGGAL"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(672, 372)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(164, 25)
+        Me.Label1.TabIndex = 77
+        Me.Label1.Text = "DARI TANGGAL "
+        '
+        'SAMPAITANGGAL
+        '
+        Me.SAMPAITANGGAL.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.SAMPAITANGGAL.Location = New System.Drawing.Point(1035, 412)
+        Me.SAMPAITANGGAL.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.SAMPAITANGGAL.Name = "SAMPAITANGGAL"
+        Me.SAMPAITANGGAL.Size = New System.Drawing.Size(427, 33)
+        Me.SAMPAITANGGAL.TabIndex = 76
+        '
+        'DRTANGGAL
+        '
+        Me.DRTANGGAL.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.DRTANGGAL.Location = New System.Drawing.Point(1035, 364)
+        Me.DRTANGGAL.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.DRTANGGAL.Name = "DRTANGGAL"
+        Me.DRTANGGAL.Size = New System.Drawing.Size(427, 33)
+        Me.DRTANGGAL.TabIndex = 75
+        '
+        'CHSUPPLIER
+        '
+        Me.CHSUPPLIER.AutoSize = True
+        Me.CHSUPPLIER.Location = New System.Drawing.Point(675, 44)
+        Me.CHSUPPLIER.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.CHSUPPLIER.Name = "CHSUPPLIER"
+        Me.CHSUPPLIER.Size = New System.Drawing.Size(137, 29)
+        Me.CHSUPPLIER.TabIndex = 74
+        Me.CHSUPPLIER.Text = "SUPPLIER"
+        Me.CHSUPPLIER.UseVisualStyleBackColor = True
+        '
+        'FFILTERLAPORANHUTANG
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(12.0!, 25.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1570, 716)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.LOOKUPSUPPLIER)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.SAMPAITANGGAL)
+        Me.Controls.Add(Me.DRTANGGAL)
+        Me.Controls.Add(Me.CHSUPPLIER)
+        Me.Controls.Add(Me.NavBarControl1)
+        Me.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.Name = "FFILTERLAPORANHUTANG"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "FILTER LAPORAN HUTANG"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        CType(Me.NavBarControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LOOKUPSUPPLIER.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LOOKUPSUPPLIERVIEW, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents NavBarControl1 As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents NavBarGroup1 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem1 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem2 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarGroup2 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NavBarItem3 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents Button2 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Button1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LOOKUPSUPPLIER As DevExpress.XtraEditors.SearchLookUpEdit
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents SAMPAITANGGAL As DateTimePicker
+    Friend WithEvents DRTANGGAL As DateTimePicker
+    Friend WithEvents CHSUPPLIER As CheckBox
+    Friend WithEvents NavBarItem5 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents LOOKUPSUPPLIERVIEW As DevExpress.XtraGrid.Views.Grid.GridView
+End Class

@@ -1,0 +1,413 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FLISTPENGIRIMAN
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.BarButtonItem5 = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarButtonItem4 = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarButtonItem3 = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarButtonItem2 = New DevExpress.XtraBars.BarButtonItem()
+        Me.RepositoryItemComboBox1 = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
+        Me.BarEditItem1 = New DevExpress.XtraBars.BarEditItem()
+        Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
+        Me.Bar3 = New DevExpress.XtraBars.Bar()
+        Me.brtambah = New DevExpress.XtraBars.BarButtonItem()
+        Me.bredit = New DevExpress.XtraBars.BarButtonItem()
+        Me.brhapus = New DevExpress.XtraBars.BarButtonItem()
+        Me.brexport = New DevExpress.XtraBars.BarButtonItem()
+        Me.brkeluar = New DevExpress.XtraBars.BarButtonItem()
+        Me.Bar1 = New DevExpress.XtraBars.Bar()
+        Me.BarStaticItem1 = New DevExpress.XtraBars.BarStaticItem()
+        Me.CBOBULAN = New DevExpress.XtraBars.BarEditItem()
+        Me.RepositoryItemComboBox2 = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
+        Me.BarStaticItem2 = New DevExpress.XtraBars.BarStaticItem()
+        Me.TXTTAHUN = New DevExpress.XtraBars.BarEditItem()
+        Me.RepositoryItemTextEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit()
+        Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
+        Me.BarDockControl1 = New DevExpress.XtraBars.BarDockControl()
+        Me.EDIT = New DevExpress.XtraBars.BarButtonItem()
+        Me.KELUAR = New DevExpress.XtraBars.BarButtonItem()
+        Me.PRINT = New DevExpress.XtraBars.BarButtonItem()
+        Me.HAPUS = New DevExpress.XtraBars.BarButtonItem()
+        Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
+        Me.TAMBAH = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarButtonItem1 = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarDockControl2 = New DevExpress.XtraBars.BarDockControl()
+        Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
+        Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.PERSIAPANBARANGToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CETAKNOTAKIRIMToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        CType(Me.RepositoryItemComboBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RepositoryItemComboBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RepositoryItemTextEdit1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ContextMenuStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'BarButtonItem5
+        '
+        Me.BarButtonItem5.Caption = "EDIT"
+        Me.BarButtonItem5.Id = 1
+        Me.BarButtonItem5.Name = "BarButtonItem5"
+        '
+        'BarButtonItem4
+        '
+        Me.BarButtonItem4.Caption = "KELUAR"
+        Me.BarButtonItem4.Id = 5
+        Me.BarButtonItem4.Name = "BarButtonItem4"
+        '
+        'BarButtonItem3
+        '
+        Me.BarButtonItem3.Caption = "PRINT"
+        Me.BarButtonItem3.Id = 4
+        Me.BarButtonItem3.Name = "BarButtonItem3"
+        '
+        'BarButtonItem2
+        '
+        Me.BarButtonItem2.Caption = "HAPUS"
+        Me.BarButtonItem2.Id = 2
+        Me.BarButtonItem2.Name = "BarButtonItem2"
+        '
+        'RepositoryItemComboBox1
+        '
+        Me.RepositoryItemComboBox1.AutoHeight = False
+        Me.RepositoryItemComboBox1.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemComboBox1.Name = "RepositoryItemComboBox1"
+        '
+        'BarEditItem1
+        '
+        Me.BarEditItem1.Edit = Me.RepositoryItemComboBox1
+        Me.BarEditItem1.Id = 6
+        Me.BarEditItem1.Name = "BarEditItem1"
+        '
+        'barDockControlLeft
+        '
+        Me.barDockControlLeft.CausesValidation = False
+        Me.barDockControlLeft.Dock = System.Windows.Forms.DockStyle.Left
+        Me.barDockControlLeft.Location = New System.Drawing.Point(0, 38)
+        Me.barDockControlLeft.Manager = Me.BarManager1
+        Me.barDockControlLeft.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.barDockControlLeft.Size = New System.Drawing.Size(0, 606)
+        '
+        'BarManager1
+        '
+        Me.BarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.Bar3, Me.Bar1})
+        Me.BarManager1.DockControls.Add(Me.barDockControlTop)
+        Me.BarManager1.DockControls.Add(Me.barDockControlBottom)
+        Me.BarManager1.DockControls.Add(Me.barDockControlLeft)
+        Me.BarManager1.DockControls.Add(Me.BarDockControl1)
+        Me.BarManager1.Form = Me
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.brtambah, Me.bredit, Me.brhapus, Me.brexport, Me.brkeluar, Me.BarStaticItem1, Me.BarEditItem1, Me.BarStaticItem2, Me.TXTTAHUN, Me.CBOBULAN})
+        Me.BarManager1.MaxItemId = 10
+        Me.BarManager1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemComboBox1, Me.RepositoryItemTextEdit1, Me.RepositoryItemComboBox2})
+        Me.BarManager1.StatusBar = Me.Bar3
+        '
+        'Bar3
+        '
+        Me.Bar3.BarName = "Status bar"
+        Me.Bar3.CanDockStyle = DevExpress.XtraBars.BarCanDockStyle.Bottom
+        Me.Bar3.DockCol = 0
+        Me.Bar3.DockRow = 0
+        Me.Bar3.DockStyle = DevExpress.XtraBars.BarDockStyle.Bottom
+        Me.Bar3.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.brtambah), New DevExpress.XtraBars.LinkPersistInfo(Me.bredit), New DevExpress.XtraBars.LinkPersistInfo(Me.brhapus), New DevExpress.XtraBars.LinkPersistInfo(Me.brexport), New DevExpress.XtraBars.LinkPersistInfo(Me.brkeluar)})
+        Me.Bar3.OptionsBar.AllowQuickCustomization = False
+        Me.Bar3.OptionsBar.DrawDragBorder = False
+        Me.Bar3.OptionsBar.UseWholeRow = True
+        Me.Bar3.Text = "Status bar"
+        '
+        'brtambah
+        '
+        Me.brtambah.Caption = "TAMBAH"
+        Me.brtambah.Id = 0
+        Me.brtambah.ImageOptions.Image = Global.TALDEDOR.My.Resources.Resources.icons8_Add_50
+        Me.brtambah.Name = "brtambah"
+        '
+        'bredit
+        '
+        Me.bredit.Caption = "EDIT"
+        Me.bredit.Id = 1
+        Me.bredit.ImageOptions.Image = Global.TALDEDOR.My.Resources.Resources.icons8_Edit_50
+        Me.bredit.Name = "bredit"
+        '
+        'brhapus
+        '
+        Me.brhapus.Caption = "HAPUS"
+        Me.brhapus.Id = 2
+        Me.brhapus.ImageOptions.Image = Global.TALDEDOR.My.Resources.Resources.icons8_Delete_Filled_50
+        Me.brhapus.Name = "brhapus"
+        '
+        'brexport
+        '
+        Me.brexport.Caption = "EXCEL"
+        Me.brexport.Id = 3
+        Me.brexport.ImageOptions.Image = Global.TALDEDOR.My.Resources.Resources.icons8_Google_Sheets_50
+        Me.brexport.Name = "brexport"
+        '
+        'brkeluar
+        '
+        Me.brkeluar.Caption = "KELUAR"
+        Me.brkeluar.Id = 4
+        Me.brkeluar.ImageOptions.Image = Global.TALDEDOR.My.Resources.Resources.icons8_Close_Window_50
+        Me.brkeluar.Name = "brkeluar"
+        '
+        'Bar1
+        '
+        Me.Bar1.BarName = "Custom 3"
+        Me.Bar1.DockCol = 0
+        Me.Bar1.DockRow = 0
+        Me.Bar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.Bar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarStaticItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.CBOBULAN), New DevExpress.XtraBars.LinkPersistInfo(Me.BarStaticItem2), New DevExpress.XtraBars.LinkPersistInfo(Me.TXTTAHUN)})
+        Me.Bar1.Text = "Custom 3"
+        '
+        'BarStaticItem1
+        '
+        Me.BarStaticItem1.Caption = "BULAN:"
+        Me.BarStaticItem1.Id = 5
+        Me.BarStaticItem1.Name = "BarStaticItem1"
+        '
+        'CBOBULAN
+        '
+        Me.CBOBULAN.Caption = "BarEditItem3"
+        Me.CBOBULAN.Edit = Me.RepositoryItemComboBox2
+        Me.CBOBULAN.Id = 9
+        Me.CBOBULAN.Name = "CBOBULAN"
+        '
+        'RepositoryItemComboBox2
+        '
+        Me.RepositoryItemComboBox2.AutoHeight = False
+        Me.RepositoryItemComboBox2.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemComboBox2.Items.AddRange(New Object() {"JAN", "FEB", "MAR", "APR", "MAY", "JUN", "JUL", "AUG", "SEP", "OCT", "NOV", "DEC"})
+        Me.RepositoryItemComboBox2.Name = "RepositoryItemComboBox2"
+        '
+        'BarStaticItem2
+        '
+        Me.BarStaticItem2.Caption = "TAHUN:"
+        Me.BarStaticItem2.Id = 7
+        Me.BarStaticItem2.Name = "BarStaticItem2"
+        '
+        'TXTTAHUN
+        '
+        Me.TXTTAHUN.Edit = Me.RepositoryItemTextEdit1
+        Me.TXTTAHUN.Id = 8
+        Me.TXTTAHUN.Name = "TXTTAHUN"
+        '
+        'RepositoryItemTextEdit1
+        '
+        Me.RepositoryItemTextEdit1.AutoHeight = False
+        Me.RepositoryItemTextEdit1.Name = "RepositoryItemTextEdit1"
+        '
+        'barDockControlTop
+        '
+        Me.barDockControlTop.CausesValidation = False
+        Me.barDockControlTop.Dock = System.Windows.Forms.DockStyle.Top
+        Me.barDockControlTop.Location = New System.Drawing.Point(0, 0)
+        Me.barDockControlTop.Manager = Me.BarManager1
+        Me.barDockControlTop.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.barDockControlTop.Size = New System.Drawing.Size(1358, 38)
+        '
+        'barDockControlBottom
+        '
+        Me.barDockControlBottom.CausesValidation = False
+        Me.barDockControlBottom.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.barDockControlBottom.Location = New System.Drawing.Point(0, 644)
+        Me.barDockControlBottom.Manager = Me.BarManager1
+        Me.barDockControlBottom.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.barDockControlBottom.Size = New System.Drawing.Size(1358, 77)
+        '
+        'BarDockControl1
+        '
+        Me.BarDockControl1.CausesValidation = False
+        Me.BarDockControl1.Dock = System.Windows.Forms.DockStyle.Right
+        Me.BarDockControl1.Location = New System.Drawing.Point(1358, 38)
+        Me.BarDockControl1.Manager = Me.BarManager1
+        Me.BarDockControl1.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.BarDockControl1.Size = New System.Drawing.Size(0, 606)
+        '
+        'EDIT
+        '
+        Me.EDIT.Caption = "EDIT"
+        Me.EDIT.Id = 1
+        Me.EDIT.Name = "EDIT"
+        '
+        'KELUAR
+        '
+        Me.KELUAR.Caption = "KELUAR"
+        Me.KELUAR.Id = 5
+        Me.KELUAR.Name = "KELUAR"
+        '
+        'PRINT
+        '
+        Me.PRINT.Caption = "PRINT"
+        Me.PRINT.Id = 4
+        Me.PRINT.Name = "PRINT"
+        '
+        'HAPUS
+        '
+        Me.HAPUS.Caption = "HAPUS"
+        Me.HAPUS.Id = 2
+        Me.HAPUS.Name = "HAPUS"
+        '
+        'barDockControlRight
+        '
+        Me.barDockControlRight.CausesValidation = False
+        Me.barDockControlRight.Dock = System.Windows.Forms.DockStyle.Right
+        Me.barDockControlRight.Location = New System.Drawing.Point(1358, 38)
+        Me.barDockControlRight.Manager = Nothing
+        Me.barDockControlRight.Margin = New System.Windows.Forms.Padding(2)
+        Me.barDockControlRight.Size = New System.Drawing.Size(0, 606)
+        '
+        'TAMBAH
+        '
+        Me.TAMBAH.Caption = "TAMBAH"
+        Me.TAMBAH.Id = 0
+        Me.TAMBAH.Name = "TAMBAH"
+        '
+        'BarButtonItem1
+        '
+        Me.BarButtonItem1.Caption = "TAMBAH"
+        Me.BarButtonItem1.Id = 0
+        Me.BarButtonItem1.Name = "BarButtonItem1"
+        '
+        'BarDockControl2
+        '
+        Me.BarDockControl2.CausesValidation = False
+        Me.BarDockControl2.Dock = System.Windows.Forms.DockStyle.Right
+        Me.BarDockControl2.Location = New System.Drawing.Point(1358, 38)
+        Me.BarDockControl2.Manager = Nothing
+        Me.BarDockControl2.Margin = New System.Windows.Forms.Padding(2)
+        Me.BarDockControl2.Size = New System.Drawing.Size(0, 606)
+        '
+        'GridView1
+        '
+        Me.GridView1.GridControl = Me.GridControl1
+        Me.GridView1.Name = "GridView1"
+        Me.GridView1.OptionsView.ShowAutoFilterRow = True
+        '
+        'GridControl1
+        '
+        Me.GridControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GridControl1.EmbeddedNavigator.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.GridControl1.Location = New System.Drawing.Point(0, 38)
+        Me.GridControl1.MainView = Me.GridView1
+        Me.GridControl1.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.GridControl1.MenuManager = Me.BarManager1
+        Me.GridControl1.Name = "GridControl1"
+        Me.GridControl1.Size = New System.Drawing.Size(1358, 606)
+        Me.GridControl1.TabIndex = 28
+        Me.GridControl1.UseEmbeddedNavigator = True
+        Me.GridControl1.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.GridView1})
+        '
+        'ContextMenuStrip1
+        '
+        Me.ContextMenuStrip1.ImageScalingSize = New System.Drawing.Size(20, 20)
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PERSIAPANBARANGToolStripMenuItem, Me.CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem, Me.CETAKNOTAKIRIMToolStripMenuItem})
+        Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
+        Me.ContextMenuStrip1.Size = New System.Drawing.Size(390, 104)
+        '
+        'PERSIAPANBARANGToolStripMenuItem
+        '
+        Me.PERSIAPANBARANGToolStripMenuItem.Name = "PERSIAPANBARANGToolStripMenuItem"
+        Me.PERSIAPANBARANGToolStripMenuItem.Size = New System.Drawing.Size(389, 24)
+        Me.PERSIAPANBARANGToolStripMenuItem.Text = "CETAK PERSIAPAN KIRIM BARANG"
+        '
+        'CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem
+        '
+        Me.CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem.Name = "CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem"
+        Me.CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem.Size = New System.Drawing.Size(389, 24)
+        Me.CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem.Text = "CETAK BUKTI KIRIM BARANG PER PELANGGAN"
+        '
+        'CETAKNOTAKIRIMToolStripMenuItem
+        '
+        Me.CETAKNOTAKIRIMToolStripMenuItem.Name = "CETAKNOTAKIRIMToolStripMenuItem"
+        Me.CETAKNOTAKIRIMToolStripMenuItem.Size = New System.Drawing.Size(389, 24)
+        Me.CETAKNOTAKIRIMToolStripMenuItem.Text = "CETAK NOTA KIRIM"
+        '
+        'FLISTPENGIRIMAN
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1358, 721)
+        Me.Controls.Add(Me.GridControl1)
+        Me.Controls.Add(Me.barDockControlRight)
+        Me.Controls.Add(Me.BarDockControl2)
+        Me.Controls.Add(Me.barDockControlLeft)
+        Me.Controls.Add(Me.BarDockControl1)
+        Me.Controls.Add(Me.barDockControlBottom)
+        Me.Controls.Add(Me.barDockControlTop)
+        Me.Name = "FLISTPENGIRIMAN"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "LIST PENGIRIMAN"
+        CType(Me.RepositoryItemComboBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RepositoryItemComboBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RepositoryItemTextEdit1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ContextMenuStrip1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents BarButtonItem5 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem4 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem3 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RepositoryItemComboBox1 As DevExpress.XtraEditors.Repository.RepositoryItemComboBox
+    Friend WithEvents BarEditItem1 As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl1 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents RepositoryItemTextEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
+    Friend WithEvents TXTTAHUN As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents BarStaticItem2 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents RepositoryItemComboBox2 As DevExpress.XtraEditors.Repository.RepositoryItemComboBox
+    Friend WithEvents CBOBULAN As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents BarStaticItem1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
+    Friend WithEvents EDIT As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents KELUAR As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PRINT As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents HAPUS As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents TAMBAH As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarDockControl2 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents Bar3 As DevExpress.XtraBars.Bar
+    Friend WithEvents brtambah As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bredit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents brhapus As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents brexport As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents brkeluar As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents PERSIAPANBARANGToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CETAKBUKTIKIRIMBARANGPERPELANGGANToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CETAKNOTAKIRIMToolStripMenuItem As ToolStripMenuItem
+End Class

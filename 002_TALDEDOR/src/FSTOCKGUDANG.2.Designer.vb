@@ -1,0 +1,55 @@
+Partial Class FSTOCKGUDANG
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents brkeluar As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents brexport As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents brhapus As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents bredit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents Bar3 As DevExpress.XtraBars.Bar
+    Friend WithEvents brtambah As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents BarDockControl5 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents TAMBAH As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem5 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem4 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem3 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents KARTUSTOCKToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TANGGALToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KodeBarang As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Barcode As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents NamaBarang As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemMemoEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend WithEvents Kategori As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Merk As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents QtyK As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Satuan As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents HJ As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents NamaSupplier As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents CAktif As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Jenis As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents PPN As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents kodelokasi As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents HPP As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents total As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents REPAIRHPPFIFOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents REPAIRORPHANFIFOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PINDAHKANTRANSAKSIBARANGKEBARANGToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents REBUILDFIFOJUALRETURPERBARANGToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KOREKSIFIFOHISTORISPERBARANGToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BarButtonItem6 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem7 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem8 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem9 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RepositoryItemMemoEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend WithEvents RepositoryItemMemoEdit4 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend WithEvents RepositoryItemMemoEdit5 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend WithEvents RepositoryItemMemoEdit3 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+End Class

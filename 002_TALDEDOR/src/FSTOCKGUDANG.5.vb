@@ -1,0 +1,348 @@
+Imports DevExpress.XtraEditors
+Imports System.Threading
+Imports DevExpress.XtraGrid.Columns
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraPrinting
+Imports DevExpress.XtraBars
+Imports MySql.Data.MySqlClient
+Imports DevExpress.XtraGrid.Views.Base
+Imports System.Data
+Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Window
+Imports TALDEDOR.TALDEDOR
+
+Partial Public Class FSTOCKGUDANG
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Private Structure HistoricalShortageInfo
+        Public QtyKurang As Decimal
+        Public TanggalKoreksi As DateTime
+        Public TanggalShortage As DateTime
+        Public SaldoTerendah As Decimal
+        Public Keterangan As String
+    End Structure
+
+#Region "FIFO Average Calculation"
+
+    ''' <summary>
+    ''' Menghitung HPP menggunakan sistem average dari tabel hitunghpp dataabse
+    ''' </summary>
+    Private Function CalculateAvgOnDataTable(dt As DataTable) As DataTable
+        ' Buat copy agar data asli tidak berubah secara tak terduga
+        Dim tempDt = dt.Copy()
+        ' The running average only holds if rows are processed oldest first, so sort by date
+        ' rather than trusting the table's fill order.
+        Dim rows = tempDt.Select("", "Tanggal ASC") ' Pastikan urut berdasarkan tanggal
+        Dim runningBalance As Decimal = 0 ' Saldo stok
+        Dim runningTotal As Decimal = 0 ' Total nilai stok
+        Dim currentRHPP As Decimal = 0 ' Average HPP berjalan
+
+        For Each row As DataRow In rows
+            ' Ambil qty
+            Dim qty As Decimal = 0
+            If Not IsDBNull(row("Qty")) Then qty = Convert.ToDecimal(row("Qty"))
+
+            ' Ambil hpp/hargasatuan dari database
+            Dim hppDb As Decimal = 0
+            If Not IsDBNull(row("HPP")) Then hppDb = Convert.ToDecimal(row("HPP"))
+
+            If qty > 0 Then
+                ' Tentukan apakah sumber baris adalah transaksi pembukaan (OP****) atau repair FIFO (HF****)
+                Dim sourceCode As String = ""
+                If tempDt.Columns.Contains("KodeTransaksi") AndAlso Not IsDBNull(row("KodeTransaksi")) Then
+                    sourceCode = Convert.ToString(row("KodeTransaksi"))
+                End If
+
+                ' Default: gunakan nilai dari tabel hitung_hpp (bisa jadi opening/transaksi normal)
+                Dim effectiveHppForRow As Decimal = hppDb
+
+                ' Untuk transaksi pembukaan / repair awal, gunakan RHPP berjalan (balance)
+                If sourceCode.StartsWith("OP") OrElse sourceCode.StartsWith("HF") Then
+                    ' Jika RHPP berjalan masih nol, pakai nilai dari tabel hitung_hpp
+                    effectiveHppForRow = currentRHPP
+                    ' Opening (OP) and FIFO repair (HF) rows take the running average, so they
+                    ' never shift it. The stored price is used only while that average is zero,
+                    ' such as for the first row or after the stock balance has returned to zero.
+                    If effectiveHppForRow = 0 AndAlso hppDb <> 0 Then
+                        effectiveHppForRow = hppDb
+                    End If
+                End If
+
+                row("HPP") = effectiveHppForRow
+                row("Total") = effectiveHppForRow * qty
+
+                ' Update running total untuk perhitungan average berikutnya
+                runningTotal += Convert.ToDecimal(row("Total"))
+                ' Worked example: +10 at 100 gives total 1000, balance 10, average 100. Then +5 at
+                ' 130 gives 1650 / 15 = 110. Then -3 leaves 1320 / 12 = 110, so outflows keep the
+                ' average unchanged.
+                runningBalance += qty
+
+                ' Hitung average HPP untuk balance berjalan
+                currentRHPP = If(runningBalance <> 0, runningTotal / runningBalance, 0)
+
+                ' Simpan transaksi
+                row("QtyBalance") = runningBalance
+                row("TotalBalance") = runningTotal
+                row("RHPP") = currentRHPP
+
+            ElseIf qty < 0 Then
+                ' Barang keluar
+                ' Untuk transaksi keluar, gunakan rata-rata (average) dari saldo yang ada
+                Dim effectiveHppForRow As Decimal = currentRHPP
+
+                row("HPP") = effectiveHppForRow
+                ' Qty is negative here, so Total is negative and lowers runningTotal by exactly
+                ' the average cost of the goods issued.
+                row("Total") = effectiveHppForRow * qty
+
+                ' Update running total untuk perhitungan average berikutnya
+                runningTotal += Convert.ToDecimal(row("Total"))
+                ' When the balance lands on zero the average resets to 0. If it goes below zero,
+                ' later averages divide a negative total by a negative balance.
+                runningBalance += qty ' qty negatif, jadi mengurangi balance
+
+                ' Hitung average HPP untuk balance berjalan
+                currentRHPP = If(runningBalance <> 0, runningTotal / runningBalance, 0)
+
+                ' Simpan transaksi
+                row("QtyBalance") = runningBalance
+                row("TotalBalance") = runningTotal
+                row("RHPP") = currentRHPP
+            Else
+                ' Transaksi nol, tidak mempengaruhi stok atau HPP
+                row("QtyBalance") = runningBalance
+                row("TotalBalance") = runningTotal
+                row("RHPP") = currentRHPP
+            End If
+        Next
+
+        Return tempDt
+    End Function
+
+    Private Function LoadOpenHppTransactions(kodeBarang As String) As DataTable
+        Dim dtOpenHpp As New DataTable()
+
+        ' Any error is swallowed and whatever was filled so far is returned. An empty table makes
+        ' ResolveAutoHpp use its fallback.
+        Try
+            bukaDB()
+            ' HPP and RHPP are both read from hargasatuan. Every row's RHPP is then overwritten by
+            ' the calculation, and only unclosed rows (tutuphpp = '0') are included.
+            Dim query As String = "SELECT KodeTransaksi as KodeTransaksi, Keterangan as Keterangan, tanggalfaktur as Tanggal, Qty as Qty, hargasatuan as HPP, hargasatuan as RHPP, total as Total, id as ID from vw_hitung_hpp WHERE kodebarang = @kodebarang and tutuphpp = '0' ORDER BY tanggalfaktur;"
+
+            Using cmd As New MySqlCommand(query, sqlConnection)
+                cmd.Parameters.AddWithValue("@kodebarang", kodeBarang)
+
+                Using da As New MySqlDataAdapter(cmd)
+                    da.Fill(dtOpenHpp)
+                End Using
+            End Using
+        Catch ex As Exception
+        Finally
+            Try
+                TutupDB()
+            Catch
+            End Try
+        End Try
+
+        Return dtOpenHpp
+    End Function
+
+    ''' <summary>
+    ''' RHPP already comes from the query alias, so only the two balance columns are missing.
+    ''' Without them, the assignments in CalculateAvgOnDataTable would throw.
+    ''' </summary>
+    Private Sub EnsureAvgColumns(dt As DataTable)
+        If dt Is Nothing Then Exit Sub
+
+        If Not dt.Columns.Contains("QtyBalance") Then
+            dt.Columns.Add("QtyBalance", GetType(Decimal))
+        End If
+
+        If Not dt.Columns.Contains("TotalBalance") Then
+            dt.Columns.Add("TotalBalance", GetType(Decimal))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' This returns fallbackHpp when the item has no open cost rows or the final average is null.
+    ''' </summary>
+    Private Function ResolveAutoHpp(kodeBarang As String, fallbackHpp As Decimal) As Decimal
+        Dim dtOpenHpp As DataTable = LoadOpenHppTransactions(kodeBarang)
+
+        If dtOpenHpp.Rows.Count = 0 Then
+            Return fallbackHpp
+        End If
+
+        EnsureAvgColumns(dtOpenHpp)
+
+        Dim dtResult As DataTable = CalculateAvgOnDataTable(dtOpenHpp)
+        If dtResult.Rows.Count = 0 Then
+            Return fallbackHpp
+        End If
+
+        ' The copied table keeps the query's ORDER BY tanggalfaktur, so its last row is the latest
+        ' and holds the current average.
+        Dim lastRow As DataRow = dtResult.Rows(dtResult.Rows.Count - 1)
+        If IsDBNull(lastRow("RHPP")) Then
+            Return fallbackHpp
+        End If
+
+        Return Convert.ToDecimal(lastRow("RHPP"))
+    End Function
+
+    Private Sub ApplyHppToGridRow(rowHandle As Integer, hpp As Decimal)
+        Dim qty As Decimal = ToDecimalSafe(GridView1.GetRowCellValue(rowHandle, "QtyK"))
+        GridView1.SetRowCellValue(rowHandle, "HPP", hpp)
+        ' Total is recomputed from the row's QtyK so that it stays consistent with the new HPP.
+        GridView1.SetRowCellValue(rowHandle, "Total", qty * hpp)
+    End Sub
+
+#End Region
+
+    Private Sub PINDAHKANTRANSAKSIBARANGKEBARANGToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PINDAHKANTRANSAKSIBARANGKEBARANGToolStripMenuItem.Click
+        With FMUTASITRANSAKSIBARANG
+            .Show()
+            .Focus()
+            ' This requires a focused data row, because GetFocusedDataRow returns Nothing
+            ' otherwise.
+            .TextEdit1.Text = GridView1.GetFocusedDataRow().Item("KodeBarang").ToString
+            .TextEdit2.Text = GridView1.GetFocusedDataRow().Item("NamaBarang").ToString
+            .ComboBoxEdit1.EditValue = GridView1.GetFocusedDataRow().Item("Satuan").ToString
+        End With
+    End Sub
+
+    Private Sub BarButtonItem8_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem8.ItemClick
+        If MsgBox("Yakin Ingin Keluar Dari List Barang Gudang?", vbYesNo, "Exit") = vbYes Then
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub BarButtonItem7_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem7.ItemClick
+        GridControl1.ShowRibbonPrintPreview()
+    End Sub
+
+    Private Sub BarButtonItem9_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem9.ItemClick
+        Me.UseWaitCursor = True
+        Try
+            RefreshStockGudangView(True)
+        Finally
+            Me.UseWaitCursor = False
+        End Try
+    End Sub
+
+    Private Sub BarButtonItem6_ItemClick_1(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem6.ItemClick
+        If PopupHelper.Show("Apakah Anda yakin ingin mengupdate HPP?", "Konfirmasi", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            ' Only rows that pass the grid's current filter or find panel are written. Each row
+            ' uses its own connection, so one failing row shows its error and the loop moves on.
+            For i = 0 To GridView1.DataRowCount - 1
+                Thread.Sleep(2)
+                Try
+                    bukaDB()
+                    Dim hitung_hpp As String = "update msbarang set hpp = @hpp where kodebarang = @kodebarang"
+                    Dim cmd As MySqlCommand = New MySqlCommand(hitung_hpp, sqlConnection)
+                    ' A null or non-numeric HPP makes CDbl throw, which is handled by the per-row
+                    ' catch.
+                    cmd.Parameters.AddWithValue("@hpp", CDbl(GridView1.GetRowCellValue(i, "HPP")))
+                    cmd.Parameters.AddWithValue("@kodebarang", GridView1.GetRowCellValue(i, "KodeBarang"))
+                    cmd.ExecuteNonQuery()
+                    TutupDB()
+                Catch ex As Exception
+                    PopupHelper.Show(ex.Message)
+                    TutupDB()
+                End Try
+                ' This loop runs on the UI thread, so DoEvents keeps the window responsive during
+                ' long updates.
+                System.Windows.Forms.Application.DoEvents()
+            Next
+            ' Refresh data setelah update HPP
+            LoadDataRecord(False)
+        End If
+    End Sub
+
+    Private Async Sub FSTOCKGUDANG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Yielding returns control to the message loop, so the form can show before the database
+        ' load runs.
+        Await Task.Yield()
+        ApplyRefreshButtonIcon()
+        Me.RefreshStockGudangView(True)  ' Initial load from database
+
+        ' Handle the expand/collapse of the detail rows
+        AddHandler GridView1.MasterRowExpanded, AddressOf GridView1_MasterRowExpanded
+
+        ' Add find panel and footer for multiple column sums
+        With GridView1
+            .ShowFindPanel()
+            .OptionsView.ShowFooter = True
+            ' Add sum summary for each column if they exist
+            If .Columns("QtyK") IsNot Nothing Then
+                ' Existing summaries are cleared first so the footer does not end up with
+                ' duplicate sums.
+                .Columns("QtyK").Summary.Clear()
+                .Columns("QtyK").Summary.Add(DevExpress.Data.SummaryItemType.Sum, "QtyK", "{0:n2}")
+                ' Add group summaries for subtotals
+                .GroupSummary.Add(DevExpress.Data.SummaryItemType.Sum, "QtyK", .Columns("QtyK"), "{0:n2}")
+            End If
+            If .Columns("total") IsNot Nothing Then
+                .Columns("total").Summary.Clear()
+                .Columns("total").Summary.Add(DevExpress.Data.SummaryItemType.Sum, "total", "{0:n2}")
+                ' Add group summaries for subtotals
+                .GroupSummary.Add(DevExpress.Data.SummaryItemType.Sum, "total", .Columns("total"), "{0:n2}")
+            End If
+
+        End With
+        ' Aktifkan context menu copy data terpilih (kanan)
+        GridControl1.ContextMenuStrip = ContextMenuStrip1
+    End Sub
+    Private Async Sub REPAIRORPHANFIFOToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles REPAIRORPHANFIFOToolStripMenuItem.Click
+        If PopupHelper.Show(
+            "Jalankan identifikasi + perbaikan orphan FIFO sekarang?" & vbCrLf &
+            "- Aman: bersihkan orphan yang belum consumed" & vbCrLf &
+            "- Khusus consumed: rollback jika out dokumen juga hilang",
+            "Konfirmasi Repair Orphan FIFO",
+            MessageBoxButtons.YesNo,
+            MessageBoxIcon.Question) <> DialogResult.Yes Then
+            Exit Sub
+        End If
+
+        Me.UseWaitCursor = True
+        Try
+            UpdateRepairWaitSafe("Repair Orphan FIFO", "Identifikasi orphan FIFO... mohon tunggu")
+            ' The repair runs off the UI thread. The cross check below runs on the UI thread with
+            ' its own bukaDB call.
+            Dim repairResult As String = Await Task.Run(Function() ExecuteRepairOrphanFifoCore())
+            PopupHelper.Show(
+                repairResult,
+                "Repair Orphan FIFO",
+                MessageBoxButtons.OK,
+                MessageBoxIcon.Information)
+
+            UpdateRepairWaitSafe("Repair Orphan FIFO", "Menjalankan cross check HPP FIFO...")
+            bukaDB()
+            Dim crossCheckText As String = BuildCrossCheckFifoVsSumberText()
+            PopupHelper.Show(
+                crossCheckText,
+                "Cross Check Setelah Repair Orphan",
+                MessageBoxButtons.OK,
+                MessageBoxIcon.Information)
+        Catch ex As Exception
+            PopupHelper.Show(
+                ex.Message,
+                "Repair Orphan FIFO Gagal",
+                MessageBoxButtons.OK,
+                MessageBoxIcon.Warning)
+        Finally
+            CloseRepairWaitSafe()
+            ' A failed close is ignored so the cursor is still reset and the grid still reloads.
+            Try
+                TutupDB()
+            Catch
+            End Try
+            Me.UseWaitCursor = False
+
+            ' Paksa refresh HPP setelah repair (mencegah data jadi 0)
+            forceHppFromFifoDisplay = True  ' Set flag to use HPP from FIFO display
+            LoadDataRecord(False)
+        End Try
+    End Sub
+End Class
