@@ -5,6 +5,9 @@ Partial Public Class AkuntingDataSet
     Public Delegate Sub TipeJurnalDRowChangeEventHandler(ByVal sender As Object, ByVal e As TipeJurnalDRowChangeEvent)
     
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub TipeJurnalKRowChangeEventHandler(ByVal sender As Object, ByVal e As TipeJurnalKRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
     Public Delegate Sub JurnalDRowChangeEventHandler(ByVal sender As Object, ByVal e As JurnalDRowChangeEvent)
     
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _

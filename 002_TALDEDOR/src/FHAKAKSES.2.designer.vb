@@ -1,5 +1,6 @@
 Partial Class FHAKAKSES
     Inherits DevExpress.XtraEditors.XtraForm
+    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents LayoutControl2 As DevExpress.XtraLayout.LayoutControl
     Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup

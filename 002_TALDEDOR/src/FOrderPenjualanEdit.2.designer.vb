@@ -2,6 +2,7 @@ Imports DevExpress.XtraEditors.Repository
 
 Partial Class FOrderPenjualanEdit
     Inherits DevExpress.XtraEditors.XtraForm
+    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents SidePanel1 As DevExpress.XtraEditors.SidePanel
     Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl

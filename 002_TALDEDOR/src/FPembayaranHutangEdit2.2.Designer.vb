@@ -1,5 +1,6 @@
 Partial Class FPembayaranHutangEdit2
     Inherits DevExpress.XtraEditors.XtraForm
+    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
     Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl

@@ -1,5 +1,7 @@
 Partial Class FPembayaranPiutangEdit
     Inherits DevExpress.XtraEditors.XtraForm
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents GridView2 As DevExpress.XtraGrid.Views.Grid.GridView
 
     Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
     Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl

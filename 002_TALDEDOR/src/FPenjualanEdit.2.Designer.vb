@@ -1,5 +1,6 @@
 Partial Class FPenjualanEdit
     Inherits DevExpress.XtraEditors.XtraForm
+    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents SidePanel1 As DevExpress.XtraEditors.SidePanel
     Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl

@@ -1,5 +1,6 @@
 Partial Class FReturPenjualanEdit
     Inherits DevExpress.XtraEditors.XtraForm
+    Private components As System.ComponentModel.IContainer
 
 
     Friend WithEvents SidePanel1 As DevExpress.XtraEditors.SidePanel

@@ -1,0 +1,38 @@
+#!/usr/bin/env bash
+# The build-and-test command: builds the stand-ins, both parts and the tests, starts the project's own
+# MariaDB (when the schema is there), runs every test project under Mono (and Xvfb), prints "N passed, N failed".
+set -u
+cd "$(dirname "$0")/.."
+ROOT=$(pwd)
+export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
+
+if ! dotnet build TALDEDOR.slnx -nologo -clp:"ErrorsOnly;Summary" > /tmp/ci-build.log 2>&1; then
+  grep -E "error" /tmp/ci-build.log | sort -u | head -50
+  echo "0 passed, 1 failed"
+  exit 1
+fi
+
+# The project's own MariaDB for the tests that need one (db/localdb.sh; never the system service).
+if [ -f 002_TALDEDOR/db/localdb.sh ]; then
+  export TALDEDOR_TEST_DBDIR=${TALDEDOR_TEST_DBDIR:-/tmp/taldedor-ci-db} TALDEDOR_TEST_DBPORT=${TALDEDOR_TEST_DBPORT:-3407}
+  bash 002_TALDEDOR/db/localdb.sh start "$TALDEDOR_TEST_DBDIR" "$TALDEDOR_TEST_DBPORT" || { echo "0 passed, 1 failed"; exit 1; }
+fi
+
+RUNNER=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe | head -1)
+passed=0; failed=0
+for proj in tests/*/*.vbproj; do
+  name=$(basename "$proj" .vbproj)
+  dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
+  xml=/tmp/ci-$name.xml
+  rm -f "$xml"
+  xvfb-run -a -s "-screen 0 1366x768x24" mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none 2>&1 | tail -40
+  if [ -f "$xml" ]; then
+    p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*'); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*')
+    e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*')
+    passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0} + ${e:-0}))
+  else
+    failed=$((failed + 1))
+  fi
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$passed" -gt 0 ]
