@@ -43,6 +43,6 @@ Public Class FPREVIEWDATABARANG
     End Sub
 
     Private Sub CETAKBARCODEBYPEMBELIANToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKBARCODEBYPEMBELIANToolStripMenuItem.Click
-
+        FBARCODEBYPEMBELIAN.Show()
     End Sub
 End Class
