@@ -32,7 +32,7 @@ Public Class FEDITBARANGMASUK
             End If
             sqlAdapter.Fill(ds, "vwbarangmasukdetail")
             ListView1.Items.Clear()
-            For X = 0 To ds.Tables(0).Rows.Count - 1
+            For X As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 For i As Integer = 0 To ds.Tables(0).Columns.Count - 1 Step 1
                     itemcool(i) = ds.Tables(0).Rows(X).Item(i).ToString()
                 Next

@@ -784,7 +784,7 @@ Public Class FEDITTUTUPJURNAL
         ' The prefix is "DR", yy, MM and the last 2 characters of the division, 8 characters in
         ' all, which is what LEFT(draft_no,8) matches. A 6-digit sequence follows, so the full
         ' number is 14 characters. It uses the current clock, not the selected period.
-        Dim prefix As String = "DR" & Format(Now, "yy") & Format(Now, "MM") & Right(GetDivisiCode(), 2)
+        Dim prefix As String = "DR" & Format(Now, "yy") & Format(Now, "MM") & Strings.Right(GetDivisiCode(), 2)
         Dim lastNo As String = ""
 
         Using cmdLast As New MySqlCommand("SELECT draft_no FROM trjurnal_staging_header WHERE LEFT(draft_no,8)=@pref ORDER BY RIGHT(draft_no,6) DESC LIMIT 1", sqlConnection)
@@ -799,7 +799,7 @@ Public Class FEDITTUTUPJURNAL
         If Not String.IsNullOrWhiteSpace(lastNo) Then
             ' A non-numeric tail makes TryParse set nourut to 0, so the next number becomes
             ' 000001. A normal tail such as 000041 is followed by 000042.
-            Integer.TryParse(Right(lastNo, 6), nourut)
+            Integer.TryParse(Strings.Right(lastNo, 6), nourut)
             nourut += 1
         End If
 
@@ -809,7 +809,7 @@ Public Class FEDITTUTUPJURNAL
     Private Function GenerateKodeJurnalPenyesuaian() As String
         ' This is the same scheme with prefix "JU": 2+2+2+2+6 = 14 characters, which is the width
         ' of trjurnal_staging_header.posted_jurnal.
-        Dim prefix As String = "JU" & Format(Now, "yy") & Format(Now, "MM") & Right(GetDivisiCode(), 2)
+        Dim prefix As String = "JU" & Format(Now, "yy") & Format(Now, "MM") & Strings.Right(GetDivisiCode(), 2)
         Dim lastNo As String = ""
 
         Using cmdLast As New MySqlCommand("SELECT kodejurnal FROM trjurnalheader WHERE LEFT(kodejurnal,8)=@pref ORDER BY RIGHT(kodejurnal,6) DESC LIMIT 1", sqlConnection)
@@ -822,7 +822,7 @@ Public Class FEDITTUTUPJURNAL
 
         Dim nourut As Integer = 1
         If Not String.IsNullOrWhiteSpace(lastNo) Then
-            Integer.TryParse(Right(lastNo, 6), nourut)
+            Integer.TryParse(Strings.Right(lastNo, 6), nourut)
             nourut += 1
         End If
 

@@ -140,7 +140,7 @@ Public Class FKARYAWANEDIT
             ListView1.Items.Clear()
             Dim baris As ListViewItem
             For kolom = 0 To ds.Tables(0).Rows.Count - 1
-                For data = 0 To ds.Tables(0).Columns.Count - 1
+                For data As Integer = 0 To ds.Tables(0).Columns.Count - 1
                     ' The buffer is reused across rows, and the query fills only slots 0 to 2.
                     itemcool(data) = ds.Tables(0).Rows(kolom)(data).ToString()
                 Next

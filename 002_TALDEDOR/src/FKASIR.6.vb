@@ -327,7 +327,7 @@ Partial Class FKASIR
     Private Function GenerateKodeSiBaru(Optional tx As MySqlTransaction = Nothing) As String
         Dim bulan = Format(Now, "MM")
         Dim tahun = Format(Now, "yy")
-        Dim kodeUser = Right(Form1.KODE.Caption, 2)
+        Dim kodeUser = Strings.Right(Form1.KODE.Caption, 2)
         ' The prefix is "SI", then yy, MM and the last two characters of the user code. That makes
         ' 8 characters, which matches left(kodesi,8), so numbering restarts each month for each
         ' user.
@@ -354,7 +354,7 @@ Partial Class FKASIR
     Private Function GenerateKodeShBaru(Optional tx As MySqlTransaction = Nothing) As String
         Dim bulan = Format(Now, "MM")
         Dim tahun = Format(Now, "yy")
-        Dim kodeDivisi = Right(Form1.DIVISI.Caption, 2)
+        Dim kodeDivisi = Strings.Right(Form1.DIVISI.Caption, 2)
         ' Same scheme as the SI codes, but keyed on the last two characters of the division
         ' caption.
         Dim prefix = "SH" & tahun & bulan & kodeDivisi

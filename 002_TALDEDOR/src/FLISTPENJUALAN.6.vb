@@ -204,7 +204,7 @@ Partial Public Class FLISTPENJUALAN
 
                 ' Each document has its own transaction, so one failure never undoes documents
                 ' already committed earlier in the loop.
-                For Each kodesi In daftarKode
+                For Each kodesi As String In daftarKode
                     Dim tx As MySql.Data.MySqlClient.MySqlTransaction = Nothing
                     Try
                         tx = sqlConnection.BeginTransaction()

@@ -11,7 +11,7 @@ Partial Public Class FPenjualanEdit
     Private Function GenerateKodeSoOtomatis(ByVal tx As MySqlTransaction) As String
         Dim bulan As String = Format(Now, "MM")
         Dim tahun As String = Format(Now, "yy")
-        Dim prefix As String = "SO" & tahun & bulan & Right(Form1.DIVISI.Caption, 2)
+        Dim prefix As String = "SO" & tahun & bulan & Strings.Right(Form1.DIVISI.Caption, 2)
         Dim nomorUrut As Integer = 1
 
         ' The prefix is "SO" + yy + MM + two division characters, eight in all, to match

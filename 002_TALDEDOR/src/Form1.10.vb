@@ -421,7 +421,7 @@ Partial Public Class Form1
                  End Sub)
     End Sub
 
-    Private Sub BarButtonItem40_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub BarButtonItem40_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem40.ItemClick
         Me.OpenIfAllowed(Of FLISTPENDING)("ORDER PENJUALAN", True, Nothing)
     End Sub
 
@@ -509,15 +509,15 @@ Partial Public Class Form1
         Me.OpenIfAllowed(Of FMONITORPROGRAM)("DATA PENGAMBILAN DAN PIUTANG", True, Nothing)
     End Sub
 
-    Private Sub BarButtonItem39_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub BarButtonItem39_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem39.ItemClick
         Me.OpenIfAllowed(Of FMONITORDETAIL)("MONITOR DETAIL", True, Nothing)
     End Sub
 
-    Private Sub BarButtonItem38_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub BarButtonItem38_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem38.ItemClick
         Me.OpenIfAllowed(Of FPERJALANANSALES)("DATA RUTE", True, Nothing)
     End Sub
 
-    Private Sub BarButtonItem41_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub BarButtonItem41_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem41.ItemClick
         Me.OpenIfAllowed(Of FLISTKUNJUNGAN)("KUNJUNGAN", True, Nothing)
     End Sub
 
@@ -682,5 +682,96 @@ Partial Public Class Form1
 
     Private Sub BRRTP_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRRTP.ItemClick
         Me.OpenIfAllowed(Of FLISTRTP)("RTP", True, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Returns the open MDI child of type T, or opens a new one. A closed child is disposed, so the
+    ''' next call opens a fresh one.
+    ''' </summary>
+    Public Function ShowMdi(Of T As {Form, New})(Optional ByVal bringToFront As Boolean = True) As T
+        Dim key As String = GetType(T).FullName
+        Dim f As Form = Nothing
+        If Not _mdiCache.TryGetValue(key, f) OrElse f Is Nothing OrElse f.IsDisposed Then
+            f = New T()
+            f.MdiParent = Me
+            _mdiCache(key) = f
+            f.Show()
+        End If
+        If bringToFront Then
+            If f.WindowState = FormWindowState.Minimized Then f.WindowState = FormWindowState.Normal
+            f.BringToFront()
+            f.Activate()
+        End If
+        Return DirectCast(f, T)
+    End Function
+
+    Private Sub BRGRUPAKUN_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRGRUPAKUN.ItemClick
+        Me.OpenIfAllowed(Of FLISTGRUPAKUN)("GRUP AKUN", True, Nothing)
+    End Sub
+
+    Private Sub BRJENISOUTLET_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRJENISOUTLET.ItemClick
+        Me.OpenIfAllowed(Of FLISTJENISOUTLET)("JENIS OUTLET", True, Nothing)
+    End Sub
+
+    Private Sub BRKARYAWAN_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRKARYAWAN.ItemClick
+        Me.OpenIfAllowed(Of FLISTKARYAWAN)("KARYAWAN", True, Nothing)
+    End Sub
+
+    Private Sub BRPENITIP_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRPENITIP.ItemClick
+        Me.OpenIfAllowed(Of FLISTPENITIP)("PENITIP", True, Nothing)
+    End Sub
+
+    Private Sub BRPEMINJAM_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRPEMINJAM.ItemClick
+        Me.OpenIfAllowed(Of FLISTPEMINJAM)("PEMINJAM", True, Nothing)
+    End Sub
+
+    Private Sub BRASSET_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRASSET.ItemClick
+        Me.OpenIfAllowed(Of FLISTASSET)("ASSET", True, Nothing)
+    End Sub
+
+    Private Sub BRMATAUANG_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRMATAUANG.ItemClick
+        Me.OpenIfAllowed(Of FLISTMATAUANG)("MATA UANG", True, Nothing)
+    End Sub
+
+    Private Sub BRPROMOSI_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRPROMOSI.ItemClick
+        Me.OpenIfAllowed(Of FLISTPROMO)("PROMO", True, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' STOCK SISA DO shows what is left of a customer's DO stock per item and location.
+    ''' </summary>
+    Private Sub BarButtonItem25_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem25.ItemClick
+        Me.OpenIfAllowed(Of FJABARKANSTOCK)("STOCK SISA DO", True, Nothing)
+    End Sub
+
+    Private Sub BarButtonItem26_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem26.ItemClick
+        Me.OpenIfAllowed(Of FLISTPERSEDIAANDO)("LIST DO", True, Nothing)
+    End Sub
+
+    Private Sub BarButtonItem32_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem32.ItemClick
+        Me.OpenIfAllowed(Of FLISTRAKITAN)("MANUFAKTUR", True, Nothing)
+    End Sub
+
+    Private Sub BarButtonItem31_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem31.ItemClick
+        Me.OpenIfAllowed(Of FSETUPFAKTURELEKTRONIK)("SETUP FAKTUR ELEKTRONIK", True, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The journal check needs a journal code, so it asks for one. ApplyHakAksesToUi puts the four
+    ''' journal keys on one value, so CEK JURNAL EXPERT decides.
+    ''' </summary>
+    Private Sub BarButtonItem5_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem5.ItemClick
+        Dim allowed As Boolean = False
+        If Not String.Equals(If(HAKAKSES.Caption, "").Trim(), "OWNER", StringComparison.OrdinalIgnoreCase) AndAlso
+           Not (_hakForms IsNot Nothing AndAlso _hakForms.TryGetValue("CEK JURNAL EXPERT", allowed) AndAlso allowed) Then
+            MsgBox("Akses ke 'CEK JURNAL EXPERT' tidak diizinkan.", MsgBoxStyle.Exclamation, Nothing)
+            Exit Sub
+        End If
+
+        Dim kodeJurnal As String = InputBox("Kode jurnal:", "CEK JURNAL EXPERT").Trim()
+        If kodeJurnal = "" Then Exit Sub
+        Dim f As New FPemeriksaanJurnal(kodeJurnal)
+        f.MdiParent = Me
+        f.Show()
     End Sub
 End Class

@@ -39,6 +39,136 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' Same flow as RebuildFifoJualButton_ItemClick for purchases and purchase returns.
+    ''' </summary>
+    Private Sub RebuildFifoBeliButton_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+        Dim hakAksesSaatIni As String = (If(HAKAKSES.Caption, "")).Trim()
+        If Not String.Equals(hakAksesSaatIni, "OWNER", StringComparison.OrdinalIgnoreCase) Then
+            PopupHelper.Show("Fitur ini hanya untuk OWNER.", "Rebuild FIFO Beli", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        EnsureRebuildFifoWorker()
+        If _rebuildFifoWorker Is Nothing Then Exit Sub
+        If _rebuildFifoWorker.IsBusy Then
+            PopupHelper.Show("Rebuild FIFO beli masih berjalan. Silakan tunggu sampai selesai.", "Rebuild FIFO Beli", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
+        Dim confirm = MessageBox.Show("Proses ini akan REBUILD FIFO PEMBELIAN dan REBUILD FIFO RETUR PEMBELIAN untuk SEMUA DATA." & Environment.NewLine & Environment.NewLine &
+                                      "Lanjutkan?", "REBUILD FIFO BELI", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+        If confirm <> DialogResult.Yes Then Exit Sub
+
+        ShowRebuildFifoWait("REBUILD FIFO BELI", BackgroundWorkerStatusHelper.BuildWorkerStartText(RebuildFifoBeliProcessName))
+        _rebuildFifoWorker.RunWorkerAsync()
+    End Sub
+
+    ''' <summary>
+    ''' Same flow as RebuildFifoJualButton_ItemClick for stock counts (opname) and physical counts.
+    ''' </summary>
+    Private Sub RebuildFifoPenyesuaianButton_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+        Dim hakAksesSaatIni As String = (If(HAKAKSES.Caption, "")).Trim()
+        If Not String.Equals(hakAksesSaatIni, "OWNER", StringComparison.OrdinalIgnoreCase) Then
+            PopupHelper.Show("Fitur ini hanya untuk OWNER.", "Rebuild FIFO Penyesuaian", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        EnsureRebuildPenyesuaianWorker()
+        If _rebuildPenyesuaianWorker Is Nothing Then Exit Sub
+        If _rebuildPenyesuaianWorker.IsBusy Then
+            PopupHelper.Show("Rebuild FIFO penyesuaian masih berjalan. Silakan tunggu sampai selesai.", "Rebuild FIFO Penyesuaian", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
+        Dim confirm = MessageBox.Show("Proses ini akan REBUILD FIFO OPNAME dan REBUILD FIFO HITUNG FISIK untuk SEMUA DATA." & Environment.NewLine & Environment.NewLine &
+                                      "Gunakan setelah rebuild pembelian selesai, agar stok layer sudah tersedia." & Environment.NewLine & Environment.NewLine &
+                                      "Lanjutkan?", "REBUILD FIFO PENYESUAIAN", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+        If confirm <> DialogResult.Yes Then Exit Sub
+
+        ShowRebuildFifoWait("REBUILD FIFO PENYESUAIAN", BackgroundWorkerStatusHelper.BuildWorkerStartText(RebuildFifoPenyesuaianProcessName))
+        _rebuildPenyesuaianWorker.RunWorkerAsync()
+    End Sub
+
+    ''' <summary>
+    ''' Creates the three rebuild buttons once, in the PENGATURAN group, and shows them only to
+    ''' OWNER. Called at load (no user yet, so they stay hidden) and again after each login.
+    ''' </summary>
+    Private Sub EnsureRebuildFifoButton()
+        If _rebuildFifoBeliButton Is Nothing Then
+            _rebuildFifoBeliButton = New BarButtonItem() With {.Caption = "REBUILD FIFO BELI"}
+            AddHandler _rebuildFifoBeliButton.ItemClick, AddressOf RebuildFifoBeliButton_ItemClick
+            LinkRebuildFifoButton(_rebuildFifoBeliButton)
+        End If
+        If _rebuildFifoPenyesuaianButton Is Nothing Then
+            _rebuildFifoPenyesuaianButton = New BarButtonItem() With {.Caption = "REBUILD FIFO PENYESUAIAN"}
+            AddHandler _rebuildFifoPenyesuaianButton.ItemClick, AddressOf RebuildFifoPenyesuaianButton_ItemClick
+            LinkRebuildFifoButton(_rebuildFifoPenyesuaianButton)
+        End If
+        If _rebuildFifoJualButton Is Nothing Then
+            _rebuildFifoJualButton = New BarButtonItem() With {.Caption = "REBUILD FIFO JUAL"}
+            AddHandler _rebuildFifoJualButton.ItemClick, AddressOf RebuildFifoJualButton_ItemClick
+            LinkRebuildFifoButton(_rebuildFifoJualButton)
+        End If
+
+        Dim isOwner As Boolean = String.Equals((If(HAKAKSES.Caption, "")).Trim(), "OWNER", StringComparison.OrdinalIgnoreCase)
+        For Each btn As BarButtonItem In New BarButtonItem() {_rebuildFifoBeliButton, _rebuildFifoPenyesuaianButton, _rebuildFifoJualButton}
+            btn.Visibility = If(isOwner, BarItemVisibility.Always, BarItemVisibility.Never)
+        Next
+    End Sub
+
+    Private Sub LinkRebuildFifoButton(btn As BarButtonItem)
+        If ribbonControl IsNot Nothing Then ribbonControl.Items.Add(btn)
+        If helpRibbonPageGroup IsNot Nothing Then helpRibbonPageGroup.ItemLinks.Add(btn)
+    End Sub
+
+    ''' <summary>
+    ''' Each rebuild job gets its worker once, with its existing DoWork/ProgressChanged/
+    ''' RunWorkerCompleted handlers attached a single time.
+    ''' </summary>
+    Private Sub EnsureRebuildFifoWorker()
+        If _rebuildFifoWorker IsNot Nothing Then Exit Sub
+        _rebuildFifoWorker = New ComponentModel.BackgroundWorker()
+        _rebuildFifoWorker.WorkerReportsProgress = True
+        AddHandler _rebuildFifoWorker.DoWork, AddressOf RebuildFifoWorker_DoWork
+        AddHandler _rebuildFifoWorker.ProgressChanged, AddressOf RebuildFifoWorker_ProgressChanged
+        AddHandler _rebuildFifoWorker.RunWorkerCompleted, AddressOf RebuildFifoWorker_RunWorkerCompleted
+    End Sub
+
+    Private Sub EnsureRebuildPenyesuaianWorker()
+        If _rebuildPenyesuaianWorker IsNot Nothing Then Exit Sub
+        _rebuildPenyesuaianWorker = New ComponentModel.BackgroundWorker()
+        _rebuildPenyesuaianWorker.WorkerReportsProgress = True
+        AddHandler _rebuildPenyesuaianWorker.DoWork, AddressOf RebuildPenyesuaianWorker_DoWork
+        AddHandler _rebuildPenyesuaianWorker.ProgressChanged, AddressOf RebuildPenyesuaianWorker_ProgressChanged
+        AddHandler _rebuildPenyesuaianWorker.RunWorkerCompleted, AddressOf RebuildPenyesuaianWorker_RunWorkerCompleted
+    End Sub
+
+    Private Sub EnsureRebuildJualWorker()
+        If _rebuildJualWorker IsNot Nothing Then Exit Sub
+        _rebuildJualWorker = New ComponentModel.BackgroundWorker()
+        _rebuildJualWorker.WorkerReportsProgress = True
+        AddHandler _rebuildJualWorker.DoWork, AddressOf RebuildJualWorker_DoWork
+        AddHandler _rebuildJualWorker.ProgressChanged, AddressOf RebuildJualWorker_ProgressChanged
+        AddHandler _rebuildJualWorker.RunWorkerCompleted, AddressOf RebuildJualWorker_RunWorkerCompleted
+    End Sub
+
+    Private Sub ShowRebuildFifoWait(caption As String, text As String)
+        ShowCenteredWait(Me, _rebuildFifoWaitForm, caption, text)
+    End Sub
+
+    Private Sub CloseRebuildFifoWait()
+        CloseCenteredWait(_rebuildFifoWaitForm)
+    End Sub
+
+    ''' <summary>
+    ''' What a rebuild worker hands to its RunWorkerCompleted handler.
+    ''' </summary>
+    Private Class RebuildFifoResult
+        Public Property Summary As String
+        Public Property ErrorMessage As String
+    End Class
+
+    ''' <summary>
     ''' Exceptions are caught into the result, so failures normally reach RunWorkerCompleted as
     ''' ErrorMessage rather than e.Error. A sender that is not a BackgroundWorker is passed on as
     ''' Nothing.
@@ -233,6 +363,144 @@ Partial Public Class Form1
             End Try
         End Try
     End Sub
+
+    ''' <summary>
+    ''' What the login worker found, handed to its RunWorkerCompleted handler on the UI thread.
+    ''' </summary>
+    Private Class LoginWorkerResult
+        Public Property Berhasil As Boolean
+        Public Property KodePengguna As String = ""
+        Public Property NamaPengguna As String = ""
+        Public Property HakAkses As String = ""
+        Public Property KodeDivisi As String = ""
+        Public Property NamaDivisi As String = ""
+        Public Property HakData As Tuple(Of Dictionary(Of String, Integer), Dictionary(Of String, Integer))
+        Public Property ErrorMessage As String
+    End Class
+
+    ''' <summary>
+    ''' Called by FLOGIN. Returns False while a login is still running; otherwise locks the login
+    ''' form, shows the wait dialog and checks the user on the login worker.
+    ''' </summary>
+    Public Function StartLoginBackground(login As FLOGIN, kode As String, password As String, host As String) As Boolean
+        EnsureLoginBackgroundWorker()
+        If _loginBackgroundWorker.IsBusy Then Return False
+
+        _pendingLoginForm = login
+        If login IsNot Nothing Then login.SetBusyState(True)
+        ShowCenteredWait(Me, _loginWaitForm, "LOGIN", BackgroundWorkerStatusHelper.BuildWorkerStartText(LoginWorkerProcessName))
+        _loginBackgroundWorker.RunWorkerAsync(New String() {(If(kode, "")).Trim().ToUpperInvariant(), If(password, ""), If(host, "")})
+        Return True
+    End Function
+
+    Private Sub EnsureLoginBackgroundWorker()
+        If _loginBackgroundWorker IsNot Nothing Then Exit Sub
+        _loginBackgroundWorker = New ComponentModel.BackgroundWorker()
+        AddHandler _loginBackgroundWorker.DoWork, AddressOf LoginBackgroundWorker_DoWork
+        AddHandler _loginBackgroundWorker.RunWorkerCompleted, AddressOf LoginBackgroundWorker_RunWorkerCompleted
+    End Sub
+
+    ''' <summary>
+    ''' Runs off the UI thread: reads the user (code upper-cased, not deleted) with its division
+    ''' name on a connection of its own, checks the password, and for a good login records it in
+    ''' mslogin and loads the user's rights. A database error ends up in ErrorMessage.
+    ''' </summary>
+    Private Sub LoginBackgroundWorker_DoWork(sender As Object, e As ComponentModel.DoWorkEventArgs)
+        Dim args = DirectCast(e.Argument, String())
+        Dim result As New LoginWorkerResult()
+        Try
+            Dim storedPassword As String = ""
+            Dim found As Boolean = False
+
+            Koneksi.bacanote()
+            Using conn As New MySqlConnection(Koneksi.konek)
+                conn.Open()
+                Using cmd As New MySqlCommand("SELECT p.kodepengguna, COALESCE(p.namapengguna,'') AS namapengguna, COALESCE(p.password,'') AS password, COALESCE(p.hakakses,'') AS hakakses, COALESCE(p.kodedivisi,'') AS kodedivisi, COALESCE((SELECT d.namadivisi FROM msdivisi d WHERE d.kodedivisi = p.kodedivisi LIMIT 1),'') AS namadivisi FROM mspengguna p WHERE UPPER(TRIM(p.kodepengguna)) = @kode AND COALESCE(p.DLT,'0') = '0' LIMIT 1", conn)
+                    cmd.CommandTimeout = LoginStepCommandTimeoutSeconds
+                    cmd.Parameters.AddWithValue("@kode", args(0))
+                    Using rd As MySqlDataReader = cmd.ExecuteReader()
+                        If rd.Read() Then
+                            found = True
+                            result.KodePengguna = Convert.ToString(rd("kodepengguna")).Trim().ToUpperInvariant()
+                            result.NamaPengguna = Convert.ToString(rd("namapengguna")).Trim()
+                            result.HakAkses = Convert.ToString(rd("hakakses")).Trim()
+                            result.KodeDivisi = Convert.ToString(rd("kodedivisi")).Trim()
+                            result.NamaDivisi = Convert.ToString(rd("namadivisi")).Trim()
+                            storedPassword = Convert.ToString(rd("password"))
+                        End If
+                    End Using
+                End Using
+            End Using
+
+            If Not found OrElse Not Koneksi.VerifyPassword(args(1), storedPassword) Then
+                e.Result = result
+                Exit Sub
+            End If
+
+            SimpanLoginRecord(result.KodePengguna, args(2))
+            result.HakData = LoadHakAccessDataForUser(result.KodePengguna)
+            result.Berhasil = True
+        Catch ex As Exception
+            result.Berhasil = False
+            result.ErrorMessage = ex.Message
+        End Try
+        e.Result = result
+    End Sub
+
+    ''' <summary>
+    ''' Back on the UI thread: a good login fills the status bar, applies the rights and the
+    ''' settings, enables the ribbon and closes FLOGIN; a wrong user or password hands back to
+    ''' FLOGIN; an error is shown and the login form is usable again.
+    ''' </summary>
+    Private Sub LoginBackgroundWorker_RunWorkerCompleted(sender As Object, e As ComponentModel.RunWorkerCompletedEventArgs)
+        CloseCenteredWait(_loginWaitForm)
+        Dim loginForm As FLOGIN = _pendingLoginForm
+        _pendingLoginForm = Nothing
+
+        Dim result As LoginWorkerResult = If(e.Error Is Nothing, TryCast(e.Result, LoginWorkerResult), Nothing)
+        Dim errorText As String = ""
+        If e.Error IsNot Nothing Then
+            errorText = e.Error.Message
+        ElseIf result Is Nothing Then
+            errorText = "Proses login gagal dijalankan."
+        Else
+            errorText = If(result.ErrorMessage, "")
+        End If
+
+        If Not String.IsNullOrWhiteSpace(errorText) Then
+            If loginForm IsNot Nothing Then loginForm.SetBusyState(False)
+            PopupHelper.Show(BackgroundWorkerStatusHelper.BuildWorkerFailedText(LoginWorkerProcessName, errorText), "Login", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
+        If Not result.Berhasil Then
+            If loginForm IsNot Nothing Then
+                loginForm.SetBusyState(False)
+                loginForm.ResetAfterInvalidLogin()
+            End If
+            Exit Sub
+        End If
+
+        KODE.Caption = result.KodePengguna
+        NAMA.Caption = result.NamaPengguna
+        HAKAKSES.Caption = result.HakAkses
+        Koneksi.kode_divisi = result.KodeDivisi
+        Koneksi.nama_divisi = result.NamaDivisi
+        SetStatusDivisi(result.KodeDivisi, result.NamaDivisi)
+
+        ApplyHakAksesToUi(result.HakData.Item1, result.HakData.Item2)
+        EnsureRebuildFifoButton()
+        ' PPN (cekppn), stock settings (bacacek) and account setup (LoadSetupAkunGlobal), read
+        ' again for this user's session.
+        LoadGlobalVariablesOnMenuLoad()
+        CheckUnbalancedJurnalNotificationForCurrentUser()
+
+        ribbonControl.Enabled = True
+        If loginForm IsNot Nothing AndAlso Not loginForm.IsDisposed Then
+            loginForm.SetBusyState(False)
+            loginForm.Close()
+        End If
+    End Sub
     Private Function TryCreateFifoLayerFromSaldoLocal(ByVal conn As MySqlConnection,
                                                            ByVal kodeBarang As String,
                                                            ByVal preferLokasi As String,
@@ -335,6 +603,92 @@ Partial Public Class Form1
             cmdResetHpp.ExecuteNonQuery()
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Undoes one purchase return's FIFO trail inside the caller's transaction, like
+    ''' RollbackFifoPenjualanLocal: quantities back to the layers it drew from, then its
+    ''' consumption and movement rows removed.
+    ''' </summary>
+    Private Sub RollbackFifoReturBeliLocal(ByVal conn As MySqlConnection, ByVal kodePr As String, ByVal userName As String, ByVal tx As MySqlTransaction)
+        Using cmdRestoreLayer As New MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @user WHERE c.out_type = 'RETUR_BELI' AND c.out_no = @kodepr", conn, tx)
+            cmdRestoreLayer.Parameters.AddWithValue("@kodepr", kodePr)
+            cmdRestoreLayer.Parameters.AddWithValue("@user", userName)
+            cmdRestoreLayer.ExecuteNonQuery()
+        End Using
+
+        Using cmdDelCons As New MySqlCommand("DELETE FROM trfifo_consumption WHERE out_type = 'RETUR_BELI' AND out_no = @kodepr", conn, tx)
+            cmdDelCons.Parameters.AddWithValue("@kodepr", kodePr)
+            cmdDelCons.ExecuteNonQuery()
+        End Using
+
+        Using cmdDelMovement As New MySqlCommand("DELETE FROM trstock_movement WHERE transaksi_type = 'RETUR_BELI' AND transaksi_no = @kodepr", conn, tx)
+            cmdDelMovement.Parameters.AddWithValue("@kodepr", kodePr)
+            cmdDelMovement.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Sales return: the layers it drew from get their quantity back, and its consumption,
+    ''' movements and the layers it created are removed (the same steps as FLISTRETURPENJUALAN's
+    ''' RollbackFifoReturPenjualanTanpaProc, in the caller's transaction).
+    ''' </summary>
+    Private Sub RollbackFifoReturJualLocal(ByVal conn As MySqlConnection, ByVal kodeSr As String, ByVal userName As String, ByVal tx As MySqlTransaction, Optional ByVal reportProgress As Action(Of String) = Nothing)
+        If reportProgress IsNot Nothing Then reportProgress("Rollback FIFO RETUR_JUAL : " & kodeSr)
+        RollbackFifoDocumentLocal(conn, kodeSr, userName, tx, New String() {"RETUR_JUAL"}, New String() {"RETUR_JUAL"})
+    End Sub
+
+    Private Sub RollbackFifoOpnameLocal(ByVal conn As MySqlConnection, ByVal kodeOpname As String, ByVal userName As String, ByVal tx As MySqlTransaction, Optional ByVal reportProgress As Action(Of String) = Nothing)
+        If reportProgress IsNot Nothing Then reportProgress("Rollback FIFO OPNAME : " & kodeOpname)
+        RollbackFifoDocumentLocal(conn, kodeOpname, userName, tx, New String() {"OPNAME"}, New String() {"OPNAME", "OPNAME-INIT"})
+    End Sub
+
+    Private Sub RollbackFifoHitungFisikLocal(ByVal conn As MySqlConnection, ByVal kodeHf As String, ByVal userName As String, ByVal tx As MySqlTransaction, Optional ByVal reportProgress As Action(Of String) = Nothing)
+        If reportProgress IsNot Nothing Then reportProgress("Rollback FIFO HITUNG_FISIK : " & kodeHf)
+        RollbackFifoDocumentLocal(conn, kodeHf, userName, tx, New String() {"HITUNG_FISIK", "HITUNGFISIK", "HITUNG FISIK"}, New String() {"HITUNG_FISIK", "HITUNGFISIK", "HITUNG FISIK", "HITUNG_FISIK-INIT"})
+    End Sub
+
+    ''' <summary>
+    ''' Shared body of the three rollbacks above. The type lists are bound as parameters
+    ''' (@t0, @t1 ...), like AppendDirectConsumerDocs does.
+    ''' </summary>
+    Private Sub RollbackFifoDocumentLocal(ByVal conn As MySqlConnection, ByVal kode As String, ByVal userName As String, ByVal tx As MySqlTransaction, ByVal outTypes As String(), ByVal layerTypes As String())
+        Dim outList As String = String.Join(",", outTypes.Select(Function(t, i) "@o" & i.ToString()))
+        Dim layerList As String = String.Join(",", layerTypes.Select(Function(t, i) "@l" & i.ToString()))
+
+        Dim statements As String() = {
+            "UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @user WHERE c.out_type IN (" & outList & ") AND c.out_no = @kode",
+            "DELETE FROM trfifo_consumption WHERE out_type IN (" & outList & ") AND out_no = @kode",
+            "DELETE FROM trstock_movement WHERE transaksi_type IN (" & outList & ") AND transaksi_no = @kode",
+            "DELETE FROM trfifo_layer WHERE source_type IN (" & layerList & ") AND source_no = @kode"
+        }
+
+        For Each sql As String In statements
+            Using cmd As New MySqlCommand(sql, conn, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.Parameters.AddWithValue("@user", userName)
+                For i As Integer = 0 To outTypes.Length - 1
+                    cmd.Parameters.AddWithValue("@o" & i.ToString(), outTypes(i))
+                Next
+                For i As Integer = 0 To layerTypes.Length - 1
+                    cmd.Parameters.AddWithValue("@l" & i.ToString(), layerTypes(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' True when the table of the connection's current database has the column. Runs inside the
+    ''' caller's transaction when one is given.
+    ''' </summary>
+    Private Function TableHasColumnLocal(ByVal conn As MySqlConnection, ByVal tableName As String, ByVal columnName As String, ByVal tx As MySqlTransaction) As Boolean
+        Using cmd As New MySqlCommand("SELECT COUNT(*) FROM information_schema.columns WHERE table_schema = DATABASE() AND table_name = @tbl AND column_name = @col", conn)
+            If tx IsNot Nothing Then cmd.Transaction = tx
+            cmd.Parameters.AddWithValue("@tbl", tableName)
+            cmd.Parameters.AddWithValue("@col", columnName)
+            Return Convert.ToInt32(cmd.ExecuteScalar()) > 0
+        End Using
+    End Function
 
     ''' <summary>
     ''' Sets each line's unit cost to its total consumed value divided by its quantity, rounded to 2

@@ -302,6 +302,28 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
+    ''' The codes of a document header table, oldest first (by the date column, then the code),
+    ''' leaving out rows marked deleted where the table has a DLT column. The table and column
+    ''' names come from the callers' constants, never from user input.
+    ''' </summary>
+    Private Function LoadHeaderCodeList(conn As MySql.Data.MySqlClient.MySqlConnection, tableName As String, keyColumn As String, dateColumn As String) As List(Of String)
+        Dim codes As New List(Of String)
+        Dim dltFilter As String = If(TableHasColumnLocal(conn, tableName, "DLT", Nothing), " WHERE COALESCE(DLT,'0')='0'", "")
+
+        Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT " & keyColumn & " FROM " & tableName & dltFilter & " ORDER BY " & dateColumn & ", " & keyColumn, conn)
+            Using rd = cmd.ExecuteReader()
+                Do While rd.Read()
+                    If IsDBNull(rd(0)) Then Continue Do
+                    Dim kode As String = Convert.ToString(rd(0)).Trim()
+                    If kode <> "" Then codes.Add(kode)
+                Loop
+            End Using
+        End Using
+
+        Return codes
+    End Function
+
+    ''' <summary>
     ''' Same flow as the purchase routine for sales and sales returns. All sales run before any
     ''' sales return.
     ''' </summary>

@@ -420,5 +420,31 @@ Partial Public Class Form1
         Return False
     End Function
 
+    ''' <summary>
+    ''' The closing flags of one sale as RebuildSinglePenjualan takes them back: Item1 the header's
+    ''' tutup, Item2 "1" when any active detail has tutuphpp set ("0" when the column is absent).
+    ''' </summary>
+    Private Function GetPenjualanStatusLocal(conn As MySqlConnection, kodeSi As String) As Tuple(Of String, String)
+        Dim tutupHeader As String = "0"
+        Dim tutupHpp As String = "0"
+        Dim hasTutupHpp As Boolean = TableHasColumnLocal(conn, "trsidetail", "tutuphpp", Nothing)
+        Dim detailDlt As String = If(TableHasColumnLocal(conn, "trsidetail", "DLT", Nothing), " AND COALESCE(d.DLT,'0')='0'", "")
+
+        Using cmd As New MySqlCommand(
+            "SELECT COALESCE(h.tutup,'0') AS tutupHeader" &
+            If(hasTutupHpp, ", COALESCE((SELECT CASE WHEN MAX(COALESCE(d.tutuphpp,0)) > 0 THEN '1' ELSE '0' END FROM trsidetail d WHERE d.kodesi = h.kodesi" & detailDlt & "), '0') AS tutupHpp", ", '0' AS tutupHpp") &
+            " FROM trsiheader h WHERE h.kodesi = @kodesi LIMIT 1", conn)
+            cmd.Parameters.AddWithValue("@kodesi", kodeSi)
+            Using rd As MySqlDataReader = cmd.ExecuteReader()
+                If rd.Read() Then
+                    tutupHeader = Convert.ToString(rd("tutupHeader"))
+                    tutupHpp = Convert.ToString(rd("tutupHpp"))
+                End If
+            End Using
+        End Using
+
+        Return Tuple.Create(tutupHeader, tutupHpp)
+    End Function
+
 End Class
 #Enable Warning BC42309

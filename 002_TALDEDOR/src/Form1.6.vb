@@ -67,6 +67,34 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Adds one document row (tipe, kode, tanggalfaktur, urutan) unless the same type and code is
+    ''' already in the table.
+    ''' </summary>
+    Private Sub AddRepairDocIfMissing(dtDoc As DataTable, tipe As String, kode As String, tanggal As Object, urutan As Integer)
+        If dtDoc Is Nothing OrElse String.IsNullOrWhiteSpace(kode) Then Exit Sub
+        If Not dtDoc.Columns.Contains("tipe") Then dtDoc.Columns.Add("tipe", GetType(String))
+        If Not dtDoc.Columns.Contains("kode") Then dtDoc.Columns.Add("kode", GetType(String))
+        If Not dtDoc.Columns.Contains("tanggalfaktur") Then dtDoc.Columns.Add("tanggalfaktur", GetType(DateTime))
+        If Not dtDoc.Columns.Contains("urutan") Then dtDoc.Columns.Add("urutan", GetType(Integer))
+
+        Dim tipeKey As String = (If(tipe, "")).Trim().ToUpperInvariant()
+        Dim kodeKey As String = kode.Trim()
+        For Each row As DataRow In dtDoc.Rows
+            If String.Equals(Convert.ToString(row("tipe")).Trim(), tipeKey, StringComparison.OrdinalIgnoreCase) AndAlso
+               String.Equals(Convert.ToString(row("kode")).Trim(), kodeKey, StringComparison.OrdinalIgnoreCase) Then
+                Exit Sub
+            End If
+        Next
+
+        Dim newRow As DataRow = dtDoc.NewRow()
+        newRow("tipe") = tipeKey
+        newRow("kode") = kodeKey
+        newRow("tanggalfaktur") = If(tanggal, DBNull.Value)
+        newRow("urutan") = urutan
+        dtDoc.Rows.Add(newRow)
+    End Sub
+
     ' Rebuild FIFO layer-consumption khusus untuk dokumen opname.
     Private Sub RebuildSingleOpname(conn As MySqlConnection, kodeOpname As String, userName As String)
         If String.IsNullOrWhiteSpace(kodeOpname) Then Exit Sub
@@ -314,6 +342,57 @@ Partial Public Class Form1
             End Try
         End Try
     End Sub
+
+    ''' <summary>
+    ''' For an opname decrease that finds no open layer: when the quick stock view
+    ''' (vwpersediaanbaranghargabeli, the stock the opname screen shows) holds more of the item at
+    ''' the location than the open layers do, an OPNAME-INIT layer for that gap (at most qty) is
+    ''' made and returned. Its cost is the given hpp, else the view's HB. False when there is no
+    ''' gap or the view cannot be read; the caller then makes its own INIT layer.
+    ''' </summary>
+    Private Function TryCreateOpnameInitLayerFromStockCepatLocal(conn As MySqlConnection, kodeBarang As String, kodeLokasi As String, qty As Decimal, hpp As Decimal, kodeOpname As String, detId As String, tanggal As Date, userName As String, tx As MySqlTransaction, ByRef layerId As Long, ByRef layerQty As Decimal, ByRef hppUnit As Decimal) As Boolean
+        If qty <= 0D Then Return False
+
+        Dim qtyStock As Decimal = 0D
+        Dim qtyLayer As Decimal = 0D
+        Dim hbStock As Decimal = 0D
+        Try
+            Using cmd As New MySqlCommand("SELECT COALESCE(SUM(COALESCE(v.QtyK,0)),0) AS qty_stock, COALESCE(MAX(COALESCE(v.HB,0)),0) AS hb, COALESCE((SELECT SUM(l.qty_sisa) FROM trfifo_layer l WHERE l.kodebarang = @kodebarang AND COALESCE(l.kodelokasi,'') = @kodelokasi AND l.qty_sisa > 0),0) AS qty_layer FROM vwpersediaanbaranghargabeli v WHERE v.KodeBarang = @kodebarang AND COALESCE(v.KodeLokasi,'') = @kodelokasi", conn, tx)
+                cmd.Parameters.AddWithValue("@kodebarang", kodeBarang)
+                cmd.Parameters.AddWithValue("@kodelokasi", If(kodeLokasi, ""))
+                Using rd As MySqlDataReader = cmd.ExecuteReader()
+                    If rd.Read() Then
+                        qtyStock = Convert.ToDecimal(rd("qty_stock"))
+                        qtyLayer = Convert.ToDecimal(rd("qty_layer"))
+                        hbStock = Convert.ToDecimal(rd("hb"))
+                    End If
+                End Using
+            End Using
+        Catch
+            Return False
+        End Try
+
+        Dim qtyInit As Decimal = Math.Min(qty, qtyStock - qtyLayer)
+        If qtyInit <= 0D Then Return False
+        Dim hppInit As Decimal = If(hpp > 0D, hpp, hbStock)
+
+        Using cmd As New MySqlCommand("INSERT INTO trfifo_layer(tanggal_masuk, kodebarang, kodelokasi, source_type, source_no, source_detail_id, qty_awal, qty_sisa, hpp_unit, status_layer, created_at, created_by) VALUES(@tgl, @kodebarang, @kodelokasi, 'OPNAME-INIT', @kodeopname, @detid, @qty, @qty, @hpp, 'OPEN', NOW(), @usr)", conn, tx)
+            cmd.Parameters.AddWithValue("@tgl", tanggal)
+            cmd.Parameters.AddWithValue("@kodebarang", kodeBarang)
+            cmd.Parameters.AddWithValue("@kodelokasi", If(kodeLokasi, ""))
+            cmd.Parameters.AddWithValue("@kodeopname", kodeOpname)
+            cmd.Parameters.AddWithValue("@detid", detId & "-INIT")
+            cmd.Parameters.AddWithValue("@qty", qtyInit)
+            cmd.Parameters.AddWithValue("@hpp", hppInit)
+            cmd.Parameters.AddWithValue("@usr", userName)
+            cmd.ExecuteNonQuery()
+            layerId = cmd.LastInsertedId
+        End Using
+
+        layerQty = qtyInit
+        hppUnit = hppInit
+        Return True
+    End Function
 
 #End Region
 

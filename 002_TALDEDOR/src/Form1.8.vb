@@ -518,4 +518,93 @@ Partial Public Class Form1
         End Try
     End Sub
 
+    ''' <summary>
+    ''' What the closing check found, handed to its RunWorkerCompleted handler.
+    ''' </summary>
+    Private Class AppCloseCheckResult
+        Public Property TotalTemuanFifo As Integer
+        Public Property ContohDokumenFifo As String = ""
+        Public Property UpdateTersedia As Boolean
+        Public Property ServerVersion As String = ""
+    End Class
+
+    Private Sub EnsureAppCloseBackgroundWorker()
+        If _appCloseBackgroundWorker IsNot Nothing Then Exit Sub
+        _appCloseBackgroundWorker = New System.ComponentModel.BackgroundWorker()
+        _appCloseBackgroundWorker.WorkerReportsProgress = True
+        AddHandler _appCloseBackgroundWorker.DoWork, AddressOf AppCloseBackgroundWorker_DoWork
+        AddHandler _appCloseBackgroundWorker.ProgressChanged, AddressOf AppCloseBackgroundWorker_ProgressChanged
+        AddHandler _appCloseBackgroundWorker.RunWorkerCompleted, AddressOf AppCloseBackgroundWorker_RunWorkerCompleted
+    End Sub
+
+    Private Sub ShowAppCloseWait(caption As String, text As String)
+        ShowCenteredWait(Me, _appCloseWaitForm, caption, text)
+    End Sub
+
+    ''' <summary>
+    ''' Off the UI thread: the FIFO cost check of the sales lines, then the server version. A
+    ''' check that cannot run (no database, no answer from the update address) is skipped, so
+    ''' closing is never held up by it.
+    ''' </summary>
+    Private Sub AppCloseBackgroundWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        Dim bw = TryCast(sender, System.ComponentModel.BackgroundWorker)
+        Dim result As New AppCloseCheckResult()
+
+        If bw IsNot Nothing Then bw.ReportProgress(0, "Memeriksa HB konversi penjualan terhadap FIFO...")
+        Try
+            Dim totalTemuan As Integer = 0
+            Dim contohDokumen As String = ""
+            If Not ValidateFifoHbKonversiSaatTutup(totalTemuan, contohDokumen) Then
+                result.TotalTemuanFifo = totalTemuan
+                result.ContohDokumenFifo = contohDokumen
+            End If
+        Catch
+        End Try
+
+        If bw IsNot Nothing Then bw.ReportProgress(50, "Memeriksa versi aplikasi...")
+        Dim serverVersion As String = ""
+        If TryGetServerVersion(serverVersion) AndAlso IsServerVersionNewer(serverVersion, Application.ProductVersion) Then
+            result.UpdateTersedia = True
+            result.ServerVersion = serverVersion
+        End If
+
+        e.Result = result
+    End Sub
+
+    Private Sub AppCloseBackgroundWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
+        Dim statusText = Convert.ToString(e.UserState)
+        If String.IsNullOrWhiteSpace(statusText) Then
+            statusText = BackgroundWorkerStatusHelper.BuildWorkerDefaultProgressText(AppCloseWorkerProcessName)
+        End If
+        ShowAppCloseWait("MENUTUP APLIKASI", statusText)
+    End Sub
+
+    ''' <summary>
+    ''' Reports what the check found, starts the updater when the server has a newer version, then
+    ''' closes the window for real.
+    ''' </summary>
+    Private Sub AppCloseBackgroundWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        CloseCenteredWait(_appCloseWaitForm)
+        _isAppCloseCheckRunning = False
+
+        Dim result = If(e.Error Is Nothing, TryCast(e.Result, AppCloseCheckResult), Nothing)
+        If result IsNot Nothing Then
+            If result.TotalTemuanFifo > 0 Then
+                PopupHelper.Show("Ditemukan " & result.TotalTemuanFifo.ToString("N0") & " detail penjualan dengan HB konversi tidak sesuai nilai FIFO." & Environment.NewLine &
+                                 "Contoh dokumen: " & result.ContohDokumenFifo, "Pemeriksaan FIFO", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+
+            If result.UpdateTersedia Then
+                Try
+                    TryStartUpdaterOnClose(result.ServerVersion)
+                Catch ex As Exception
+                    PopupHelper.Show("Gagal menjalankan update: " & ex.Message, "Update", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                End Try
+            End If
+        End If
+
+        _allowCloseAfterBackgroundCheck = True
+        Me.Close()
+    End Sub
+
 End Class

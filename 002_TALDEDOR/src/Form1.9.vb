@@ -294,6 +294,91 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' The company, build and support items sit in the ribbon's page header, each behind a small
+    ''' blue dot. They are created once; RefreshTopHeaderInfo fills their captions.
+    ''' </summary>
+    Private Sub EnsureTopHeaderInfoItems()
+        If _headerCompanyItem IsNot Nothing Then Exit Sub
+        Dim dot As New Bitmap(10, 10)
+        Using g As Graphics = Graphics.FromImage(dot)
+            g.SmoothingMode = SmoothingMode.AntiAlias
+            Using b As New SolidBrush(Color.DodgerBlue)
+                g.FillEllipse(b, 1, 1, 8, 8)
+            End Using
+        End Using
+        _headerBlueDotImage = dot
+        _headerCompanyItem = New DevExpress.XtraBars.BarStaticItem()
+        _headerBuildItem = New DevExpress.XtraBars.BarStaticItem()
+        _headerSupportItem = New DevExpress.XtraBars.BarStaticItem()
+        For Each item As DevExpress.XtraBars.BarStaticItem In New DevExpress.XtraBars.BarStaticItem() {_headerCompanyItem, _headerBuildItem, _headerSupportItem}
+            item.ImageOptions.Image = _headerBlueDotImage
+            ribbonControl.Items.Add(item)
+            ribbonControl.PageHeaderItemLinks.Add(item)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The division name goes in the status bar right after the DIVISI code, which the designer
+    ''' puts last. SetStatusDivisi fills the value.
+    ''' </summary>
+    Private Sub EnsureStatusDivisiItems()
+        If _statusNamaDivisiValue IsNot Nothing Then Exit Sub
+        _statusNamaDivisiLabel = New DevExpress.XtraBars.BarStaticItem()
+        _statusNamaDivisiLabel.Caption = "NAMA DIVISI :"
+        _statusNamaDivisiValue = New DevExpress.XtraBars.BarStaticItem()
+        _statusNamaDivisiValue.Caption = "-"
+        ribbonControl.Items.AddRange(New BarItem() {_statusNamaDivisiLabel, _statusNamaDivisiValue})
+        ribbonStatusBar.ItemLinks.Add(_statusNamaDivisiLabel)
+        ribbonStatusBar.ItemLinks.Add(_statusNamaDivisiValue)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the settings every screen reads from Koneksi: PPN (shown in the status bar), the
+    ''' stock settings, the quantity decimals and the account setup.
+    ''' </summary>
+    Private Sub LoadGlobalVariablesOnMenuLoad()
+        cekppn()
+        BRPPN.Caption = Format(dasarppn, "N") & " %"
+        BRMETODEPPN.Caption = "( " & metodeppn & " )"
+        bacacek()
+        LoadQtyDecimalPlaces()
+        LoadSetupAkunGlobal()
+    End Sub
+
+    ''' <summary>
+    ''' Gives every list form's grid navigator the same look as FLISTBARANG: only the "n dari m"
+    ''' record count, no buttons. Data lists also get their refresh button wired.
+    ''' </summary>
+    Private Sub NormalizeListFormGridNavigator(f As Form)
+        If f Is Nothing OrElse Not f.GetType().Name.StartsWith("FLIST", StringComparison.OrdinalIgnoreCase) Then Exit Sub
+        EnsureDataListRefreshButton(f)
+        Dim pending As New Stack(Of Control)(f.Controls.Cast(Of Control)())
+        Do While pending.Count > 0
+            Dim c As Control = pending.Pop()
+            Dim grid = TryCast(c, DevExpress.XtraGrid.GridControl)
+            If grid IsNot Nothing AndAlso grid.UseEmbeddedNavigator Then
+                grid.EmbeddedNavigator.TextStringFormat = "{0} dari {1}"
+                With grid.EmbeddedNavigator.Buttons
+                    .First.Visible = False
+                    .Prev.Visible = False
+                    .PrevPage.Visible = False
+                    .Next.Visible = False
+                    .NextPage.Visible = False
+                    .Last.Visible = False
+                    .Append.Visible = False
+                    .Remove.Visible = False
+                    .Edit.Visible = False
+                    .EndEdit.Visible = False
+                    .CancelEdit.Visible = False
+                End With
+            End If
+            For Each child As Control In c.Controls
+                pending.Push(child)
+            Next
+        Loop
+    End Sub
+
+    ''' <summary>
     ''' This needs an already open sqlConnection. It checks only the current schema returned by
     ''' DATABASE().
     ''' </summary>

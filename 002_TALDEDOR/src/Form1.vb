@@ -163,19 +163,13 @@ Partial Public Class Form1
     Private Const RebuildFifoPenyesuaianProcessName As String = "rebuild FIFO penyesuaian"
     Private Const RebuildFifoJualProcessName As String = "rebuild FIFO jual"
     Private Const AppCloseWorkerProcessName As String = "penutupan aplikasi"
-    ''' <summary>
-    ''' The update sources are three separate files: a version file, the package and a SHA-256
-    ''' digest file. A digest covers the exact bytes of the package. Replacing the zip at its
-    ''' address without also replacing the digest file makes any hash comparison against it fail.
-    ''' </summary>
-    Private Const DefaultUpdateVersionUrl As String = "https://updates.example/neoerp/version.txt"
-    Private Const DefaultUpdateZipUrl As String = "https://updates.example/neoerp/NEOERP.zip"
-    Private Const DefaultUpdateZipSha256Url As String = "https://updates.example/neoerp/sha256.txt"
+    ' The update address defaults (DefaultUpdateVersionUrl, DefaultUpdateZipUrl,
+    ' DefaultUpdateZipSha256Url) are declared once, in Form1.10.vb next to their readers.
     ''' <summary>
     ''' This is a bare file name with no folder part, so the directory it is looked up in is decided
     ''' wherever the name is combined with a path.
     ''' </summary>
-    Private Const UpdaterExeName As String = "NEOERPUpdater.exe"
+    Private Const UpdaterExeName As String = "APOSUpdater.exe"
 
     ''' <summary>
     ''' These header and status items are plain Private fields, not WithEvents. Handles clauses
@@ -232,5 +226,4 @@ Partial Public Class Form1
     ''' </summary>
     Private _allowCloseAfterBackgroundCheck As Boolean
     Private _isAppCloseCheckRunning As Boolean
-    Private Const hilangkan_close As Integer = 512
 End Class

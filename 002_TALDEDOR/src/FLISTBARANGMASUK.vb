@@ -1,0 +1,140 @@
+Imports DevExpress.XtraBars
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' List of the warehouse-rental goods received (trmasukbarangheader); TAMBAH/EDIT open FEDITBARANGMASUK, which refreshes this list after SIMPAN.
+''' </summary>
+Public Class FLISTBARANGMASUK
+
+    Private Sub button()
+        AccessControlHelper.ApplyButtonAccess("SEWA GUDANG", New Dictionary(Of String, DevExpress.XtraBars.BarItem) From {
+            {"TAMBAH", brtambah},
+            {"EDIT", bredit},
+            {"HAPUS", brhapus},
+            {"REPORT", brexport}
+        })
+    End Sub
+
+    Private Sub Read_only()
+        For i As Integer = 0 To GridView1.Columns.Count - 1
+            GridView1.Columns(i).OptionsColumn.AllowEdit = False
+        Next
+    End Sub
+
+    Public Sub data_record()
+        Try
+            Call bukaDB()
+            Dim dt As New DataTable
+            Using da As New MySqlDataAdapter("select h.kodemasuk, h.tanggaledit, h.kodepelanggan, p.namapelanggan, h.keterangan, h.kodeakun, h.total from trmasukbarangheader h left join mspelanggan p on p.kodepelanggan = h.kodepelanggan order by h.tanggaledit desc", sqlConnection)
+                da.Fill(dt)
+            End Using
+            GridControl1.DataSource = dt
+            ApplyGridHeaderCaps(GridView1)
+            GridView1.BestFitColumns()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            Try
+                Call TutupDB()
+            Catch
+            End Try
+        End Try
+        Read_only()
+    End Sub
+
+    Private Sub FLISTBARANGMASUK_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        data_record()
+        button()
+    End Sub
+
+    Private Sub brtambah_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brtambah.ItemClick
+        If FEDITBARANGMASUK.Visible Then
+            FEDITBARANGMASUK.Close()
+            If FEDITBARANGMASUK.Visible Then Exit Sub
+        End If
+        With FEDITBARANGMASUK
+            .MdiParent = Me.MdiParent
+            .Show()
+            .kodeotomatis()
+            .Focus()
+        End With
+    End Sub
+
+    Private Sub bredit_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
+        Dim r As DataRow = GridView1.GetFocusedDataRow()
+        If r Is Nothing Then Exit Sub
+        If FEDITBARANGMASUK.Visible Then
+            FEDITBARANGMASUK.Close()
+            If FEDITBARANGMASUK.Visible Then Exit Sub
+        End If
+        With FEDITBARANGMASUK
+            .MdiParent = Me.MdiParent
+            .Show()
+            .txtkodepo.Text = Convert.ToString(r("kodemasuk"))
+            .txtketerangan.Text = Convert.ToString(r("keterangan"))
+            If Not IsDBNull(r("tanggaledit")) Then .dttanggal.Value = Convert.ToDateTime(r("tanggaledit"))
+            .LookUpEdit2.EditValue = Convert.ToString(r("kodepelanggan"))
+            .LookUpEdit1.EditValue = Convert.ToString(r("kodeakun"))
+            ' The editor's detail query runs on the shared connection.
+            Call bukaDB()
+            .data_record()
+            .Focus()
+        End With
+    End Sub
+
+    Private Sub brhapus_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
+        Dim r As DataRow = GridView1.GetFocusedDataRow()
+        If r Is Nothing Then Exit Sub
+        Dim kode As String = Convert.ToString(r("kodemasuk"))
+        If MsgBox("Apakah barang masuk " & kode & " akan dihapus?", MsgBoxStyle.YesNo) <> vbYes Then Exit Sub
+
+        Dim tx As MySqlTransaction = Nothing
+        Try
+            Call bukaDB()
+            tx = sqlConnection.BeginTransaction()
+            Using cmd As New MySqlCommand("delete from trmasukbarang where kodemasuk = @kode", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.ExecuteNonQuery()
+            End Using
+            Using cmd As New MySqlCommand("delete from trmasukbarangheader where kodemasuk = @kode", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.ExecuteNonQuery()
+            End Using
+            Using cmd As New MySqlCommand("insert xyz (kodepengguna, namapengguna, kodetransaksi, status, jumlahedit, tanggal) values(@kodepengguna, @namapengguna, @kodetransaksi, @status, 0, @tanggal)", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
+                cmd.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
+                cmd.Parameters.AddWithValue("@kodetransaksi", kode)
+                cmd.Parameters.AddWithValue("@status", "HAPUS BARANG MASUK-" & kode)
+                cmd.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                cmd.ExecuteNonQuery()
+            End Using
+            tx.Commit()
+        Catch ex As Exception
+            Try
+                If tx IsNot Nothing Then tx.Rollback()
+            Catch
+            End Try
+            MsgBox(ex.Message)
+        Finally
+            Try
+                Call TutupDB()
+            Catch
+            End Try
+        End Try
+        data_record()
+    End Sub
+
+    Private Sub brexport_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brexport.ItemClick
+        GridControl1.ShowRibbonPrintPreview()
+    End Sub
+
+    Private Sub brrefresh_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brrefresh.ItemClick
+        data_record()
+    End Sub
+
+    Private Sub brkeluar_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brkeluar.ItemClick
+        If MsgBox("Yakin Ingin Keluar Dari List Barang Masuk?", MsgBoxStyle.YesNo, "Exit") = vbYes Then
+            Me.Close()
+        End If
+    End Sub
+End Class
