@@ -20,7 +20,7 @@ fi
 
 RUNNER=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe | head -1)
 passed=0; failed=0
-for proj in tests/*/*.vbproj; do
+for proj in $(grep -o "tests/[^\"]*\.vbproj" TALDEDOR.slnx); do
   name=$(basename "$proj" .vbproj)
   dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
   xml=/tmp/ci-$name.xml

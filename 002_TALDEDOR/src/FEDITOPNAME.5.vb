@@ -265,7 +265,7 @@ Partial Public Class FEDITOPNAME
         End Try
     End Sub
 
-    Private Sub txtnmbarang_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtnmbarang_TextChanged(sender As Object, e As EventArgs) Handles txtnmbarang.TextChanged
 
     End Sub
 
@@ -333,7 +333,7 @@ Partial Public Class FEDITOPNAME
         lookuplokasi.ItemIndex = 0
     End Sub
 
-    Private Sub FEDITOPNAME_Load(sender As Object, e As EventArgs)
+    Private Sub FEDITOPNAME_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         EnsureProgressUi()
         ShowIdleStatus()
         ' ComboBox1 must already hold at least one item.
@@ -405,7 +405,7 @@ Partial Public Class FEDITOPNAME
         End Try
     End Sub
 
-    Private Sub txtharga_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtharga_TextChanged(sender As Object, e As EventArgs) Handles txtharga.TextChanged
         On Error Resume Next
         If txtharga.Text = "" Then txtharga.Text = "0"
         If Len(txtharga.Text) > 0 Then
@@ -428,7 +428,7 @@ Partial Public Class FEDITOPNAME
         hitungtotal()
     End Sub
 
-    Private Sub txtnmbarang_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtnmbarang_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtnmbarang.KeyPress
         If e.KeyChar = (ChrW(13)) Then
             transaksi = "OP"
             cari_barang()
@@ -445,7 +445,7 @@ Partial Public Class FEDITOPNAME
         FLISTBARANGINTERNAL.GridView1.ActiveFilterString = "[NamaBarang] like '%" & pencarian & "%' or [Barcode] like '%" & pencarian & "%' "
     End Sub
 
-    Private Sub txtharga_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtharga_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtharga.KeyPress
         If e.KeyChar = (ChrW(13)) Then
             ' Enter with no item chosen returns focus to the item box instead of adding a row.
             If txtnmbarang.Text = "" Then
@@ -526,7 +526,7 @@ Partial Public Class FEDITOPNAME
         detailTable.Rows.Add(newrow)
     End Sub
 
-    Private Sub txttotal_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txttotal_TextChanged(sender As Object, e As EventArgs) Handles txttotal.TextChanged
         On Error Resume Next
         If txttotal.Text = "" Then txttotal.Text = "0"
         If Len(txttotal.Text) > 0 Then
@@ -543,7 +543,7 @@ Partial Public Class FEDITOPNAME
         End If
     End Sub
 
-    Private Sub txtqty_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtqty_TextChanged(sender As Object, e As EventArgs) Handles txtqty.TextChanged
         On Error Resume Next
         ' While no item is chosen, the quantity is forced back to 1.
         If txtnmbarang.Text = "" Then txtqty.Text = 1

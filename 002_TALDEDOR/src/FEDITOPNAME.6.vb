@@ -49,7 +49,7 @@ Partial Public Class FEDITOPNAME
         End Select
     End Sub
 
-    Private Sub cbosatuan_TextChanged(sender As Object, e As EventArgs)
+    Private Sub cbosatuan_TextChanged(sender As Object, e As EventArgs) Handles cbosatuan.TextChanged
         ' Any failure here is skipped, leaving konversi at its previous value.
         On Error Resume Next
         ' One connection allows only one open reader, so a reader left open by another handler
@@ -80,7 +80,7 @@ Partial Public Class FEDITOPNAME
         End If
     End Sub
 
-    Private Sub txtqty_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtqty_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtqty.KeyPress
         If e.KeyChar = Chr(13) Then
             ' Enter with no item name sends focus back to the name field instead of adding a
             ' row.
@@ -261,7 +261,7 @@ Partial Public Class FEDITOPNAME
         lblstatus.Text = progressMessage
     End Sub
 
-    Private Sub FEDITOPNAME_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub FEDITOPNAME_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If BackgroundWorker1 IsNot Nothing AndAlso BackgroundWorker1.IsBusy Then
             ' Only an import can be cancelled, and only one cancel request is sent. A running
             ' save is never interrupted. In both cases the close is refused, so the user must
@@ -326,7 +326,7 @@ Partial Public Class FEDITOPNAME
         End Try
     End Sub
 
-    Private Sub txtnmbarang_Leave(sender As Object, e As EventArgs)
+    Private Sub txtnmbarang_Leave(sender As Object, e As EventArgs) Handles txtnmbarang.Leave
         isiakun()
         isisatuan()
     End Sub

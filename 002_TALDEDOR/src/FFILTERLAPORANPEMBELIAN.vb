@@ -461,7 +461,7 @@ Public Class FFILTERLAPORANPEMBELIAN
         SAMPAITANGGAL.Enabled = True
     End Sub
 
-    Private Sub LAPORANPEMBELIANPERBARANG_LinkClicked(sender As Object, e As NavBarLinkEventArgs)
+    Private Sub LAPORANPEMBELIANPERBARANG_LinkClicked(sender As Object, e As NavBarLinkEventArgs) Handles LAPORANPEMBELIANPERMERK.LinkClicked, LAPORANPEMBELIANPERKATEGORI.LinkClicked
         laporan = "LAPORAN PEMBELIAN PER BARANG"
         CHSUPPLIER.Enabled = True
         CHMERK.Enabled = True

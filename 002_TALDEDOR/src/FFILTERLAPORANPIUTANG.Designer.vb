@@ -30,6 +30,7 @@ Partial Class FFILTERLAPORANPIUTANG
         Me.NavBarItem3 = New DevExpress.XtraNavBar.NavBarItem()
         Me.NavBarItem6 = New DevExpress.XtraNavBar.NavBarItem()
         Me.NavBarItem7 = New DevExpress.XtraNavBar.NavBarItem()
+        Me.NavBarItem8 = New DevExpress.XtraNavBar.NavBarItem()
         Me.LOOKUPSALESMAN = New DevExpress.XtraEditors.SearchLookUpEdit()
         Me.LOOKUPSALESMANVIEW = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.Label9 = New System.Windows.Forms.Label()
@@ -77,7 +78,7 @@ Partial Class FFILTERLAPORANPIUTANG
         Me.NavBarControl1.ActiveGroup = Me.NavBarGroup1
         Me.NavBarControl1.Dock = System.Windows.Forms.DockStyle.Left
         Me.NavBarControl1.Groups.AddRange(New DevExpress.XtraNavBar.NavBarGroup() {Me.NavBarGroup1, Me.NavBarGroup2})
-        Me.NavBarControl1.Items.AddRange(New DevExpress.XtraNavBar.NavBarItem() {Me.NavBarItem1, Me.NavBarItem2, Me.NavBarItem3, Me.NavBarItem5, Me.NavBarItem6, Me.NavBarItem7, Me.NavBarItem4})
+        Me.NavBarControl1.Items.AddRange(New DevExpress.XtraNavBar.NavBarItem() {Me.NavBarItem1, Me.NavBarItem2, Me.NavBarItem3, Me.NavBarItem5, Me.NavBarItem6, Me.NavBarItem7, Me.NavBarItem4, Me.NavBarItem8})
         Me.NavBarControl1.Location = New System.Drawing.Point(0, 0)
         Me.NavBarControl1.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.NavBarControl1.Name = "NavBarControl1"
@@ -90,7 +91,7 @@ Partial Class FFILTERLAPORANPIUTANG
         '
         Me.NavBarGroup1.Caption = "PIUTANG"
         Me.NavBarGroup1.Expanded = True
-        Me.NavBarGroup1.ItemLinks.AddRange(New DevExpress.XtraNavBar.NavBarItemLink() {New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem1), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem2), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem5), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem4)})
+        Me.NavBarGroup1.ItemLinks.AddRange(New DevExpress.XtraNavBar.NavBarItemLink() {New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem1), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem2), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem5), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem8), New DevExpress.XtraNavBar.NavBarItemLink(Me.NavBarItem4)})
         Me.NavBarGroup1.Name = "NavBarGroup1"
         '
         'NavBarItem1
@@ -134,6 +135,8 @@ Partial Class FFILTERLAPORANPIUTANG
         '
         Me.NavBarItem7.Caption = "OMSET / SUPPLIER"
         Me.NavBarItem7.Name = "NavBarItem7"
+        Me.NavBarItem8.Caption = "MUTASI PIUTANG"
+        Me.NavBarItem8.Name = "NavBarItem8"
         '
         'LOOKUPSALESMAN
         '
@@ -525,6 +528,7 @@ Partial Class FFILTERLAPORANPIUTANG
     Friend WithEvents NavBarItem5 As DevExpress.XtraNavBar.NavBarItem
     Friend WithEvents NavBarItem6 As DevExpress.XtraNavBar.NavBarItem
     Friend WithEvents NavBarItem7 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarItem8 As DevExpress.XtraNavBar.NavBarItem
     Friend WithEvents LookupSupplier As DevExpress.XtraEditors.SearchLookUpEdit
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents CHSUPPLIER As System.Windows.Forms.CheckBox

@@ -473,7 +473,7 @@ Public Class FFILTERLAPORANPIUTANG
         End If
     End Sub
 
-    Private Sub NavBarItem4_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs)
+    Private Sub NavBarItem4_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles NavBarItem8.LinkClicked
         laporan = "MUTASI PIUTANG"
         CHPELANGGAN.Enabled = False
         CHSALESMAN.Enabled = False

@@ -6,6 +6,9 @@ Partial Public Class FHAKAKSES
     Private GRIDVIEWINTERNAL As DevExpress.XtraGrid.Views.Grid.GridView
     Private GRIDPENGIRIMAN As DevExpress.XtraGrid.GridControl
     Private GRIDVIEWPENGIRIMAN As DevExpress.XtraGrid.Views.Grid.GridView
+    Private XtraTabPagePengiriman As DevExpress.XtraTab.XtraTabPage
+    Private repoPermissionCheck As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Private repoPermissionBlank As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
 
     ''' <summary>
     ''' Loads the selected user's KEUANGAN form rights from tr_form_akses into GRIDKEUANGAN. A user

@@ -241,6 +241,15 @@ Partial Public Class FHAKAKSES
         End If
     End Sub
 
+    ''' <summary>
+    ''' CheckedChanged of CHAKSESPENGIRIMAN, which is created and wired in code (FHAKAKSES.vb).
+    ''' </summary>
+    Private Sub er()
+        If Not GRIDPENGIRIMAN Is Nothing Then
+            GRIDPENGIRIMAN.Enabled = CHAKSESPENGIRIMAN.Checked
+        End If
+    End Sub
+
     Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
         Dim msgResult As DialogResult = PopupHelper.Show("Yakin hapus hak akses " & LPPENGGUNA.Text & " ?", "HAPUS HAK AKSES", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 

@@ -4,7 +4,7 @@ Public Class FLISTHUTANG
     ''' <summary>
     ''' Loads every row of vwlisthutang, sorted by supplier and then by Kodepi.
     ''' </summary>
-    Sub datarecord()
+    Sub data_record()
         Try
             bukaDB()
             Dim da As New MySqlDataAdapter("select namasupplier, Kodepi, kodeasli, TanggalFaktur, tanggaljatuhtempo, total, returan, bayar, sisa, kodeakuntotal as kodeakun from vwlisthutang order by namasupplier, Kodepi asc", konek)
@@ -35,7 +35,7 @@ Public Class FLISTHUTANG
     End Sub
 
     Private Sub FListtHutang_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Call datarecord()
+        Call data_record()
 
     End Sub
 

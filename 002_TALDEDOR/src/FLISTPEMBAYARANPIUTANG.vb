@@ -87,6 +87,10 @@ Public Class FLISTPEMBAYARANPIUTANG
         Next
     End Sub
 
+    Sub data_record()
+        data_record2()
+    End Sub
+
     Sub data_record2()
         Call bulan()
         Try

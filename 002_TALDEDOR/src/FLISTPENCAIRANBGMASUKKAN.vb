@@ -223,4 +223,21 @@ Public Class FLISTPENCAIRANBGMASUKKAN
         End If
     End Sub
 
+    ''' <summary>
+    ''' Opens the focused clearing in FPELUNASANBGMASUK; its code already exists, so SIMPAN updates it.
+    ''' </summary>
+    Private Sub CAIRKANBGToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CAIRKANBGToolStripMenuItem.Click
+        Dim row As DataRow = GridView1.GetFocusedDataRow()
+        If row Is Nothing Then Exit Sub
+        FPELUNASANBGMASUK.Show()
+        FPELUNASANBGMASUK.Focus()
+        FPELUNASANBGMASUK.txtkode.Text = row("kode").ToString
+        FPELUNASANBGMASUK.txtnobg.Text = row("kodebg").ToString
+        FPELUNASANBGMASUK.txtkepada.Text = row("dari").ToString
+        FPELUNASANBGMASUK.DateTimePicker1.Text = row("tanggalcreated").ToString
+        FPELUNASANBGMASUK.DateTimePicker2.Text = row("tanggaljatuhtempo").ToString
+        FPELUNASANBGMASUK.txtnominal.Text = row("nominal").ToString
+        FPELUNASANBGMASUK.LookUpEdit1.EditValue = row("kodeakun")
+    End Sub
+
 End Class

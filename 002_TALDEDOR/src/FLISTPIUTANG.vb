@@ -4,7 +4,7 @@ Imports MySql.Data.MySqlClient
 ''' closes this list.
 ''' </summary>
 Public Class FLISTPIUTANG
-    Sub datarecord()
+    Sub data_record()
         Try
             Call Koneksi.bukaDB()
             ' The alias kodeakun is the name PilihPiutangTerfokus reads, and the grid builds its
@@ -46,7 +46,7 @@ Public Class FLISTPIUTANG
         Next
     End Sub
     Private Sub FLISTPIUTANG_Load(sender As Object, e As EventArgs) Handles Me.Load
-        datarecord()
+        data_record()
     End Sub
     Private Sub PilihPiutangTerfokus()
         ' This is Nothing when no data row is focused, such as on an empty grid or the auto filter

@@ -377,7 +377,7 @@ Public Class FORMHUTANGEDIT
         kodenambahdata()
         simpan()
         ' The list form is refreshed even if the save showed an error.
-        LISTHUTANG.data_record()
+        AccessControlHelper.RefreshOpenFormDataRecord(GetType(LISTHUTANG))
     End Sub
 
     Private Sub txtnofak_TextChanged(sender As Object, e As EventArgs) Handles txtnofak.TextChanged

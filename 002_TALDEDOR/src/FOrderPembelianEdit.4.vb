@@ -375,4 +375,374 @@ Partial Public Class FOrderPembelianEdit
         LoadPembelianExisting(txtkodepo.Text)
     End Sub
 
+    ''' <summary>
+    ''' Handles edits by column name, as in the return forms: a barcode fills the row, an item
+    ''' pick fills price, unit, tax flag and accounts, a unit pick loads its conversion and
+    ''' price, and any edit of a priced column recalculates the line.
+    ''' </summary>
+    Private Sub GridView1_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
+        If isInternalChange OrElse loadingData Then Return
+        Try
+            Dim value1 As String = Convert.ToString(e.Value)
+            If e.Column Is CLBarcode Then
+                Dim barcode As String = value1.Trim()
+                If String.IsNullOrWhiteSpace(barcode) Then Return
+                If IsiBarangDariBarcode(e.RowHandle, barcode) Then
+                    FokusBarcodeBarisBaru()
+                Else
+                    isInternalChange = True
+                    Try
+                        GridView1.SetRowCellValue(e.RowHandle, CLBarcode, "")
+                    Finally
+                        isInternalChange = False
+                    End Try
+                    GridView1.FocusedColumn = CLBarcode
+                    GridView1.ShowEditor()
+                End If
+                Return
+            End If
+
+            If e.Column Is CLNamaBarang Then
+                isInternalChange = True
+                Try
+                    Dim lookupRow As DataRowView = Nothing
+                    Dim namaLookupEdit As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit = TryCast(CLNamaBarang.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
+                    If namaLookupEdit IsNot Nothing Then
+                        lookupRow = TryCast(namaLookupEdit.GetDataSourceRowByKeyValue(value1), DataRowView)
+                    End If
+                    Dim ambil = Function(kolom As String) As String
+                                    If lookupRow Is Nothing OrElse Not lookupRow.DataView.Table.Columns.Contains(kolom) Then Return ""
+                                    Return Convert.ToString(lookupRow(kolom))
+                                End Function
+
+                    Dim hargaBase As Decimal = 0D
+                    Decimal.TryParse(ambil("hb"), hargaBase)
+                    GridView1.SetRowCellValue(e.RowHandle, CLQty, 1D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLHargaSatuan, hargaBase)
+                    GridView1.SetRowCellValue(e.RowHandle, CLSatuan, ambil("satuan"))
+                    GridView1.SetRowCellValue(e.RowHandle, CLPPN, ambil("ppn"))
+                    GridView1.SetRowCellValue(e.RowHandle, CLKonversi, 1D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLDisk1, 0D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLDisk2, 0D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLDisk3, 0D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLPotongan, 0D)
+
+                    ' The item master supplies the tax flag and the three account codes, and the
+                    ' unit with conversion 1 replaces the lookup's default unit.
+                    Try
+                        bukaDB()
+                        Using cmd As New MySqlCommand("select kodeakunpenjualan, kodeakunpersediaan, kodeakunhpp, ppn from msbarang where kodebarang = @kodebarang", sqlConnection)
+                            cmd.Parameters.AddWithValue("@kodebarang", value1)
+                            Using dr As MySqlDataReader = cmd.ExecuteReader()
+                                If dr.Read() Then
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunHPP, dr("kodeakunhpp"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunPenjualan, dr("kodeakunpenjualan"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunPersediaan, dr("kodeakunpersediaan"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLPPN, dr("ppn"))
+                                End If
+                            End Using
+                        End Using
+                        Using cmdSatuan As New MySqlCommand("select satuan from msbarangkonversi where kodebarang = @kode and konversi = 1 limit 1", sqlConnection)
+                            cmdSatuan.Parameters.AddWithValue("@kode", value1)
+                            Dim objSatuan = cmdSatuan.ExecuteScalar()
+                            If objSatuan IsNot Nothing AndAlso Not IsDBNull(objSatuan) AndAlso objSatuan.ToString() <> "" Then
+                                GridView1.SetRowCellValue(e.RowHandle, CLSatuan, objSatuan.ToString())
+                            End If
+                        End Using
+
+                        Dim defaultLokasi As String = Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, CLLokasi))
+                        If String.IsNullOrEmpty(defaultLokasi) Then
+                            TutupDB()
+                            defaultLokasi = GetDefaultLokasiKode()
+                            If Not String.IsNullOrEmpty(defaultLokasi) Then GridView1.SetRowCellValue(e.RowHandle, CLLokasi, defaultLokasi)
+                        End If
+                    Catch ex As Exception
+                        PopupHelper.Show(ex.Message)
+                    Finally
+                        Try
+                            TutupDB()
+                        Catch
+                        End Try
+                    End Try
+                    AturPosisiKolomQty()
+                Finally
+                    isInternalChange = False
+                End Try
+                KalkulasiDetail(e.RowHandle)
+                UpdateBarangTerjual()
+                Return
+            End If
+
+            ' A unit pick loads its conversion factor and purchase price; a unit without a
+            ' conversion row removes the line.
+            If e.Column Is CLSatuan Then
+                Try
+                    bukaDB()
+                    Using cmd As New MySqlCommand("select konversi, hbkonversi from msbarangkonversi where kodebarang = @kodebarang and satuan = @satuan limit 1", sqlConnection)
+                        cmd.Parameters.AddWithValue("@kodebarang", Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, "KodeBarang")))
+                        cmd.Parameters.AddWithValue("@satuan", value1)
+                        Using dr As MySqlDataReader = cmd.ExecuteReader()
+                            If dr.Read() Then
+                                isInternalChange = True
+                                Try
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKonversi, dr("konversi"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLHargaSatuan, dr("hbkonversi"))
+                                Finally
+                                    isInternalChange = False
+                                End Try
+                            Else
+                                dr.Close()
+                                PopupHelper.Show("Konversi tidak ada!")
+                                GridView1.DeleteRow(e.RowHandle)
+                                Exit Sub
+                            End If
+                        End Using
+                    End Using
+                Catch ex As Exception
+                    PopupHelper.Show(ex.Message)
+                    Exit Sub
+                Finally
+                    Try
+                        TutupDB()
+                    Catch
+                    End Try
+                End Try
+            End If
+
+            If e.Column Is CLSatuan OrElse e.Column Is CLQty OrElse e.Column Is CLHargaSatuan OrElse
+               e.Column Is CLDisk1 OrElse e.Column Is CLDisk2 OrElse e.Column Is CLDisk3 OrElse
+               e.Column Is CLPotongan OrElse e.Column Is CLPPN Then
+                KalkulasiDetail(e.RowHandle)
+            End If
+        Catch ex As Exception
+            isInternalChange = False
+            PopupHelper.Show(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub RepositoryItemButtonEdit3_Click(sender As Object, e As EventArgs) Handles RepositoryItemButtonEdit3.Click
+        If GridView1.FocusedRowHandle < 0 Then Exit Sub
+        If PopupHelper.Show("Yakin Hapus " & GridView1.GetRowCellDisplayText(GridView1.FocusedRowHandle, CLNamaBarang) & " ?", "Hapus", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            GridView1.DeleteSelectedRows()
+        End If
+    End Sub
+
+    Private Sub GridView1_RowDeleted(sender As Object, e As DevExpress.Data.RowDeletedEventArgs) Handles GridView1.RowDeleted
+        If isInternalChange OrElse loadingData Then Return
+        KalkulasiTotal()
+        UpdateBarangTerjual()
+    End Sub
+
+    Private Sub GridView1_RowUpdated(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectEventArgs) Handles GridView1.RowUpdated
+        If isInternalChange OrElse loadingData Then Return
+        KalkulasiTotal()
+        UpdateBarangTerjual()
+    End Sub
+
+    Private Sub txtpotongan_EditValueChanged(sender As Object, e As EventArgs) Handles txtpotongan.EditValueChanged
+        KalkulasiTotal()
+    End Sub
+
+    Private Sub txtbiayalain_EditValueChanged(sender As Object, e As EventArgs) Handles txtbiayalain.EditValueChanged
+        KalkulasiTotal()
+    End Sub
+
+    ''' <summary>
+    ''' New lines start at quantity 1 and conversion 1 with no discounts, at the default location.
+    ''' </summary>
+    Private Sub GridView1_InitNewRow(sender As Object, e As DevExpress.XtraGrid.Views.Grid.InitNewRowEventArgs) Handles GridView1.InitNewRow
+        Dim sebelumnya As Boolean = isInternalChange
+        isInternalChange = True
+        Try
+            GridView1.SetRowCellValue(e.RowHandle, CLQty, 1D)
+            GridView1.SetRowCellValue(e.RowHandle, CLKonversi, 1D)
+            GridView1.SetRowCellValue(e.RowHandle, CLDisk1, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, CLDisk2, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, CLDisk3, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, CLPotongan, 0D)
+            If Not loadingData Then
+                Dim defaultLokasi As String = GetDefaultLokasiKode()
+                If Not String.IsNullOrEmpty(defaultLokasi) Then GridView1.SetRowCellValue(e.RowHandle, CLLokasi, defaultLokasi)
+            End If
+        Finally
+            isInternalChange = sebelumnya
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Every row shares one unit editor, so its list is rebound to the focused item each time it
+    ''' opens.
+    ''' </summary>
+    Private Sub GridView1_ShownEditor(sender As Object, e As EventArgs) Handles GridView1.ShownEditor
+        If GridView1.FocusedColumn IsNot CLSatuan Then Return
+        Dim editor As LookUpEdit = TryCast(GridView1.ActiveEditor, LookUpEdit)
+        If editor Is Nothing OrElse editor.Properties Is Nothing Then Return
+        editor.Properties.DataSource = GetSatuan(Convert.ToString(GridView1.GetFocusedRowCellValue("KodeBarang")))
+        editor.Properties.PopulateColumns()
+    End Sub
+
+    Private Sub GridView1_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
+        If loadingData Then Return
+        UpdateBarangTerjual()
+    End Sub
+
+    ''' <summary>
+    ''' Page Down starts a new line with the cursor in the barcode cell.
+    ''' </summary>
+    Private Sub GridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles GridView1.KeyDown
+        If e.KeyCode = Keys.Next Then
+            FokusBarcodeBarisBaru()
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Delete outside a cell editor removes the focused line after the same question as the
+    ''' delete button.
+    ''' </summary>
+    Private Sub GridControl1_KeyDown(sender As Object, e As KeyEventArgs) Handles GridControl1.KeyDown
+        If e.KeyCode = Keys.Delete AndAlso Not GridView1.IsEditing Then
+            RepositoryItemButtonEdit3_Click(sender, EventArgs.Empty)
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SimpleButton3_Click(sender As Object, e As EventArgs) Handles SimpleButton3.Click
+        If String.IsNullOrWhiteSpace(txtkodepo.Text) Then Exit Sub
+        FCETAKBUKTIORDERPEMBELIAN.KodePoCetak = txtkodepo.Text
+        FCETAKBUKTIORDERPEMBELIAN.Show()
+        FCETAKBUKTIORDERPEMBELIAN.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Column names of a table in the active database, compared without case. An absent table
+    ''' gives an empty set.
+    ''' </summary>
+    Private Function GetExistingColumns(tableName As String, tx As MySqlTransaction) As HashSet(Of String)
+        Dim kolom As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        Using cmd As New MySqlCommand("SELECT column_name FROM information_schema.columns WHERE table_schema = DATABASE() AND table_name = @tbl", sqlConnection, tx)
+            cmd.Parameters.AddWithValue("@tbl", tableName)
+            Using dr As MySqlDataReader = cmd.ExecuteReader()
+                While dr.Read()
+                    kolom.Add(Convert.ToString(dr(0)))
+                End While
+            End Using
+        End Using
+        Return kolom
+    End Function
+
+    ''' <summary>
+    ''' The row's value of a column, or the default when the column is missing or NULL.
+    ''' </summary>
+    Private Function GetDataRowValue(row As DataRow, columnName As String, defaultValue As Object) As Object
+        If row Is Nothing OrElse Not row.Table.Columns.Contains(columnName) Then Return defaultValue
+        If IsDBNull(row(columnName)) Then Return defaultValue
+        Return row(columnName)
+    End Function
+
+    ''' <summary>
+    ''' Header values by column name; the save writes only those the table has.
+    ''' </summary>
+    Private Function BuildValueMap(keyColumn As String, kode As String, kodeSupplier As String, biayaLain As Decimal,
+                                   subtotal As Decimal, dpp As Decimal, pajak As Decimal, grandTotal As Decimal) As Dictionary(Of String, Object)
+        Dim map As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        map(keyColumn) = kode
+        map("kodesupplier") = kodeSupplier
+        map("kodeasli") = txtnoasli.Text
+        map("tanggalfaktur") = dttanggal.Value
+        map("tanggaljatuhtempo") = dtjatuhtempo.Value.Date
+        map("biaya") = biayaLain
+        map("subtotal") = subtotal
+        map("dpp") = dpp
+        map("pajak") = pajak
+        map("netto") = grandTotal
+        map("total") = grandTotal
+        map("metodeppn") = NormalizeMetodePpn(Koneksi.metodeppn, Koneksi.dasarppn)
+        map("persenppn") = GetDasarPpnPersen()
+        map("kodeakunbiaya") = kodeakunbiaya
+        map("kodeakunpajak") = kodeakunppn
+        map("kodeakuntotal") = kodeakuntotal
+        map("keterangan") = txtketerangan.Text
+        map("tanggaledit") = Date.Now
+        ' An order opened for editing keeps its creation date.
+        If statusorderpembelian <> "EDIT" Then map("tanggalcreated") = Date.Now
+        Return map
+    End Function
+
+    ''' <summary>
+    ''' Adds the PPN method and rate to the order header and the cost columns to its lines where
+    ''' the active database lacks them, as EnsurePembelianPpnColumns does for trpiheader.
+    ''' </summary>
+    Private Sub EnsureOrderPembelianPpnHppColumns(Optional ByVal tx As MySqlTransaction = Nothing)
+        Dim headerColumns = GetExistingColumns("trpoheader", tx)
+        If headerColumns.Count > 0 AndAlso Not headerColumns.Contains("metodeppn") Then
+            Using cmd As New MySqlCommand("ALTER TABLE trpoheader ADD COLUMN metodeppn VARCHAR(20) NULL", sqlConnection, tx)
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
+        If headerColumns.Count > 0 AndAlso Not headerColumns.Contains("persenppn") Then
+            Using cmd As New MySqlCommand("ALTER TABLE trpoheader ADD COLUMN persenppn DECIMAL(18,2) NULL DEFAULT 0", sqlConnection, tx)
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
+        Dim detailColumns = GetExistingColumns("trpodetail", tx)
+        If detailColumns.Count > 0 AndAlso Not detailColumns.Contains("hbterakhir") Then
+            Using cmd As New MySqlCommand("ALTER TABLE trpodetail ADD COLUMN hbterakhir DECIMAL(18,2) NULL DEFAULT 0", sqlConnection, tx)
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
+        If detailColumns.Count > 0 AndAlso Not detailColumns.Contains("hpp") Then
+            Using cmd As New MySqlCommand("ALTER TABLE trpodetail ADD COLUMN hpp DECIMAL(18,2) NULL DEFAULT 0", sqlConnection, tx)
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
+    End Sub
+
+    Private Sub RefreshOrderPembelianListIfOpen()
+        AccessControlHelper.RefreshOpenFormDataRecord(GetType(FLISTORDERPEMBELIAN))
+    End Sub
+
+    ''' <summary>
+    ''' One requested line handed over by the stock tracking screen's "BUAT PO".
+    ''' </summary>
+    Public Class TrackingPoItem
+        Public Property KodeBarang As String
+        Public Property Qty As Decimal
+        Public Property Satuan As String
+    End Class
+
+    ''' <summary>
+    ''' Fills a new order with the supplier and the requested lines once the form is shown (Load
+    ''' has then prepared the lookups and the code). Each line goes through the same cell handlers
+    ''' as typing: item, unit, then quantity.
+    ''' </summary>
+    Public Sub QueueDraftFromTracking(kodeSupplier As String, items As List(Of TrackingPoItem))
+        Dim isiDraft As Action =
+            Sub()
+                If Not String.IsNullOrWhiteSpace(kodeSupplier) Then lookupsupplier.EditValue = kodeSupplier
+                If items Is Nothing Then Exit Sub
+                For Each item As TrackingPoItem In items
+                    If item Is Nothing OrElse String.IsNullOrWhiteSpace(item.KodeBarang) Then Continue For
+                    GridView1.AddNewRow()
+                    Dim rowHandle As Integer = GridView1.FocusedRowHandle
+                    GridView1.SetRowCellValue(rowHandle, CLNamaBarang, item.KodeBarang)
+                    If Not String.IsNullOrWhiteSpace(item.Satuan) Then GridView1.SetRowCellValue(rowHandle, CLSatuan, item.Satuan)
+                    If GridView1.IsValidRowHandle(rowHandle) AndAlso item.Qty > 0D Then GridView1.SetRowCellValue(rowHandle, CLQty, item.Qty)
+                    GridView1.UpdateCurrentRow()
+                Next
+                KalkulasiTotal()
+            End Sub
+
+        If Me.Visible Then
+            isiDraft()
+        Else
+            Dim onShown As EventHandler = Nothing
+            onShown = Sub(s, e)
+                          RemoveHandler Me.Shown, onShown
+                          isiDraft()
+                      End Sub
+            AddHandler Me.Shown, onShown
+        End If
+    End Sub
+
 End Class

@@ -35,7 +35,7 @@ Partial Public Class FOrderPembelianEdit
         Return LicenseManager.UsageMode = LicenseUsageMode.Designtime OrElse (Me.Site IsNot Nothing AndAlso Me.Site.DesignMode)
     End Function
 
-    Private Sub FPembelianEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FPembelianEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If IsInDesigner() Then Exit Sub
         If statusorderpembelian = "NEW" Then
             KodeOtomatisPembelian()
@@ -82,7 +82,7 @@ Partial Public Class FOrderPembelianEdit
         Return False
     End Function
 
-    Private Sub FOrderPembelianEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FOrderPembelianEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If IsInDesigner() Then Exit Sub
         If isCloseConfirmed Then Exit Sub
         If Not HasUnsavedInput() Then Exit Sub

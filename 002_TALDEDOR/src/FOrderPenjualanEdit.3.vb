@@ -461,4 +461,400 @@ Partial Public Class FOrderPenjualanEdit
         End Try
     End Sub
 
+    Public Sub kodeotomatis()
+        KodeOtomatisOrderPenjualan()
+    End Sub
+
+    Public Sub data_record()
+        ' A blank code loads nothing and leaves the form as it is.
+        If Not String.IsNullOrWhiteSpace(txtkodepo.Text) Then
+            LoadOrderPenjualanExisting(txtkodepo.Text)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' SetRowCellValue raises CellValueChanged again. While isInternalChange is set, the writes
+    ''' made by this handler are ignored, so it cannot recurse into itself.
+    ''' </summary>
+    Private Sub GridView1_CellValueChanged(sender As Object, e As CellValueChangedEventArgs) Handles GridView1.CellValueChanged
+        If isInternalChange OrElse loadingData OrElse e.Column Is Nothing Then Exit Sub
+
+        ' A scanned barcode is turned into the item code; writing it to the item column fills the
+        ' rest of the line through the branch below, then the cursor moves to a new line.
+        If e.Column Is CLBarcode Then
+            Dim barcode As String = Convert.ToString(e.Value).Trim()
+            If String.IsNullOrWhiteSpace(barcode) Then Exit Sub
+            Dim kodeBarang As String = ""
+            Try
+                bukaDB()
+                Using cmd As New MySqlCommand("select kodebarang from vwbarang where barcode = @barcode limit 1", sqlConnection)
+                    cmd.Parameters.AddWithValue("@barcode", barcode)
+                    Dim hasil = cmd.ExecuteScalar()
+                    If hasil IsNot Nothing AndAlso Not IsDBNull(hasil) Then kodeBarang = hasil.ToString()
+                End Using
+            Catch ex As Exception
+                PopupHelper.Show(ex.Message)
+            Finally
+                Try : TutupDB() : Catch : End Try
+            End Try
+
+            If String.IsNullOrWhiteSpace(kodeBarang) Then
+                PopupHelper.Show("Barang tidak ada!")
+                isInternalChange = True
+                Try
+                    GridView1.SetRowCellValue(e.RowHandle, CLBarcode, "")
+                Finally
+                    isInternalChange = False
+                End Try
+                Exit Sub
+            End If
+            GridView1.SetRowCellValue(e.RowHandle, CLNamaBarang, kodeBarang)
+            FokusBarcodeBarisBaru()
+            Exit Sub
+        End If
+
+        ' Choosing an item starts the line at qty 1 in the unit with konversi 1, at the lookup's
+        ' selling price, with the item's PPN flag and accounts from msbarang.
+        If e.Column Is CLNamaBarang Then
+            Dim kodeBarang As String = Convert.ToString(e.Value).Trim()
+            If String.IsNullOrWhiteSpace(kodeBarang) Then Exit Sub
+
+            Dim hj As Decimal = 0D
+            Dim satuan As String = ""
+            Dim ppn As String = "Y"
+            Dim repo = TryCast(CLNamaBarang.ColumnEdit, RepositoryItemLookUpEdit)
+            If repo IsNot Nothing Then
+                Dim barisLookup = TryCast(repo.GetDataSourceRowByKeyValue(kodeBarang), DataRowView)
+                If barisLookup IsNot Nothing Then
+                    hj = ToDec(barisLookup("hj"))
+                    satuan = Convert.ToString(barisLookup("satuan"))
+                    ppn = Convert.ToString(barisLookup("ppn"))
+                End If
+            End If
+
+            isInternalChange = True
+            Try
+                bukaDB()
+                GridView1.SetRowCellValue(e.RowHandle, CLQty, 1)
+                GridView1.SetRowCellValue(e.RowHandle, CLHargaSatuan, hj)
+                GridView1.SetRowCellValue(e.RowHandle, CLHargaTotal, hj)
+                GridView1.SetRowCellValue(e.RowHandle, CLKonversi, 1)
+                GridView1.SetRowCellValue(e.RowHandle, CLDisk1, 0)
+                GridView1.SetRowCellValue(e.RowHandle, CLDisk2, 0)
+                GridView1.SetRowCellValue(e.RowHandle, CLDisk3, 0)
+                GridView1.SetRowCellValue(e.RowHandle, CLPotongan, 0)
+                GridView1.SetRowCellValue(e.RowHandle, CLPPN, ppn)
+                GridView1.SetRowCellValue(e.RowHandle, CLSatuan, satuan)
+
+                Using cmd As New MySqlCommand("select kodeakunpenjualan, kodeakunpersediaan, kodeakunhpp, ppn from msbarang where kodebarang = @kodebarang limit 1", sqlConnection)
+                    cmd.Parameters.AddWithValue("@kodebarang", kodeBarang)
+                    Using rd As MySqlDataReader = cmd.ExecuteReader()
+                        If rd.Read() Then
+                            GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunPenjualan, rd("kodeakunpenjualan"))
+                            GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunPersediaan, rd("kodeakunpersediaan"))
+                            GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunHPP, rd("kodeakunhpp"))
+                            If Not IsDBNull(rd("ppn")) Then GridView1.SetRowCellValue(e.RowHandle, CLPPN, rd("ppn"))
+                        End If
+                    End Using
+                End Using
+
+                ' The unit with konversi 1 replaces the lookup's unit when the item has one.
+                Using cmd As New MySqlCommand("select satuan from msbarangkonversi where kodebarang = @kode and konversi = 1 limit 1", sqlConnection)
+                    cmd.Parameters.AddWithValue("@kode", kodeBarang)
+                    Dim hasil = cmd.ExecuteScalar()
+                    If hasil IsNot Nothing AndAlso Not IsDBNull(hasil) AndAlso hasil.ToString() <> "" Then
+                        GridView1.SetRowCellValue(e.RowHandle, CLSatuan, hasil.ToString())
+                    End If
+                End Using
+            Catch ex As Exception
+                PopupHelper.Show(ex.Message)
+            Finally
+                Try : TutupDB() : Catch : End Try
+                isInternalChange = False
+            End Try
+
+            KalkulasiDetail(e.RowHandle)
+            AturPosisiKolomQty()
+            UpdateBarangTerjual()
+            Exit Sub
+        End If
+
+        ' Changing the unit takes that unit's conversion factor and selling price.
+        If e.Column Is CLSatuan Then
+            Try
+                bukaDB()
+                Using cmd As New MySqlCommand("select konversi, hjkonversi from msbarangkonversi where kodebarang = @kodebarang and satuan = @satuan limit 1", sqlConnection)
+                    cmd.Parameters.AddWithValue("@kodebarang", Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, "KodeBarang")))
+                    cmd.Parameters.AddWithValue("@satuan", Convert.ToString(e.Value))
+                    Using rd As MySqlDataReader = cmd.ExecuteReader()
+                        If rd.Read() Then
+                            isInternalChange = True
+                            Try
+                                GridView1.SetRowCellValue(e.RowHandle, CLKonversi, rd("konversi"))
+                                GridView1.SetRowCellValue(e.RowHandle, CLHargaSatuan, rd("hjkonversi"))
+                            Finally
+                                isInternalChange = False
+                            End Try
+                        Else
+                            PopupHelper.Show("Konversi tidak ada!")
+                        End If
+                    End Using
+                End Using
+            Catch ex As Exception
+                PopupHelper.Show(ex.Message)
+            Finally
+                Try : TutupDB() : Catch : End Try
+            End Try
+        End If
+
+        If e.Column Is CLQty OrElse e.Column Is CLSatuan OrElse e.Column Is CLHargaSatuan OrElse
+           e.Column Is CLDisk1 OrElse e.Column Is CLDisk2 OrElse e.Column Is CLDisk3 OrElse
+           e.Column Is CLPotongan OrElse e.Column Is CLPPN Then
+            KalkulasiDetail(e.RowHandle)
+        End If
+    End Sub
+
+    Private Sub RepositoryItemButtonEdit3_Click(sender As Object, e As EventArgs) Handles RepositoryItemButtonEdit3.Click
+        ' The deletion happens only after the user confirms with Yes.
+        Dim result = PopupHelper.Show("Yakin Hapus " + GridView1.GetRowCellDisplayText(GridView1.FocusedRowHandle, CLNamaBarang) + " ?",
+                                      "Hapus", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        If result = System.Windows.Forms.DialogResult.Yes Then
+            GridView1.DeleteSelectedRows()
+        End If
+    End Sub
+
+    Private Sub GridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles GridView1.KeyDown
+        ' Delete removes the focused line, with the same question as the delete button.
+        If e.KeyCode = Keys.Delete AndAlso GridView1.FocusedRowHandle >= 0 AndAlso GridView1.ActiveEditor Is Nothing Then
+            RepositoryItemButtonEdit3_Click(sender, EventArgs.Empty)
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub GridControl1_KeyDown(sender As Object, e As KeyEventArgs) Handles GridControl1.KeyDown
+        ' PgDown starts a new line with the cursor in the barcode cell.
+        If e.KeyCode = Keys.PageDown Then
+            FokusBarcodeBarisBaru()
+            e.Handled = True
+            e.SuppressKeyPress = True
+        End If
+    End Sub
+
+    Private Sub GridView1_MouseMove(sender As Object, e As MouseEventArgs) Handles GridView1.MouseMove
+    End Sub
+
+    Private Sub GridView1_RowDeleted(sender As Object, e As DevExpress.Data.RowDeletedEventArgs) Handles GridView1.RowDeleted
+        If isInternalChange OrElse loadingData Then Exit Sub
+        KalkulasiTotal()
+        UpdateBarangTerjual()
+    End Sub
+
+    Private Sub GridView1_RowUpdated(sender As Object, e As RowObjectEventArgs) Handles GridView1.RowUpdated
+        If isInternalChange OrElse loadingData Then Exit Sub
+        KalkulasiTotal()
+        UpdateBarangTerjual()
+    End Sub
+
+    Private Sub txtpotongan_EditValueChanged(sender As Object, e As EventArgs) Handles txtpotongan.EditValueChanged
+        KalkulasiTotal()
+    End Sub
+
+    Private Sub txtbiayalain_EditValueChanged(sender As Object, e As EventArgs) Handles txtbiayalain.EditValueChanged
+        KalkulasiTotal()
+    End Sub
+
+    ''' <summary>
+    ''' A new line starts with qty 1, konversi 1 and no discounts, at the first location.
+    ''' </summary>
+    Private Sub GridView1_InitNewRow(sender As Object, e As InitNewRowEventArgs) Handles GridView1.InitNewRow
+        GridView1.SetRowCellValue(e.RowHandle, CLQty, 1)
+        GridView1.SetRowCellValue(e.RowHandle, CLKonversi, 1)
+        GridView1.SetRowCellValue(e.RowHandle, CLDisk1, 0)
+        GridView1.SetRowCellValue(e.RowHandle, CLDisk2, 0)
+        GridView1.SetRowCellValue(e.RowHandle, CLDisk3, 0)
+        GridView1.SetRowCellValue(e.RowHandle, CLPotongan, 0)
+
+        Dim lokasiKode As String = GetDefaultLokasiKode()
+        If Not String.IsNullOrEmpty(lokasiKode) Then
+            GridView1.SetRowCellValue(e.RowHandle, CLLokasi, lokasiKode)
+        End If
+    End Sub
+
+    Private Sub GridView1_ShownEditor(sender As Object, e As EventArgs) Handles GridView1.ShownEditor
+        Dim view = TryCast(sender, GridView)
+        ' The unit list is reloaded each time the Satuan editor opens, so it lists only the units
+        ' of the line's item.
+        If view Is Nothing OrElse view.FocusedColumn IsNot CLSatuan Then Return
+
+        Dim editor = TryCast(view.ActiveEditor, DevExpress.XtraEditors.LookUpEdit)
+        If editor Is Nothing OrElse editor.Properties Is Nothing Then Return
+
+        editor.Properties.DataSource = GetSatuan(Convert.ToString(view.GetFocusedRowCellValue("KodeBarang")))
+        editor.Properties.PopulateColumns()
+    End Sub
+
+    Private Sub GridView1_FocusedRowChanged(sender As Object, e As FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
+        If loadingData Then Exit Sub
+        UpdateBarangTerjual()
+    End Sub
+
+    ''' <summary>
+    ''' Saves header and lines of the order in one transaction: a new order is inserted, an existing
+    ''' one updated, and its lines are replaced. Nothing is written when any step fails.
+    ''' </summary>
+    Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
+        GridView1.CloseEditor()
+        GridView1.UpdateCurrentRow()
+
+        If lookuppelanggan.EditValue Is Nothing OrElse String.IsNullOrWhiteSpace(Convert.ToString(lookuppelanggan.EditValue)) Then
+            PopupHelper.Show("Pilih pelanggan terlebih dahulu.")
+            Exit Sub
+        End If
+
+        Dim jumlahBaris As Integer = 0
+        For i As Integer = 0 To GridView1.DataRowCount - 1
+            If Not String.IsNullOrWhiteSpace(Convert.ToString(GridView1.GetRowCellValue(i, "KodeBarang"))) Then jumlahBaris += 1
+        Next
+        If jumlahBaris = 0 Then
+            PopupHelper.Show("Detail order penjualan masih kosong.")
+            Exit Sub
+        End If
+
+        If Not Koneksi.EnsureTransaksiPeriodeTerbuka(dttanggal.Value, "Order Penjualan") Then Exit Sub
+        KalkulasiTotal()
+        If Not CekLimitPiutang() Then Exit Sub
+
+        Dim statusOrder As String = If(String.IsNullOrWhiteSpace(statusorderpenjualan), statuspembelian, statusorderpenjualan)
+        Dim isBaru As Boolean = (statusOrder = "NEW")
+        ' A new order takes the next free number at save time, so two users never share one.
+        If isBaru Then KodeOtomatisOrderPenjualan()
+        Dim kodeSo As String = txtkodepo.Text.Trim()
+        If String.IsNullOrWhiteSpace(kodeSo) Then
+            PopupHelper.Show("Kode order penjualan kosong.")
+            Exit Sub
+        End If
+
+        Dim metode As String = Koneksi.NormalizeMetodePpn(Koneksi.metodeppn, Koneksi.dasarppn)
+        Dim persen As Decimal = GetDasarPpnPersen()
+        Dim keteranganSimpan As String = Convert.ToString(txtketerangan.EditValue)
+        Dim salesSimpan As String = If(LPSalesman.EditValue IsNot Nothing, Convert.ToString(LPSalesman.EditValue), If(currentKodeSales, ""))
+
+        Dim tx As MySqlTransaction = Nothing
+        Try
+            bukaDB()
+            ' Adds metodeppn/persenppn to older tables; it alters the table, so it runs before the
+            ' transaction starts.
+            EnsureOrderPenjualanPpnColumns()
+            tx = sqlConnection.BeginTransaction()
+
+            Dim headerAda As Boolean
+            Using cmd As New MySqlCommand("select count(*) from trsoheader where kodeso = @kodeso", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kodeso", kodeSo)
+                headerAda = Convert.ToInt32(cmd.ExecuteScalar()) > 0
+            End Using
+            If isBaru AndAlso headerAda Then Throw New Exception("Kode order " & kodeSo & " sudah dipakai.")
+
+            Dim sqlHeader As String
+            If headerAda Then
+                sqlHeader = "update trsoheader set kodepelanggan=@kodepelanggan, kodesales=@kodesales, koderute=@koderute, biaya=@biaya, tanggaledit=now(), tanggalfaktur=@tanggalfaktur, tanggaljatuhtempo=@tanggaljatuhtempo, metodeppn=@metodeppn, persenppn=@persenppn, keterangan=@keterangan, catatan=@keterangan, subtotal=@subtotal, pajak=@pajak, total=@total where kodeso=@kodeso"
+            Else
+                sqlHeader = "insert into trsoheader(kodeso, tanggalcreated, kodepelanggan, kodesales, koderute, status, biaya, tanggaledit, tanggalfaktur, tanggaljatuhtempo, metodeppn, persenppn, kodedivisi, keterangan, catatan, subtotal, pajak, total) values(@kodeso, now(), @kodepelanggan, @kodesales, @koderute, 'ORDER', @biaya, now(), @tanggalfaktur, @tanggaljatuhtempo, @metodeppn, @persenppn, @kodedivisi, @keterangan, @keterangan, @subtotal, @pajak, @total)"
+            End If
+            Using cmd As New MySqlCommand(sqlHeader, sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kodeso", kodeSo)
+                cmd.Parameters.AddWithValue("@kodepelanggan", Convert.ToString(lookuppelanggan.EditValue))
+                cmd.Parameters.AddWithValue("@kodesales", If(String.IsNullOrWhiteSpace(salesSimpan), DBNull.Value, CType(salesSimpan, Object)))
+                cmd.Parameters.AddWithValue("@koderute", If(String.IsNullOrWhiteSpace(currentKodeRute), "BEBAS", currentKodeRute))
+                cmd.Parameters.AddWithValue("@biaya", ToDec(txtbiayalain.EditValue))
+                cmd.Parameters.AddWithValue("@tanggalfaktur", dttanggal.Value)
+                cmd.Parameters.AddWithValue("@tanggaljatuhtempo", dtjatuhtempo.Value.Date)
+                cmd.Parameters.AddWithValue("@metodeppn", metode)
+                cmd.Parameters.AddWithValue("@persenppn", persen)
+                cmd.Parameters.AddWithValue("@kodedivisi", Form1.KODE.Caption)
+                cmd.Parameters.AddWithValue("@keterangan", If(keteranganSimpan, ""))
+                cmd.Parameters.AddWithValue("@subtotal", ToDec(txtsubtotal.EditValue))
+                cmd.Parameters.AddWithValue("@pajak", ToDec(txtpajak.EditValue))
+                cmd.Parameters.AddWithValue("@total", ToDec(txttotalakhir.EditValue))
+                cmd.ExecuteNonQuery()
+            End Using
+
+            ' Lines are replaced wholesale; a failure rolls the old lines back.
+            Using cmd As New MySqlCommand("delete from trsodetail where kodeso = @kodeso", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kodeso", kodeSo)
+                cmd.ExecuteNonQuery()
+            End Using
+
+            Using cmd As New MySqlCommand("insert into trsodetail(kodeso, kodebarang, qty, satuan, hargasatuan, diskon1, diskon2, diskon3, potongan, hargatotal, PPN, pajakdetail, kodeakunpenjualan, kodeakunhpp, kodeakunpersediaan, konversi, kodelokasi, ID, urutan) values(@kodeso, @kodebarang, @qty, @satuan, @hargasatuan, @diskon1, @diskon2, @diskon3, @potongan, @hargatotal, @ppn, @pajakdetail, @akunjual, @akunhpp, @akunpers, @konversi, @kodelokasi, @id, @urutan)", sqlConnection, tx)
+                For i As Integer = 0 To GridView1.DataRowCount - 1
+                    Dim kodeBarang As String = Convert.ToString(GridView1.GetRowCellValue(i, "KodeBarang"))
+                    If String.IsNullOrWhiteSpace(kodeBarang) Then Continue For
+                    Dim konversi As Decimal = ToDec(GridView1.GetRowCellValue(i, "Konversi"))
+                    If konversi <= 0D Then konversi = 1D
+                    cmd.Parameters.Clear()
+                    cmd.Parameters.AddWithValue("@kodeso", kodeSo)
+                    cmd.Parameters.AddWithValue("@kodebarang", kodeBarang)
+                    cmd.Parameters.AddWithValue("@qty", ToDec(GridView1.GetRowCellValue(i, "Qty")))
+                    cmd.Parameters.AddWithValue("@satuan", Convert.ToString(GridView1.GetRowCellValue(i, "Satuan")))
+                    cmd.Parameters.AddWithValue("@hargasatuan", ToDec(GridView1.GetRowCellValue(i, "HargaSatuan")))
+                    cmd.Parameters.AddWithValue("@diskon1", ToDec(GridView1.GetRowCellValue(i, "Disk1")))
+                    cmd.Parameters.AddWithValue("@diskon2", ToDec(GridView1.GetRowCellValue(i, "Disk2")))
+                    cmd.Parameters.AddWithValue("@diskon3", ToDec(GridView1.GetRowCellValue(i, "Disk3")))
+                    cmd.Parameters.AddWithValue("@potongan", ToDec(GridView1.GetRowCellValue(i, "Potongan")))
+                    cmd.Parameters.AddWithValue("@hargatotal", ToDec(GridView1.GetRowCellValue(i, "HargaTotal")))
+                    cmd.Parameters.AddWithValue("@ppn", Convert.ToString(GridView1.GetRowCellValue(i, "PPN")))
+                    cmd.Parameters.AddWithValue("@pajakdetail", ToDec(GridView1.GetRowCellValue(i, "PajakDetail")))
+                    cmd.Parameters.AddWithValue("@akunjual", Convert.ToString(GridView1.GetRowCellValue(i, "KodeAkunPenjualan")))
+                    cmd.Parameters.AddWithValue("@akunhpp", Convert.ToString(GridView1.GetRowCellValue(i, "KodeAkunHPP")))
+                    cmd.Parameters.AddWithValue("@akunpers", Convert.ToString(GridView1.GetRowCellValue(i, "KodeAkunPersediaan")))
+                    cmd.Parameters.AddWithValue("@konversi", konversi)
+                    cmd.Parameters.AddWithValue("@kodelokasi", Convert.ToString(GridView1.GetRowCellValue(i, "Lokasi")))
+                    ' Same ID layout as the other sales lines: item code, order code, "-", row.
+                    cmd.Parameters.AddWithValue("@id", kodeBarang & kodeSo & "-" & (i + 1).ToString())
+                    cmd.Parameters.AddWithValue("@urutan", i + 1)
+                    cmd.ExecuteNonQuery()
+                Next
+            End Using
+
+            tx.Commit()
+        Catch ex As Exception
+            Try
+                If tx IsNot Nothing Then tx.Rollback()
+            Catch
+            End Try
+            PopupHelper.Show("Gagal simpan order penjualan: " & ex.Message)
+            Exit Sub
+        Finally
+            Try
+                If tx IsNot Nothing Then tx.Dispose()
+            Catch
+            End Try
+            Try : TutupDB() : Catch : End Try
+        End Try
+
+        If isBaru Then tambahtrhistori() Else edittrhistori()
+        PopupHelper.Show("Data order penjualan tersimpan: " & kodeSo, "Informasi", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        AccessControlHelper.RefreshOpenFormDataRecord(GetType(FLISTORDERPENJUALAN))
+        ' The saved order is on file, so the form closes without asking again.
+        isCloseConfirmed = True
+        Me.Close()
+    End Sub
+
+    Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles SimpleButton2.Click
+        ShowJurnalTransaksiForm(Me, txtkodepo.Text, "trsoheader", "kodeso")
+    End Sub
+
+    ''' <summary>
+    ''' The order list has no print form of its own; it prints its grid, and so does this form.
+    ''' </summary>
+    Private Sub SimpleButton3_Click(sender As Object, e As EventArgs) Handles SimpleButton3.Click
+        GridControl1.ShowRibbonPrintPreview()
+    End Sub
+
+    Private Sub SimpleButton4_Click(sender As Object, e As EventArgs) Handles SimpleButton4.Click
+        If MsgBox("Yakin Ingin Keluar Dari Order Penjualan?", vbYesNo, "Exit") = vbYes Then
+            isCloseConfirmed = True
+            Me.Close()
+        End If
+    End Sub
+
 End Class

@@ -152,7 +152,7 @@ Partial Public Class FOrderPenjualanEdit
         Return LicenseManager.UsageMode = LicenseUsageMode.Designtime OrElse (Site IsNot Nothing AndAlso Site.DesignMode)
     End Function
 
-    Private Sub FOrderPenjualanEdit_Load(sender As Object, e As EventArgs)
+    Private Sub FOrderPenjualanEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If IsInDesigner() Then Return
         RefreshPpnAndRecalculateIfChanged()
 
@@ -209,7 +209,7 @@ Partial Public Class FOrderPenjualanEdit
         Return False
     End Function
 
-    Private Sub FOrderPenjualanEdit_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub FOrderPenjualanEdit_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Once the user has confirmed, later closing events for this form skip the prompt.
         If IsInDesigner() OrElse isCloseConfirmed OrElse Not HasUnsavedInput() Then Exit Sub
 

@@ -12,12 +12,16 @@ Imports DevExpress.Data
 Partial Public Class FPembayaranHutangEdit2
     Inherits DevExpress.XtraEditors.XtraForm
 
+    Private Sub ConfigureNominalBayarEditor()
+        ConfigureNominalBayarEditor(GridControl1, colNominalBayar)
+    End Sub
+
     ''' <summary>
     ''' Whole numbers only, with the full Decimal range as the limit, so negative amounts can be
     ''' entered too. The column display format is also set so cells that are not being edited show
     ''' the same N0 format. Does nothing if the designer controls do not exist yet.
     ''' </summary>
-    Private Sub ConfigureNominalBayarEditor()
+    Friend Shared Sub ConfigureNominalBayarEditor(GridControl1 As GridControl, colNominalBayar As GridColumn)
         If colNominalBayar Is Nothing OrElse GridControl1 Is Nothing Then Return
 
         Dim riSpinNoDecimal As New RepositoryItemSpinEdit() With {
@@ -90,7 +94,7 @@ Partial Public Class FPembayaranHutangEdit2
     ''' <summary>
     ''' Same rules as HasKolomTrprheader, but works for any table.
     ''' </summary>
-    Private Function HasKolomTable(tableName As String, namaKolom As String) As Boolean
+    Friend Shared Function HasKolomTable(tableName As String, namaKolom As String) As Boolean
         Dim terbukaSementara As Boolean = False
 
         Try

@@ -312,7 +312,7 @@ Partial Public Class FPembelianEdit
     ''' - Ambil PPN terakhir
     ''' - Kalau mode NEW, buat nomor PI baru.
     ''' </summary>
-    Private Sub FPembelianEdit_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FPembelianEdit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The designer runs Load too, and database and lookup calls must not run there.
         If IsInDesigner() Then Return
 
@@ -379,7 +379,7 @@ Partial Public Class FPembelianEdit
         Return False
     End Function
 
-    Private Sub FPembelianEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FPembelianEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If IsInDesigner() Then Return
         If isCloseConfirmed Then Exit Sub
         If HasUnsavedInput() Then

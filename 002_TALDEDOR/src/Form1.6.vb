@@ -96,7 +96,7 @@ Partial Public Class Form1
     End Sub
 
     ' Rebuild FIFO layer-consumption khusus untuk dokumen opname.
-    Private Sub RebuildSingleOpname(conn As MySqlConnection, kodeOpname As String, userName As String)
+    Friend Sub RebuildSingleOpname(conn As MySqlConnection, kodeOpname As String, userName As String)
         If String.IsNullOrWhiteSpace(kodeOpname) Then Exit Sub
 
         Dim tran As MySqlTransaction = Nothing

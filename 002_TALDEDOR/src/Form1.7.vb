@@ -15,7 +15,7 @@ Partial Public Class Form1
     ''' consumption, movements and layers, then books surpluses as new FIFO layers and shortages as
     ''' FIFO consumption. An empty or blank code does nothing.
     ''' </summary>
-    Private Sub RebuildSingleHitungFisik(conn As MySqlConnection, kodeHf As String, userName As String)
+    Friend Sub RebuildSingleHitungFisik(conn As MySqlConnection, kodeHf As String, userName As String)
         If String.IsNullOrWhiteSpace(kodeHf) Then Exit Sub
 
         Dim tx As MySqlTransaction = Nothing

@@ -370,7 +370,7 @@ Public Class FormPiutangEdit
             Call kodenambahdata()
             Call simpan()
             ' This runs even when simpan returned early or its write failed.
-            LISTPIUTANG.data_record()
+            AccessControlHelper.RefreshOpenFormDataRecord(GetType(LISTPIUTANG))
         End If
     End Sub
 End Class

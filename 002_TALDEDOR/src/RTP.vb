@@ -546,7 +546,7 @@ Public Class RTP
         kodeprint = txtkodertp.Text
 
         FCETAKRTP.ShowDialog()
-        FLISTRTP.data_record()
+        AccessControlHelper.RefreshOpenFormDataRecord(GetType(FLISTRTP))
         Me.Close()
     End Sub
 End Class

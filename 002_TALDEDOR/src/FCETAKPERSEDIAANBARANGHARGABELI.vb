@@ -1,0 +1,28 @@
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' PERSEDIAAN BARANG HARGA BELI (FFILTERLAPORANSTOCK): today's stock per item and warehouse (open FIFO
+''' layers) with the last purchase price and the value at FIFO cost, for the items chosen; items with
+''' qty 0 only when QTY = 0 is checked.
+''' </summary>
+Public Class FCETAKPERSEDIAANBARANGHARGABELI
+
+    Private Sub FCETAKPERSEDIAANBARANGHARGABELI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim f As FFILTERLAPORANSTOCK = FFILTERLAPORANSTOCK.ActiveInstance
+        If f Is Nothing Then Return
+        Dim ket As String = Periode(f.DRTANGGAL.Value, f.SAMPAITANGGAL.Value) & f.param
+        ket = "Per Tanggal : " & Date.Today.ToString("dd-MM-yyyy") & f.param
+        Dim cmd As New MySqlCommand()
+        cmd.CommandText = "SELECT b.kodebarang, b.namabarang, b.kategori, b.merk, b.satuan, lk.kodelokasi, lk.lokasi, IFNULL(SUM(l.qty_sisa),0) AS qty, b.hb, ROUND(IFNULL(SUM(l.qty_sisa * l.hpp_unit),0),2) AS nilai FROM vwbarang b CROSS JOIN mslokasi lk " &
+            "LEFT JOIN trfifo_layer l ON l.kodebarang = b.kodebarang AND l.kodelokasi = lk.kodelokasi AND l.qty_sisa > 0 " &
+            "WHERE IFNULL(lk.dlt,'0')='0'" & SaringBarang(cmd, f, "b") &
+            " GROUP BY b.kodebarang, b.namabarang, b.kategori, b.merk, b.satuan, lk.kodelokasi, lk.lokasi, b.hb" & If(f.CHQTY.Checked, "", " HAVING qty <> 0") &
+            " ORDER BY b.namabarang, lk.kodelokasi"
+        TampilkanLaporan(Me, LBLJUDUL, GridControl1, "PERSEDIAAN BARANG HARGA BELI", ket, AmbilLaporan(cmd), "qty", "nilai")
+    End Sub
+
+    Private Sub BTNCETAK_Click(sender As Object, e As EventArgs) Handles BTNCETAK.Click
+        GridControl1.ShowRibbonPrintPreview()
+    End Sub
+
+End Class

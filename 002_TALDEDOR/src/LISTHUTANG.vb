@@ -1,0 +1,137 @@
+Imports DevExpress.XtraBars
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' List of internal / third-party payables (trhutangpihakketiga) per month. Add and edit open
+''' FORMHUTANGEDIT, which calls data_record after saving.
+''' </summary>
+Public Class LISTHUTANG
+    Dim int_bulan As Integer
+
+    Sub button()
+        AccessControlHelper.ApplyButtonAccess("HUTANG INTERNAL", New Dictionary(Of String, BarItem) From {
+            {"TAMBAH", brtambah},
+            {"EDIT", bredit},
+            {"HAPUS", brhapus},
+            {"REPORT", brexport}
+        })
+    End Sub
+
+    ''' <summary>
+    ''' Maps JAN..DEC to 1..12; any other text leaves int_bulan unchanged.
+    ''' </summary>
+    Sub bulan()
+        Dim daftar = New String() {"JAN", "FEB", "MAR", "APR", "MAY", "JUN", "JUL", "AUG", "SEP", "OCT", "NOV", "DEC"}
+        Dim idx = Array.IndexOf(daftar, Convert.ToString(CBOBULAN.EditValue))
+        If idx >= 0 Then int_bulan = idx + 1
+    End Sub
+
+    Sub Read_only()
+        For i As Integer = 0 To GridView1.Columns.Count - 1
+            GridView1.Columns(i).OptionsColumn.AllowEdit = False
+        Next
+    End Sub
+
+    Sub data_record()
+        bulan()
+        Try
+            bukaDB()
+            Dim dt As New DataTable
+            Using da As New MySqlDataAdapter("select h.kodehutang as KodeHutang, h.tanggal as Tanggal, h.tanggalJT as TanggalJT, h.kodesupplier as KodeSupplier, s.namasupplier as NamaSupplier, h.keterangan as Keterangan, h.total as Total, h.kodeakunhutang as KodeAkunHutang, h.kodeakun as KodeAkun, h.divisi as Divisi from trhutangpihakketiga h left join mssupplier s on s.kodesupplier = h.kodesupplier where month(h.tanggal) = @bulan and year(h.tanggal) = @tahun and ifnull(h.dlt,'0') = '0' order by h.tanggal desc, h.kodehutang desc", sqlConnection)
+                da.SelectCommand.Parameters.AddWithValue("@bulan", int_bulan)
+                da.SelectCommand.Parameters.AddWithValue("@tahun", CInt(Val(TXTTAHUN.EditValue)))
+                da.Fill(dt)
+            End Using
+            GridControl1.DataSource = dt
+            ApplyGridHeaderCaps(GridView1)
+            GridView1.Columns("Tanggal").DisplayFormat.FormatType = DevExpress.Utils.FormatType.Custom
+            GridView1.Columns("Tanggal").DisplayFormat.FormatString = "dd-MM-yyyy"
+            GridView1.Columns("TanggalJT").DisplayFormat.FormatType = DevExpress.Utils.FormatType.Custom
+            GridView1.Columns("TanggalJT").DisplayFormat.FormatString = "dd-MM-yyyy"
+            GridView1.Columns("Total").DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+            GridView1.Columns("Total").DisplayFormat.FormatString = "N2"
+            GridView1.BestFitColumns()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            TutupDB()
+        End Try
+        Read_only()
+    End Sub
+
+    Private Sub LISTHUTANG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        TXTTAHUN.EditValue = Format(Now, "yyyy")
+        data_record()
+        button()
+    End Sub
+
+    Private Sub CBOBULAN_EditValueChanged(sender As Object, e As EventArgs) Handles CBOBULAN.EditValueChanged
+        data_record()
+    End Sub
+
+    Private Sub TXTTAHUN_EditValueChanged(sender As Object, e As EventArgs) Handles TXTTAHUN.EditValueChanged
+        data_record()
+    End Sub
+
+    ''' <summary>
+    ''' A new number is taken by FORMHUTANGEDIT when it saves (nambahdata = True).
+    ''' </summary>
+    Private Sub brtambah_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brtambah.ItemClick
+        nambahdata = True
+        With FORMHUTANGEDIT
+            .MdiParent = Form1
+            .Show()
+            .Focus()
+            .txtnofak.Text = ""
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The editor fills its pickers on Load, so the record is read after Show.
+    ''' </summary>
+    Private Sub bredit_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
+        Dim row As DataRow = GridView1.GetFocusedDataRow()
+        If row Is Nothing Then
+            PopupHelper.Show("Pilih data hutang terlebih dahulu.")
+            Exit Sub
+        End If
+        nambahdata = False
+        With FORMHUTANGEDIT
+            .MdiParent = Form1
+            .Show()
+            .Focus()
+            .txtnofak.Text = Convert.ToString(row("KodeHutang"))
+            .data()
+        End With
+    End Sub
+
+    Private Sub brhapus_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
+        Dim row As DataRow = GridView1.GetFocusedDataRow()
+        If row Is Nothing Then Exit Sub
+        Dim kode As String = Convert.ToString(row("KodeHutang"))
+        If MsgBox("Apakah Hutang " & kode & " akan dihapus?", MsgBoxStyle.YesNo, "Konfirmasi") <> MsgBoxResult.Yes Then Exit Sub
+        If Not EnsureTransaksiPeriodeTerbuka(CDate(row("Tanggal")), "Hutang Internal") Then Exit Sub
+        Try
+            bukaDB()
+            Using cmd As New MySqlCommand("update trhutangpihakketiga set dlt = '1', tanggaledit = now() where kodehutang = @kodehutang", sqlConnection)
+                cmd.Parameters.AddWithValue("@kodehutang", kode)
+                cmd.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            TutupDB()
+        End Try
+        data_record()
+    End Sub
+
+    Private Sub brexport_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brexport.ItemClick
+        GridControl1.ShowRibbonPrintPreview()
+    End Sub
+
+    Private Sub brkeluar_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brkeluar.ItemClick
+        If MsgBox("Yakin Ingin Keluar Dari List Hutang Internal?", MsgBoxStyle.YesNo, "Exit") = MsgBoxResult.Yes Then Me.Close()
+    End Sub
+
+End Class
