@@ -858,17 +858,31 @@ CREATE TABLE trhutangpihakketiga (
 
 CREATE TABLE trbgkeluar (
   id BIGINT NOT NULL AUTO_INCREMENT,
-  dlt CHAR(1) NULL DEFAULT '0',
+  kodebg VARCHAR(50) NULL,
+  kepada VARCHAR(150) NULL,
   tanggalcreated DATETIME NULL,
-  PRIMARY KEY (id)
+  nominal DECIMAL(18,2) NULL DEFAULT 0,
+  tanggaljatuhtempo DATETIME NULL,
+  kodeakun VARCHAR(50) NULL,
+  kodeph VARCHAR(50) NULL,
+  status VARCHAR(100) NULL,
+  dlt CHAR(1) NULL DEFAULT '0',
+  PRIMARY KEY (id),
+  KEY (kodebg),
+  KEY (kodeph)
 );
 
 CREATE TABLE trpelunasanbgkeluar (
-  id BIGINT NOT NULL AUTO_INCREMENT,
-  dlt CHAR(1) NULL DEFAULT '0',
-  nominal DECIMAL(18,2) NULL DEFAULT 0,
+  kode VARCHAR(50) NOT NULL,
+  kodebg VARCHAR(50) NULL,
+  kepada VARCHAR(150) NULL,
   tanggalbayar DATETIME NULL,
-  PRIMARY KEY (id)
+  tanggalcreated DATETIME NULL,
+  tanggaljatuhtempo DATETIME NULL,
+  nominal DECIMAL(18,2) NULL DEFAULT 0,
+  kodeakun VARCHAR(50) NULL,
+  dlt CHAR(1) NULL DEFAULT '0',
+  PRIMARY KEY (kode)
 );
 
 CREATE TABLE traudit_sumber_error_beli (
@@ -940,6 +954,7 @@ CREATE TABLE trsodetail (
 
 CREATE TABLE trsiheader (
   kodesi VARCHAR(50) NOT NULL,
+  jumlahcoli INT NULL DEFAULT 0,
   biaya DECIMAL(18,2) NULL DEFAULT 0,
   DLT CHAR(1) NULL DEFAULT '0',
   ekspedisi VARCHAR(150) NULL,
@@ -1174,8 +1189,16 @@ CREATE TABLE trpiutangpihakketiga (
 
 CREATE TABLE trbgmasuk (
   kodebg VARCHAR(50) NOT NULL,
+  dari VARCHAR(150) NULL,
+  tanggalcreated DATETIME NULL,
+  nominal DECIMAL(18,2) NULL DEFAULT 0,
+  tanggaljatuhtempo DATETIME NULL,
+  kodeakun VARCHAR(50) NULL,
+  kodesh VARCHAR(50) NULL,
   status VARCHAR(100) NULL,
-  PRIMARY KEY (kodebg)
+  dlt CHAR(1) NULL DEFAULT '0',
+  PRIMARY KEY (kodebg),
+  KEY (kodesh)
 );
 
 CREATE TABLE trpelunasanbgmasuk (
@@ -1609,4 +1632,18 @@ CREATE TABLE mspromo (
   promo VARCHAR(150) NULL,
   aktif VARCHAR(100) NULL DEFAULT 'AKTIF',
   PRIMARY KEY (kodepromo)
+);
+
+-- DO stock taken out (FEDITDO)
+CREATE TABLE trdodetail (
+  ID BIGINT NOT NULL AUTO_INCREMENT,
+  kodesi VARCHAR(50) NULL,
+  tanggal DATETIME NULL,
+  kodepelanggan VARCHAR(50) NULL,
+  kodebarang VARCHAR(50) NULL,
+  satuan VARCHAR(150) NULL,
+  kodelokasi VARCHAR(50) NULL,
+  qty DECIMAL(18,3) NULL DEFAULT 0,
+  DLT CHAR(1) NULL DEFAULT '0',
+  PRIMARY KEY (ID)
 );

@@ -35,7 +35,7 @@ CREATE OR REPLACE VIEW vwsiheader AS
 SELECT h.kodesi, h.tanggalfaktur AS TanggalFaktur, h.tanggaljatuhtempo AS TanggalJatuhTempo, h.tanggaledit AS TanggalEdit,
        h.tanggalcreated, h.kodepelanggan, p.namapelanggan AS NamaPelanggan, p.alamat, p.jalursales,
        h.kodesales, s.namasales AS NamaSales, h.kodedivisi, h.koderute, h.status AS Status, h.keterangan,
-       h.ekspedisi, h.tanggalekspedisi, CAST(NULL AS CHAR(50)) AS kodeperjalanan, 0 AS jumlahcoli,
+       h.ekspedisi, h.tanggalekspedisi, CAST(NULL AS CHAR(50)) AS kodeperjalanan, IFNULL(h.jumlahcoli,0) AS jumlahcoli,
        h.metodeppn, h.kodeakuntotal, h.tutup,
        IFNULL(t.subtotal,0) AS subtotal, IFNULL(t.pajak,0) AS pajak, IFNULL(h.biaya,0) AS biaya,
        IFNULL(t.subtotal,0) + IFNULL(t.pajak,0) + IFNULL(h.biaya,0) AS total
@@ -131,7 +131,11 @@ UNION ALL SELECT h.kodeopname, h.kodeakun,
     SUM(CASE WHEN UPPER(IFNULL(h.stock,'')) LIKE '%TAMBAH%' OR h.stock='+' THEN 0 ELSE IFNULL(d.totalharga,0) END),
     SUM(CASE WHEN UPPER(IFNULL(h.stock,'')) LIKE '%TAMBAH%' OR h.stock='+' THEN IFNULL(d.totalharga,0) ELSE 0 END), '', 'OPNAME'
   FROM tropnamedetail d JOIN tropnameheader h ON h.kodeopname = d.kodeopname
-  WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY h.kodeopname, h.kodeakun;
+  WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY h.kodeopname, h.kodeakun
+UNION ALL SELECT p.kode, p.kodeakun, IFNULL(p.nominal,0), 0, '', 'PENCAIRAN BG MASUK' FROM trpelunasanbgmasuk p WHERE IFNULL(p.dlt,'0')='0'
+UNION ALL SELECT p.kode, b.kodeakun, 0, IFNULL(p.nominal,0), '', 'PENCAIRAN BG MASUK' FROM trpelunasanbgmasuk p JOIN trbgmasuk b ON b.kodebg = p.kodebg WHERE IFNULL(p.dlt,'0')='0'
+UNION ALL SELECT p.kode, b.kodeakun, IFNULL(p.nominal,0), 0, '', 'PENCAIRAN BG KELUAR' FROM trpelunasanbgkeluar p JOIN trbgkeluar b ON b.kodebg = p.kodebg WHERE IFNULL(p.dlt,'0')='0'
+UNION ALL SELECT p.kode, p.kodeakun, 0, IFNULL(p.nominal,0), '', 'PENCAIRAN BG KELUAR' FROM trpelunasanbgkeluar p WHERE IFNULL(p.dlt,'0')='0';
 
 -- vwakunjurnalbfexport
 CREATE OR REPLACE VIEW vwakunjurnalbfexport AS
@@ -486,7 +490,9 @@ CREATE OR REPLACE VIEW vwjabarkando AS
 SELECT h.kodesi, h.tanggalfaktur, h.kodepelanggan, d.kodebarang, d.kodelokasi,
        IFNULL(d.qty,0) AS qtyin, 0 AS qtyout, IFNULL(d.qty,0) AS saldo
 FROM trsiheader h JOIN trsidetail d ON d.kodesi = h.kodesi
-WHERE IFNULL(h.DLT,'0') = '0' AND IFNULL(d.DLT,'0') = '0' AND IFNULL(h.kb,'') <> '';
+WHERE IFNULL(h.DLT,'0') = '0' AND IFNULL(d.DLT,'0') = '0' AND IFNULL(h.kb,'') <> ''
+UNION ALL SELECT kodesi, tanggal, kodepelanggan, kodebarang, kodelokasi, 0, IFNULL(qty,0), -IFNULL(qty,0)
+FROM trdodetail WHERE IFNULL(DLT,'0') = '0';
 
 -- vwtransaksido
 CREATE OR REPLACE VIEW vwtransaksido AS

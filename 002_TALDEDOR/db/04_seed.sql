@@ -193,6 +193,7 @@ INSERT INTO msakun (kodeakun, namaakun, normal, kodejudul, judul, kodesubjudul, 
   ('610103', 'BEBAN BUNGA', 'D', '6', 'BIAYA', '61', 'BIAYA OPERASIONAL', '6101', 'BIAYA OPERASIONAL', 0, 0, 0, '0', NOW(), NOW());
 
 INSERT INTO mssetupakun (FORM, deskripsi, kodeakun, tanggaledit) VALUES
+  ('DEBIT NOTE PEMBELIAN', 'KODE AKUN PENYESUAIAN PERSEDIAAN', '610102', NOW()),
   ('PEMBELIAN', 'KODE AKUN BAYAR', '210101', NOW()),
   ('PEMBELIAN', 'KODE AKUN BIAYA', '610101', NOW()),
   ('PEMBELIAN', 'KODE AKUN PPN', '110401', NOW()),

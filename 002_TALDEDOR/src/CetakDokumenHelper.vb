@@ -21,6 +21,20 @@ Public Module CetakDokumenHelper
                 End Using
             End Using
         End Using
+        ' The connection allows zero dates, so date columns come as MySqlDateTime; the reports want Date.
+        For Each c As DataColumn In dt.Columns.Cast(Of DataColumn)().ToList()
+            If c.DataType IsNot GetType(MySql.Data.Types.MySqlDateTime) Then Continue For
+            Dim tgl As New DataColumn(c.ColumnName & "_tgl", GetType(Date))
+            dt.Columns.Add(tgl)
+            For Each r As DataRow In dt.Rows
+                Dim v = r(c)
+                If Not IsDBNull(v) AndAlso DirectCast(v, MySql.Data.Types.MySqlDateTime).IsValidDateTime Then r(tgl) = DirectCast(v, MySql.Data.Types.MySqlDateTime).GetDateTime()
+            Next
+            Dim nama = c.ColumnName, urutan = c.Ordinal
+            dt.Columns.Remove(c)
+            tgl.ColumnName = nama
+            tgl.SetOrdinal(urutan)
+        Next
         Return dt
     End Function
 

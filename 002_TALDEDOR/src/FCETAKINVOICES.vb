@@ -51,7 +51,7 @@ Public Class FCETAKINVOICES
             New String("-"c, 78)}
         For Each r As DataRow In d.Rows
             baris.Add(String.Format("{0,-32} {1,8:#,##0.##} {2,-6} {3,14:#,##0} {4,14:#,##0}",
-                                    Left(Convert.ToString(r("namabarang")), 32), r("qty"), r("satuan"), r("hargasatuan"), r("hargatotal")))
+                                    Strings.Left(Convert.ToString(r("namabarang")), 32), r("qty"), r("satuan"), r("hargasatuan"), r("hargatotal")))
         Next
         baris.Add(New String("-"c, 78))
         baris.Add(String.Format("{0,62} {1,15}", "Subtotal", Teks(h, "subtotal")))

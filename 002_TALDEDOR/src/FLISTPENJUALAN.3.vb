@@ -544,4 +544,109 @@ Partial Public Class FLISTPENJUALAN
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Adds the two right-click items once; a second call finds them built and adds nothing.
+    ''' </summary>
+    Private Sub EnsurePeriksaStatusFakturMenu()
+        If ContextMenuStrip1 Is Nothing Then Return
+        If menuPeriksaStatusFaktur Is Nothing Then
+            menuPeriksaStatusFaktur = New ToolStripMenuItem("PERIKSA STATUS FAKTUR")
+            menuPeriksaStatusFaktur.Name = "PERIKSASTATUSFAKTURToolStripMenuItem"
+            AddHandler menuPeriksaStatusFaktur.Click, AddressOf PERIKSASTATUSFAKTURToolStripMenuItem_Click
+            ContextMenuStrip1.Items.Add(menuPeriksaStatusFaktur)
+        End If
+        If menuCekHistoryPenjualan Is Nothing Then
+            menuCekHistoryPenjualan = New ToolStripMenuItem("CEK HISTORY PENJUALAN")
+            menuCekHistoryPenjualan.Name = "CEKHISTORYPENJUALANToolStripMenuItem"
+            AddHandler menuCekHistoryPenjualan.Click, AddressOf CEKHISTORYPENJUALANToolStripMenuItem_Click
+            ContextMenuStrip1.Items.Add(menuCekHistoryPenjualan)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' "NOMOR INVOICE TERLONCAT" lists the SI numbers missing from each number series (prefix of
+    ''' eight characters) used in the chosen month, from 1 up to the highest number issued.
+    ''' </summary>
+    Private Sub EnsureNomorTerloncatButton()
+        If btnNomorInvoiceTerloncat Is Nothing OrElse btnNomorInvoiceTerloncat.Tag IsNot Nothing Then Return
+        btnNomorInvoiceTerloncat.Tag = "AKTIF"
+        AddHandler btnNomorInvoiceTerloncat.ItemClick,
+            Sub()
+                bulan()
+                Dim tahun As Integer = 0
+                Integer.TryParse(Convert.ToString(TXTTAHUN.EditValue), tahun)
+                Dim nomorPerSeri As New SortedDictionary(Of String, HashSet(Of Integer))()
+                Try
+                    Koneksi.bukaDB()
+                    Using cmd As New MySqlCommand("select kodesi from trsiheader where MONTH(tanggalfaktur) = @bulan and YEAR(tanggalfaktur) = @tahun", Koneksi.sqlConnection)
+                        cmd.Parameters.AddWithValue("@bulan", int_bulan)
+                        cmd.Parameters.AddWithValue("@tahun", tahun)
+                        Using rd As MySqlDataReader = cmd.ExecuteReader()
+                            While rd.Read()
+                                Dim kode As String = Convert.ToString(rd("kodesi")).Trim()
+                                Dim nomor As Integer
+                                If kode.Length <= 8 OrElse Not Integer.TryParse(kode.Substring(8), nomor) Then Continue While
+                                Dim seri As String = kode.Substring(0, 8)
+                                If Not nomorPerSeri.ContainsKey(seri) Then nomorPerSeri(seri) = New HashSet(Of Integer)()
+                                nomorPerSeri(seri).Add(nomor)
+                            End While
+                        End Using
+                    End Using
+                Catch ex As Exception
+                    PopupHelper.Show(ex.Message)
+                    Return
+                Finally
+                    Koneksi.TutupDB()
+                End Try
+
+                Dim hilang As New List(Of String)()
+                For Each seri In nomorPerSeri
+                    For n As Integer = 1 To seri.Value.Max()
+                        If Not seri.Value.Contains(n) Then hilang.Add(seri.Key & n.ToString("000000"))
+                    Next
+                Next
+                If hilang.Count = 0 Then
+                    PopupHelper.Show("Tidak ada nomor invoice terloncat pada periode ini.", "NOMOR INVOICE TERLONCAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Else
+                    ' At most 50 numbers are listed; the count covers all of them.
+                    PopupHelper.Show(hilang.Count.ToString() & " nomor invoice terloncat:" & Environment.NewLine &
+                                     String.Join(Environment.NewLine, hilang.Take(50)) & If(hilang.Count > 50, Environment.NewLine & "...", ""),
+                                     "NOMOR INVOICE TERLONCAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
+            End Sub
+    End Sub
+
+    ''' <summary>
+    ''' The check item filters the list to invoices whose books are not closed yet (used by
+    ''' data_record); its caption shows ON or OFF.
+    ''' </summary>
+    Private Sub EnsureBelumTutupBukuButton()
+        If btnBelumTutupBuku Is Nothing OrElse btnBelumTutupBuku.Tag IsNot Nothing Then Return
+        btnBelumTutupBuku.Tag = "AKTIF"
+        btnBelumTutupBuku.Caption = "BELUM TUTUP BUKU : " & If(btnBelumTutupBuku.Checked, "ON", "OFF")
+        AddHandler btnBelumTutupBuku.CheckedChanged,
+            Sub()
+                btnBelumTutupBuku.Caption = "BELUM TUTUP BUKU : " & If(btnBelumTutupBuku.Checked, "ON", "OFF")
+                data_record()
+            End Sub
+    End Sub
+
+    Private Sub EnsureFifoDeveloperButton()
+        If btnFifoDeveloper Is Nothing OrElse btnFifoDeveloper.Tag IsNot Nothing Then Return
+        btnFifoDeveloper.Tag = "AKTIF"
+        AddHandler btnFifoDeveloper.ItemClick, Sub() RepostFifoPenjualanDeveloperSelected()
+    End Sub
+
+    ''' <summary>
+    ''' Adds StatusTutupBuku, the readable form of the tutup flag ("1" = books closed).
+    ''' </summary>
+    Private Sub UpdateStatusTutupBukuColumn(dt As DataTable)
+        If dt Is Nothing Then Return
+        If Not dt.Columns.Contains("StatusTutupBuku") Then dt.Columns.Add("StatusTutupBuku", GetType(String))
+        Dim adaTutup As Boolean = dt.Columns.Contains("tutup")
+        For Each row As DataRow In dt.Rows
+            row("StatusTutupBuku") = If(adaTutup AndAlso Convert.ToString(row("tutup")) = "1", "SUDAH TUTUP BUKU", "BELUM TUTUP BUKU")
+        Next
+    End Sub
+
 End Class

@@ -5,7 +5,7 @@ Partial Public Class FPembayaranHutangEdit2
 
     Dim dengan_bg As Char
 
-    Private Sub FPembayaranHutangEdit2_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FPembayaranHutangEdit2_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim dtmskrg As Date
         dtmskrg = Date.Today
         DTBayar.DateTime = dtmskrg
@@ -233,4 +233,323 @@ Partial Public Class FPembayaranHutangEdit2
             dengan_bg = "0"
         End If
     End Sub
+
+    Private Sub GridView1_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
+        If _updatingGrid Then Return
+        ' A code picked in the Kode column fills the rest of the row from the invoice.
+        If e.Column Is colKode Then IsiBarisDariPembelian(e.RowHandle, Convert.ToString(e.Value))
+        hitungStatusBaris(e.RowHandle)
+        kalkulasitotal()
+    End Sub
+
+    Private Sub IsiBarisDariPembelian(rowHandle As Integer, kodePi As String)
+        Dim row As DataRow = GetPembelianByKode(kodePi)
+        If row Is Nothing Then Return
+        Dim total As Decimal = toDecimal(row("Total"))
+        Dim bayar As Decimal = toDecimal(row("Bayar"))
+        ' The amount starts at what is still open, never below zero.
+        Dim sisa As Decimal = Math.Max(total - bayar, 0D)
+        _updatingGrid = True
+        Try
+            GridView1.SetRowCellValue(rowHandle, colKodeAsli, row("KodeAsli"))
+            GridView1.SetRowCellValue(rowHandle, colTanggalFaktur, row("TanggalFaktur"))
+            GridView1.SetRowCellValue(rowHandle, colSupplier, SearchLookUpEdit1.Text)
+            GridView1.SetRowCellValue(rowHandle, colTotalBayar, total)
+            GridView1.SetRowCellValue(rowHandle, colBayar, bayar)
+            GridView1.SetRowCellValue(rowHandle, colNominalBayar, sisa)
+            GridView1.SetRowCellValue(rowHandle, colKodeAkun, row("KodeAkun"))
+            If String.IsNullOrWhiteSpace(Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar))) Then
+                GridView1.SetRowCellValue(rowHandle, colKodeAkunBayar, kode_akun_kas)
+            End If
+        Finally
+            _updatingGrid = False
+        End Try
+    End Sub
+
+    Private Sub GridView1_InitNewRow(sender As Object, e As DevExpress.XtraGrid.Views.Grid.InitNewRowEventArgs) Handles GridView1.InitNewRow
+        _updatingGrid = True
+        Try
+            GridView1.SetRowCellValue(e.RowHandle, colSupplier, SearchLookUpEdit1.Text)
+            GridView1.SetRowCellValue(e.RowHandle, colTotalBayar, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, colBayar, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, colNominalBayar, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, colKodeAkunBayar, kode_akun_kas)
+            GridView1.SetRowCellValue(e.RowHandle, colStatus, "KREDIT")
+        Finally
+            _updatingGrid = False
+        End Try
+    End Sub
+
+    Private Sub GridView1_RowDeleted(sender As Object, e As DevExpress.Data.RowDeletedEventArgs) Handles GridView1.RowDeleted
+        kalkulasitotal()
+    End Sub
+
+    Private Sub GridView1_RowUpdated(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectEventArgs) Handles GridView1.RowUpdated
+        hitungStatusBaris(e.RowHandle)
+        kalkulasitotal()
+    End Sub
+
+    ''' <summary>
+    ''' The Hapus button removes its row. On the empty new row there is nothing to remove, so it
+    ''' opens the list of open payables (FLISTHUTANG), which adds the picked invoice here.
+    ''' </summary>
+    Private Sub RepositoryItemButtonEdit1_Click(sender As Object, e As EventArgs) Handles RepositoryItemButtonEdit1.Click
+        Dim rowHandle As Integer = GridView1.FocusedRowHandle
+        Dim kode As String = If(rowHandle < 0, "", Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKode)).Trim())
+        If kode = "" Then
+            FLISTHUTANG.ShowDialog(Me)
+            Return
+        End If
+        If PopupHelper.Show("Yakin Hapus " & kode & " ?", "Hapus", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            GridView1.DeleteRow(rowHandle)
+            kalkulasitotal()
+        End If
+    End Sub
+
+    Private Sub SearchLookUpEdit1_EditValueChanged(sender As Object, e As EventArgs) Handles SearchLookUpEdit1.EditValueChanged
+        ' The invoice lookup of the Kode column lists the chosen supplier's invoices.
+        pilihnota()
+    End Sub
+
+    Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
+        If SearchLookUpEdit1.EditValue Is Nothing OrElse String.IsNullOrWhiteSpace(SearchLookUpEdit1.EditValue.ToString()) Then
+            PopupHelper.Show("Pilih supplier terlebih dahulu.")
+            Exit Sub
+        End If
+        isiGridByFilter()
+    End Sub
+
+    Private Sub SimpleButtonDistribusi_Click(sender As Object, e As EventArgs) Handles SimpleButtonDistribusi.Click
+        distribusiNominalBayar()
+    End Sub
+
+    Private Sub TextEdit3_EditValueChanged(sender As Object, e As EventArgs) Handles TextEdit3.EditValueChanged
+        kalkulasitotal()
+    End Sub
+
+    Private Sub TextEdit4_EditValueChanged(sender As Object, e As EventArgs) Handles TextEdit4.EditValueChanged
+        kalkulasitotal()
+    End Sub
+
+    Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles SimpleButton2.Click
+        Dim kodePh As String = TextEdit1.Text.Trim()
+        If Not IsPembayaranHutangTersimpan(kodePh) Then
+            PopupHelper.Show("Simpan pembayaran terlebih dahulu untuk melihat jurnal.")
+            Exit Sub
+        End If
+        Try
+            Dim dt As DataTable = LoadJurnalPembayaranByKode(kodePh)
+            If dt.Rows.Count = 0 Then
+                PopupHelper.Show("Belum ada data jurnal untuk transaksi ini.")
+                Exit Sub
+            End If
+            ShowJurnalPembayaran(kodePh, dt)
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the saved payment with the print form of FLISTPEMBAYARANHUTANG (kodeprint).
+    ''' </summary>
+    Private Sub SimpleButton3_Click(sender As Object, e As EventArgs) Handles SimpleButton3.Click
+        If Not IsPembayaranHutangTersimpan(TextEdit1.Text.Trim()) Then
+            PopupHelper.Show("Simpan pembayaran terlebih dahulu.")
+            Exit Sub
+        End If
+        kodeprint = TextEdit1.Text.Trim()
+        FCETAKBUKTIPEMBAYARANPEMBELIAN.ShowDialog()
+    End Sub
+
+    Private Sub SimpleButton4_Click(sender As Object, e As EventArgs) Handles SimpleButton4.Click
+        If MsgBox("Yakin Ingin Keluar Dari Pembayaran Hutang?", MsgBoxStyle.YesNo, "Exit") = vbYes Then Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' After a new payment the form is cleared for the next one; an edited payment stays open.
+    ''' </summary>
+    Private Sub SimpleButton5_Click(sender As Object, e As EventArgs) Handles SimpleButton5.Click
+        GridView1.CloseEditor()
+        GridView1.UpdateCurrentRow()
+        If Not SimpanPembayaranHutang() Then Exit Sub
+        PopupHelper.Show("Pembayaran hutang " & TextEdit1.Text & " tersimpan.")
+        RefreshListPembayaranHutang()
+        If statuspembayaranhutang = "NEW" Then
+            SiapkanInvoiceBaru()
+        Else
+            kalkulasitotal()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes header, lines, returns used, the BG row and the invoices' paid status in one
+    ''' transaction; an existing code has its lines replaced. The journal needs no rows of its own:
+    ''' vwdsrakuntansiph reads it from these rows (lines debit kodeakun with bayar and credit
+    ''' kodeakunbayar; header potongan is the cost on kodeakun, line potongan the discount on
+    ''' kodeakunpotongan). A line's bayar is what it settles of its invoice; a return line carries
+    ''' its amount negative in bayar and positive in returan.
+    ''' </summary>
+    Private Function SimpanPembayaranHutang() As Boolean
+        If SearchLookUpEdit1.EditValue Is Nothing OrElse String.IsNullOrWhiteSpace(SearchLookUpEdit1.EditValue.ToString()) Then
+            PopupHelper.Show("Pilih supplier terlebih dahulu.")
+            Return False
+        End If
+        Dim tanggal As Date = GetTanggalBayarValue()
+        If Not EnsureTransaksiPeriodeTerbuka(tanggal, "Pembayaran Hutang") Then Return False
+
+        ' Amounts above what is open are cut back, as when they are typed.
+        Dim subtotal As Decimal = 0D
+        Dim adaNota As Boolean = False
+        For i As Integer = 0 To GridView1.DataRowCount - 1
+            hitungStatusBaris(i)
+            If Convert.ToString(GridView1.GetRowCellValue(i, colKode)).Trim() = "" Then Continue For
+            Dim nominal As Decimal = toDecimal(GridView1.GetRowCellValue(i, colNominalBayar))
+            subtotal += nominal
+            If nominal <> 0D Then adaNota = True
+        Next
+        If Not adaNota Then
+            PopupHelper.Show("Belum ada nota yang dibayar.")
+            Return False
+        End If
+        If statuspembayaranhutang = "NEW" AndAlso IsPembayaranHutangTersimpan(TextEdit1.Text) Then kodeotomatis()
+
+        checkdenganbg()
+        Dim potonganBaris As Dictionary(Of Integer, Decimal) = HitungAlokasiPotonganPerBaris()
+        Dim biaya As Decimal = toDecimal(TextEdit3.EditValue)
+        Dim bayarTotal As Decimal = subtotal - biaya - toDecimal(TextEdit4.EditValue)
+        Dim punyaBg As Boolean = HasKolomTable("trbgkeluar", "kodeph")
+        Dim kodePh As String = TextEdit1.Text.Trim()
+        Dim kodeAkunBg As String = ""
+        Dim trans As MySqlTransaction = Nothing
+
+        Try
+            bukaDB()
+            trans = sqlConnection.BeginTransaction()
+
+            ' Invoices of the lines saved before, so one removed while editing gets its status back.
+            Dim kodeNota As New List(Of String)
+            Using cmd As New MySqlCommand("select distinct kodepi from trphdetail where kodeph=@kodeph", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                Using rd As MySqlDataReader = cmd.ExecuteReader()
+                    While rd.Read()
+                        kodeNota.Add(Convert.ToString(rd(0)))
+                    End While
+                End Using
+            End Using
+
+            Dim adaHeader As Boolean
+            Using cmd As New MySqlCommand("select count(*) from trphheader where kodeph=@kodeph", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                adaHeader = Convert.ToInt32(cmd.ExecuteScalar()) > 0
+            End Using
+            Dim sqlHeader As String = If(adaHeader,
+                "update trphheader set tanggal=@tanggal, keterangan=@keterangan, Subtotal=@subtotal, potongan=@potongan, bayar=@bayar, kodeakun=@kodeakun, kodeakunpotongan=@kodeakunpotongan, TanggalEdit=now(), DLT='0' where kodeph=@kodeph",
+                "insert into trphheader(kodeph, tanggal, keterangan, Subtotal, potongan, bayar, kodeakun, kodeakunpotongan, TanggalCreated, TanggalEdit, DLT) values(@kodeph, @tanggal, @keterangan, @subtotal, @potongan, @bayar, @kodeakun, @kodeakunpotongan, now(), now(), '0')")
+            Using cmd As New MySqlCommand(sqlHeader, sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                cmd.Parameters.AddWithValue("@tanggal", tanggal)
+                cmd.Parameters.AddWithValue("@keterangan", MemoEdit1.Text)
+                cmd.Parameters.AddWithValue("@subtotal", subtotal)
+                cmd.Parameters.AddWithValue("@potongan", biaya)
+                cmd.Parameters.AddWithValue("@bayar", bayarTotal)
+                cmd.Parameters.AddWithValue("@kodeakun", Convert.ToString(LookUpEdit1.EditValue))
+                cmd.Parameters.AddWithValue("@kodeakunpotongan", Convert.ToString(LookUpEdit2.EditValue))
+                cmd.ExecuteNonQuery()
+            End Using
+
+            Using cmd As New MySqlCommand("delete from trphdetail where kodeph=@kodeph", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                cmd.ExecuteNonQuery()
+            End Using
+            For i As Integer = 0 To GridView1.DataRowCount - 1
+                Dim kodePi As String = Convert.ToString(GridView1.GetRowCellValue(i, colKode)).Trim()
+                Dim nominal As Decimal = toDecimal(GridView1.GetRowCellValue(i, colNominalBayar))
+                If kodePi = "" OrElse nominal = 0D Then Continue For
+                Dim retur As Boolean = IsReturRow(i)
+                Dim kodeAkun As String = Convert.ToString(GridView1.GetRowCellValue(i, colKodeAkun)).Trim()
+                If kodeAkun = "" Then kodeAkun = AmbilKodeAkunTotal(kodePi, retur, trans)
+                Dim kodeAkunBayar As String = Convert.ToString(GridView1.GetRowCellValue(i, colKodeAkunBayar)).Trim()
+                If kodeAkunBayar = "" Then kodeAkunBayar = kode_akun_kas
+                If kodeAkunBg = "" AndAlso Not retur Then kodeAkunBg = kodeAkunBayar
+                Dim supplier As String = Convert.ToString(GridView1.GetRowCellValue(i, colSupplier)).Trim()
+                Dim tanggalFaktur As Object = GridView1.GetRowCellValue(i, colTanggalFaktur)
+
+                Using cmd As New MySqlCommand("insert into trphdetail(kodeph, kodepi, tanggal, namasupplier, totalbayar, bayar, potongan, returan, kodeakun, kodeakunbayar, status, DLT) values(@kodeph, @kodepi, @tanggal, @namasupplier, @totalbayar, @bayar, @potongan, @returan, @kodeakun, @kodeakunbayar, @status, '0')", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                    cmd.Parameters.AddWithValue("@kodepi", kodePi)
+                    cmd.Parameters.AddWithValue("@tanggal", If(tanggalFaktur Is Nothing OrElse IsDBNull(tanggalFaktur), CObj(tanggal), tanggalFaktur))
+                    cmd.Parameters.AddWithValue("@namasupplier", If(supplier = "", SearchLookUpEdit1.Text, supplier))
+                    cmd.Parameters.AddWithValue("@totalbayar", If(retur, nominal, toDecimal(GridView1.GetRowCellValue(i, colTotalBayar))))
+                    cmd.Parameters.AddWithValue("@bayar", nominal)
+                    cmd.Parameters.AddWithValue("@potongan", If(potonganBaris.ContainsKey(i), potonganBaris(i), 0D))
+                    cmd.Parameters.AddWithValue("@returan", If(retur, Math.Abs(nominal), 0D))
+                    cmd.Parameters.AddWithValue("@kodeakun", kodeAkun)
+                    cmd.Parameters.AddWithValue("@kodeakunbayar", kodeAkunBayar)
+                    cmd.Parameters.AddWithValue("@status", If(retur, "RETUR", Convert.ToString(GridView1.GetRowCellValue(i, colStatus))))
+                    cmd.ExecuteNonQuery()
+                End Using
+                If Not retur AndAlso Not kodeNota.Contains(kodePi) Then kodeNota.Add(kodePi)
+            Next
+
+            ' Paid status from what is still open after these lines (vwlisthutang lists open invoices).
+            For Each kodePi As String In kodeNota
+                If kodePi.StartsWith("PR", StringComparison.OrdinalIgnoreCase) Then Continue For
+                Dim masihTerbuka As Boolean
+                Using cmd As New MySqlCommand("select count(*) from vwlisthutang where Kodepi=@kodepi", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@kodepi", kodePi)
+                    masihTerbuka = Convert.ToInt32(cmd.ExecuteScalar()) > 0
+                End Using
+                Using cmd As New MySqlCommand("update trpiheader set status=@status, tanggaledit=now() where kodepi=@kodepi", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@status", If(masihTerbuka, "KREDIT", "LUNAS"))
+                    cmd.Parameters.AddWithValue("@kodepi", kodePi)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+
+            UpdateStatusReturTerpakai(trans)
+
+            ' The giro (BG) of this payment carries the payment code (kodeph), which is also its
+            ' number since the form takes none; one already cleared (LUNAS) stays as it is.
+            If punyaBg Then
+                Using cmd As New MySqlCommand("delete from trbgkeluar where kodeph=@kodeph and upper(ifnull(status,''))<>'LUNAS'", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                    cmd.ExecuteNonQuery()
+                End Using
+                If dengan_bg = "1" Then
+                    Using cmd As New MySqlCommand("insert into trbgkeluar(kodebg, kodeph, kepada, tanggalcreated, tanggaljatuhtempo, nominal, kodeakun, status, dlt) select @kodeph, @kodeph, @kepada, @tanggal, @tanggal, @nominal, @kodeakun, 'KREDIT', '0' from dual where not exists (select 1 from trbgkeluar where kodeph=@kodeph and ifnull(dlt,'0')='0')", sqlConnection, trans)
+                        cmd.Parameters.AddWithValue("@kodeph", kodePh)
+                        cmd.Parameters.AddWithValue("@kepada", SearchLookUpEdit1.Text)
+                        cmd.Parameters.AddWithValue("@tanggal", tanggal)
+                        cmd.Parameters.AddWithValue("@nominal", bayarTotal)
+                        cmd.Parameters.AddWithValue("@kodeakun", kodeAkunBg)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End If
+            End If
+
+            trans.Commit()
+            Return True
+        Catch ex As Exception
+            Try
+                If trans IsNot Nothing Then trans.Rollback()
+            Catch
+            End Try
+            PopupHelper.Show("Gagal simpan: " & ex.Message)
+            Return False
+        Finally
+            TutupDB()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The payable account of an invoice (trpiheader) or a return (trprheader), for lines that
+    ''' came without one. Runs inside the save's transaction.
+    ''' </summary>
+    Private Function AmbilKodeAkunTotal(kode As String, retur As Boolean, trans As MySqlTransaction) As String
+        Dim sql As String = If(retur, "select ifnull(kodeakuntotal,'') from trprheader where kodepr=@kode limit 1", "select ifnull(kodeakuntotal,'') from trpiheader where kodepi=@kode limit 1")
+        Using cmd As New MySqlCommand(sql, sqlConnection, trans)
+            cmd.Parameters.AddWithValue("@kode", kode)
+            Return Convert.ToString(cmd.ExecuteScalar()).Trim()
+        End Using
+    End Function
 End Class

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FPembayaranHutangEdit2
     Inherits DevExpress.XtraEditors.XtraForm
 

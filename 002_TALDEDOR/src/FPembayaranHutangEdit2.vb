@@ -154,9 +154,10 @@ Partial Public Class FPembayaranHutangEdit2
     ''' <summary>
     ''' Order matters. First every return linked to this payment goes back to KREDIT, then the
     ''' returns still in the grid are marked LUNAS and linked again. This releases returns that were
-    ''' removed from the grid. Each SET part is added only if its column exists.
+    ''' removed from the grid. Each SET part is added only if its column exists. Given the save's
+    ''' transaction, it runs inside it and errors go up.
     ''' </summary>
-    Private Sub UpdateStatusReturTerpakai()
+    Private Sub UpdateStatusReturTerpakai(Optional trans As MySqlTransaction = Nothing)
         ' Each check opens and closes its own connection, because bukaDB is not called until
         ' below.
         Dim punyaStatus As Boolean = HasKolomTrprheader("status")
@@ -178,7 +179,8 @@ Partial Public Class FPembayaranHutangEdit2
         If setDefault = "" Then Exit Sub
 
         Try
-            bukaDB()
+            ' Inside the save's transaction the connection is already open and must stay so.
+            If trans Is Nothing Then bukaDB()
             ' The reset needs both status and kodeph. Without them, returns removed from the grid
             ' keep their old state.
             If punyaStatus AndAlso punyaKodePh Then
@@ -186,7 +188,7 @@ Partial Public Class FPembayaranHutangEdit2
                 If punyaTanggalEdit Then sqlHutang &= ", tanggaledit=NOW()"
                 sqlHutang &= " where kodeph=@kodeph"
 
-                Using cmdHutang As New MySqlCommand(sqlHutang, sqlConnection)
+                Using cmdHutang As New MySqlCommand(sqlHutang, sqlConnection, trans)
                     cmdHutang.Parameters.AddWithValue("@kodeph", TextEdit1.Text)
                     cmdHutang.ExecuteNonQuery()
                 End Using
@@ -201,7 +203,7 @@ Partial Public Class FPembayaranHutangEdit2
                 If kodePr = "" OrElse Not kodePr.StartsWith("PR", StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim sql As String = "update trprheader set " & setDefault & " where kodepr=@kodepr"
 
-                Using cmd As New MySqlCommand(sql, sqlConnection)
+                Using cmd As New MySqlCommand(sql, sqlConnection, trans)
                     cmd.Parameters.AddWithValue("@kodepr", kodePr)
                     If punyaKodePh Then
                         cmd.Parameters.AddWithValue("@kodeph", TextEdit1.Text)
@@ -211,9 +213,10 @@ Partial Public Class FPembayaranHutangEdit2
             Next
         Catch ex As Exception
             ' Statements run one by one, so updates made before an error stay applied.
+            If trans IsNot Nothing Then Throw
             PopupHelper.Show(ex.Message)
         Finally
-            TutupDB()
+            If trans Is Nothing Then TutupDB()
         End Try
     End Sub
 

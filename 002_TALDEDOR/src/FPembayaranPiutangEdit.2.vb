@@ -147,25 +147,27 @@ Partial Public Class FPembayaranPiutangEdit
     ''' <summary>
     ''' Writes each grid row's status to trsiheader by code. Rows with a blank code are skipped. Any
     ''' error ends the loop without a message, and rows already written stay written. The connection
-    ''' is closed in every case.
+    ''' is closed in every case. Given the save's transaction, it runs inside it and errors go up.
     ''' </summary>
-    Private Sub UpdateStatusPiutangTerpakai()
+    Private Sub UpdateStatusPiutangTerpakai(Optional trans As MySqlTransaction = Nothing)
         Try
-            bukaDB()
+            ' Inside the save's transaction the connection is already open and must stay so.
+            If trans Is Nothing Then bukaDB()
             For i As Integer = 0 To GridView1.DataRowCount - 1
                 Dim kodeFaktur = Convert.ToString(GridView1.GetRowCellValue(i, colKode))
                 If String.IsNullOrWhiteSpace(kodeFaktur) Then Continue For
 
                 Dim statusBaris As String = Convert.ToString(GridView1.GetRowCellValue(i, colStatus))
-                Using cmd As New MySqlCommand("update trsiheader set status=@status, tanggaledit=now() where kodesi=@kodesi", sqlConnection)
+                Using cmd As New MySqlCommand("update trsiheader set status=@status, tanggaledit=now() where kodesi=@kodesi", sqlConnection, trans)
                     cmd.Parameters.AddWithValue("@status", statusBaris)
                     cmd.Parameters.AddWithValue("@kodesi", kodeFaktur)
                     cmd.ExecuteNonQuery()
                 End Using
             Next
         Catch
+            If trans IsNot Nothing Then Throw
         Finally
-            TutupDB()
+            If trans Is Nothing Then TutupDB()
         End Try
     End Sub
 

@@ -1,3 +1,5 @@
+Imports MySql.Data.MySqlClient
+
 Partial Public Class FPembayaranPiutangEdit
     Inherits DevExpress.XtraEditors.XtraForm
 
@@ -5,7 +7,7 @@ Partial Public Class FPembayaranPiutangEdit
     Dim kode_akun_potongan_default As String
     Dim dengan_bg As Char
 
-    Private Sub FPembayaranPiutangEdit_Load(sender As Object, e As EventArgs)
+    Private Sub FPembayaranPiutangEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim today As DateTime
         _cacheKodeAkunDokumen.Clear()
         today = DateTime.Today
@@ -239,5 +241,297 @@ Partial Public Class FPembayaranPiutangEdit
             dengan_bg = "0"
         End If
     End Sub
+
+    Private Sub GridView1_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
+        If _updatingGrid Then Return
+        ' A code picked in the Kode column fills the rest of the row from the invoice or return.
+        If e.Column Is colKode Then PopulatePiutangRowByKode(e.RowHandle, Convert.ToString(e.Value))
+        hitungStatusBaris(e.RowHandle)
+        kalkulasitotal()
+    End Sub
+
+    Private Sub GridView1_InitNewRow(sender As Object, e As DevExpress.XtraGrid.Views.Grid.InitNewRowEventArgs) Handles GridView1.InitNewRow
+        _updatingGrid = True
+        Try
+            GridView1.SetRowCellValue(e.RowHandle, colPelanggan, SearchLookUpEdit1.Text)
+            GridView1.SetRowCellValue(e.RowHandle, colTotalBayar, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, colBayar, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, colNominalBayar, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, colKodeAkunBayar, kode_akun_kas)
+            GridView1.SetRowCellValue(e.RowHandle, colStatus, "KREDIT")
+        Finally
+            _updatingGrid = False
+        End Try
+    End Sub
+
+    Private Sub GridView1_RowDeleted(sender As Object, e As DevExpress.Data.RowDeletedEventArgs) Handles GridView1.RowDeleted
+        kalkulasitotal()
+    End Sub
+
+    Private Sub GridView1_RowUpdated(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectEventArgs) Handles GridView1.RowUpdated
+        hitungStatusBaris(e.RowHandle)
+        kalkulasitotal()
+    End Sub
+
+    ''' <summary>
+    ''' The Hapus button removes its row. On the empty new row there is nothing to remove, so it
+    ''' opens the list of open receivables (FLISTPIUTANG), which adds the picked invoice here.
+    ''' </summary>
+    Private Sub RepositoryItemButtonEdit1_Click(sender As Object, e As EventArgs) Handles RepositoryItemButtonEdit1.Click
+        Dim rowHandle As Integer = GridView1.FocusedRowHandle
+        Dim kode As String = If(rowHandle < 0, "", Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKode)).Trim())
+        If kode = "" Then
+            FLISTPIUTANG.ShowDialog(Me)
+            Return
+        End If
+        If PopupHelper.Show("Yakin Hapus " & kode & " ?", "Hapus", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            GridView1.DeleteRow(rowHandle)
+            kalkulasitotal()
+        End If
+    End Sub
+
+    Private Sub SearchLookUpEdit1_EditValueChanged(sender As Object, e As EventArgs) Handles SearchLookUpEdit1.EditValueChanged
+        ' The lookup of the Kode column lists the chosen customer's invoices and returns.
+        pilihNotaPiutang()
+    End Sub
+
+    ''' <summary>
+    ''' With RTP ticked the lines come from the chosen RTP, otherwise from the customer's open
+    ''' invoices and returns in the date range.
+    ''' </summary>
+    Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
+        If CheckEdit2.Checked Then
+            loadDataDariRTP()
+            Exit Sub
+        End If
+        If SearchLookUpEdit1.EditValue Is Nothing OrElse String.IsNullOrWhiteSpace(SearchLookUpEdit1.EditValue.ToString()) Then
+            PopupHelper.Show("Pilih pelanggan terlebih dahulu.")
+            Exit Sub
+        End If
+        isiGridByFilter()
+    End Sub
+
+    Private Sub SimpleButtonDistribusi_Click(sender As Object, e As EventArgs) Handles SimpleButtonDistribusi.Click
+        distribusiNominalBayar()
+    End Sub
+
+    Private Sub TextEdit3_EditValueChanged(sender As Object, e As EventArgs) Handles TextEdit3.EditValueChanged
+        kalkulasitotal()
+    End Sub
+
+    Private Sub TextEdit4_EditValueChanged(sender As Object, e As EventArgs) Handles TextEdit4.EditValueChanged
+        kalkulasitotal()
+    End Sub
+
+    Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles SimpleButton2.Click
+        Koneksi.ShowJurnalTransaksiForm(Me, TextEdit1.Text, "trshheader", "kodesh")
+    End Sub
+
+    ''' <summary>
+    ''' Prints the saved receipt with the print form of FLISTPEMBAYARANPIUTANG (kodeprint).
+    ''' </summary>
+    Private Sub SimpleButton3_Click(sender As Object, e As EventArgs) Handles SimpleButton3.Click
+        If Not IsPembayaranPiutangTersimpan(TextEdit1.Text.Trim()) Then
+            PopupHelper.Show("Simpan pembayaran terlebih dahulu.")
+            Exit Sub
+        End If
+        kodeprint = TextEdit1.Text.Trim()
+        FCETAKPEMBAYARAN.ShowDialog()
+    End Sub
+
+    Private Sub SimpleButton4_Click(sender As Object, e As EventArgs) Handles SimpleButton4.Click
+        If MsgBox("Yakin Ingin Keluar Dari Pembayaran Piutang?", MsgBoxStyle.YesNo, "Exit") = vbYes Then Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' After a new receipt the form is cleared for the next one; an edited receipt stays open.
+    ''' </summary>
+    Private Sub SimpleButton5_Click(sender As Object, e As EventArgs) Handles SimpleButton5.Click
+        GridView1.CloseEditor()
+        GridView1.UpdateCurrentRow()
+        If Not SimpanPembayaranPiutang() Then Exit Sub
+        PopupHelper.Show("Pembayaran piutang " & TextEdit1.Text & " tersimpan.")
+        RefreshListPembayaranPiutang()
+        If statuspembayaranpiutang = "NEW" Then
+            SiapkanInvoiceBaru()
+            GridControl1.DataSource = CreatePembayaranPiutangTable()
+        Else
+            kalkulasitotal()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes header, lines, the BG row and the invoices' paid status in one transaction; an
+    ''' existing code has its lines replaced. The journal needs no rows of its own: vwdsrakuntansishn
+    ''' reads it from these rows (lines credit kodeakun with bayar, cash is debited on kodeakunbayar
+    ''' net of the header's biaya and potongan, which are debited on kodeakun and kodeakunpotongan).
+    ''' A line's bayar is what it settles of its invoice; a return line carries the part of the
+    ''' return it uses negative in bayar and positive in returan, which is how the free remainder
+    ''' of a return is counted.
+    ''' </summary>
+    Private Function SimpanPembayaranPiutang() As Boolean
+        If SearchLookUpEdit1.EditValue Is Nothing OrElse String.IsNullOrWhiteSpace(SearchLookUpEdit1.EditValue.ToString()) Then
+            PopupHelper.Show("Pilih pelanggan terlebih dahulu.")
+            Return False
+        End If
+        Dim tanggal As Date = GetTanggalBayarValue()
+        If Not EnsureTransaksiPeriodeTerbuka(tanggal, "Pembayaran Piutang") Then Return False
+
+        ' Amounts above what is open are cut back, as when they are typed.
+        HitungUlangStatusSemuaBaris()
+        Dim subtotal As Decimal = 0D
+        Dim adaNota As Boolean = False
+        For i As Integer = 0 To GridView1.DataRowCount - 1
+            If Convert.ToString(GridView1.GetRowCellValue(i, colKode)).Trim() = "" Then Continue For
+            Dim nominal As Decimal = toDecimal(GridView1.GetRowCellValue(i, colNominalBayar))
+            subtotal += nominal
+            If nominal <> 0D Then adaNota = True
+        Next
+        If Not adaNota Then
+            PopupHelper.Show("Belum ada nota yang dibayar.")
+            Return False
+        End If
+        If Not NormalisasiKodeAkunSebelumSimpan() Then Return False
+        Dim kodeRtp As String = If(CheckEdit2.Checked, GetSelectedKodeRtp(), "")
+        If kodeRtp <> "" AndAlso Not ValidasiRtpMasihBisaDipakai(kodeRtp) Then
+            PopupHelper.Show("RTP tersebut sudah dipakai di pelunasan lain.")
+            Return False
+        End If
+        If statuspembayaranpiutang = "NEW" AndAlso IsPembayaranPiutangTersimpan(TextEdit1.Text) Then kodeotomatis()
+        EnsureKolomBiayaHeaderPembayaranPiutang()
+
+        checkdenganbg()
+        Dim biaya As Decimal = toDecimal(TextEdit3.EditValue)
+        Dim potongan As Decimal = toDecimal(TextEdit4.EditValue)
+        Dim bayarTotal As Decimal = subtotal - biaya - potongan
+        Dim punyaKodeAkunBayar As Boolean = HasKolomTable("trshdetail", "kodeakunbayar")
+        Dim punyaBg As Boolean = HasKolomTable("trbgmasuk", "kodesh")
+        Dim kodeSh As String = TextEdit1.Text.Trim()
+        Dim kodeAkunBg As String = ""
+        Dim trans As MySqlTransaction = Nothing
+
+        Try
+            bukaDB()
+            trans = sqlConnection.BeginTransaction()
+
+            ' Invoices of the lines saved before, so one removed while editing gets its status back.
+            Dim kodeNota As New List(Of String)
+            Using cmd As New MySqlCommand("select distinct kodesi from trshdetail where kodesh=@kodesh", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                Using rd As MySqlDataReader = cmd.ExecuteReader()
+                    While rd.Read()
+                        kodeNota.Add(Convert.ToString(rd(0)))
+                    End While
+                End Using
+            End Using
+
+            Dim adaHeader As Boolean
+            Using cmd As New MySqlCommand("select count(*) from trshheader where kodesh=@kodesh", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                adaHeader = Convert.ToInt32(cmd.ExecuteScalar()) > 0
+            End Using
+            Dim sqlHeader As String = If(adaHeader,
+                "update trshheader set tanggal=@tanggal, tanggaledit=now(), subtotal=@subtotal, biaya=@biaya, potongan=@potongan, bayar=@bayar, kodeakun=@kodeakun, kodeakunpotongan=@kodeakunpotongan, denganbg=@denganbg, kodedivisi=@kodedivisi, keterangan=@keterangan, koderute=@koderute, collector=(select kodesales from trrtpheader where kodertp=@koderute limit 1), DLT='0' where kodesh=@kodesh",
+                "insert into trshheader(kodesh, tanggal, tanggalcreated, tanggaledit, subtotal, biaya, potongan, bayar, kodeakun, kodeakunpotongan, denganbg, kodedivisi, keterangan, koderute, collector, DLT) values(@kodesh, @tanggal, now(), now(), @subtotal, @biaya, @potongan, @bayar, @kodeakun, @kodeakunpotongan, @denganbg, @kodedivisi, @keterangan, @koderute, (select kodesales from trrtpheader where kodertp=@koderute limit 1), '0')")
+            Using cmd As New MySqlCommand(sqlHeader, sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                cmd.Parameters.AddWithValue("@tanggal", tanggal)
+                cmd.Parameters.AddWithValue("@subtotal", subtotal)
+                cmd.Parameters.AddWithValue("@biaya", biaya)
+                cmd.Parameters.AddWithValue("@potongan", potongan)
+                cmd.Parameters.AddWithValue("@bayar", bayarTotal)
+                cmd.Parameters.AddWithValue("@kodeakun", GetLookupKodeAkun(LookUpEdit1, kode_akun_biaya_default))
+                cmd.Parameters.AddWithValue("@kodeakunpotongan", GetLookupKodeAkun(LookUpEdit2, kode_akun_potongan_default))
+                cmd.Parameters.AddWithValue("@denganbg", Convert.ToString(dengan_bg))
+                cmd.Parameters.AddWithValue("@kodedivisi", Form1.DIVISI.Caption)
+                cmd.Parameters.AddWithValue("@keterangan", MemoEdit1.Text)
+                cmd.Parameters.AddWithValue("@koderute", If(kodeRtp = "", CObj(DBNull.Value), kodeRtp))
+                cmd.ExecuteNonQuery()
+            End Using
+
+            Using cmd As New MySqlCommand("delete from trshdetail where kodesh=@kodesh", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim sqlDetail As String = If(punyaKodeAkunBayar,
+                "insert into trshdetail(kodesh, kodesi, tanggal, namapelanggan, totalfaktur, returan, totalbayar, potongan, bayar, kodeakun, kodeakunbayar, status, ID, DLT) values(@kodesh, @kodesi, @tanggal, @namapelanggan, @totalfaktur, @returan, @totalbayar, 0, @bayar, @kodeakun, @kodeakunbayar, @status, @id, '0')",
+                "insert into trshdetail(kodesh, kodesi, tanggal, namapelanggan, totalfaktur, returan, totalbayar, potongan, bayar, kodeakun, status, ID, DLT) values(@kodesh, @kodesi, @tanggal, @namapelanggan, @totalfaktur, @returan, @totalbayar, 0, @bayar, @kodeakun, @status, @id, '0')")
+            For i As Integer = 0 To GridView1.DataRowCount - 1
+                Dim kodeSi As String = Convert.ToString(GridView1.GetRowCellValue(i, colKode)).Trim()
+                Dim nominal As Decimal = toDecimal(GridView1.GetRowCellValue(i, colNominalBayar))
+                If kodeSi = "" OrElse nominal = 0D Then Continue For
+                Dim retur As Boolean = IsReturPiutangRow(i)
+                Dim kodeAkunBayar As String = Convert.ToString(GridView1.GetRowCellValue(i, colKodeAkunBayar)).Trim()
+                If kodeAkunBg = "" AndAlso Not retur Then kodeAkunBg = kodeAkunBayar
+                Dim pelanggan As String = Convert.ToString(GridView1.GetRowCellValue(i, colPelanggan)).Trim()
+                Dim tanggalFaktur As Object = GridView1.GetRowCellValue(i, colTanggalFaktur)
+                Dim totalFaktur As Decimal = toDecimal(GridView1.GetRowCellValue(i, colTotalBayar))
+
+                Using cmd As New MySqlCommand(sqlDetail, sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                    cmd.Parameters.AddWithValue("@kodesi", kodeSi)
+                    cmd.Parameters.AddWithValue("@tanggal", If(tanggalFaktur Is Nothing OrElse IsDBNull(tanggalFaktur), CObj(tanggal), tanggalFaktur))
+                    cmd.Parameters.AddWithValue("@namapelanggan", If(pelanggan = "", SearchLookUpEdit1.Text, pelanggan))
+                    cmd.Parameters.AddWithValue("@totalfaktur", If(retur, Math.Abs(totalFaktur), totalFaktur))
+                    cmd.Parameters.AddWithValue("@returan", If(retur, Math.Abs(nominal), 0D))
+                    cmd.Parameters.AddWithValue("@totalbayar", If(retur, nominal, totalFaktur))
+                    cmd.Parameters.AddWithValue("@bayar", nominal)
+                    cmd.Parameters.AddWithValue("@kodeakun", Convert.ToString(GridView1.GetRowCellValue(i, colKodeAkun)).Trim())
+                    If punyaKodeAkunBayar Then cmd.Parameters.AddWithValue("@kodeakunbayar", kodeAkunBayar)
+                    cmd.Parameters.AddWithValue("@status", If(retur, "RETUR", Convert.ToString(GridView1.GetRowCellValue(i, colStatus))))
+                    cmd.Parameters.AddWithValue("@id", kodeSi & kodeSh & "-" & i.ToString())
+                    cmd.ExecuteNonQuery()
+                End Using
+                kodeNota.Remove(kodeSi)
+            Next
+
+            UpdateStatusPiutangTerpakai(trans)
+            ' Invoices no longer in this receipt: KREDIT while vwlistpiutang still lists them open.
+            For Each kodeSi As String In kodeNota
+                If kodeSi.StartsWith("SR", StringComparison.OrdinalIgnoreCase) Then Continue For
+                Dim masihTerbuka As Boolean
+                Using cmd As New MySqlCommand("select count(*) from vwlistpiutang where KodeSi=@kodesi", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@kodesi", kodeSi)
+                    masihTerbuka = Convert.ToInt32(cmd.ExecuteScalar()) > 0
+                End Using
+                Using cmd As New MySqlCommand("update trsiheader set status=@status, tanggaledit=now() where kodesi=@kodesi", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@status", If(masihTerbuka, "KREDIT", "LUNAS"))
+                    cmd.Parameters.AddWithValue("@kodesi", kodeSi)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+
+            ' The giro (BG) of this receipt carries the receipt code (kodesh), which is also its
+            ' number since the form takes none; one already cleared (LUNAS) stays as it is.
+            If punyaBg Then
+                Using cmd As New MySqlCommand("delete from trbgmasuk where kodesh=@kodesh and upper(ifnull(status,''))<>'LUNAS'", sqlConnection, trans)
+                    cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                    cmd.ExecuteNonQuery()
+                End Using
+                If dengan_bg = "1" Then
+                    Using cmd As New MySqlCommand("insert into trbgmasuk(kodebg, kodesh, dari, tanggalcreated, tanggaljatuhtempo, nominal, kodeakun, status, dlt) select @kodesh, @kodesh, @dari, @tanggal, @tanggal, @nominal, @kodeakun, 'KREDIT', '0' from dual where not exists (select 1 from trbgmasuk where kodebg=@kodesh)", sqlConnection, trans)
+                        cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                        cmd.Parameters.AddWithValue("@dari", SearchLookUpEdit1.Text)
+                        cmd.Parameters.AddWithValue("@tanggal", tanggal)
+                        cmd.Parameters.AddWithValue("@nominal", bayarTotal)
+                        cmd.Parameters.AddWithValue("@kodeakun", kodeAkunBg)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End If
+            End If
+
+            trans.Commit()
+            Return True
+        Catch ex As Exception
+            Try
+                If trans IsNot Nothing Then trans.Rollback()
+            Catch
+            End Try
+            PopupHelper.Show("Gagal simpan: " & ex.Message)
+            Return False
+        Finally
+            TutupDB()
+        End Try
+    End Function
 
 End Class

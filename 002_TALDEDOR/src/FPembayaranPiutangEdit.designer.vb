@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FPembayaranPiutangEdit
     Inherits DevExpress.XtraEditors.XtraForm
 

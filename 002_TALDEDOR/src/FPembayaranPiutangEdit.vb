@@ -11,7 +11,7 @@ Partial Public Class FPembayaranPiutangEdit
     Private kode_akun_piutang_default As String
     Private _updatingGrid As Boolean
     ' Cache akun dokumen SI/SR agar tidak query berulang saat row status/edit berubah.
-    Private ReadOnly _cacheKodeAkunDokumen As Dictionary(Of String, String)
+    Private ReadOnly _cacheKodeAkunDokumen As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
     Friend WithEvents SearchLookUpEdit2 As DevExpress.XtraEditors.SearchLookUpEdit
 
@@ -467,5 +467,122 @@ Partial Public Class FPembayaranPiutangEdit
             _updatingGrid = False
         End Try
     End Sub
+
+    Private Sub ConfigureNominalBayarEditor()
+        FPembayaranHutangEdit2.ConfigureNominalBayarEditor(GridControl1, colNominalBayar)
+    End Sub
+
+    Private Function HasKolomTable(tableName As String, namaKolom As String) As Boolean
+        Return FPembayaranHutangEdit2.HasKolomTable(tableName, namaKolom)
+    End Function
+
+    ''' <summary>
+    ''' "SH" + yy + MM + the last 2 characters of the division caption + a 6-digit counter, the
+    ''' scheme FKASIR also uses for its receipts, so both draw from one sequence.
+    ''' </summary>
+    Sub kodeotomatis()
+        Dim prefix As String = "SH" & Format(Now, "yy") & Format(Now, "MM") & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2)
+        Dim nomor As Integer = 1
+        Try
+            bukaDB()
+            Using cmd As New MySqlCommand("select max(right(kodesh, 6)) from trshheader where left(kodesh, 8) = @prefix", sqlConnection)
+                cmd.Parameters.AddWithValue("@prefix", prefix)
+                Dim hasil As Object = cmd.ExecuteScalar()
+                If hasil IsNot Nothing AndAlso Not IsDBNull(hasil) Then nomor = CInt(Val(hasil)) + 1
+            End Using
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message)
+        Finally
+            TutupDB()
+        End Try
+        TextEdit1.Text = prefix & nomor.ToString("000000")
+    End Sub
+
+    ''' <summary>
+    ''' A receipt made from an RTP (collection route) keeps the RTP code in trshheader.koderute;
+    ''' the lookup lists the RTPs no other receipt has used yet.
+    ''' </summary>
+    Sub isiLookupRTP()
+        Dim dt As New DataTable
+        Try
+            bukaDB()
+            Using da As New MySqlDataAdapter("select h.kodertp as KodeRTP, h.tanggal as Tanggal, h.kodesales as KodeSales, h.total as Total from trrtpheader h where not exists (select 1 from trshheader s where s.koderute = h.kodertp and ifnull(s.dlt,'0')='0' and s.kodesh <> @kodesh) order by h.kodertp desc", sqlConnection)
+                da.SelectCommand.Parameters.AddWithValue("@kodesh", TextEdit1.Text)
+                da.Fill(dt)
+            End Using
+            With SearchLookUpEdit2
+                .Properties.DataSource = dt
+                .Properties.ValueMember = "KodeRTP"
+                .Properties.DisplayMember = "KodeRTP"
+            End With
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message)
+        Finally
+            TutupDB()
+        End Try
+    End Sub
+
+    Private Function GetSelectedKodeRtp() As String
+        Return Convert.ToString(SearchLookUpEdit2.EditValue).Trim()
+    End Function
+
+    ''' <summary>
+    ''' False when another receipt that is not deleted already carries this RTP, or on any error.
+    ''' </summary>
+    Private Function ValidasiRtpMasihBisaDipakai(kodeRtp As String) As Boolean
+        If String.IsNullOrWhiteSpace(kodeRtp) Then Return False
+        Try
+            bukaDB()
+            Using cmd As New MySqlCommand("select count(*) from trshheader where koderute = @kodertp and ifnull(dlt,'0')='0' and kodesh <> @kodesh", sqlConnection)
+                cmd.Parameters.AddWithValue("@kodertp", kodeRtp)
+                cmd.Parameters.AddWithValue("@kodesh", TextEdit1.Text)
+                Return Convert.ToInt32(cmd.ExecuteScalar()) = 0
+            End Using
+        Catch
+            Return False
+        Finally
+            TutupDB()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Twin of FPembayaranHutangEdit2.IsReturRow: status RETUR or a sales-return code (SR).
+    ''' </summary>
+    Private Function IsReturPiutangRow(rowHandle As Integer) As Boolean
+        If rowHandle < 0 Then Return False
+        If Convert.ToString(GridView1.GetRowCellValue(rowHandle, colStatus)).Trim().ToUpperInvariant() = "RETUR" Then Return True
+        Return Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKode)).Trim().ToUpperInvariant().StartsWith("SR")
+    End Function
+
+    ''' <summary>
+    ''' Older databases lack trshheader.biaya, which the load and the save read and write.
+    ''' </summary>
+    Private Sub EnsureKolomBiayaHeaderPembayaranPiutang()
+        If HasKolomTable("trshheader", "biaya") Then Exit Sub
+        Try
+            bukaDB()
+            Using cmd As New MySqlCommand("ALTER TABLE trshheader ADD COLUMN biaya DECIMAL(18,2) NULL DEFAULT 0", sqlConnection)
+                cmd.ExecuteNonQuery()
+            End Using
+        Catch
+        Finally
+            TutupDB()
+        End Try
+    End Sub
+
+    Private Function IsPembayaranPiutangTersimpan(kodeSh As String) As Boolean
+        If String.IsNullOrWhiteSpace(kodeSh) Then Return False
+        Try
+            bukaDB()
+            Using cmd As New MySqlCommand("select count(*) from trshheader where kodesh=@kodesh and IFNULL(dlt,'0')='0'", sqlConnection)
+                cmd.Parameters.AddWithValue("@kodesh", kodeSh)
+                Return Convert.ToInt32(cmd.ExecuteScalar()) > 0
+            End Using
+        Catch
+            Return False
+        Finally
+            TutupDB()
+        End Try
+    End Function
 
 End Class

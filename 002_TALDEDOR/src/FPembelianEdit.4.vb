@@ -461,4 +461,456 @@ Partial Public Class FPembelianEdit
             End Try
         End Try
     End Sub
+    ''' <summary>
+    ''' Handles edits by column name, as in the return forms: a barcode fills the row, an item
+    ''' pick fills price, unit, tax flag and accounts, a unit pick loads its conversion and
+    ''' price, and any edit of a priced column recalculates the line.
+    ''' </summary>
+    Private Sub GridView1_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
+        If isInternalChange OrElse loadingData Then Return
+        Try
+            Dim value1 As String = Convert.ToString(e.Value)
+            If e.Column Is CLBarcode Then
+                Dim barcode As String = value1.Trim()
+                If String.IsNullOrWhiteSpace(barcode) Then Return
+                ' The scanned barcode names an item and one of its units; setting those two cells
+                ' runs the item and unit branches below, exactly as picking them by hand.
+                Dim dtBarcode As DataTable = Nothing
+                Try
+                    bukaDB()
+                    dtBarcode = AmbilBarcodeKonversi(barcode, "", False)
+                Finally
+                    Try
+                        TutupDB()
+                    Catch
+                    End Try
+                End Try
+                If dtBarcode Is Nothing OrElse dtBarcode.Rows.Count = 0 Then
+                    PopupHelper.Show("Barcode tidak ditemukan di msbarangkonversi: " & barcode)
+                    isInternalChange = True
+                    Try
+                        GridView1.SetRowCellValue(e.RowHandle, CLBarcode, "")
+                    Finally
+                        isInternalChange = False
+                    End Try
+                    GridView1.FocusedColumn = CLBarcode
+                    GridView1.ShowEditor()
+                    Return
+                End If
+                GridView1.SetRowCellValue(e.RowHandle, CLNamaBarang, Convert.ToString(dtBarcode.Rows(0)("kodebarang")))
+                GridView1.SetRowCellValue(e.RowHandle, CLSatuan, Convert.ToString(dtBarcode.Rows(0)("satuan")))
+                GridView1.UpdateCurrentRow()
+                FokusBarcodeBarisBaru()
+                Return
+            End If
+
+            If e.Column Is CLNamaBarang Then
+                isInternalChange = True
+                Try
+                    Dim lookupRow As DataRowView = Nothing
+                    Dim namaLookupEdit As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit = TryCast(CLNamaBarang.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
+                    If namaLookupEdit IsNot Nothing Then
+                        lookupRow = TryCast(namaLookupEdit.GetDataSourceRowByKeyValue(value1), DataRowView)
+                    End If
+                    Dim ambil = Function(kolom As String) As String
+                                    If lookupRow Is Nothing OrElse Not lookupRow.DataView.Table.Columns.Contains(kolom) Then Return ""
+                                    Return Convert.ToString(lookupRow(kolom))
+                                End Function
+
+                    Dim hargaBase As Decimal = 0D
+                    Decimal.TryParse(ambil("hb"), hargaBase)
+                    GridView1.SetRowCellValue(e.RowHandle, CLQty, 1D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLHargaSatuan, hargaBase)
+                    GridView1.SetRowCellValue(e.RowHandle, CLSatuan, ambil("satuan"))
+                    GridView1.SetRowCellValue(e.RowHandle, CLPPN, ambil("ppn"))
+                    GridView1.SetRowCellValue(e.RowHandle, CLKonversi, 1D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLDisk1, 0D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLDisk2, 0D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLDisk3, 0D)
+                    GridView1.SetRowCellValue(e.RowHandle, CLPotongan, 0D)
+
+                    ' The item master supplies the tax flag and the three account codes, and the
+                    ' unit with conversion 1 replaces the lookup's default unit.
+                    Try
+                        bukaDB()
+                        Using cmd As New MySqlCommand("select kodeakunpenjualan, kodeakunpersediaan, kodeakunhpp, ppn from msbarang where kodebarang = @kodebarang", sqlConnection)
+                            cmd.Parameters.AddWithValue("@kodebarang", value1)
+                            Using dr As MySqlDataReader = cmd.ExecuteReader()
+                                If dr.Read() Then
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunHPP, dr("kodeakunhpp"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunPenjualan, dr("kodeakunpenjualan"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKodeAkunPersediaan, dr("kodeakunpersediaan"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLPPN, dr("ppn"))
+                                End If
+                            End Using
+                        End Using
+                        Using cmdSatuan As New MySqlCommand("select satuan from msbarangkonversi where kodebarang = @kode and konversi = 1 limit 1", sqlConnection)
+                            cmdSatuan.Parameters.AddWithValue("@kode", value1)
+                            Dim objSatuan = cmdSatuan.ExecuteScalar()
+                            If objSatuan IsNot Nothing AndAlso Not IsDBNull(objSatuan) AndAlso objSatuan.ToString() <> "" Then
+                                GridView1.SetRowCellValue(e.RowHandle, CLSatuan, objSatuan.ToString())
+                            End If
+                        End Using
+
+                        Dim defaultLokasi As String = Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, CLLokasi))
+                        If String.IsNullOrEmpty(defaultLokasi) Then
+                            TutupDB()
+                            defaultLokasi = GetDefaultLokasiKode()
+                            If Not String.IsNullOrEmpty(defaultLokasi) Then GridView1.SetRowCellValue(e.RowHandle, CLLokasi, defaultLokasi)
+                        End If
+                    Catch ex As Exception
+                        PopupHelper.Show(ex.Message)
+                    Finally
+                        Try
+                            TutupDB()
+                        Catch
+                        End Try
+                    End Try
+                    AturPosisiKolomQty()
+                Finally
+                    isInternalChange = False
+                End Try
+                KalkulasiDetail(e.RowHandle)
+                UpdateBarangTerjual()
+                Return
+            End If
+
+            ' A unit pick loads its conversion factor and purchase price; a unit without a
+            ' conversion row removes the line.
+            If e.Column Is CLSatuan Then
+                Try
+                    bukaDB()
+                    Using cmd As New MySqlCommand("select konversi, hbkonversi from msbarangkonversi where kodebarang = @kodebarang and satuan = @satuan limit 1", sqlConnection)
+                        cmd.Parameters.AddWithValue("@kodebarang", Convert.ToString(GridView1.GetRowCellValue(e.RowHandle, "KodeBarang")))
+                        cmd.Parameters.AddWithValue("@satuan", value1)
+                        Using dr As MySqlDataReader = cmd.ExecuteReader()
+                            If dr.Read() Then
+                                isInternalChange = True
+                                Try
+                                    GridView1.SetRowCellValue(e.RowHandle, CLKonversi, dr("konversi"))
+                                    GridView1.SetRowCellValue(e.RowHandle, CLHargaSatuan, dr("hbkonversi"))
+                                Finally
+                                    isInternalChange = False
+                                End Try
+                            Else
+                                dr.Close()
+                                PopupHelper.Show("Konversi tidak ada!")
+                                GridView1.DeleteRow(e.RowHandle)
+                                Exit Sub
+                            End If
+                        End Using
+                    End Using
+                Catch ex As Exception
+                    PopupHelper.Show(ex.Message)
+                    Exit Sub
+                Finally
+                    Try
+                        TutupDB()
+                    Catch
+                    End Try
+                End Try
+            End If
+
+            If e.Column Is CLSatuan OrElse e.Column Is CLQty OrElse e.Column Is CLHargaSatuan OrElse
+               e.Column Is CLDisk1 OrElse e.Column Is CLDisk2 OrElse e.Column Is CLDisk3 OrElse
+               e.Column Is CLPotongan OrElse e.Column Is CLPPN Then
+                KalkulasiDetail(e.RowHandle)
+            End If
+        Catch ex As Exception
+            isInternalChange = False
+            PopupHelper.Show(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub RepositoryItemButtonEdit3_Click(sender As Object, e As EventArgs) Handles RepositoryItemButtonEdit3.Click
+        If GridView1.FocusedRowHandle < 0 Then Exit Sub
+        If PopupHelper.Show("Yakin Hapus " & GridView1.GetRowCellDisplayText(GridView1.FocusedRowHandle, CLNamaBarang) & " ?", "Hapus", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            GridView1.DeleteSelectedRows()
+        End If
+    End Sub
+
+    Private Sub GridView1_RowDeleted(sender As Object, e As DevExpress.Data.RowDeletedEventArgs) Handles GridView1.RowDeleted
+        If isInternalChange OrElse loadingData Then Return
+        KalkulasiTotal()
+        UpdateBarangTerjual()
+    End Sub
+
+    Private Sub GridView1_RowUpdated(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectEventArgs) Handles GridView1.RowUpdated
+        If isInternalChange OrElse loadingData Then Return
+        KalkulasiTotal()
+        UpdateBarangTerjual()
+    End Sub
+
+    Private Sub txtpotongan_EditValueChanged(sender As Object, e As EventArgs) Handles txtpotongan.EditValueChanged
+        KalkulasiTotal()
+    End Sub
+
+    Private Sub txtbiayalain_EditValueChanged(sender As Object, e As EventArgs) Handles txtbiayalain.EditValueChanged
+        KalkulasiTotal()
+    End Sub
+
+    ''' <summary>
+    ''' New lines start at quantity 1 and conversion 1 with no discounts, at the default location.
+    ''' </summary>
+    Private Sub GridView1_InitNewRow(sender As Object, e As DevExpress.XtraGrid.Views.Grid.InitNewRowEventArgs) Handles GridView1.InitNewRow
+        Dim sebelumnya As Boolean = isInternalChange
+        isInternalChange = True
+        Try
+            GridView1.SetRowCellValue(e.RowHandle, CLQty, 1D)
+            GridView1.SetRowCellValue(e.RowHandle, CLKonversi, 1D)
+            GridView1.SetRowCellValue(e.RowHandle, CLDisk1, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, CLDisk2, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, CLDisk3, 0D)
+            GridView1.SetRowCellValue(e.RowHandle, CLPotongan, 0D)
+            If Not loadingData Then
+                Dim defaultLokasi As String = GetDefaultLokasiKode()
+                If Not String.IsNullOrEmpty(defaultLokasi) Then GridView1.SetRowCellValue(e.RowHandle, CLLokasi, defaultLokasi)
+            End If
+        Finally
+            isInternalChange = sebelumnya
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Every row shares one unit editor, so its list is rebound to the focused item each time it
+    ''' opens.
+    ''' </summary>
+    Private Sub GridView1_ShownEditor(sender As Object, e As EventArgs) Handles GridView1.ShownEditor
+        If GridView1.FocusedColumn IsNot CLSatuan Then Return
+        Dim editor As DevExpress.XtraEditors.LookUpEdit = TryCast(GridView1.ActiveEditor, DevExpress.XtraEditors.LookUpEdit)
+        If editor Is Nothing OrElse editor.Properties Is Nothing Then Return
+        editor.Properties.DataSource = GetSatuan(Convert.ToString(GridView1.GetFocusedRowCellValue("KodeBarang")))
+        editor.Properties.PopulateColumns()
+    End Sub
+
+    Private Sub GridView1_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
+        If loadingData Then Return
+        UpdateBarangTerjual()
+    End Sub
+
+    ''' <summary>
+    ''' Page Down starts a new line with the cursor in the barcode cell.
+    ''' </summary>
+    Private Sub GridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles GridView1.KeyDown
+        If e.KeyCode = Keys.Next Then
+            FokusBarcodeBarisBaru()
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Delete outside a cell editor removes the focused line after the same question as the
+    ''' delete button.
+    ''' </summary>
+    Private Sub GridControl1_KeyDown(sender As Object, e As KeyEventArgs) Handles GridControl1.KeyDown
+        If e.KeyCode = Keys.Delete AndAlso Not GridView1.IsEditing Then
+            RepositoryItemButtonEdit3_Click(sender, EventArgs.Empty)
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SimpleButton3_Click(sender As Object, e As EventArgs) Handles SimpleButton3.Click
+        If String.IsNullOrWhiteSpace(txtkodepo.Text) Then Exit Sub
+        Dim frm As New FCetakBuktiPembelian(txtkodepo.Text)
+        frm.Show()
+        frm.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Posts a PREVIEW debit note against its purchase without touching the invoice: the
+    ''' remaining FIFO layer of each changed line is revalued (and its quantity corrected), the
+    ''' share already consumed goes to HPP, a DN journal is written under the debit note code, the
+    ''' payable change is allocated to the supplier, and the note becomes POSTED. All in one
+    ''' transaction; any error rolls back and is thrown to the caller. Returns a short summary.
+    ''' </summary>
+    Public Function ExecuteDebitNotePurchaseCorrection(ByVal kodeDebitNote As String) As String
+        Dim kode As String = If(kodeDebitNote, "").Trim()
+        If kode = "" Then Throw New ArgumentException("Kode debit note belum diisi.")
+        Dim usr As String = If(String.IsNullOrWhiteSpace(Form1.KODE.Caption), "SYSTEM", Form1.KODE.Caption.Trim())
+
+        Dim tx As MySqlTransaction = Nothing
+        Try
+            bukaDB()
+            tx = sqlConnection.BeginTransaction()
+
+            Dim kodePi As String = "", kodeSupplier As String = "", status As String = ""
+            Dim tanggal As Date = Date.Now
+            Dim selisihPpn As Decimal = 0D
+            Using cmd As New MySqlCommand("SELECT kodepi, kodesupplier, status, tanggaldebitnote, selisihppn FROM trdebitnoteheader WHERE kodedebitnote=@kode FOR UPDATE", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                Using dr As MySqlDataReader = cmd.ExecuteReader()
+                    If Not dr.Read() Then Throw New Exception("Debit note " & kode & " tidak ditemukan.")
+                    kodePi = Convert.ToString(dr("kodepi"))
+                    kodeSupplier = Convert.ToString(dr("kodesupplier"))
+                    status = Convert.ToString(dr("status")).Trim().ToUpperInvariant()
+                    If Not IsDBNull(dr("tanggaldebitnote")) Then tanggal = Convert.ToDateTime(dr("tanggaldebitnote"))
+                    selisihPpn = ToDec(dr("selisihppn"))
+                End Using
+            End Using
+            If status <> "PREVIEW" Then Throw New Exception("Debit note " & kode & " tidak berstatus PREVIEW.")
+
+            Dim metodePi As String = "", akunPpn As String = "", akunHutang As String = "", divisi As String = ""
+            Using cmd As New MySqlCommand("SELECT COALESCE(metodeppn,'') AS metodeppn, COALESCE(kodeakunpajak,'') AS kodeakunpajak, COALESCE(kodeakuntotal,'') AS kodeakuntotal, COALESCE(kodedivisi,'') AS kodedivisi FROM trpiheader WHERE kodepi=@kodepi", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kodepi", kodePi)
+                Using dr As MySqlDataReader = cmd.ExecuteReader()
+                    If Not dr.Read() Then Throw New Exception("Faktur pembelian " & kodePi & " tidak ditemukan.")
+                    metodePi = Convert.ToString(dr("metodeppn"))
+                    akunPpn = Convert.ToString(dr("kodeakunpajak"))
+                    akunHutang = Convert.ToString(dr("kodeakuntotal"))
+                    divisi = Convert.ToString(dr("kodedivisi"))
+                End Using
+            End Using
+            Dim inclusive As Boolean = NormalizeMetodePpn(metodePi, -1D) = "INCLUSIVE"
+
+            Dim dtDetail As New DataTable()
+            Using cmd As New MySqlCommand("SELECT CAST(d.trpidetailid AS CHAR) AS detid, d.kodebarang, COALESCE(d.kodelokasi,'') AS kodelokasi, d.konversi, d.qtylama, d.qtybaru, d.totallama, d.totalbaru, d.ppnlama, d.ppnbaru, d.remainingratio, COALESCE(p.kodeakunpersediaan,'') AS akunpersediaan, COALESCE(p.kodeakunhpp,'') AS akunhpp FROM trdebitnotedetail d LEFT JOIN trpidetail p ON p.ID = d.trpidetailid WHERE d.kodedebitnote=@kode ORDER BY d.urutan", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                Using da As New MySqlDataAdapter(cmd)
+                    da.Fill(dtDetail)
+                End Using
+            End Using
+
+            ' Same split as the debit note preview: the price change on the quantity kept is shared
+            ' by the remaining ratio between inventory and HPP; added or removed quantity moves
+            ' inventory only.
+            Dim jurnal As New Dictionary(Of String, Decimal)(StringComparer.OrdinalIgnoreCase)
+            Dim tambahJurnal = Sub(akun As String, nilai As Decimal)
+                                   If String.IsNullOrWhiteSpace(akun) OrElse nilai = 0D Then Exit Sub
+                                   jurnal(akun) = If(jurnal.ContainsKey(akun), jurnal(akun), 0D) + nilai
+                               End Sub
+            Dim totalPersediaan As Decimal = 0D, totalHpp As Decimal = 0D, barisDiubah As Integer = 0
+            For Each row As DataRow In dtDetail.Rows
+                Dim qtyLama As Decimal = ToDec(row("qtylama")), qtyBaru As Decimal = ToDec(row("qtybaru"))
+                Dim grossLama As Decimal = ToDec(row("totallama")) - If(inclusive, ToDec(row("ppnlama")), 0D)
+                Dim grossBaru As Decimal = ToDec(row("totalbaru")) - If(inclusive, ToDec(row("ppnbaru")), 0D)
+                Dim unitLama As Decimal = If(qtyLama > 0D, grossLama / qtyLama, 0D)
+                Dim unitBaru As Decimal = If(qtyBaru > 0D, grossBaru / qtyBaru, 0D)
+                Dim commonDelta As Decimal = Math.Min(qtyLama, qtyBaru) * (unitBaru - unitLama)
+                Dim quantityDelta As Decimal = If(qtyBaru > qtyLama, (qtyBaru - qtyLama) * unitBaru, (qtyBaru - qtyLama) * unitLama)
+                Dim ratio As Decimal = ToDec(row("remainingratio"))
+                Dim deltaPersediaan As Decimal = Math.Round(quantityDelta + commonDelta * ratio, 2)
+                Dim deltaHpp As Decimal = Math.Round(commonDelta * (1D - ratio), 2)
+                Dim konversi As Decimal = ToDec(row("konversi"))
+                If konversi <= 0D Then konversi = 1D
+                Dim deltaQtyBase As Decimal = (qtyBaru - qtyLama) * konversi
+                If deltaPersediaan = 0D AndAlso deltaHpp = 0D AndAlso deltaQtyBase = 0D Then Continue For
+                barisDiubah += 1
+                totalPersediaan += deltaPersediaan
+                totalHpp += deltaHpp
+                tambahJurnal(Convert.ToString(row("akunpersediaan")), deltaPersediaan)
+                tambahJurnal(Convert.ToString(row("akunhpp")), deltaHpp)
+
+                ' hpp_unit is assigned before qty_sisa because MySQL evaluates SET left to right.
+                Using cmd As New MySqlCommand("UPDATE trfifo_layer SET " &
+                                              "hpp_unit = CASE WHEN qty_sisa + @dq > 0 THEN (qty_sisa * hpp_unit + @dv) / (qty_sisa + @dq) ELSE hpp_unit END, " &
+                                              "status_layer = CASE WHEN qty_sisa + @dq > 0 THEN 'OPEN' ELSE 'CLOSED' END, " &
+                                              "qty_sisa = GREATEST(qty_sisa + @dq, 0), updated_at = NOW(), updated_by = @usr " &
+                                              "WHERE source_type='PEMBELIAN' AND source_no=@kodepi AND source_detail_id=@detid", sqlConnection, tx)
+                    cmd.Parameters.AddWithValue("@dq", deltaQtyBase)
+                    cmd.Parameters.AddWithValue("@dv", deltaPersediaan)
+                    cmd.Parameters.AddWithValue("@usr", usr)
+                    cmd.Parameters.AddWithValue("@kodepi", kodePi)
+                    cmd.Parameters.AddWithValue("@detid", Convert.ToString(row("detid")))
+                    cmd.ExecuteNonQuery()
+                End Using
+
+                Using cmd As New MySqlCommand("INSERT INTO trstock_movement(tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi, qty_in, qty_out, nilai_in, nilai_out, created_at, created_by) VALUES(@tgl, 'DEBIT_NOTE', @kode, @detid, @kodebarang, @kodelokasi, @qtyin, @qtyout, @nilaiin, @nilaiout, NOW(), @usr)", sqlConnection, tx)
+                    cmd.Parameters.AddWithValue("@tgl", tanggal)
+                    cmd.Parameters.AddWithValue("@kode", kode)
+                    cmd.Parameters.AddWithValue("@detid", Convert.ToString(row("detid")))
+                    cmd.Parameters.AddWithValue("@kodebarang", Convert.ToString(row("kodebarang")))
+                    cmd.Parameters.AddWithValue("@kodelokasi", Convert.ToString(row("kodelokasi")))
+                    cmd.Parameters.AddWithValue("@qtyin", Math.Max(deltaQtyBase, 0D))
+                    cmd.Parameters.AddWithValue("@qtyout", Math.Max(-deltaQtyBase, 0D))
+                    cmd.Parameters.AddWithValue("@nilaiin", Math.Max(deltaPersediaan, 0D))
+                    cmd.Parameters.AddWithValue("@nilaiout", Math.Max(-deltaPersediaan, 0D))
+                    cmd.Parameters.AddWithValue("@usr", usr)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+            If barisDiubah = 0 Then Throw New Exception("Debit note " & kode & " tidak berisi perubahan.")
+
+            ' The payable moves by the whole change, so the journal always balances.
+            tambahJurnal(akunPpn, selisihPpn)
+            Dim dampakHutang As Decimal = totalPersediaan + totalHpp + selisihPpn
+            tambahJurnal(akunHutang, -dampakHutang)
+
+            Dim totalD As Decimal = jurnal.Values.Where(Function(v) v > 0D).Sum()
+            Dim totalK As Decimal = -jurnal.Values.Where(Function(v) v < 0D).Sum()
+            Using cmd As New MySqlCommand("DELETE FROM trjurnaldetail WHERE kodejurnal=@kode", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.ExecuteNonQuery()
+            End Using
+            Using cmd As New MySqlCommand("DELETE FROM trjurnalheader WHERE kodejurnal=@kode", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.ExecuteNonQuery()
+            End Using
+            Using cmd As New MySqlCommand("INSERT INTO trjurnalheader(kodejurnal, tanggal, tanggalcreated, keterangan, D, K, kodepengguna, subjek, tanggaledit, jurnal, tipe, kodedivisi, tutup, DLT) VALUES(@kode, @tgl, NOW(), @ket, @d, @k, @usr, @subjek, NOW(), 'DEBIT NOTE', 'DEBIT NOTE', @divisi, 0, '0')", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.Parameters.AddWithValue("@tgl", tanggal)
+                cmd.Parameters.AddWithValue("@ket", "DEBIT NOTE " & kodePi)
+                cmd.Parameters.AddWithValue("@d", totalD)
+                cmd.Parameters.AddWithValue("@k", totalK)
+                cmd.Parameters.AddWithValue("@usr", usr)
+                cmd.Parameters.AddWithValue("@subjek", kodeSupplier)
+                cmd.Parameters.AddWithValue("@divisi", divisi)
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim nomor As Integer = 0
+            For Each baris In jurnal
+                If baris.Value = 0D Then Continue For
+                nomor += 1
+                Using cmd As New MySqlCommand("INSERT INTO trjurnaldetail(ID, kodejurnal, kodeakun, D, K, kodedivisi, DLT) VALUES(@id, @kode, @akun, @d, @k, @divisi, '0')", sqlConnection, tx)
+                    cmd.Parameters.AddWithValue("@id", kode & "-" & nomor.ToString("D3"))
+                    cmd.Parameters.AddWithValue("@kode", kode)
+                    cmd.Parameters.AddWithValue("@akun", baris.Key)
+                    cmd.Parameters.AddWithValue("@d", Math.Max(baris.Value, 0D))
+                    cmd.Parameters.AddWithValue("@k", Math.Max(-baris.Value, 0D))
+                    cmd.Parameters.AddWithValue("@divisi", divisi)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+
+            ' A positive allocation lowers the supplier's payable.
+            Using cmd As New MySqlCommand("INSERT INTO trdebitnote_apallocation(kodedebitnote, kodesupplier, kodeakunhutang, nominal, tanggal) VALUES(@kode, @supplier, @akun, @nominal, @tgl)", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                cmd.Parameters.AddWithValue("@supplier", kodeSupplier)
+                cmd.Parameters.AddWithValue("@akun", akunHutang)
+                cmd.Parameters.AddWithValue("@nominal", -dampakHutang)
+                cmd.Parameters.AddWithValue("@tgl", tanggal)
+                cmd.ExecuteNonQuery()
+            End Using
+
+            Using cmd As New MySqlCommand("UPDATE trdebitnoteheader SET status='POSTED', totaldampakhutang=@hutang, kodepengguna=@usr, tanggaledit=NOW() WHERE kodedebitnote=@kode AND status='PREVIEW'", sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@hutang", dampakHutang)
+                cmd.Parameters.AddWithValue("@usr", usr)
+                cmd.Parameters.AddWithValue("@kode", kode)
+                If cmd.ExecuteNonQuery() = 0 Then Throw New Exception("Debit note " & kode & " tidak lagi berstatus PREVIEW.")
+            End Using
+
+            tx.Commit()
+            Return "Faktur : " & kodePi & Environment.NewLine &
+                   "Baris diubah : " & barisDiubah.ToString("N0") & Environment.NewLine &
+                   "Dampak persediaan : " & totalPersediaan.ToString("N2") & Environment.NewLine &
+                   "Dampak HPP : " & totalHpp.ToString("N2") & Environment.NewLine &
+                   "Dampak PPN : " & selisihPpn.ToString("N2") & Environment.NewLine &
+                   "Dampak hutang : " & dampakHutang.ToString("N2")
+        Catch
+            Try
+                If tx IsNot Nothing Then tx.Rollback()
+            Catch
+            End Try
+            Throw
+        Finally
+            Try
+                If tx IsNot Nothing Then tx.Dispose()
+            Catch
+            End Try
+            Try
+                TutupDB()
+            Catch
+            End Try
+        End Try
+    End Function
+
 End Class

@@ -92,7 +92,7 @@ Partial Public Class FPenjualanEdit
         Return False
     End Function
 
-    Private Sub FPenjualanEdit_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FPenjualanEdit_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If IsInDesigner() Then Exit Sub
         ' Closing is always refused while a save runs, even if the close was already confirmed.
         If saveInProgress Then

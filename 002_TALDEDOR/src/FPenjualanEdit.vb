@@ -159,7 +159,7 @@ Partial Public Class FPenjualanEdit
                (Me.Site IsNot Nothing AndAlso Me.Site.DesignMode)
     End Function
 
-    Private Sub FPenjualanEdit_Load(sender As Object, e As EventArgs)
+    Private Sub FPenjualanEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Skips database and form setup while the form is open in the designer.
         If IsInDesigner() Then Exit Sub
 

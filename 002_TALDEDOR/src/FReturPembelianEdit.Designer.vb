@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FReturPembelianEdit
     Inherits DevExpress.XtraEditors.XtraForm
     'NOTE: The following procedure is required by the Windows Form Designer

@@ -345,4 +345,257 @@ Partial Public Class FSTOCKGUDANG
             LoadDataRecord(False)
         End Try
     End Sub
+    Private Sub brexport_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brexport.ItemClick
+        ' The EXCEL button opens the print preview, from which the export is done.
+        GridControl1.ShowRibbonPrintPreview()
+    End Sub
+
+    Private Sub brkeluar_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brkeluar.ItemClick
+        If MsgBox("Yakin Ingin Keluar Dari List Barang Gudang?", MsgBoxStyle.YesNo, "Exit") = MsgBoxResult.Yes Then
+            Me.Close()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the stock card for the focused item, at its location when the row has one.
+    ''' </summary>
+    Private Sub KARTUSTOCKToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KARTUSTOCKToolStripMenuItem.Click
+        Dim row As DataRow = GridView1.GetFocusedDataRow()
+        If row Is Nothing Then
+            PopupHelper.Show("Pilih barang terlebih dahulu.")
+            Exit Sub
+        End If
+        Dim kodeLokasi As String = If(row.Table.Columns.Contains("kodelokasi"), Convert.ToString(row("kodelokasi")), "")
+        With FKARTUSTOCK
+            .Show()
+            .Focus()
+            .LookUpEdit1.EditValue = Convert.ToString(row("KodeBarang"))
+            If kodeLokasi <> "" Then
+                .LookUpEdit2.EditValue = kodeLokasi
+                .datarecord_lokasi()
+            Else
+                .datarecord_tanpalokasi()
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Shows the stock as it stood at the end of the date picked in FFILTERTGL.
+    ''' </summary>
+    Private Sub TANGGALToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TANGGALToolStripMenuItem.Click
+        If My.Forms.FFILTERTGL.ShowDialog(Me) = DialogResult.OK Then
+            data_recordtgl()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' After purchase invoices were edited: the unit cost of every purchase FIFO layer is taken
+    ''' again from its invoice line (tax taken out on inclusive taxed lines), the purchase stock
+    ''' movements follow, then the FIFO-vs-source cross check is shown and the grid reloads with
+    ''' HPP from FIFO.
+    ''' </summary>
+    Private Sub REPAIRHPPFIFOToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles REPAIRHPPFIFOToolStripMenuItem.Click
+        If PopupHelper.Show("Hitung ulang HPP layer FIFO pembelian dari detail nota pembelian?", "Repair HPP FIFO", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+
+        Dim hppExpr As String =
+            "CASE " &
+            "WHEN COALESCE(d.konversi,0) <= 0 OR (COALESCE(d.qty,0) * COALESCE(d.konversi,0)) = 0 THEN l.hpp_unit " &
+            "WHEN UPPER(COALESCE(h.metodeppn,'TANPA PPN')) = 'INCLUSIVE' AND UPPER(COALESCE(d.PPN,'N')) <> 'N' THEN (COALESCE(d.hargatotal,0) - COALESCE(d.pajakdetail,0)) / (COALESCE(d.qty,0) * COALESCE(d.konversi,0)) " &
+            "ELSE COALESCE(d.hargatotal,0) / (COALESCE(d.qty,0) * COALESCE(d.konversi,0)) " &
+            "END"
+        Dim jumlahLayer As Integer = 0
+        Me.UseWaitCursor = True
+        Try
+            ShowRepairWait("Repair HPP FIFO", "Menghitung ulang HPP layer pembelian...")
+            bukaDB()
+            Using tx As MySqlTransaction = sqlConnection.BeginTransaction()
+                Using cmd As New MySqlCommand(
+                    "UPDATE trfifo_layer l " &
+                    "JOIN trpidetail d ON d.kodepi = l.source_no AND CAST(d.ID AS CHAR) = l.source_detail_id " &
+                    "JOIN trpiheader h ON h.kodepi = d.kodepi " &
+                    "SET l.hpp_unit = " & hppExpr & ", l.updated_at = NOW(), l.updated_by = @user " &
+                    "WHERE l.source_type = 'PEMBELIAN'", sqlConnection, tx)
+                    cmd.Parameters.AddWithValue("@user", Form1.KODE.Caption)
+                    jumlahLayer = cmd.ExecuteNonQuery()
+                End Using
+                Using cmd As New MySqlCommand(
+                    "UPDATE trstock_movement m " &
+                    "JOIN trfifo_layer l ON l.source_type = 'PEMBELIAN' AND l.source_no = m.transaksi_no AND l.source_detail_id = m.ref_detail_id " &
+                    "SET m.nilai_in = COALESCE(m.qty_in,0) * COALESCE(l.hpp_unit,0) " &
+                    "WHERE m.transaksi_type = 'PEMBELIAN'", sqlConnection, tx)
+                    cmd.ExecuteNonQuery()
+                End Using
+                tx.Commit()
+            End Using
+            TutupDB()
+            CloseRepairWait()
+            PopupHelper.Show("HPP layer FIFO pembelian dihitung ulang: " & jumlahLayer.ToString("N0") & " layer.", "Repair HPP FIFO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            RunCrossCheckFifoVsSumber(True)
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message, "Repair HPP FIFO Gagal", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            CloseRepairWait()
+            Try
+                TutupDB()
+            Catch
+            End Try
+            Me.UseWaitCursor = False
+            forceHppFromFifoDisplay = True
+            LoadDataRecord(False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds sale and sales-return FIFO for the focused item and location (Form1's routine),
+    ''' off the UI thread, then reloads the grid.
+    ''' </summary>
+    Private Async Sub REBUILDFIFOJUALRETURPERBARANGToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles REBUILDFIFOJUALRETURPERBARANGToolStripMenuItem.Click
+        Dim row As DataRow = GridView1.GetFocusedDataRow()
+        If row Is Nothing Then
+            PopupHelper.Show("Pilih barang terlebih dahulu.")
+            Exit Sub
+        End If
+        Dim kodeBarang As String = Convert.ToString(row("KodeBarang"))
+        Dim kodeLokasi As String = If(row.Table.Columns.Contains("kodelokasi"), Convert.ToString(row("kodelokasi")), "")
+        If PopupHelper.Show("Rebuild FIFO penjualan dan retur penjualan untuk " & kodeBarang & If(kodeLokasi <> "", " di lokasi " & kodeLokasi, "") & "?", "Rebuild FIFO Per Barang", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+
+        ' The main form is taken here, on the UI thread, because its default instance belongs to
+        ' this thread.
+        Dim mainForm As Form1 = Form1
+        Me.UseWaitCursor = True
+        Try
+            UpdateRepairWaitSafe("Rebuild FIFO Per Barang", "Memproses " & kodeBarang & "...")
+            Dim hasil As String = Await Task.Run(Function() mainForm.RunRebuildFifoJualReturByBarang(kodeBarang, kodeLokasi, Sub(pesan) UpdateRepairWaitSafe("Rebuild FIFO Per Barang", pesan)))
+            CloseRepairWaitSafe()
+            PopupHelper.Show(hasil, "Rebuild FIFO Per Barang", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            CloseRepairWaitSafe()
+            PopupHelper.Show(ex.Message, "Rebuild FIFO Per Barang Gagal", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            Me.UseWaitCursor = False
+            LoadDataRecord(False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Replays the focused item's history at its location; when the running stock ever went below
+    ''' zero, a dated 'TAMBAH STOCK' opname for the shortage is posted just before that point, at
+    ''' the item's HPP.
+    ''' </summary>
+    Private Sub KOREKSIFIFOHISTORISPERBARANGToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KOREKSIFIFOHISTORISPERBARANGToolStripMenuItem.Click
+        Dim row As DataRow = GridView1.GetFocusedDataRow()
+        If row Is Nothing Then
+            PopupHelper.Show("Pilih barang terlebih dahulu.")
+            Exit Sub
+        End If
+        Dim kodeBarang As String = Convert.ToString(row("KodeBarang"))
+        Dim kodeLokasi As String = If(row.Table.Columns.Contains("kodelokasi"), Convert.ToString(row("kodelokasi")), "")
+        Try
+            Dim info As HistoricalShortageInfo = AnalyzeHistoricalShortage(kodeBarang, kodeLokasi)
+            If info.QtyKurang <= 0D Then
+                PopupHelper.Show("Histori stock " & kodeBarang & " tidak pernah minus. Tidak perlu koreksi.", "Koreksi FIFO Historis", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+
+            Dim hpp As Decimal = ResolveAutoHpp(kodeBarang, ToDecimalSafe(If(row.Table.Columns.Contains("HPP"), row("HPP"), 0D)))
+            Dim totalKoreksi As Decimal = Math.Round(info.QtyKurang * hpp, 2)
+            If PopupHelper.Show("Stock " & kodeBarang & " pernah minus " & info.QtyKurang.ToString("N2") & " (" & info.Keterangan & ")." & vbCrLf &
+                                "Buat opname TAMBAH STOCK tanggal " & info.TanggalKoreksi.ToString("dd-MM-yyyy HH:mm") & " senilai " & totalKoreksi.ToString("N2") & "?",
+                                "Koreksi FIFO Historis", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+
+            Dim kodeOpname As String = CreateHistoricalOpnameCorrection(kodeBarang, kodeLokasi, info.QtyKurang, totalKoreksi, info.TanggalKoreksi,
+                                                                        "KOREKSI FIFO HISTORIS " & kodeBarang & " - " & info.Keterangan)
+            PopupHelper.Show("Opname koreksi " & kodeOpname & " dibuat dan diposting.", "Koreksi FIFO Historis", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            LoadDataRecord(False)
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message, "Koreksi FIFO Historis Gagal", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Finds FIFO rows whose document is gone and cleans what is safe, on a connection of its own
+    ''' (it runs off the UI thread): consumption by a missing out document is rolled back into its
+    ''' layer, consumption of a missing layer is dropped, and layers of a missing source document
+    ''' that nothing consumes any more are deleted with their movements. Layers of a missing
+    ''' document still consumed by an existing one are only reported.
+    ''' </summary>
+    Private Function ExecuteRepairOrphanFifoCore() As String
+        ' Document type, its header table and key column; fixed names only.
+        Dim dokumen As String()() = {
+            New String() {"PEMBELIAN", "trpiheader", "kodepi"},
+            New String() {"PENJUALAN", "trsiheader", "kodesi"},
+            New String() {"RETUR_BELI", "trprheader", "kodepr"},
+            New String() {"RETUR_JUAL", "trsrheader", "kodesr"},
+            New String() {"OPNAME", "tropnameheader", "kodeopname"},
+            New String() {"OPNAME-INIT", "tropnameheader", "kodeopname"},
+            New String() {"TRANSFER_STOCK", "trtransferstockheader", "kodetransfer"}
+        }
+        Dim usr As String = If(String.IsNullOrWhiteSpace(Form1.KODE.Caption), "SYSTEM", Form1.KODE.Caption.Trim())
+        Dim consumptionRollback As Integer = 0, consumptionTanpaLayer As Integer = 0
+        Dim layerDihapus As Integer = 0, movementDihapus As Integer = 0, layerMasihDipakai As Integer = 0
+
+        Koneksi.bacanote()
+        Using conn As New MySqlConnection(Koneksi.konek)
+            conn.Open()
+            Using tx As MySqlTransaction = conn.BeginTransaction()
+                Try
+                    For Each d As String() In dokumen
+                        Dim hilang As String = "NOT EXISTS (SELECT 1 FROM " & d(1) & " x WHERE x." & d(2) & " = c.out_no)"
+                        Using cmd As New MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT c.layer_id, SUM(c.qty_pakai) AS qty FROM trfifo_consumption c WHERE c.out_type = @tipe AND " & hilang & " GROUP BY c.layer_id) r ON r.layer_id = l.layer_id " &
+                                                      "SET l.qty_sisa = l.qty_sisa + r.qty, l.status_layer = CASE WHEN l.qty_sisa + r.qty > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @usr", conn, tx)
+                            cmd.Parameters.AddWithValue("@tipe", d(0))
+                            cmd.Parameters.AddWithValue("@usr", usr)
+                            cmd.ExecuteNonQuery()
+                        End Using
+                        Using cmd As New MySqlCommand("DELETE FROM trstock_movement WHERE transaksi_type = @tipe AND qty_out <> 0 AND transaksi_no IN (SELECT c.out_no FROM trfifo_consumption c WHERE c.out_type = @tipe AND " & hilang & ")", conn, tx)
+                            cmd.Parameters.AddWithValue("@tipe", d(0))
+                            movementDihapus += cmd.ExecuteNonQuery()
+                        End Using
+                        Using cmd As New MySqlCommand("DELETE c FROM trfifo_consumption c WHERE c.out_type = @tipe AND " & hilang, conn, tx)
+                            cmd.Parameters.AddWithValue("@tipe", d(0))
+                            consumptionRollback += cmd.ExecuteNonQuery()
+                        End Using
+                    Next
+
+                    Using cmd As New MySqlCommand("DELETE c FROM trfifo_consumption c LEFT JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.layer_id IS NULL", conn, tx)
+                        consumptionTanpaLayer = cmd.ExecuteNonQuery()
+                    End Using
+
+                    For Each d As String() In dokumen
+                        Dim hilang As String = "NOT EXISTS (SELECT 1 FROM " & d(1) & " x WHERE x." & d(2) & " = l.source_no)"
+                        Dim dipakai As String = "EXISTS (SELECT 1 FROM trfifo_consumption c WHERE c.layer_id = l.layer_id)"
+                        Using cmd As New MySqlCommand("SELECT COUNT(*) FROM trfifo_layer l WHERE l.source_type = @tipe AND " & hilang & " AND " & dipakai, conn, tx)
+                            cmd.Parameters.AddWithValue("@tipe", d(0))
+                            layerMasihDipakai += Convert.ToInt32(cmd.ExecuteScalar())
+                        End Using
+                        Using cmd As New MySqlCommand("DELETE m FROM trstock_movement m JOIN trfifo_layer l ON l.source_type = m.transaksi_type AND l.source_no = m.transaksi_no AND COALESCE(l.source_detail_id,'') = COALESCE(m.ref_detail_id,'') " &
+                                                      "WHERE l.source_type = @tipe AND m.qty_in <> 0 AND " & hilang & " AND NOT " & dipakai, conn, tx)
+                            cmd.Parameters.AddWithValue("@tipe", d(0))
+                            movementDihapus += cmd.ExecuteNonQuery()
+                        End Using
+                        Using cmd As New MySqlCommand("DELETE l FROM trfifo_layer l WHERE l.source_type = @tipe AND " & hilang & " AND NOT " & dipakai, conn, tx)
+                            cmd.Parameters.AddWithValue("@tipe", d(0))
+                            layerDihapus += cmd.ExecuteNonQuery()
+                        End Using
+                    Next
+
+                    tx.Commit()
+                Catch
+                    Try
+                        tx.Rollback()
+                    Catch
+                    End Try
+                    Throw
+                End Try
+            End Using
+        End Using
+
+        Return "Repair orphan FIFO selesai." & vbCrLf &
+               "Consumption dokumen keluar hilang (di-rollback) : " & consumptionRollback.ToString("N0") & vbCrLf &
+               "Consumption tanpa layer (dihapus) : " & consumptionTanpaLayer.ToString("N0") & vbCrLf &
+               "Layer orphan dibersihkan : " & layerDihapus.ToString("N0") & vbCrLf &
+               "Movement orphan dihapus : " & movementDihapus.ToString("N0") & vbCrLf &
+               "Layer orphan masih dipakai dokumen lain (dibiarkan) : " & layerMasihDipakai.ToString("N0")
+    End Function
+
 End Class

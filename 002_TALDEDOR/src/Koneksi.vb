@@ -55,6 +55,7 @@ Module Koneksi
     Public gKodeAkunPembelianPpn As String = ""
     Public gKodeAkunPembelianTotal As String = ""
     Public gKodeAkunPembelianPotongan As String = ""
+    Public gKodeAkunDebitNotePenyesuaianPersediaan As String = ""
     Public kode_divisi, nama_divisi As String
 
     Public Function IsBcryptHash(value As String) As Boolean
@@ -2024,6 +2025,7 @@ Module Koneksi
             gKodeAkunPembelianPpn = ""
             gKodeAkunPembelianTotal = ""
             gKodeAkunPembelianPotongan = ""
+            gKodeAkunDebitNotePenyesuaianPersediaan = ""
 
             bukaDB()
             Using cmd As New MySqlCommand("SELECT IFNULL(form,'') AS formname, IFNULL(deskripsi,'') AS deskripsi, IFNULL(kodeakun,'') AS kodeakun FROM mssetupakun", sqlConnection)
@@ -2041,6 +2043,7 @@ Module Koneksi
             gKodeAkunPembelianPpn = GetSetupAkun("PEMBELIAN", "KODE AKUN PPN", "")
             gKodeAkunPembelianTotal = GetSetupAkun("PEMBELIAN", "KODE AKUN BAYAR", "")
             gKodeAkunPembelianPotongan = GetSetupAkun("PEMBELIAN", "KODE AKUN POTONGAN", "")
+            gKodeAkunDebitNotePenyesuaianPersediaan = GetSetupAkun("DEBIT NOTE PEMBELIAN", "KODE AKUN PENYESUAIAN PERSEDIAAN", "")
         Catch
         Finally
             Try

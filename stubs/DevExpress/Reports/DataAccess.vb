@@ -8,7 +8,6 @@ Namespace DevExpress.DataAccess.Sql
 
     Partial Public Class Table
         Public Property Name As String = ""
-        Public Property [Alias] As String = ""
     End Class
 
     Partial Public Class ColumnExpression
@@ -18,7 +17,6 @@ Namespace DevExpress.DataAccess.Sql
 
     Partial Public Class Column
         Public Property Expression As ColumnExpression
-        Public Property [Alias] As String = ""
     End Class
 
     Partial Public MustInherit Class SqlQuery
@@ -38,7 +36,6 @@ Namespace DevExpress.DataAccess.Sql
                 If c.Expression Is Nothing OrElse c.Expression.ColumnName = "" Then Continue For
                 Dim t = If(c.Expression.Table IsNot Nothing, c.Expression.Table.Name, "")
                 Dim s = If(t <> "", "`" & t & "`.", "") & "`" & c.Expression.ColumnName & "`"
-                If c.Alias <> "" Then s &= " AS `" & c.Alias & "`"
                 cols.Add(s)
             Next
             Dim from = String.Join(", ", Tables.Select(Function(x) "`" & x.Name & "`"))
@@ -77,9 +74,6 @@ Namespace DevExpress.DataAccess.Sql
         End Sub
         Public Sub New(container As IContainer)
             If container IsNot Nothing Then container.Add(Me)
-        End Sub
-        Public Sub New(connectionName As String)
-            Me.ConnectionName = connectionName
         End Sub
 
         ''' <summary>Runs every query into Result (nothing happens without ConnectionStringOverride).</summary>

@@ -1,6 +1,6 @@
 ' Stand-in for the DevExpress report expression language, as far as the program's reports use it:
 ' [field], [a].[b], [Parameters.x], ?param, calculated fields, literals, arithmetic/comparison/And/Or,
-' Iif, IsNull, Concat, ToStr, FormatString, Now, Today, Round, Abs and the summary functions
+' Iif, IsNull, Concat, ToStr, FormatString, Now, Today, Round, Abs, StartsWith and the summary functions
 ' sumSum/sumCount/sumAvg/sumMin/sumMax/sumRecordNumber (over the rows of the current summary scope).
 Imports System.Globalization
 
@@ -299,6 +299,8 @@ Namespace DevExpress.XtraReports.UI
                     Return Function(c) Math.Round(ToDec(a0(c)), If(args.Count > 1, CInt(ToDec(args(1)(c))), 0), MidpointRounding.AwayFromZero)
                 Case "abs"
                     Return Function(c) Math.Abs(ToDec(a0(c)))
+                Case "startswith"
+                    Return Function(c) ToText(a0(c)).StartsWith(ToText(args(1)(c)), StringComparison.Ordinal)
                 Case "sumsum", "sumrunningsum"
                     Return Function(c) Aggregate(SummaryFunc.Sum, c, a0)
                 Case "sumcount", "sumdcount"

@@ -30,24 +30,27 @@ Namespace DevExpress.XtraReports.UI
         Public Shared Function Render(report As XtraReport) As TextDocument
             Dim r As New ReportRenderer(report)
             Dim body As New List(Of String)
-            Dim rows = r.RenderBase(report, Nothing, body)
+            Dim reportHeader As New List(Of String)
+            Dim rows = r.RenderBase(report, Nothing, body, reportHeader)
             Dim first = If(rows IsNot Nothing AndAlso rows.Count > 0, rows(0), Nothing)
-            Dim ctx = r.Context(first, rows)
+            Dim ctx = r.Context(first)
+            Dim all = New Lazy(Of List(Of Dictionary(Of String, Object)))(Function() rows)
             Dim header As New List(Of String)
             For Each b In report.Bands.OfType(Of TopMarginBand)()
-                r.RenderBand(b, ctx, header)
+                r.RenderBand(b, ctx, header, all, all)
             Next
             For Each b In report.Bands.OfType(Of PageHeaderBand)()
-                r.RenderBand(b, ctx, header)
+                r.RenderBand(b, ctx, header, all, all)
             Next
             Dim footer As New List(Of String)
             For Each b In report.Bands.OfType(Of PageFooterBand)()
-                r.RenderBand(b, ctx, footer)
+                r.RenderBand(b, ctx, footer, all, all)
             Next
             For Each b In report.Bands.OfType(Of BottomMarginBand)()
-                r.RenderBand(b, ctx, footer)
+                r.RenderBand(b, ctx, footer, all, all)
             Next
             header.RemoveAll(Function(l) l Is TextDocument.PageBreakMarker)
+            reportHeader.RemoveAll(Function(l) l Is TextDocument.PageBreakMarker)
             footer.RemoveAll(Function(l) l Is TextDocument.PageBreakMarker)
 
             Dim perPage = 0
@@ -56,17 +59,29 @@ Namespace DevExpress.XtraReports.UI
                 perPage = Math.Max(10, CInt(inches * 6) - header.Count - footer.Count)
             End If
             Dim title = If(String.IsNullOrEmpty(report.DisplayName), report.GetType().Name, report.DisplayName)
-            Dim doc = TextDocument.Paginate(title, Function() New List(Of String)(header), body, Function() New List(Of String)(footer), perPage)
+            ' Page 1 starts with the report header, above the page header (as the report prints it).
+            Dim headerFor As Func(Of Integer, List(Of String)) =
+                Function(i)
+                    Dim l As New List(Of String)
+                    If i = 0 Then l.AddRange(reportHeader)
+                    l.AddRange(header)
+                    Return l
+                End Function
+            Dim doc = TextDocument.Paginate(title, headerFor, body, Function() New List(Of String)(footer), perPage)
             doc.Landscape = report.Landscape
             Return doc
         End Function
 
-        Private Function Context(row As Dictionary(Of String, Object), aggregateRows As List(Of Dictionary(Of String, Object))) As EvalContext
-            Return New EvalContext With {.Row = row, .Report = _root, .AggregateRows = aggregateRows}
+        Private Function Context(row As Dictionary(Of String, Object)) As EvalContext
+            Return New EvalContext With {.Row = row, .Report = _root}
+        End Function
+
+        Private Shared Function LazyOf(f As Func(Of List(Of Dictionary(Of String, Object)))) As Lazy(Of List(Of Dictionary(Of String, Object)))
+            Return New Lazy(Of List(Of Dictionary(Of String, Object)))(f)
         End Function
 
         ''' <summary>Prints one report or detail report into body; returns its rows.</summary>
-        Private Function RenderBase(rb As XtraReportBase, parentRow As Dictionary(Of String, Object), body As List(Of String)) As List(Of Dictionary(Of String, Object))
+        Private Function RenderBase(rb As XtraReportBase, parentRow As Dictionary(Of String, Object), body As List(Of String), Optional reportHeader As List(Of String) = Nothing) As List(Of Dictionary(Of String, Object))
             Dim rows = DevExpress.StandinRows.GetRows(rb.DataSource, rb.DataMember)
             If rows Is Nothing Then
                 ' Without data the detail band prints once.
@@ -78,13 +93,14 @@ Namespace DevExpress.XtraReports.UI
             Dim st As New BaseState With {.Rows = rows}
 
             Dim first = If(rows.Count > 0, rows(0), parentRow)
+            Dim all = LazyOf(Function() rows)
             For Each b In rb.Bands.OfType(Of ReportHeaderBand)()
-                RenderBand(b, Context(first, rows), body)
+                RenderBand(b, Context(first), If(reportHeader, body), all, all)
             Next
             RenderLevel(rb, st, levels, 0, rows, body)
             Dim last = If(rows.Count > 0, rows(rows.Count - 1), parentRow)
             For Each b In rb.Bands.OfType(Of ReportFooterBand)()
-                RenderBand(b, Context(last, rows), body)
+                RenderBand(b, Context(last), body, all, all)
             Next
             Return rows
         End Function
@@ -146,10 +162,11 @@ Namespace DevExpress.XtraReports.UI
                     st.Processed += 1
                     Dim row = subset(i)
                     ' In the detail band summaries run up to the current row.
-                    Dim groupSoFar = subset.Take(i + 1).ToList()
-                    Dim reportSoFar = st.Rows.Take(st.Processed).ToList()
+                    Dim n = i + 1, done = st.Processed
+                    Dim groupSoFar = LazyOf(Function() subset.Take(n).ToList())
+                    Dim reportSoFar = LazyOf(Function() st.Rows.Take(done).ToList())
                     For Each d In rb.Bands.OfType(Of DetailBand)()
-                        RenderBand(d, Context(row, groupSoFar), body, groupSoFar, reportSoFar)
+                        RenderBand(d, Context(row), body, groupSoFar, reportSoFar)
                     Next
                     For Each sub_ In rb.Bands.OfType(Of DetailReportBand)()
                         If sub_.Visible Then RenderBase(sub_, row, body)
@@ -160,10 +177,13 @@ Namespace DevExpress.XtraReports.UI
 
             Dim lvl = levels(index)
             For Each run In SplitRuns(subset, lvl.Fields)
-                Dim reportUpTo = st.Rows.Take(Math.Min(st.Rows.Count, st.Processed + run.Count)).ToList()
-                If lvl.Header IsNot Nothing Then RenderBand(lvl.Header, Context(run(0), run), body, run, reportUpTo)
+                Dim upTo = Math.Min(st.Rows.Count, st.Processed + run.Count)
+                Dim runRows = run
+                Dim groupAll = LazyOf(Function() runRows)
+                If lvl.Header IsNot Nothing Then RenderBand(lvl.Header, Context(run(0)), body, groupAll, LazyOf(Function() st.Rows.Take(upTo).ToList()))
                 RenderLevel(rb, st, levels, index + 1, run, body)
-                If lvl.Footer IsNot Nothing Then RenderBand(lvl.Footer, Context(run(run.Count - 1), run), body, run, st.Rows.Take(st.Processed).ToList())
+                Dim done = st.Processed
+                If lvl.Footer IsNot Nothing Then RenderBand(lvl.Footer, Context(run(run.Count - 1)), body, groupAll, LazyOf(Function() st.Rows.Take(done).ToList()))
             Next
         End Sub
 
@@ -172,12 +192,13 @@ Namespace DevExpress.XtraReports.UI
             If rows.Count = 0 Then Return result
             Dim cur As New List(Of Dictionary(Of String, Object)) From {rows(0)}
             For i = 1 To rows.Count - 1
-                Dim same = fields.All(Function(f) ReportExpression.CompareValues(FieldOf(rows(i), f.FieldName), FieldOf(cur(0), f.FieldName)) = 0)
+                Dim row = rows(i), head = cur(0)
+                Dim same = fields.All(Function(f) ReportExpression.CompareValues(FieldOf(row, f.FieldName), FieldOf(head, f.FieldName)) = 0)
                 If same Then
-                    cur.Add(rows(i))
+                    cur.Add(row)
                 Else
                     result.Add(cur)
-                    cur = New List(Of Dictionary(Of String, Object)) From {rows(i)}
+                    cur = New List(Of Dictionary(Of String, Object)) From {row}
                 End If
             Next
             result.Add(cur)
@@ -192,14 +213,15 @@ Namespace DevExpress.XtraReports.UI
             Public Align As Integer
         End Class
 
-        Private _groupRows As List(Of Dictionary(Of String, Object))
-        Private _reportRows As List(Of Dictionary(Of String, Object))
+        ' Rows that group / report summaries of the band being printed run over (built only when used).
+        Private _groupRows As Lazy(Of List(Of Dictionary(Of String, Object)))
+        Private _reportRows As Lazy(Of List(Of Dictionary(Of String, Object)))
 
-        Private Sub RenderBand(band As Band, ctx As EvalContext, body As List(Of String), Optional groupRows As List(Of Dictionary(Of String, Object)) = Nothing, Optional reportRows As List(Of Dictionary(Of String, Object)) = Nothing)
+        Private Sub RenderBand(band As Band, ctx As EvalContext, body As List(Of String), groupRows As Lazy(Of List(Of Dictionary(Of String, Object))), reportRows As Lazy(Of List(Of Dictionary(Of String, Object))))
             If band Is Nothing OrElse Not band.Visible Then Return
             If Not band.RaiseBeforePrint() OrElse Not band.Visible Then Return
-            _groupRows = If(groupRows, ctx.AggregateRows)
-            _reportRows = If(reportRows, ctx.AggregateRows)
+            _groupRows = groupRows
+            _reportRows = reportRows
             If band.PageBreak = PageBreak.BeforeBand Then body.Add(TextDocument.PageBreakMarker)
             Dim items As New List(Of Item)
             CollectItems(band.Controls, 0, 0, ctx, items, TypeOf band Is GroupBand)
@@ -210,8 +232,16 @@ Namespace DevExpress.XtraReports.UI
         Private Sub CollectItems(controls As XRControlCollection, offX As Single, offY As Single, ctx As EvalContext, items As List(Of Item), inGroup As Boolean)
             For Each c In controls.ToList()
                 If Not c.Visible Then Continue For
-                If Not c.RaiseBeforePrint() OrElse Not c.Visible Then Continue For
                 Dim x = offX + c.LocationFloat.X, y = offY + c.LocationFloat.Y
+                If TypeOf c Is XRLabel OrElse TypeOf c Is XRPageInfo OrElse TypeOf c Is XRBarCode Then
+                    Dim t = PrintText(c, ctx, inGroup)
+                    If t Is Nothing Then Continue For
+                    If TypeOf c Is XRBarCode AndAlso t <> "" Then t = "|| " & t & " ||"
+                    items.Add(New Item With {.X = x, .Y = y, .W = c.WidthF, .H = c.HeightF, .Text = t, .Align = TextLineComposer.AlignOf(c.TextAlignment)})
+                    If c.Controls.Count > 0 Then CollectItems(c.Controls, x, y, ctx, items, inGroup)
+                    Continue For
+                End If
+                If Not c.RaiseBeforePrint() OrElse Not c.Visible Then Continue For
                 If TypeOf c Is XRTable Then
                     Dim rows = c.Controls.OfType(Of XRTableRow)().ToList()
                     If rows.Count = 0 Then Continue For
@@ -227,8 +257,9 @@ Namespace DevExpress.XtraReports.UI
                         For ci = 0 To cells.Count - 1
                             Dim cw = CSng(tableW * weights(ci) / Math.Max(sumW, 0.0001))
                             Dim cell = cells(ci)
-                            If cell.Visible AndAlso cell.RaiseBeforePrint() AndAlso cell.Visible Then
-                                items.Add(New Item With {.X = cx, .Y = y + ri * rowH, .W = cw, .H = rowH, .Text = TextOf(cell, ctx, inGroup), .Align = TextLineComposer.AlignOf(cell.TextAlignment)})
+                            Dim ct = If(cell.Visible, PrintText(cell, ctx, inGroup), Nothing)
+                            If ct IsNot Nothing Then
+                                items.Add(New Item With {.X = cx, .Y = y + ri * rowH, .W = cw, .H = rowH, .Text = ct, .Align = TextLineComposer.AlignOf(cell.TextAlignment)})
                                 If cell.Controls.Count > 0 Then CollectItems(cell.Controls, cx, y + ri * rowH, ctx, items, inGroup)
                             End If
                             cx += cw
@@ -247,11 +278,6 @@ Namespace DevExpress.XtraReports.UI
                     Dim lines = DevExpress.XtraCharts.ChartText.TableLines(ch.Series, ch.DataSource, ch.DataMember)
                     items.Add(New Item With {.X = x, .Y = y, .W = Math.Max(c.WidthF, 2000), .H = c.HeightF, .Text = String.Join(vbLf, lines)})
                 Else
-                    Dim t = TextOf(c, ctx, inGroup)
-                    If TypeOf c Is XRBarCode AndAlso t <> "" Then t = "|| " & t & " ||"
-                    If TypeOf c Is XRLabel OrElse TypeOf c Is XRPageInfo OrElse TypeOf c Is XRBarCode OrElse t <> "" Then
-                        items.Add(New Item With {.X = x, .Y = y, .W = c.WidthF, .H = c.HeightF, .Text = t, .Align = TextLineComposer.AlignOf(c.TextAlignment)})
-                    End If
                     If c.Controls.Count > 0 Then CollectItems(c.Controls, x, y, ctx, items, inGroup)
                 End If
             Next
@@ -278,26 +304,41 @@ Namespace DevExpress.XtraReports.UI
             Return result
         End Function
 
-        ''' <summary>The text a control shows for the current row: summary, expression, binding, or its Text.</summary>
-        Private Function TextOf(c As XRControl, ctx As EvalContext, inGroup As Boolean) As String
-            Dim fmt = c.TextFormatString
+        ''' <summary>
+        ''' The text a control prints for the current row: its bound value goes into Text, then BeforePrint
+        ''' runs (it may change Text or Visible, or cancel). Nothing when the control does not print.
+        ''' </summary>
+        Private Function PrintText(c As XRControl, ctx As EvalContext, inGroup As Boolean) As String
             Dim pi = TryCast(c, XRPageInfo)
-            If pi IsNot Nothing Then Return BrickGraphics.PageInfoText(pi.PageInfo, fmt)
+            If pi Is Nothing Then
+                Dim bound = BoundText(c, ctx, inGroup)
+                If bound IsNot Nothing Then c.Text = bound
+            End If
+            If Not c.RaiseBeforePrint() OrElse Not c.Visible Then Return Nothing
+            If pi IsNot Nothing Then Return BrickGraphics.PageInfoText(pi.PageInfo, c.TextFormatString)
+            Return If(c.Text, "")
+        End Function
+
+        ''' <summary>The bound text of a control for the current row (summary, expression or binding); Nothing when unbound.</summary>
+        Private Function BoundText(c As XRControl, ctx As EvalContext, inGroup As Boolean) As String
+            Dim fmt = c.TextFormatString
 
             Dim lbl = TryCast(c, XRLabel)
             Dim summary = If(lbl IsNot Nothing, lbl.Summary, Nothing)
             Dim hasSummary = summary IsNot Nothing AndAlso summary.Running <> SummaryRunning.None
             If String.IsNullOrEmpty(fmt) AndAlso summary IsNot Nothing Then fmt = summary.FormatString
 
-            Dim aggCtx = ctx.WithRow(ctx.Row)
-            Select Case If(summary Is Nothing, SummaryRunning.None, summary.Running)
-                Case SummaryRunning.Group : aggCtx.AggregateRows = _groupRows
-                Case SummaryRunning.Report, SummaryRunning.Page : aggCtx.AggregateRows = _reportRows
-                Case Else : aggCtx.AggregateRows = If(inGroup, _groupRows, _reportRows)
-            End Select
-
             Dim textBinding = c.ExpressionBindings.LastOrDefault(Function(b) String.Equals(b.PropertyName, "Text", StringComparison.OrdinalIgnoreCase))
             Dim oldBinding = c.DataBindings.LastOrDefault(Function(b) String.Equals(b.PropertyName, "Text", StringComparison.OrdinalIgnoreCase))
+
+            Dim aggCtx = ctx.WithRow(ctx.Row)
+            If hasSummary OrElse (textBinding IsNot Nothing AndAlso ReportExpression.ContainsAggregate(textBinding.Expression)) Then
+                Select Case If(summary Is Nothing, SummaryRunning.None, summary.Running)
+                    Case SummaryRunning.Group : aggCtx.AggregateRows = _groupRows.Value
+                    Case SummaryRunning.Report, SummaryRunning.Page : aggCtx.AggregateRows = _reportRows.Value
+                    Case Else : aggCtx.AggregateRows = If(inGroup, _groupRows, _reportRows).Value
+                End Select
+            End If
             Dim value As Object
             If textBinding IsNot Nothing Then
                 Dim expr = textBinding.Expression
@@ -319,7 +360,7 @@ Namespace DevExpress.XtraReports.UI
                     End If
                 End If
             Else
-                Return If(c.Text, "")
+                Return Nothing
             End If
             Return FormatValue(value, fmt)
         End Function

@@ -103,7 +103,6 @@ Namespace DevExpress.XtraCharts
         Public Property ArgumentDataMember As String = ""
         Public ReadOnly Property ValueDataMembers As New ValueDataMemberCollection()
         Public Property CrosshairLabelPattern As String = ""
-        Public Property Visible As Boolean = True
 
         Public Sub New()
             Me.New("", ViewType.Bar)
@@ -204,7 +203,7 @@ Namespace DevExpress.XtraCharts
         End Function
 
         Public Shared Function TableLines(series As IEnumerable(Of Series), dataSource As Object, dataMember As String) As List(Of String)
-            Dim list = series.Where(Function(s) s.Visible).ToList()
+            Dim list = series.ToList()
             Dim args As New List(Of String)
             Dim values As New Dictionary(Of String, Dictionary(Of String, Double))
             For Each s In list
@@ -240,8 +239,6 @@ Namespace DevExpress.XtraCharts
         Public ReadOnly Property Series As New SeriesCollection()
         Public ReadOnly Property Legend As New Legend()
         Public ReadOnly Property BorderOptions As New BorderOptions()
-        Public Property DataSource As Object
-        Public Property DataMember As String = ""
 
         Public Sub New()
             DoubleBuffered = True
@@ -267,7 +264,7 @@ Namespace DevExpress.XtraCharts
 
         ''' <summary>The table the chart shows.</summary>
         Public Function GetTableLines() As List(Of String)
-            Return ChartText.TableLines(Series, DataSource, DataMember)
+            Return ChartText.TableLines(Series, Nothing, "")
         End Function
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
@@ -285,10 +282,6 @@ Namespace DevExpress.XtraCharts
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-            Invalidate()
-        End Sub
-
-        Public Sub RefreshData()
             Invalidate()
         End Sub
     End Class

@@ -36,9 +36,7 @@ Namespace DevExpress.XtraPivotGrid
         Public Property Area As PivotArea = PivotArea.FilterArea
         Public Property AreaIndex As Integer
         Public Property Caption As String = ""
-        Public Property Name As String = ""
         Public Property Width As Integer = 100
-        Public Property Visible As Boolean = True
         Public Property SummaryType As DevExpress.Data.PivotGrid.PivotSummaryType = DevExpress.Data.PivotGrid.PivotSummaryType.Sum
         Public ReadOnly Property CellFormat As New FormatInfo()
         Public ReadOnly Property ValueFormat As New FormatInfo()
@@ -89,8 +87,6 @@ Namespace DevExpress.XtraPivotGrid
 
     Partial Public Class PivotGridAppearances
         Public ReadOnly Property FocusedCell As New AppearanceObject()
-        Public ReadOnly Property Cell As New AppearanceObject()
-        Public ReadOnly Property FieldValue As New AppearanceObject()
     End Class
 
     Partial Public Class PivotGridCustomFieldSortEventArgs
@@ -136,11 +132,6 @@ Namespace DevExpress.XtraPivotGrid
         Friend Sub New(rows As IEnumerable(Of Dictionary(Of String, Object)))
             _rows = rows.Select(Function(r) New PivotDrillDownDataRow(r)).ToList()
         End Sub
-        Public ReadOnly Property RowCount As Integer
-            Get
-                Return _rows.Count
-            End Get
-        End Property
         Default Public ReadOnly Property Item(index As Integer) As PivotDrillDownDataRow
             Get
                 Return _rows(index)
@@ -177,7 +168,6 @@ Namespace DevExpress.XtraPivotGrid
     Partial Public Class PivotCustomDrawCellEventArgs
         Inherits PivotCellEventArgs
         Public ReadOnly Property Appearance As AppearanceObject
-        Public Property Handled As Boolean
         Friend Sub New(keys As Dictionary(Of PivotGridField, Object), rows As List(Of Dictionary(Of String, Object)), value As Object, dataField As PivotGridField, appearance As AppearanceObject)
             MyBase.New(keys, rows, value, dataField)
             Me.Appearance = appearance
@@ -189,7 +179,6 @@ Namespace DevExpress.XtraPivotGrid
         Public ReadOnly Property Field As PivotGridField
         Public ReadOnly Property Value As Object
         Public ReadOnly Property Appearance As AppearanceObject
-        Public Property Handled As Boolean
         Friend Sub New(field As PivotGridField, value As Object, appearance As AppearanceObject)
             Me.Field = field : Me.Value = value : Me.Appearance = appearance
         End Sub
@@ -210,6 +199,8 @@ Namespace DevExpress.XtraPivotGrid
         Private _cellMap As New List(Of Tuple(Of Integer, PivotGridField))
         Private _rows As New List(Of Dictionary(Of String, Object))
         Private _hasGrandRow As Boolean
+        ' Source rows by "row key|column key" (an empty key part stands for all values: totals).
+        Private _index As New Dictionary(Of String, List(Of Dictionary(Of String, Object)))
 
         Public ReadOnly Property Fields As New PivotGridFieldCollection()
         Public ReadOnly Property OptionsView As New PivotGridOptionsView()
@@ -281,12 +272,18 @@ Namespace DevExpress.XtraPivotGrid
                                  End Function).ToArray()
         End Function
 
-        Private Shared Function SameKey(a As Object(), b As Object()) As Boolean
-            For i = 0 To a.Length - 1
-                If DevExpress.XtraReports.UI.ReportExpression.CompareValues(a(i), b(i)) <> 0 Then Return False
-            Next
-            Return True
+        Private Shared Function KeyText(k As Object()) As String
+            Return "#" & String.Join(ChrW(31), k.Select(Function(v) DevExpress.XtraReports.UI.ReportExpression.ToText(v)))
         End Function
+
+        Private Sub AddToIndex(key As String, row As Dictionary(Of String, Object))
+            Dim list As List(Of Dictionary(Of String, Object)) = Nothing
+            If Not _index.TryGetValue(key, list) Then
+                list = New List(Of Dictionary(Of String, Object))
+                _index(key) = list
+            End If
+            list.Add(row)
+        End Sub
 
         Private Function DisplayText(f As PivotGridField, v As Object) As String
             Dim text = f.ValueFormat.GetDisplayText(v)
@@ -316,25 +313,33 @@ Namespace DevExpress.XtraPivotGrid
         End Function
 
         Private Function RowsFor(rowIndex As Integer, colIndex As Integer) As List(Of Dictionary(Of String, Object))
-            Return _rows.Where(Function(r) (rowIndex < 0 OrElse SameKey(KeyOf(r, _rowFields), _rowKeys(rowIndex))) AndAlso
-                                            (colIndex < 0 OrElse SameKey(KeyOf(r, _colFields), _colKeys(colIndex)))).ToList()
+            Dim key = If(rowIndex < 0, "", KeyText(_rowKeys(rowIndex))) & "|" & If(colIndex < 0, "", KeyText(_colKeys(colIndex)))
+            Dim list As List(Of Dictionary(Of String, Object)) = Nothing
+            If _index.TryGetValue(key, list) Then Return list
+            Return New List(Of Dictionary(Of String, Object))
         End Function
 
         ''' <summary>Recomputes the summaries from DataSource and refills the grid.</summary>
         Public Sub RefreshData()
             _rows = If(DevExpress.StandinRows.GetRows(_dataSource, ""), New List(Of Dictionary(Of String, Object)))
-            Dim visible = Fields.Where(Function(f) f.Visible).ToList()
+            Dim visible = Fields.ToList()
             _rowFields = visible.Where(Function(f) f.Area = PivotArea.RowArea).OrderBy(Function(f) f.AreaIndex).ToList()
             _colFields = visible.Where(Function(f) f.Area = PivotArea.ColumnArea).OrderBy(Function(f) f.AreaIndex).ToList()
             _dataFields = visible.Where(Function(f) f.Area = PivotArea.DataArea).OrderBy(Function(f) f.AreaIndex).ToList()
 
             _rowKeys = New List(Of Object())
             _colKeys = New List(Of Object())
+            _index = New Dictionary(Of String, List(Of Dictionary(Of String, Object)))
+            Dim seenRow As New HashSet(Of String), seenCol As New HashSet(Of String)
             For Each r In _rows
-                Dim rk = KeyOf(r, _rowFields)
-                If Not _rowKeys.Any(Function(k) SameKey(k, rk)) Then _rowKeys.Add(rk)
-                Dim ck = KeyOf(r, _colFields)
-                If Not _colKeys.Any(Function(k) SameKey(k, ck)) Then _colKeys.Add(ck)
+                Dim rk = KeyOf(r, _rowFields), ck = KeyOf(r, _colFields)
+                Dim rt = KeyText(rk), ct = KeyText(ck)
+                If seenRow.Add(rt) Then _rowKeys.Add(rk)
+                If seenCol.Add(ct) Then _colKeys.Add(ck)
+                AddToIndex(rt & "|" & ct, r)
+                AddToIndex(rt & "|", r)
+                AddToIndex("|" & ct, r)
+                AddToIndex("|", r)
             Next
             _rowKeys.Sort(Function(a, b) KeyCompare(_rowFields, a, b))
             _colKeys.Sort(Function(a, b) KeyCompare(_colFields, a, b))
@@ -351,7 +356,8 @@ Namespace DevExpress.XtraPivotGrid
             For ci = 0 To _colKeys.Count - 1 + If(showGrandColumn, 1, 0)
                 Dim colCaption As String
                 If ci < _colKeys.Count Then
-                    colCaption = String.Join(" | ", _colFields.Select(Function(f, i) DisplayText(f, _colKeys(ci)(i))))
+                    Dim key = _colKeys(ci)
+                    colCaption = String.Join(" | ", _colFields.Select(Function(f, i) DisplayText(f, key(i))))
                 Else
                     colCaption = "Grand Total"
                 End If

@@ -24,8 +24,6 @@ Namespace DevExpress.XtraReports.Parameters
         Public Property Type As Type = GetType(String)
         Public Property Visible As Boolean = True
         Public Property ValueInfo As String = ""
-        Public Property MultiValue As Boolean
-        Public Property AllowNull As Boolean
 
         ''' <summary>The value; unset it is ValueInfo converted to Type, or the type's empty value.</summary>
         Public Property Value As Object
@@ -112,43 +110,17 @@ Namespace DevExpress.XtraReports.UI
         BackSlant = 3
     End Enum
 
-    Public Enum FieldType
-        None = 0
-        [String] = 1
-        DateTime = 2
-        TimeSpan = 3
-        [Byte] = 4
-        Int16 = 5
-        Int32 = 6
-        Float = 7
-        [Double] = 8
-        [Decimal] = 9
-        [Boolean] = 10
-        Guid = 11
-        [Object] = 12
-    End Enum
-
     Partial Public Class StylePriority
         Public Property UseFont As Boolean = True
         Public Property UseTextAlignment As Boolean = True
-        Public Property UseBorders As Boolean = True
-        Public Property UseBorderColor As Boolean = True
-        Public Property UseBorderWidth As Boolean = True
         Public Property UseBackColor As Boolean = True
         Public Property UseForeColor As Boolean = True
-        Public Property UsePadding As Boolean = True
-        Public Property UseBorderDashStyle As Boolean = True
     End Class
 
     Partial Public Class ExpressionBinding
         Public Property EventName As String = "BeforePrint"
         Public Property PropertyName As String = ""
         Public Property Expression As String = ""
-        Public Sub New()
-        End Sub
-        Public Sub New(propertyName As String, expression As String)
-            Me.PropertyName = propertyName : Me.Expression = expression
-        End Sub
         Public Sub New(eventName As String, propertyName As String, expression As String)
             Me.EventName = eventName : Me.PropertyName = propertyName : Me.Expression = expression
         End Sub
@@ -198,16 +170,11 @@ Namespace DevExpress.XtraReports.UI
         Public Property IgnoreNullValues As Boolean
         Public Sub New()
         End Sub
-        Public Sub New(running As SummaryRunning, func As SummaryFunc, formatString As String)
-            Me.Running = running : Me.Func = func : Me.FormatString = If(formatString, "")
-        End Sub
     End Class
 
     Partial Public Class GroupField
         Public Property FieldName As String = ""
         Public Property SortOrder As XRColumnSortOrder = XRColumnSortOrder.Ascending
-        Public Sub New()
-        End Sub
         Public Sub New(fieldName As String)
             Me.FieldName = fieldName
         End Sub
@@ -230,13 +197,8 @@ Namespace DevExpress.XtraReports.UI
         Public Property Name As String = ""
         Public Property Expression As String = ""
         Public Property DataMember As String = ""
-        Public Property DataSource As Object
         Public Property DisplayName As String = ""
-        Public Property FieldType As FieldType = FieldType.None
         Public Sub New()
-        End Sub
-        Public Sub New(dataMember As String, name As String, expression As String)
-            Me.DataMember = dataMember : Me.Name = name : Me.Expression = expression
         End Sub
     End Class
 
@@ -347,7 +309,6 @@ Namespace DevExpress.XtraReports.UI
         Public Property BorderColor As Color = Color.Empty
         Public Property BorderWidth As Single = 1
         Public Property Borders As BorderSide = BorderSide.None
-        Public Property BorderDashStyle As DXDashStyle = DXDashStyle.Solid
         Public Property Padding As PaddingInfo
         Public Property TextAlignment As TextAlignment = TextAlignment.TopLeft
         Public Property CanGrow As Boolean = True
@@ -357,7 +318,6 @@ Namespace DevExpress.XtraReports.UI
         Public Property KeepTogether As Boolean
         Public Property StyleName As String = ""
         Public Property TextFormatString As String = ""
-        Public Property Tag As Object
         Public ReadOnly Property StylePriority As New StylePriority()
         Public ReadOnly Property ExpressionBindings As New ExpressionBindingCollection()
         Public ReadOnly Property DataBindings As New XRBindingCollection()
@@ -453,8 +413,6 @@ Namespace DevExpress.XtraReports.UI
     Partial Public Class XRLabel
         Inherits XRControl
         Public Property Summary As XRSummary
-        Public Property AutoWidth As Boolean
-        Public Property Angle As Single
     End Class
 
     Partial Public Class XRTableCell
@@ -478,7 +436,6 @@ Namespace DevExpress.XtraReports.UI
                 _weight = value
             End Set
         End Property
-        Public Property RowSpan As Integer = 1
     End Class
 
     Partial Public Class XRTableRow
@@ -498,31 +455,22 @@ Namespace DevExpress.XtraReports.UI
                 Return New XRTypedControlList(Of XRTableRow)(Controls)
             End Get
         End Property
-        Public Sub BeginInit()
-        End Sub
-        Public Sub EndInit()
-        End Sub
-        Public Sub AdjustSize()
-        End Sub
     End Class
 
     Partial Public Class XRLine
         Inherits XRControl
         Public Property LineStyle As DXDashStyle = DXDashStyle.Solid
         Public Property LineDirection As LineDirection = LineDirection.Horizontal
-        Public Property LineWidth As Single = 1
     End Class
 
     Partial Public Class XRPageInfo
         Inherits XRControl
         Public Property PageInfo As DevExpress.XtraPrinting.PageInfo = DevExpress.XtraPrinting.PageInfo.NumberOfTotal
-        Public Property StartPageNumber As Integer = 1
     End Class
 
     Partial Public Class XRPictureBox
         Inherits XRControl
         Public Property Image As Image
-        Public Property ImageUrl As String = ""
         Public Property Sizing As ImageSizeMode = ImageSizeMode.Normal
     End Class
 
@@ -530,8 +478,6 @@ Namespace DevExpress.XtraReports.UI
         Inherits XRControl
         Public Property Symbology As DevExpress.XtraPrinting.BarCode.BarCodeGeneratorBase
         Public Property AutoModule As Boolean
-        Public Property [Module] As Single = 2
-        Public Property ShowText As Boolean = True
     End Class
 
     Partial Public Class XRPanel
@@ -591,7 +537,6 @@ Namespace DevExpress.XtraReports.UI
     Partial Public Class DetailBand
         Inherits Band
         Public ReadOnly Property SortFields As New GroupFieldCollection()
-        Public Property KeepTogetherWithDetailReports As Boolean
     End Class
 
     Partial Public Class GroupBand
@@ -635,7 +580,6 @@ Namespace DevExpress.XtraReports.UI
         Public ReadOnly Property Bands As BandCollection
         Public Property DataSource As Object
         Public Property DataMember As String = ""
-        Public Property FilterString As String = ""
         Public Sub New()
             Bands = New BandCollection(Me)
         End Sub
@@ -674,8 +618,6 @@ Namespace DevExpress.XtraReports.UI
         Public Property RequestParameters As Boolean = True
         Public Property Version As String = ""
         Public Property ScriptLanguage As DevExpress.XtraReports.ScriptLanguage
-        Public Property ShowPrintMarginsWarning As Boolean = True
-        Public Property ShowPrintStatusDialog As Boolean = True
 
         ''' <summary>The pages rendered by the last CreateDocument (text lines per page).</summary>
         Public ReadOnly Property RenderedDocument As TextDocument
