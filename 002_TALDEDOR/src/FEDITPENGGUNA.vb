@@ -271,7 +271,7 @@ Public Class FEDITPENGGUNA
 
             ' After an insert, sqlReader points at the insert's reader, which has no rows. That
             ' keeps this branch to codes that already existed.
-            If sqlReader.HasRows Then
+            If sqlReader IsNot Nothing AndAlso sqlReader.HasRows Then
                 If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
                     sqlReader.Close()
                 End If

@@ -332,6 +332,7 @@ Public Class FLISTORDERPEMBELIAN
         FPembelianEdit.Show()
         FPembelianEdit.txtkodepo.Text = GridView1.GetFocusedDataRow("kodepo").ToString()
         FPembelianEdit.lookupsupplier.Text = GridView1.GetFocusedDataRow("namasupplier").ToString
+        FPembelianEdit.LoadOrderPembelian(GridView1.GetFocusedDataRow("kodepo").ToString())
 
     End Sub
 

@@ -441,7 +441,7 @@ Partial Public Class FPembayaranHutangEdit2
                 TextEdit2.Text = subtotal
             Next
 
-            TextEdit5.Text = CDec(TextEdit2.Text) - CDec(TextEdit3.Text) - CDec(TextEdit4.Text)
+            TextEdit5.Text = toDecimal(TextEdit2.Text) - toDecimal(TextEdit3.Text) - toDecimal(TextEdit4.Text)
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
         End Try

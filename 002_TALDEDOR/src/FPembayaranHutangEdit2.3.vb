@@ -472,12 +472,12 @@ Partial Public Class FPembayaranHutangEdit2
                 If kodeAkunBayar = "" Then kodeAkunBayar = kode_akun_kas
                 If kodeAkunBg = "" AndAlso Not retur Then kodeAkunBg = kodeAkunBayar
                 Dim supplier As String = Convert.ToString(GridView1.GetRowCellValue(i, colSupplier)).Trim()
-                Dim tanggalFaktur As Object = GridView1.GetRowCellValue(i, colTanggalFaktur)
+                Dim tanggalFaktur As Date = KeTanggal(GridView1.GetRowCellValue(i, colTanggalFaktur), tanggal)
 
                 Using cmd As New MySqlCommand("insert into trphdetail(kodeph, kodepi, tanggal, namasupplier, totalbayar, bayar, potongan, returan, kodeakun, kodeakunbayar, status, DLT) values(@kodeph, @kodepi, @tanggal, @namasupplier, @totalbayar, @bayar, @potongan, @returan, @kodeakun, @kodeakunbayar, @status, '0')", sqlConnection, trans)
                     cmd.Parameters.AddWithValue("@kodeph", kodePh)
                     cmd.Parameters.AddWithValue("@kodepi", kodePi)
-                    cmd.Parameters.AddWithValue("@tanggal", If(tanggalFaktur Is Nothing OrElse IsDBNull(tanggalFaktur), CObj(tanggal), tanggalFaktur))
+                    cmd.Parameters.AddWithValue("@tanggal", tanggalFaktur)
                     cmd.Parameters.AddWithValue("@namasupplier", If(supplier = "", SearchLookUpEdit1.Text, supplier))
                     cmd.Parameters.AddWithValue("@totalbayar", If(retur, nominal, toDecimal(GridView1.GetRowCellValue(i, colTotalBayar))))
                     cmd.Parameters.AddWithValue("@bayar", nominal)
@@ -539,6 +539,18 @@ Partial Public Class FPembayaranHutangEdit2
         Finally
             TutupDB()
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Grid dates read through Koneksi's connection (AllowZeroDateTime) arrive as MySqlDateTime,
+    ''' which a command parameter would store as a zero date; they are turned into Date here.
+    ''' Empty or unreadable values give the fallback.
+    ''' </summary>
+    Friend Shared Function KeTanggal(nilai As Object, cadangan As Date) As Date
+        If TypeOf nilai Is Date Then Return CDate(nilai)
+        Dim hasil As Date
+        If nilai IsNot Nothing AndAlso Not IsDBNull(nilai) AndAlso Date.TryParse(Convert.ToString(nilai), hasil) AndAlso hasil.Year > 1 Then Return hasil
+        Return cadangan
     End Function
 
     ''' <summary>

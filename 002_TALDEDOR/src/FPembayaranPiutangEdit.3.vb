@@ -464,13 +464,13 @@ Partial Public Class FPembayaranPiutangEdit
                 Dim kodeAkunBayar As String = Convert.ToString(GridView1.GetRowCellValue(i, colKodeAkunBayar)).Trim()
                 If kodeAkunBg = "" AndAlso Not retur Then kodeAkunBg = kodeAkunBayar
                 Dim pelanggan As String = Convert.ToString(GridView1.GetRowCellValue(i, colPelanggan)).Trim()
-                Dim tanggalFaktur As Object = GridView1.GetRowCellValue(i, colTanggalFaktur)
+                Dim tanggalFaktur As Date = FPembayaranHutangEdit2.KeTanggal(GridView1.GetRowCellValue(i, colTanggalFaktur), tanggal)
                 Dim totalFaktur As Decimal = toDecimal(GridView1.GetRowCellValue(i, colTotalBayar))
 
                 Using cmd As New MySqlCommand(sqlDetail, sqlConnection, trans)
                     cmd.Parameters.AddWithValue("@kodesh", kodeSh)
                     cmd.Parameters.AddWithValue("@kodesi", kodeSi)
-                    cmd.Parameters.AddWithValue("@tanggal", If(tanggalFaktur Is Nothing OrElse IsDBNull(tanggalFaktur), CObj(tanggal), tanggalFaktur))
+                    cmd.Parameters.AddWithValue("@tanggal", tanggalFaktur)
                     cmd.Parameters.AddWithValue("@namapelanggan", If(pelanggan = "", SearchLookUpEdit1.Text, pelanggan))
                     cmd.Parameters.AddWithValue("@totalfaktur", If(retur, Math.Abs(totalFaktur), totalFaktur))
                     cmd.Parameters.AddWithValue("@returan", If(retur, Math.Abs(nominal), 0D))

@@ -337,41 +337,7 @@ Partial Public Class FPembelianEdit
                 End Using
             End Using
 
-            GridView1.BeginUpdate()
-            Try
-                ' Rows are deleted from the end so the remaining indexes stay valid.
-                For i As Integer = GridView1.RowCount - 1 To 0 Step -1
-                    GridView1.DeleteRow(i)
-                Next
-                For Each dr As DataRow In dt.Rows
-                    ' Each row is added and focused, then committed with UpdateCurrentRow before
-                    ' the next one is added.
-                    GridView1.AddNewRow()
-                    Dim hnd As Integer = GridView1.FocusedRowHandle
-                    GridView1.SetRowCellValue(hnd, "KodeBarang", dr("kodebarang"))
-                    GridView1.SetRowCellValue(hnd, CLNamaBarang, dr("kodebarang"))
-                    GridView1.SetRowCellValue(hnd, CLQty, dr("qty"))
-                    GridView1.SetRowCellValue(hnd, CLSatuan, dr("satuan"))
-                    GridView1.SetRowCellValue(hnd, CLHargaSatuan, dr("hargasatuan"))
-                    GridView1.SetRowCellValue(hnd, CLDisk1, dr("diskon1"))
-                    GridView1.SetRowCellValue(hnd, CLDisk2, dr("diskon2"))
-                    GridView1.SetRowCellValue(hnd, CLDisk3, dr("diskon3"))
-                    GridView1.SetRowCellValue(hnd, CLPotongan, dr("potongan"))
-                    ' Stored line total and tax are loaded as saved, not recomputed per line.
-                    GridView1.SetRowCellValue(hnd, CLHargaTotal, dr("hargatotal"))
-                    GridView1.SetRowCellValue(hnd, CLPPN, dr("ppn"))
-                    GridView1.SetRowCellValue(hnd, CLPajakDetail, dr("pajakdetail"))
-                    GridView1.SetRowCellValue(hnd, CLKodeAkunPenjualan, dr("kodeakunpenjualan"))
-                    GridView1.SetRowCellValue(hnd, CLKodeAkunHPP, dr("kodeakunhpp"))
-                    GridView1.SetRowCellValue(hnd, CLKodeAkunPersediaan, dr("kodeakunpersediaan"))
-                    GridView1.SetRowCellValue(hnd, CLKonversi, dr("konversi"))
-                    GridView1.SetRowCellValue(hnd, CLLokasi, dr("kodelokasi"))
-                    GridView1.UpdateCurrentRow()
-                Next
-            Finally
-                ' EndUpdate sits in Finally so the grid repaints even when a row fails.
-                GridView1.EndUpdate()
-            End Try
+            IsiBarisDetail(dt)
             KalkulasiTotal()
             LoadInfoSupplierHutang()
         Catch ex As Exception
@@ -386,6 +352,47 @@ Partial Public Class FPembelianEdit
             End Try
             isInternalChange = False
             loadingData = False
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the grid lines with the given detail rows (trpidetail or trpodetail columns).
+    ''' </summary>
+    Private Sub IsiBarisDetail(ByVal dt As DataTable)
+        GridView1.BeginUpdate()
+        Try
+            ' Rows are deleted from the end so the remaining indexes stay valid.
+            For i As Integer = GridView1.RowCount - 1 To 0 Step -1
+                GridView1.DeleteRow(i)
+            Next
+            For Each dr As DataRow In dt.Rows
+                ' Each row is added and focused, then committed with UpdateCurrentRow before
+                ' the next one is added.
+                GridView1.AddNewRow()
+                Dim hnd As Integer = GridView1.FocusedRowHandle
+                GridView1.SetRowCellValue(hnd, "KodeBarang", dr("kodebarang"))
+                GridView1.SetRowCellValue(hnd, CLNamaBarang, dr("kodebarang"))
+                GridView1.SetRowCellValue(hnd, CLQty, dr("qty"))
+                GridView1.SetRowCellValue(hnd, CLSatuan, dr("satuan"))
+                GridView1.SetRowCellValue(hnd, CLHargaSatuan, dr("hargasatuan"))
+                GridView1.SetRowCellValue(hnd, CLDisk1, dr("diskon1"))
+                GridView1.SetRowCellValue(hnd, CLDisk2, dr("diskon2"))
+                GridView1.SetRowCellValue(hnd, CLDisk3, dr("diskon3"))
+                GridView1.SetRowCellValue(hnd, CLPotongan, dr("potongan"))
+                ' Stored line total and tax are loaded as saved, not recomputed per line.
+                GridView1.SetRowCellValue(hnd, CLHargaTotal, dr("hargatotal"))
+                GridView1.SetRowCellValue(hnd, CLPPN, dr("ppn"))
+                GridView1.SetRowCellValue(hnd, CLPajakDetail, dr("pajakdetail"))
+                GridView1.SetRowCellValue(hnd, CLKodeAkunPenjualan, dr("kodeakunpenjualan"))
+                GridView1.SetRowCellValue(hnd, CLKodeAkunHPP, dr("kodeakunhpp"))
+                GridView1.SetRowCellValue(hnd, CLKodeAkunPersediaan, dr("kodeakunpersediaan"))
+                GridView1.SetRowCellValue(hnd, CLKonversi, dr("konversi"))
+                GridView1.SetRowCellValue(hnd, CLLokasi, dr("kodelokasi"))
+                GridView1.UpdateCurrentRow()
+            Next
+        Finally
+            ' EndUpdate sits in Finally so the grid repaints even when a row fails.
+            GridView1.EndUpdate()
         End Try
     End Sub
 

@@ -138,4 +138,44 @@ Partial Public Class FPembelianEdit
         Koneksi.ShowJurnalTransaksiForm(Me, txtkodepo.Text, "trpiheader", "kodepi")
     End Sub
 
+    ''' <summary>
+    ''' KE PEMBELIAN (FLISTORDERPEMBELIAN) hands an order to this form after putting its code in
+    ''' txtkodepo: the order's supplier and lines are copied in, to be checked and saved as the invoice.
+    ''' </summary>
+    Public Sub LoadOrderPembelian(ByVal kodePo As String)
+        Dim dt As New DataTable()
+        Dim kodeSupplier As Object = Nothing
+        Try
+            bukaDB()
+            Using cmd As New MySqlCommand("SELECT kodesupplier FROM trpoheader WHERE kodepo=@kode", sqlConnection)
+                cmd.Parameters.AddWithValue("@kode", kodePo)
+                kodeSupplier = cmd.ExecuteScalar()
+            End Using
+            Using cmd As New MySqlCommand("SELECT kodebarang, qty, satuan, hargasatuan, diskon1, diskon2, diskon3, potongan, hargatotal, ppn, pajakdetail, kodeakunpenjualan, kodeakunhpp, kodeakunpersediaan, konversi, kodelokasi FROM trpodetail WHERE kodepo=@kode ORDER BY urutan", sqlConnection)
+                cmd.Parameters.AddWithValue("@kode", kodePo)
+                Using da As New MySqlDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message)
+            Exit Sub
+        Finally
+            Try
+                TutupDB()
+            Catch
+            End Try
+        End Try
+        If kodeSupplier IsNot Nothing AndAlso Not IsDBNull(kodeSupplier) Then lookupsupplier.EditValue = kodeSupplier.ToString()
+        loadingData = True
+        isInternalChange = True
+        Try
+            IsiBarisDetail(dt)
+        Finally
+            isInternalChange = False
+            loadingData = False
+        End Try
+        KalkulasiTotal()
+    End Sub
+
 End Class

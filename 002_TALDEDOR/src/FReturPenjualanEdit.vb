@@ -107,7 +107,7 @@ Partial Public Class FReturPenjualanEdit
         Return LicenseManager.UsageMode = LicenseUsageMode.Designtime OrElse (Me.Site IsNot Nothing AndAlso Me.Site.DesignMode)
     End Function
 
-    Private Sub FReturPenjualanEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FReturPenjualanEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If IsInDesigner() Then Exit Sub
         If statusreturpenjualan = "NEW" Then KodeOtomatisReturPenjualan()
         RemoveEditWatermark()
@@ -150,7 +150,7 @@ Partial Public Class FReturPenjualanEdit
         Return False
     End Function
 
-    Private Sub FReturPenjualanEdit_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FReturPenjualanEdit_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Once the user has confirmed, any later FormClosing skips the prompt. The flag is never
         ' reset.
         If IsInDesigner() OrElse isCloseConfirmed Then Return

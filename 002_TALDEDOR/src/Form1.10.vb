@@ -744,8 +744,20 @@ Partial Public Class Form1
         Me.OpenIfAllowed(Of FJABARKANSTOCK)("STOCK SISA DO", True, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' LIST DO opens the DO form. Its DO stock list (FLISTPERSEDIAANDO) reads the customer from
+    ''' FEDITDO's default instance, so that instance is the one shown.
+    ''' </summary>
     Private Sub BarButtonItem26_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem26.ItemClick
-        Me.OpenIfAllowed(Of FLISTPERSEDIAANDO)("LIST DO", True, Nothing)
+        Dim allowed As Boolean = False
+        If Not String.Equals(If(HAKAKSES.Caption, "").Trim(), "OWNER", StringComparison.OrdinalIgnoreCase) AndAlso
+           Not (_hakForms IsNot Nothing AndAlso _hakForms.TryGetValue("LIST DO", allowed) AndAlso allowed) Then
+            MsgBox("Akses ke 'LIST DO' tidak diizinkan.", MsgBoxStyle.Exclamation, Nothing)
+            Exit Sub
+        End If
+        FEDITDO.MdiParent = Me
+        FEDITDO.Show()
+        FEDITDO.BringToFront()
     End Sub
 
     Private Sub BarButtonItem32_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem32.ItemClick

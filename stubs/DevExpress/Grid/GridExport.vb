@@ -32,6 +32,14 @@ Namespace DevExpress.XtraGrid
         Public Sub ShowPreview(owner As Control, view As ColumnView)
             If view Is Nothing Then Return
             Dim snap = Snapshot(view)
+            ' The rows as text lines, read back by runs through TextDocument.LastPreviewed.
+            Dim doc As New DevExpress.XtraPrinting.TextDocument With {.Title = "Print Preview"}
+            Dim lines As New List(Of String) From {String.Join(" | ", snap.Item1.Select(Function(c) c.Caption))}
+            lines.AddRange(snap.Item2.Select(Function(r) String.Join(" | ", r)))
+            lines.Add(FooterText(view))
+            doc.Pages.Add(lines)
+            DevExpress.XtraPrinting.TextDocument.LastPreviewed = doc
+            If DevExpress.XtraPrinting.TextDocument.SuppressPreviewWindow Then Return
             Dim f As New Form() With {.Text = "Print Preview", .Width = 1000, .Height = 650, .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
             Dim dgv As New DataGridView() With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
                                                 .RowHeadersVisible = False, .BackgroundColor = Color.White, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.DisplayedCells}

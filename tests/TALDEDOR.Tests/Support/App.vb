@@ -11,6 +11,8 @@ Public NotInheritable Class App
     Public Shared Sub Open(Optional fresh As Boolean = False)
         ' The database and the program's modules are first touched on the UI thread, as in the program.
         Ui.Run(AddressOf TestDb.EnsureReady)
+        ' Previews are read from the stand-in's rendered pages instead of waiting on a modal preview window.
+        DevExpress.XtraPrinting.TextDocument.SuppressPreviewWindow = True
         If fresh Then Close()
         Ui.Run(Sub()
                    If Not Main.Visible Then Main.Show()
