@@ -411,7 +411,14 @@ Partial Public Class FPembayaranHutangEdit2
             PopupHelper.Show("Belum ada nota yang dibayar.")
             Return False
         End If
-        If statuspembayaranhutang = "NEW" AndAlso IsPembayaranHutangTersimpan(TextEdit1.Text) Then kodeotomatis()
+        ' A new payment never overwrites a saved one: a code taken meanwhile is drawn again.
+        If statuspembayaranhutang = "NEW" AndAlso IsPembayaranHutangTersimpan(TextEdit1.Text) Then
+            kodeotomatis()
+            If IsPembayaranHutangTersimpan(TextEdit1.Text) Then
+                PopupHelper.Show("Nomor pembayaran " & TextEdit1.Text & " sudah dipakai.")
+                Return False
+            End If
+        End If
 
         checkdenganbg()
         Dim potonganBaris As Dictionary(Of Integer, Decimal) = HitungAlokasiPotonganPerBaris()

@@ -397,7 +397,14 @@ Partial Public Class FPembayaranPiutangEdit
             PopupHelper.Show("RTP tersebut sudah dipakai di pelunasan lain.")
             Return False
         End If
-        If statuspembayaranpiutang = "NEW" AndAlso IsPembayaranPiutangTersimpan(TextEdit1.Text) Then kodeotomatis()
+        ' A new receipt never overwrites a saved one: a code taken meanwhile is drawn again.
+        If statuspembayaranpiutang = "NEW" AndAlso IsPembayaranPiutangTersimpan(TextEdit1.Text) Then
+            kodeotomatis()
+            If IsPembayaranPiutangTersimpan(TextEdit1.Text) Then
+                PopupHelper.Show("Nomor pembayaran " & TextEdit1.Text & " sudah dipakai.")
+                Return False
+            End If
+        End If
         EnsureKolomBiayaHeaderPembayaranPiutang()
 
         checkdenganbg()

@@ -319,6 +319,15 @@ Partial Public Class FPenjualanEdit
                 End Using
             End Using
 
+            ' An invoice being edited is already in the customer's receivable; its new total replaces it.
+            If statuspembelian <> "NEW" AndAlso Not String.IsNullOrWhiteSpace(txtkodepo.Text) Then
+                Using cmd As New MySqlCommand("select ifnull(sum(Sisa),0) from vwlistpiutang where KodeSi = @kodesi and kodepelanggan = @kodepelanggan", sqlConnection)
+                    cmd.Parameters.AddWithValue("@kodesi", txtkodepo.Text.Trim())
+                    cmd.Parameters.AddWithValue("@kodepelanggan", lookupsupplier.EditValue.ToString)
+                    piutang -= CDec(cmd.ExecuteScalar())
+                End Using
+            End If
+
             If saldolimit = 0D Then
                 Return True
             End If

@@ -65,7 +65,11 @@ Public NotInheritable Class Ui
                 If _answers.Count > 0 Then answer = _answers.Dequeue()
             End SyncLock
             If answer = DialogResult.None Then
-                answer = If(f.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes), DialogResult.Yes, DialogResult.OK)
+                ' Mono's box keeps its buttons in msgbox_buttons (its Yes button carries no DialogResult).
+                Dim kinds As FieldInfo = f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Dim hasYes As Boolean = If(kinds IsNot Nothing, {MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel}.Contains(CType(kinds.GetValue(f), MessageBoxButtons)),
+                                           f.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes))
+                answer = If(hasYes, DialogResult.Yes, DialogResult.OK)
             End If
             f.DialogResult = answer
         Next

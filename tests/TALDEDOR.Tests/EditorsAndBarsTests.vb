@@ -1,0 +1,245 @@
+Imports System.Reflection
+
+' Jobs that rest on the DevExpress stand-in's editors, bars, ribbon and nav bar, driven through the
+' program's own forms as the user sees them (ribbon tabs, bar buttons, nav links, lookup drop-downs).
+Public Class EditorsAndBarsTests
+
+    ' The ToolStrip items under a control that the user can see (Available), e.g. bar buttons, ribbon buttons.
+    Private Shared Function Shown(root As Control) As List(Of ToolStripItem)
+        Dim result As New List(Of ToolStripItem)
+        For Each c As Control In root.Controls
+            Dim strip = TryCast(c, ToolStrip)
+            If strip IsNot Nothing Then result.AddRange(strip.Items.Cast(Of ToolStripItem)().Where(Function(i) i.Available))
+            result.AddRange(Shown(c))
+        Next
+        Return result
+    End Function
+
+    Private Shared Function ButtonOf(root As Control, caption As String) As ToolStripItem
+        Return Shown(root).First(Function(i) i.Text = caption)
+    End Function
+
+    ' Runs a click that opens a modal dialog or message box after this call returns, as the user's click would;
+    ' the function returned tells when the click's handler has finished.
+    Private Shared Function Later(action As Action) As Func(Of Boolean)
+        Dim done As Boolean = False
+        Ui.Run(Sub() App.Main.BeginInvoke(Sub()
+                                              Try
+                                                  action()
+                                              Finally
+                                                  done = True
+                                              End Try
+                                          End Sub))
+        Return Function() done
+    End Function
+
+    ' A mouse click on a plain control (the program's own save buttons have no PerformClick).
+    Private Shared Sub ClickOn(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function OpenOf(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible)
+    End Function
+
+    ' Job: master data KATEGORI — the ribbon's DATA page opens the list; its bar buttons add (FEDITKATEGORI
+    ' saves through its own handler), edit the focused row, delete it and close the list.
+    <Fact>
+    Public Sub RibbonOpensCategoryListWhoseBarButtonsAddEditDeleteAndClose()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim name As String = "KAT UJI " & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpperInvariant()
+
+        Ui.Run(Sub()
+                   Dim tabs = App.Main.ribbonControl.Controls.OfType(Of TabControl)().Single()
+                   Dim page = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "DATA")
+                   tabs.SelectedTab = page
+                   ButtonOf(page, "KATEGORI").PerformClick()
+               End Sub)
+        Dim list = Ui.Get(Function() OpenOf(Of TALDEDOR.FLISTKATEGORI)())
+        Assert.NotNull(list)
+        Assert.True(Ui.Get(Function() list.MdiParent Is App.Main))
+        Assert.Equal({"TAMBAH", "EDIT", "HAPUS", "EXCEL", "KELUAR"}, Ui.Get(Function() Shown(list).Select(Function(i) i.Text).ToArray()))
+
+        ' TAMBAH: a new code is proposed, the user fills the editors and saves.
+        Dim added = Later(Sub() ButtonOf(list, "TAMBAH").PerformClick())
+        Assert.True(Ui.WaitUntil(Function() OpenOf(Of TALDEDOR.FEDITKATEGORI)() IsNot Nothing))
+        Dim code As String = Ui.Get(Function()
+                                        Dim f = OpenOf(Of TALDEDOR.FEDITKATEGORI)()
+                                        f.TextEdit2.Text = name
+                                        f.txtdiskon11.EditValue = "5"
+                                        f.txtdiskon12.EditValue = "3"
+                                        f.CheckEdit1.Checked = True
+                                        ClickOn(f.BtnSimpanFix1)
+                                        Return f.TextEdit1.Text
+                                    End Function)
+        Assert.True(Ui.WaitUntil(added), String.Join(" | ", Ui.Messages))
+        Assert.Matches("^K\d{5}$", code)
+        Assert.Equal(name, TestDb.Scalar("SELECT kategori FROM mskategori WHERE kodekategori=@p0", code))
+        Assert.Equal("Y", TestDb.Scalar("SELECT program FROM mskategori WHERE kodekategori=@p0", code))
+        Assert.Equal("AKTIF", TestDb.Scalar("SELECT aktif FROM mskategori WHERE kodekategori=@p0", code))
+        Assert.Equal(5D, CDec(TestDb.Scalar("SELECT diskonpartai11 FROM mskategori WHERE kodekategori=@p0", code)))
+        Assert.Equal(3D, CDec(TestDb.Scalar("SELECT diskonpartai12 FROM mskategori WHERE kodekategori=@p0", code)))
+        Assert.Equal(0D, CDec(TestDb.Scalar("SELECT diskonpartai21 FROM mskategori WHERE kodekategori=@p0", code)))
+
+        ' The list reloaded; EDIT on the focused new row opens it filled in, and the change is saved.
+        Ui.Run(Sub()
+                   Dim h = list.GridView1.LocateByValue("kodekategori", code)
+                   Assert.True(h >= 0, "new category not in the list")
+                   list.GridView1.FocusedRowHandle = h
+               End Sub)
+        Dim edited = Later(Sub() ButtonOf(list, "EDIT").PerformClick())
+        Assert.True(Ui.WaitUntil(Function() OpenOf(Of TALDEDOR.FEDITKATEGORI)() IsNot Nothing))
+        Ui.Run(Sub()
+                   Dim f = OpenOf(Of TALDEDOR.FEDITKATEGORI)()
+                   Assert.Equal(code, f.TextEdit1.Text)
+                   Assert.Equal(name, f.TextEdit2.Text)
+                   Assert.True(f.CheckEdit1.Checked)
+                   Assert.Equal(3D, CDec(f.txtdiskon12.Text))
+                   f.TextEdit2.Text = name & " X"
+                   f.chkAktif.Checked = False
+                   ClickOn(f.BtnSimpanFix1)
+               End Sub)
+        Assert.True(Ui.WaitUntil(edited), String.Join(" | ", Ui.Messages))
+        Assert.Equal(name & " X", TestDb.Scalar("SELECT kategori FROM mskategori WHERE kodekategori=@p0", code))
+        Assert.Equal("TIDAK", TestDb.Scalar("SELECT aktif FROM mskategori WHERE kodekategori=@p0", code))
+        Assert.Equal("✖", Ui.Get(Function() list.GridView1.GetRowCellDisplayText(list.GridView1.LocateByValue("kodekategori", code), "aktif")))
+
+        ' HAPUS asks first (answered Yes), then deletes; KELUAR asks (Yes) and closes the list.
+        Ui.Run(Sub() list.GridView1.FocusedRowHandle = list.GridView1.LocateByValue("kodekategori", code))
+        Assert.True(Ui.WaitUntil(Later(Sub() ButtonOf(list, "HAPUS").PerformClick())))
+        Assert.Contains("Kategori berhasil dihapus.", Ui.Messages)
+        Assert.Equal(0L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM mskategori WHERE kodekategori=@p0", code)))
+        Assert.True(Ui.WaitUntil(Later(Sub() ButtonOf(list, "KELUAR").PerformClick())))
+        Assert.True(Ui.Get(Function() list.IsDisposed OrElse Not list.Visible), String.Join(" | ", Ui.Messages))
+    End Sub
+
+    ' Job: per-form button rights — a right taken away hides (and disables) the list's bar button.
+    <Fact>
+    Public Sub ButtonWithoutRightIsNotShownOnTheList()
+        App.LoginAsOwner()
+        TestDb.Exec("UPDATE tr_form_akses SET TAMBAH=0, HAPUS=0 WHERE kodepengguna='U00001' AND FORM='KATEGORI'")
+        Dim list As TALDEDOR.FLISTKATEGORI = Nothing
+        Try
+            list = Ui.Get(Function()
+                              Dim f As New TALDEDOR.FLISTKATEGORI() With {.MdiParent = App.Main}
+                              f.Show()
+                              Return f
+                          End Function)
+            Assert.Equal({"EDIT", "EXCEL", "KELUAR"}, Ui.Get(Function() Shown(list).Select(Function(i) i.Text).ToArray()))
+            Assert.False(Ui.Get(Function() list.brtambah.Enabled))
+        Finally
+            TestDb.Exec("UPDATE tr_form_akses SET TAMBAH=1, HAPUS=1 WHERE kodepengguna='U00001' AND FORM='KATEGORI'")
+            If list IsNot Nothing Then Ui.Run(Sub() list.Dispose())
+        End Try
+    End Sub
+
+    ' Job: users — FEDITPENGGUNA's division lookup lists msdivisi; the row the user picks is saved as its
+    ' kodedivisi (the lookup's ValueMember).
+    <Fact>
+    Public Sub UserFormSavesTheDivisionPickedInItsLookup()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim suffix As String = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        Dim divisi As String = "D" & suffix
+        TestDb.Exec("INSERT INTO msdivisi (kodedivisi, namadivisi, aktif, dlt) VALUES (@p0, @p1, 'AKTIF', '0')", divisi, "CABANG " & suffix)
+        Dim user As String = Nothing
+        Dim f As TALDEDOR.FEDITPENGGUNA = Nothing
+        Try
+            f = Ui.Get(Function()
+                           Dim form As New TALDEDOR.FEDITPENGGUNA()
+                           form.KODEOTOMATIS()
+                           form.Show()
+                           Return form
+                       End Function)
+            Ui.Run(Sub()
+                       user = f.TXTKODEPENGGUNA.Text
+                       f.TXTNAMAPENGGUNA.Text = "PENGGUNA " & suffix
+                       f.TXTPASSWORD.Text = "Rahasia123"
+                       f.ComboBox1.SelectedIndex = 0
+                       ' The user drops the lookup down and clicks the row of the new division.
+                       Dim rows = f.LookUpEdit1.Properties.GetList()
+                       Dim index = Enumerable.Range(0, rows.Count).Single(Function(i) CType(rows(i), DataRowView)("namadivisi").ToString() = "CABANG " & suffix)
+                       f.LookUpEdit1.ShowPopup()
+                       f.LookUpEdit1.PickPopupRow(index)
+                   End Sub)
+            Assert.Equal(divisi, Ui.Get(Function() f.LookUpEdit1.EditValue))
+            Assert.Equal("CABANG " & suffix, Ui.Get(Function() f.LookUpEdit1.Text))
+            Ui.Run(Sub() ClickOn(f.BtnSimpanFix1))
+            Assert.True(Ui.Get(Function() f.IsDisposed OrElse Not f.Visible), String.Join(" | ", Ui.Messages))
+            Assert.Equal(divisi, TestDb.Scalar("SELECT kodedivisi FROM mspengguna WHERE kodepengguna=@p0", user))
+            Assert.Equal("PENGGUNA " & suffix, TestDb.Scalar("SELECT namapengguna FROM mspengguna WHERE kodepengguna=@p0", user))
+        Finally
+            If f IsNot Nothing Then Ui.Run(Sub() f.Dispose())
+            If user IsNot Nothing Then TestDb.Exec("DELETE FROM mspengguna WHERE kodepengguna=@p0", user)
+        End Try
+    End Sub
+
+    ' Job: chart of accounts — picking a heading in FEDITAKUN fires EditValueChanged, whose handler reloads
+    ' the sub-heading lookup, whose own EditValueChanged reloads the group lookup.
+    <Fact>
+    Public Sub PickingAnAccountHeadingReloadsSubHeadingsAndGroups()
+        App.LoginAsOwner()
+        Dim f As TALDEDOR.FEDITAKUN = Nothing
+        Try
+            f = Ui.Get(Function()
+                           Dim form As New TALDEDOR.FEDITAKUN()
+                           form.Show()
+                           Return form
+                       End Function)
+            Assert.Equal("1", Convert.ToString(Ui.Get(Function() f.lookupeditjudul.EditValue)))
+            Assert.Equal("11", Convert.ToString(Ui.Get(Function() f.lookupsubjudul.EditValue)))
+            ' The user drops the heading lookup down and clicks the KEWAJIBAN row.
+            Ui.Run(Sub()
+                       f.lookupeditjudul.Focus()
+                       f.lookupeditjudul.ShowPopup()
+                       Dim rows = f.lookupeditjudul.Properties.GetList()
+                       f.lookupeditjudul.PickPopupRow(Enumerable.Range(0, rows.Count).Single(Function(i) CType(rows(i), DataRowView)("namajudul").ToString() = "KEWAJIBAN"))
+                   End Sub)
+            Assert.Equal("2", Convert.ToString(Ui.Get(Function() f.lookupeditjudul.EditValue)))
+            Assert.Equal("21", Convert.ToString(Ui.Get(Function() f.lookupsubjudul.EditValue)))
+            Assert.Equal("KEWAJIBAN LANCAR", Ui.Get(Function() f.lookupsubjudul.Text))
+            Dim groups = Ui.Get(Function() f.LookGroup.Properties.GetList().Cast(Of DataRowView)().Select(Function(r) r("kodegrup").ToString()).ToArray())
+            Assert.Contains("2101", groups)
+            Assert.DoesNotContain("1101", groups)
+        Finally
+            If f IsNot Nothing Then Ui.Run(Sub() f.Dispose())
+        End Try
+    End Sub
+
+    ' Job: accounting reports — the filter form's nav bar links choose the report, and the choice sets
+    ' which filters apply (NERACA: no period start, no account; BUKU BESAR: both).
+    <Fact>
+    Public Sub NavBarLinkChoosesTheAccountingReport()
+        App.LoginAsOwner()
+        Ui.Run(Sub() App.Main.BRLPRAKUNTANSI.PerformClick())
+        Dim f = Ui.Get(Function() OpenOf(Of TALDEDOR.FFILTERLAPORANAKUNTANSI)())
+        Assert.NotNull(f)
+        Try
+            Dim clickLink = Sub(caption As String)
+                                Ui.Run(Sub()
+                                           Dim lbl = AllControls(f.NavBarControl1).OfType(Of LinkLabel)().Single(Function(l) l.Text = caption AndAlso l.Visible)
+                                           GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).
+                                               Invoke(lbl, {New LinkLabelLinkClickedEventArgs(lbl.Links(0))})
+                                       End Sub)
+                            End Sub
+            clickLink("LAPORAN NERACA")
+            Assert.False(Ui.Get(Function() f.DRTANGGAL.Enabled))
+            Assert.False(Ui.Get(Function() f.LOOKUPAKUN.Enabled))
+            clickLink("BUKU BESAR")
+            Assert.True(Ui.Get(Function() f.DRTANGGAL.Enabled))
+            Assert.True(Ui.Get(Function() f.LOOKUPAKUN.Enabled))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
+    Private Shared Iterator Function AllControls(root As Control) As IEnumerable(Of Control)
+        For Each c As Control In root.Controls
+            Yield c
+            For Each d In AllControls(c)
+                Yield d
+            Next
+        Next
+    End Function
+End Class
