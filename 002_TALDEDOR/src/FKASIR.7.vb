@@ -172,6 +172,12 @@ Partial Friend Class FKASIR
                     cmd.ExecuteNonQuery()
                 End Using
             Next
+            ' The sold items leave the stock (FIFO layers) the way the invoice editor posts them.
+            Using cmd As New MySqlCommand("CALL sp_fifo_post_penjualan(@kodesi, @user)", sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodesi", kodeSi)
+                cmd.Parameters.AddWithValue("@user", Form1.KODE.Caption)
+                cmd.ExecuteNonQuery()
+            End Using
 
             Using cmd As New MySqlCommand("insert into trshheader(kodesh, tanggal, tanggalcreated, tanggaledit, subtotal, biaya, potongan, bayar, kodeakun, denganbg, kodeakunpotongan, kodedivisi, keterangan) values(@kodesh, curdate(), now(), now(), @subtotal, 0, 0, @bayar, @kodeakun, '0', @kodeakunpotongan, @kodedivisi, @keterangan)", sqlConnection, trans)
                 cmd.Parameters.AddWithValue("@kodesh", kodeSh)
