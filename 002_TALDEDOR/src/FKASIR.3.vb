@@ -460,7 +460,10 @@ Partial Class FKASIR
     End Sub
 
     Sub ISIDATAPERUSAHAAN()
-        sr = File.OpenText(myPath & "Perusahaan.ini")
+        ' The file is written by FSETUPPERUSAHAAN; until then the labels keep their text.
+        Dim fileIni As String = Path.Combine(myPath, "Perusahaan.ini")
+        If Not File.Exists(fileIni) Then Exit Sub
+        sr = File.OpenText(fileIni)
         ' The file is read in groups of four lines, and the last group wins. A last group with
         ' fewer than four lines makes ReadLine return Nothing, and Trim then throws.
         Do While sr.Peek <> -1

@@ -175,8 +175,8 @@ Public Class FLISTBGKELUAR
         FPENCAIRANBGKELUAR.Focus()
         FPENCAIRANBGKELUAR.txtnobg.Text = GridView1.GetFocusedDataRow()("kodebg").ToString
         FPENCAIRANBGKELUAR.txtkepada.Text = GridView1.GetFocusedDataRow()("kepada").ToString
-        FPENCAIRANBGKELUAR.DateTimePicker1.Text = GridView1.GetFocusedDataRow()("tanggalcreated").ToString
-        FPENCAIRANBGKELUAR.DateTimePicker2.Text = GridView1.GetFocusedDataRow()("tanggaljatuhtempo").ToString
+        FPENCAIRANBGKELUAR.DateTimePicker1.Value = If(IsDBNull(GridView1.GetFocusedDataRow()("tanggalcreated")), Now, CDate(GridView1.GetFocusedDataRow()("tanggalcreated")))
+        FPENCAIRANBGKELUAR.DateTimePicker2.Value = If(IsDBNull(GridView1.GetFocusedDataRow()("tanggaljatuhtempo")), Now, CDate(GridView1.GetFocusedDataRow()("tanggaljatuhtempo")))
         FPENCAIRANBGKELUAR.txtnominal.Text = GridView1.GetFocusedDataRow()("nominal").ToString
         FPENCAIRANBGKELUAR.kodeakunbg = GridView1.GetFocusedDataRow()("kodeakun").ToString
     End Sub

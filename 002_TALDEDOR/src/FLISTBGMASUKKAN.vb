@@ -91,8 +91,8 @@ Public Class FLISTBGMASUKKAN
         FPELUNASANBGMASUK.Focus()
         FPELUNASANBGMASUK.txtnobg.Text = row("kodebg").ToString
         FPELUNASANBGMASUK.txtkepada.Text = row("dari").ToString
-        FPELUNASANBGMASUK.DateTimePicker1.Text = row("tanggalcreated").ToString
-        FPELUNASANBGMASUK.DateTimePicker2.Text = row("tanggaljatuhtempo").ToString
+        FPELUNASANBGMASUK.DateTimePicker1.Value = If(IsDBNull(row("tanggalcreated")), Now, CDate(row("tanggalcreated")))
+        FPELUNASANBGMASUK.DateTimePicker2.Value = If(IsDBNull(row("tanggaljatuhtempo")), Now, CDate(row("tanggaljatuhtempo")))
         FPELUNASANBGMASUK.txtnominal.Text = row("nominal").ToString
         FPELUNASANBGMASUK.kodeakunbg = row("kodeakun").ToString
     End Sub

@@ -1,0 +1,349 @@
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraPrinting
+
+' Jobs of issue 11, reached from the ribbon: purchase invoices and orders (list -> TAMBAH/EDIT -> editor),
+' the stock opname and the stock screen's menus; and the line and total rules the purchase editor rests on.
+Public Class PurchaseTests
+    Implements IDisposable
+
+    ' After each test the forms it opened are closed (their close questions answered Yes).
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
+
+    ' A supplier S<k> and two items: B<k>A taxed, by PCS (barcode <k>A1, 1000) or BOX of 12 (barcode <k>A2,
+    ' 11000); B<k>B untaxed, PCS only (barcode <k>B1, 2000).
+    Private Shared Sub Seed(k As String)
+        TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, alamat, aktif, DLT) VALUES (@p0, @p1, 'JL. SATU', 'AKTIF', '0')", "S" & k, "SUPPLIER " & k)
+        For Each b In {New Object() {"B" & k & "A", "SABUN " & k, 1000, "Y"}, New Object() {"B" & k & "B", "SAMPO " & k, 2000, "N"}}
+            TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, HB, HJ, ppn, aktif, DLT, kodeakunpersediaan, kodeakunhpp, kodeakunpenjualan, barcode) VALUES (@p0, @p1, 'PCS', @p2, @p2 * 1.5, @p3, 'AKTIF', '0', '110301', '510101', '410101', @p4)", b(0), b(1), b(2), b(3), k & CStr(b(0)).Substring(CStr(b(0)).Length - 1) & "1")
+            TestDb.Exec("INSERT INTO msbarangkonversi (ID, kodebarang, satuan, konversi, hbkonversi, hjkonversi, barcode, DLT) VALUES (@p0, @p0, 'PCS', 1, @p1, @p1 * 1.5, @p2, '0')", b(0), b(2), k & CStr(b(0)).Substring(CStr(b(0)).Length - 1) & "1")
+        Next
+        TestDb.Exec("INSERT INTO msbarangkonversi (ID, kodebarang, satuan, konversi, hbkonversi, hjkonversi, barcode, DLT) VALUES (@p0, @p1, 'BOX', 12, 11000, 17000, @p2, '0')", "B" & k & "A-BOX", "B" & k & "A", k & "A2")
+    End Sub
+
+    ' Owner logged in, PPN 11% added on top (the setting Koneksi.saveMsppn writes), the test's data seeded.
+    Private Shared Sub Start(k As String)
+        App.Open()
+        ' The main window shows FLOGIN from its Load; wait for it (or for a login already made) before logging in.
+        Ui.WaitUntil(Function() App.Main.HAKAKSES.Caption = "OWNER" OrElse (TALDEDOR.My.MyProject.Forms.m_FLOGIN IsNot Nothing AndAlso TALDEDOR.My.MyProject.Forms.FLOGIN.Visible), 30)
+        App.LoginAsOwner()
+        CloseAll()
+        Assert.True(Ui.Get(Function() App.Main.MdiChildren.Length = 0), "forms left open: " & Ui.Get(Function() String.Join(",", App.Main.MdiChildren.Select(Function(x) x.Name))) & " | " & String.Join(" | ", Ui.Messages))
+        Seed(k)
+        Ui.Run(Sub() TALDEDOR.Koneksi.saveMsppn(11D, "EKSCLUSIVE"))
+        Ui.ClearMessages()
+    End Sub
+
+    ' The ribbon item is read on the UI thread: My.Forms (App.Main) gives each thread its own instances.
+    Private Shared Function OpenList(Of T As Form)(item As Func(Of TALDEDOR.Form1, DevExpress.XtraBars.BarItem)) As T
+        Ui.Run(Sub() item(App.Main).PerformClick())
+        Dim f = Ui.Get(Function() App.Main.MdiChildren.OfType(Of T)().FirstOrDefault())
+        Assert.True(f IsNot Nothing, "not opened: hak=[" & Ui.Get(Function() App.Main.HAKAKSES.Caption) & "] kode=" & Ui.Get(Function() App.Main.KODE.Caption) & " children=" & Ui.Get(Function() String.Join(",", App.Main.MdiChildren.Select(Function(x) x.Name))) & " open=" & Ui.Get(Function() String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name))) & " msgs=" & String.Join("|", Ui.Messages))
+        Return f
+    End Function
+
+    ' Raises what a click or key press in the grid raises: the form's own (private) handler or the control's On... method.
+    Private Shared Sub Raise(target As Object, method As String, ParamArray args As Object())
+        target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, args)
+    End Sub
+
+    Private Shared Function Rows(gv As GridView) As String
+        Return String.Join(" / ", Enumerable.Range(0, gv.DataRowCount).Select(Function(i) String.Join(",", {"KodeBarang", "Qty", "Satuan", "Konversi", "HargaSatuan", "Disk1", "HargaTotal", "PPN", "PajakDetail"}.Select(Function(c) Convert.ToString(gv.GetRowCellValue(i, c))))))
+    End Function
+
+    Private Shared Function D(v As Object) As Decimal
+        Return If(v Is Nothing OrElse IsDBNull(v), 0D, Convert.ToDecimal(v))
+    End Function
+
+    ' Focuses the list row whose column holds the value.
+    Private Shared Sub FocusRow(gv As GridView, col As String, value As String)
+        For i = 0 To gv.DataRowCount - 1
+            If String.Equals(Convert.ToString(gv.GetRowCellValue(i, col)), value, StringComparison.OrdinalIgnoreCase) Then gv.FocusedRowHandle = i : Return
+        Next
+        Throw New Exception(value & " not listed")
+    End Sub
+
+    ' Under Mono, Application.OpenForms leaves out MDI children, so those are taken from the main window.
+    Private Shared Sub CloseAll()
+        Ui.Run(Sub()
+                   Dim forms = App.Main.MdiChildren.Concat(Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot App.Main)).Distinct().ToList()
+                   For Each f In forms
+                       f.Close()
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseInvoiceOfTwoLinesIsSavedWithStockAndJournal()
+        Start("P1")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   kode = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SP1"
+                   Dim gv = f.GridView1
+                   gv.AddNewRow()
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLBarcode, "P1A2")   ' the BOX of item A, scanned
+                   gv.SetRowCellValue(0, f.CLQty, 2D)
+                   Dim h = gv.FocusedRowHandle                                    ' the scan left a new line focused
+                   gv.SetRowCellValue(h, f.CLNamaBarang, "BP1B")                  ' item B picked by code
+                   gv.SetRowCellValue(h, f.CLQty, 3D)
+                   gv.SetRowCellValue(h, f.CLDisk1, 10D)
+                   gv.UpdateCurrentRow()
+                   Assert.True(29820D = D(f.txttotalakhir.EditValue), Rows(gv) & " total " & D(f.txttotalakhir.EditValue) & " " & TALDEDOR.Koneksi.metodeppn & TALDEDOR.Koneksi.dasarppn)   ' 22000 + 2420 PPN + 5400
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.StartsWith("PI", kode)
+        Assert.Contains("Data pembelian tersimpan.", Ui.Messages)
+        Assert.Equal("SP1|27400|2420|29820|EKSCLUSIVE", TestDb.Scalar("SELECT CONCAT_WS('|', kodesupplier, CAST(subtotal AS DOUBLE), CAST(pajak AS DOUBLE), CAST(netto AS DOUBLE), metodeppn) FROM trpiheader WHERE kodepi=@p0", kode))
+        Assert.Equal("BP1A 2 BOX 12 22000 2420;BP1B 3 PCS 1 5400 0", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, CAST(qty AS DOUBLE), satuan, CAST(konversi AS DOUBLE), CAST(hargatotal AS DOUBLE), CAST(pajakdetail AS DOUBLE)) ORDER BY urutan SEPARATOR ';') FROM trpidetail WHERE kodepi=@p0", kode))
+        ' Stock in base units at cost without the added tax: 24 PCS at 22000/24, 3 PCS at 1800.
+        Assert.Equal("BP1A 24 916.67 L0001;BP1B 3 1800 L0001", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, CAST(qty_sisa AS DOUBLE), CAST(ROUND(hpp_unit,2) AS DOUBLE), kodelokasi) ORDER BY kodebarang SEPARATOR ';') FROM trfifo_layer WHERE source_type='PEMBELIAN' AND source_no=@p0", kode))
+        ' Journal: stock 27400 and input tax 2420 debited, the payable 29820 credited.
+        Assert.Equal("110301 27400 0;110401 2420 0;210101 0 29820", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(ROUND(SUM_D,2) AS DOUBLE), CAST(ROUND(SUM_K,2) AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM (SELECT kodeakun, SUM(SALDOD) AS SUM_D, SUM(SALDOK) AS SUM_K FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0) GROUP BY kodeakun) j", kode))
+
+        ' Listed, reopened through EDIT with its two lines, and printed from the editor.
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodePi", kode)
+                   lst.bredit.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   Assert.Equal(kode, f.txtkodepo.Text)
+                   Assert.Equal(2, f.GridView1.DataRowCount)
+                   Assert.Equal(29820D, D(f.txttotalakhir.EditValue))
+                   TextDocument.LastPreviewed = Nothing
+                   f.SimpleButton3.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TextDocument.LastPreviewed IsNot Nothing, 30), "CETAK rendered nothing")
+        Dim text = TextDocument.LastPreviewed.GetText()
+        Assert.Contains(kode, text)
+        Assert.Contains("SABUN P1", text)
+        Assert.Contains("SAMPO P1", text)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseOrderBecomesAnInvoiceThroughKePembelian()
+        Start("P2")
+        Dim lst = OpenList(Of TALDEDOR.FLISTORDERPEMBELIAN)(Function(m) m.BRORDERPEMBELIAN)
+        Dim kodePo As String = Nothing
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FOrderPembelianEdit
+                   kodePo = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SP2"
+                   Dim gv = f.GridView1
+                   gv.AddNewRow()
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLBarcode, "P2A1")
+                   gv.SetRowCellValue(0, f.CLQty, 5D)
+                   Dim h = gv.FocusedRowHandle
+                   gv.SetRowCellValue(h, f.CLNamaBarang, "BP2B")
+                   gv.SetRowCellValue(h, f.CLHargaSatuan, 2500D)
+                   gv.UpdateCurrentRow()
+                   Assert.Equal(7500D, D(f.txtsubtotal.EditValue))
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.Equal("SP2|7500", TestDb.Scalar("SELECT CONCAT_WS('|', kodesupplier, CAST(subtotal AS DOUBLE)) FROM trpoheader WHERE kodepo=@p0", kodePo))
+        Assert.Equal(2L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM trpodetail WHERE kodepo=@p0", kodePo)))
+
+        ' The order's CETAK prints it; then the list's KE PEMBELIAN hands it to the invoice editor.
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FOrderPembelianEdit
+                   f.txtkodepo.Text = kodePo
+                   TextDocument.LastPreviewed = Nothing
+                   f.SimpleButton3.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TextDocument.LastPreviewed IsNot Nothing, 30), "order CETAK rendered nothing")
+        Assert.Contains("SAMPO P2", TextDocument.LastPreviewed.GetText())
+        Ui.Run(Sub()
+                   TALDEDOR.My.MyProject.Forms.FOrderPembelianEdit.Close()
+                   FocusRow(lst.GridView1, "kodepo", kodePo)
+                   lst.KEPEMBELIANToolStripMenuItem.PerformClick()
+               End Sub)
+        Ui.Run(Sub()
+                   Dim pi = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   Assert.Equal(kodePo, pi.txtkodepo.Text)
+                   Assert.Equal("SP2", Convert.ToString(pi.lookupsupplier.EditValue))
+                   Assert.Equal(2, pi.GridView1.DataRowCount)
+                   pi.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.True(Ui.Messages.Contains("Data pembelian tersimpan."), String.Join(" | ", Ui.Messages))
+        Assert.Equal("BP2A 5 5000;BP2B 1 2500", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, CAST(qty AS DOUBLE), CAST(hargatotal AS DOUBLE)) ORDER BY urutan SEPARATOR ';') FROM trpidetail WHERE kodepi=@p0", kodePo))
+        Assert.Equal(6D, D(TestDb.Scalar("SELECT SUM(qty_awal) FROM trfifo_layer WHERE source_type='PEMBELIAN' AND source_no=@p0", kodePo)))
+    End Sub
+
+    ' Line total = qty x price less compounding percent discounts less the flat cut; PPN added on top or taken
+    ' out of the line as the method says; untaxed items carry none; header cut and other costs move the total.
+    <Fact>
+    Public Sub LineTotalFollowsDiscountsAndTaxMethod()
+        Start("P3")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   Dim gv = f.GridView1
+                   gv.AddNewRow()
+                   gv.SetRowCellValue(0, f.CLNamaBarang, "BP3A")
+                   gv.SetRowCellValue(0, f.CLQty, 10D)
+                   gv.SetRowCellValue(0, f.CLDisk1, 10D)
+                   gv.SetRowCellValue(0, f.CLDisk2, 5D)
+                   gv.SetRowCellValue(0, f.CLPotongan, 50D)
+                   Assert.Equal(8500D, D(gv.GetRowCellValue(0, "HargaTotal")))      ' 10000 -10% -5% -50
+                   Assert.Equal(935D, Math.Round(D(gv.GetRowCellValue(0, "PajakDetail")), 2))
+                   f.txtpotongan.EditValue = 500D
+                   f.txtbiayalain.EditValue = 100D
+                   Assert.Equal(9035D, D(f.txttotalakhir.EditValue))               ' 8500 - 500 + 935 + 100
+
+                   DirectCast(f.Controls.Find("cbometodeppn", True)(0), DevExpress.XtraEditors.ComboBoxEdit).EditValue = "INCLUSIVE"
+                   Assert.Equal(842.34D, Math.Round(D(gv.GetRowCellValue(0, "PajakDetail")), 2))   ' 8500 x 11/111
+                   Assert.Equal(7657.66D, Math.Round(D(f.txtsubtotal.EditValue), 2))
+                   Assert.Equal(8100D, Math.Round(D(f.txttotalakhir.EditValue), 2))
+
+                   gv.AddNewRow()
+                   gv.SetRowCellValue(1, f.CLNamaBarang, "BP3B")
+                   gv.SetRowCellValue(1, f.CLQty, 2D)
+                   Assert.Equal(0D, D(gv.GetRowCellValue(1, "PajakDetail")))
+                   Assert.Equal(12100D, Math.Round(D(f.txttotalakhir.EditValue), 2))
+               End Sub)
+    End Sub
+
+    ' The delete button asks first: No keeps the line, Yes removes it and the totals follow.
+    <Fact>
+    Public Sub DeletedLineRecomputesTotal()
+        Start("P4")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   Dim gv = f.GridView1
+                   For Each kb In {"BP4B", "BP4B", "BP4B"}
+                       gv.AddNewRow()
+                       gv.SetRowCellValue(gv.FocusedRowHandle, f.CLNamaBarang, kb)
+                       gv.UpdateCurrentRow()
+                   Next
+                   Assert.True(6000D = D(f.txttotalakhir.EditValue), Rows(gv) & " total " & D(f.txttotalakhir.EditValue))
+               End Sub)
+        Ui.AnswerNext(DialogResult.No)
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   f.GridView1.FocusedRowHandle = 2
+                   Raise(f, "RepositoryItemButtonEdit3_Click", f.RepositoryItemButtonEdit3, EventArgs.Empty)
+                   Assert.Equal(3, f.GridView1.DataRowCount)
+                   Raise(f, "RepositoryItemButtonEdit3_Click", f.RepositoryItemButtonEdit3, EventArgs.Empty)
+                   Assert.Equal(2, f.GridView1.DataRowCount)
+                   Assert.Equal(4000D, D(f.txttotalakhir.EditValue))
+                   Assert.Equal("Jumlah Item : 2", f.lbljumlahitem.Text)
+               End Sub)
+        Assert.Equal(2, Ui.Messages.Where(Function(m) m.StartsWith("Yakin Hapus SAMPO P4")).Count())
+    End Sub
+
+    <Fact>
+    Public Sub OpnameIsSavedAndItsDifferencePosted()
+        Start("P5")
+        Dim lst = OpenList(Of TALDEDOR.FLISTOPNAME)(Function(m) m.BROPNAME)
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+               End Sub)
+        ' The form opens an empty line for the first scan once it is shown.
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FEDITOPNAME
+                   kode = f.txtkodepo.Text
+                   f.ComboBox1.EditValue = "TAMBAH STOCK"
+                   Dim gv = f.GridView1
+                   gv.SetRowCellValue(0, "barcode", "P5B1")
+                   gv.SetRowCellValue(0, "qty", 7D)
+                   f.Button1.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TestDb.Scalar("SELECT COUNT(*) FROM trfifo_layer WHERE source_no=@p0", kode).ToString() <> "0" AndAlso Not TALDEDOR.My.MyProject.Forms.FEDITOPNAME.BackgroundWorker1.IsBusy, 60), String.Join(" | ", Ui.Messages))
+        Assert.StartsWith("OP", kode)
+        Assert.Equal("TAMBAH STOCK|14000", TestDb.Scalar("SELECT CONCAT_WS('|', stock, CAST(total AS DOUBLE)) FROM tropnameheader WHERE kodeopname=@p0", kode))
+        Assert.Equal("BP5B 7 2000 14000 L0001", TestDb.Scalar("SELECT CONCAT_WS(' ', kodebarang, CAST(qty AS DOUBLE), CAST(harga AS DOUBLE), CAST(totalharga AS DOUBLE), kodelokasi) FROM tropnamedetail WHERE kodeopname=@p0", kode))
+        Assert.Equal("OPNAME 7 2000", TestDb.Scalar("SELECT CONCAT_WS(' ', source_type, CAST(qty_sisa AS DOUBLE), CAST(ROUND(hpp_unit,2) AS DOUBLE)) FROM trfifo_layer WHERE source_no=@p0", kode))
+        Assert.Equal(7D, D(TestDb.Scalar("SELECT SUM(qty_in) - SUM(qty_out) FROM trstock_movement WHERE transaksi_type='OPNAME' AND transaksi_no=@p0", kode)))
+        Assert.Equal(0D, D(TestDb.Scalar("SELECT SUM(SALDOD) - SUM(SALDOK) FROM vwakunjurnalbfexport WHERE kodeph=@p0", kode)))
+        ' The form is ready for the next count and the list shows the saved one.
+        Assert.NotEqual(kode, Ui.Get(Function() TALDEDOR.My.MyProject.Forms.FEDITOPNAME.txtkodepo.Text))
+        Ui.Run(Sub() FocusRow(lst.GridView1, "kodeopname", kode))
+    End Sub
+
+    <Fact>
+    Public Sub StockScreenMenusDoTheirWork()
+        Start("P6")
+        ' Stock to work on: a purchase of 4 BOX of item A, entered through the invoice editor.
+        Dim kodePi As String = Nothing
+        Dim lstPi = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Ui.Run(Sub()
+                   lstPi.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   kodePi = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SP6"
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(0, f.CLBarcode, "P6A2")
+                   f.GridView1.SetRowCellValue(0, f.CLQty, 4D)
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        CloseAll()
+        ' Faults the repair menus are for: a layer cost gone wrong and a layer of an invoice that is gone.
+        TestDb.Exec("UPDATE trfifo_layer SET hpp_unit = 1 WHERE source_no=@p0", kodePi)
+        TestDb.Exec("INSERT INTO trfifo_layer (tanggal_masuk, kodebarang, kodelokasi, source_type, source_no, source_detail_id, qty_awal, qty_sisa, hpp_unit, status_layer) VALUES (NOW(), 'BP6A', 'L0001', 'PEMBELIAN', 'PI-HILANG-P6', '1', 5, 5, 100, 'OPEN')")
+
+        Dim f6 = OpenList(Of TALDEDOR.FSTOCKGUDANG)(Function(m) m.BRSTOCKGUDANG)
+        Assert.True(Ui.WaitUntil(Function() Enumerable.Range(0, f6.GridView1.DataRowCount).Any(Function(i) Convert.ToString(f6.GridView1.GetRowCellValue(i, "KodeBarang")) = "BP6A"), 60), "item not listed")
+        Ui.Run(Sub() FocusRow(f6.GridView1, "KodeBarang", "BP6A"))
+
+        Ui.Run(Sub() f6.REPAIRHPPFIFOToolStripMenuItem.PerformClick())
+        Assert.Equal(916.67D, D(TestDb.Scalar("SELECT ROUND(hpp_unit,2) FROM trfifo_layer WHERE source_no=@p0", kodePi)))
+
+        Ui.Run(Sub() f6.REPAIRORPHANFIFOToolStripMenuItem.PerformClick())
+        Assert.True(Ui.WaitUntil(Function() D(TestDb.Scalar("SELECT COUNT(*) FROM trfifo_layer WHERE source_no='PI-HILANG-P6'")) = 0D, 60), "orphan layer kept")
+        ' Its summary, then the FIFO-vs-source cross check.
+        Assert.True(Ui.WaitUntil(Function() Ui.Messages.Any(Function(m) m.StartsWith("Repair orphan FIFO selesai.")) AndAlso Ui.Messages.Where(Function(m) m.StartsWith("Cross Check HPP FIFO vs Sumber")).Count() >= 2, 30), String.Join(" | ", Ui.Messages))
+        Assert.Equal(1D, D(TestDb.Scalar("SELECT COUNT(*) FROM trfifo_layer WHERE source_no=@p0", kodePi)))
+
+        Ui.Run(Sub()
+                   FocusRow(f6.GridView1, "KodeBarang", "BP6A")
+                   f6.KOREKSIFIFOHISTORISPERBARANGToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.Contains("Histori stock BP6A tidak pernah minus. Tidak perlu koreksi.", Ui.Messages)
+
+        Dim before = Ui.Messages.Count
+        Ui.Run(Sub()
+                   FocusRow(f6.GridView1, "KodeBarang", "BP6A")
+                   f6.REBUILDFIFOJUALRETURPERBARANGToolStripMenuItem.PerformClick()
+               End Sub)
+        ' The question, then the rebuild's own summary.
+        Assert.True(Ui.WaitUntil(Function() Ui.Messages.Count >= before + 2, 60), String.Join(" | ", Ui.Messages))
+        Assert.StartsWith("Rebuild FIFO penjualan dan retur penjualan untuk BP6A", Ui.Messages(before))
+
+        Ui.Run(Sub()
+                   FocusRow(f6.GridView1, "KodeBarang", "BP6A")
+                   f6.KARTUSTOCKToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.Equal("BP6A", Ui.Get(Function() Convert.ToString(TALDEDOR.My.MyProject.Forms.FKARTUSTOCK.LookUpEdit1.EditValue)))
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FKARTUSTOCK.GridView1.DataRowCount > 0, 30), "kartu stock empty")
+
+        ' TANGGAL: the stock at the end of the date picked in FFILTERTGL (answered OK).
+        Ui.Run(Sub()
+                   Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+                   AddHandler t.Tick, Sub()
+                                          Dim dlg = Application.OpenForms.OfType(Of TALDEDOR.FFILTERTGL)().FirstOrDefault()
+                                          If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                          t.Stop()
+                                          dlg.Button1.PerformClick()
+                                      End Sub
+                   t.Start()
+                   f6.TANGGALToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() Enumerable.Range(0, f6.GridView1.DataRowCount).Any(Function(i) Convert.ToString(f6.GridView1.GetRowCellValue(i, "KodeBarang")) = "BP6A"), 60), "TANGGAL lost the item")
+
+        ' EXCEL previews the grid's rows; KELUAR closes the screen.
+        Ui.Run(Sub()
+                   TextDocument.LastPreviewed = Nothing
+                   f6.brexport.PerformClick()
+               End Sub)
+        Assert.Contains("BP6A", TextDocument.LastPreviewed.GetText())
+        Ui.Run(Sub() f6.brkeluar.PerformClick())
+        Assert.True(Ui.Get(Function() f6.IsDisposed OrElse Not f6.Visible), "KELUAR left the screen open")
+    End Sub
+End Class
