@@ -208,7 +208,11 @@ Public Module CetakDokumenHelper
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, frm.Text)
         End Try
+        ' Close only hides a form shown with ShowDialog, and Shown is raised only the first time: the
+        ' form is disposed once its dialog has ended, so the next print opens a fresh default instance.
+        Dim modal As Boolean = frm.Modal
         frm.Close()
+        If modal AndAlso Threading.SynchronizationContext.Current IsNot Nothing Then Threading.SynchronizationContext.Current.Post(Sub(state) frm.Dispose(), Nothing)
     End Sub
 
     ''' <summary>

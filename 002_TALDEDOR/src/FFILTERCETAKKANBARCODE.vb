@@ -9,7 +9,10 @@ Public Class FFILTERCETAKKANBARCODE
 
     Private Function BarisBarang() As DataRow
         Try
-            Return FPREVIEWDATABARANG.GridView1.GetFocusedDataRow()
+            ' Form1 opens the item list as a new MDI child, not as the default instance.
+            Dim daftar = Application.OpenForms.OfType(Of FPREVIEWDATABARANG)().LastOrDefault()
+            If daftar Is Nothing Then Return Nothing
+            Return daftar.GridView1.GetFocusedDataRow()
         Catch
             Return Nothing
         End Try

@@ -454,8 +454,9 @@ Namespace DevExpress.XtraGrid.Views.Base
             If item Is Nothing Then Return Nothing
             Dim field = FieldOf(column)
             Dim col = ResolveColumn(column)
-            If col IsNot Nothing AndAlso col.UnboundType <> UnboundColumnType.Bound Then Return GetUnbound(item, col, field)
             Dim drv = TryCast(item, DataRowView)
+            ' A column marked unbound whose field the data source holds still shows that field.
+            If col IsNot Nothing AndAlso col.UnboundType <> UnboundColumnType.Bound AndAlso (drv Is Nothing OrElse drv.Row.Table.Columns.IndexOf(field) < 0) Then Return GetUnbound(item, col, field)
             If drv IsNot Nothing Then
                 Dim t = drv.Row.Table
                 Dim ix = t.Columns.IndexOf(field)
@@ -1268,7 +1269,22 @@ Namespace DevExpress.XtraGrid.Views.Base
             s = Regex.Replace(s, "IsNullOrEmpty\(\s*(\[[^\]]+\])\s*\)", "($1 IS NULL OR $1 = '')", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "IsNull\(\s*(\[[^\]]+\])\s*\)", "$1 IS NULL", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "\bTrue\b", "true", RegexOptions.IgnoreCase)
+            ' RowFilter's LIKE takes a wildcard only at the ends: 'a%b' (a search typed with spaces) becomes LIKE 'a%' AND LIKE '%b'.
+            s = Regex.Replace(s, "(\[[^\]]+\])\s+LIKE\s+'((?:[^']|'')*)'", AddressOf SplitInnerWildcards, RegexOptions.IgnoreCase)
             Return s
+        End Function
+
+        Private Shared Function SplitInnerWildcards(m As Match) As String
+            Dim pat As String = m.Groups(2).Value
+            Dim words = pat.Split("%"c).Where(Function(w) w <> "").ToList()
+            If words.Count < 2 Then Return m.Value
+            Dim conds As New List(Of String)
+            For i As Integer = 0 To words.Count - 1
+                Dim lead As String = If(i = 0 AndAlso Not pat.StartsWith("%"), "", "%")
+                Dim trail As String = If(i = words.Count - 1 AndAlso Not pat.EndsWith("%"), "", "%")
+                conds.Add(m.Groups(1).Value & " LIKE '" & lead & words(i) & trail & "'")
+            Next
+            Return "(" & String.Join(" AND ", conds) & ")"
         End Function
 
 #End Region

@@ -5,6 +5,7 @@ Imports System.Threading
 ' answers the message boxes the program shows (recording their text), the way a user would click them.
 Public NotInheritable Class Ui
     Private Shared _marshal As Control
+    Private Shared _thread As Thread
     Private Shared ReadOnly Started As New ManualResetEventSlim(False)
     Private Shared ReadOnly Gate As New Object()
     Private Shared ReadOnly _messages As New List(Of String)
@@ -34,10 +35,12 @@ Public NotInheritable Class Ui
 
     Private Shared Sub EnsureStarted()
         SyncLock Gate
-            If _marshal IsNot Nothing Then Return
-            Dim t As New Thread(AddressOf Loop_) With {.IsBackground = True, .Name = "UI"}
-            t.SetApartmentState(ApartmentState.STA)
-            t.Start()
+            If _thread Is Nothing Then
+                _thread = New Thread(AddressOf Loop_) With {.IsBackground = True, .Name = "UI"}
+                _thread.SetApartmentState(ApartmentState.STA)
+                _thread.Start()
+                AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf Shutdown
+            End If
         End SyncLock
         Started.Wait()
     End Sub
@@ -52,6 +55,21 @@ Public NotInheritable Class Ui
         _marshal = marshal
         Started.Set()
         Application.Run()
+    End Sub
+
+    ' At the end of the run the windows are disposed and the message loop ends on the UI thread itself, so nothing
+    ' is left painting while the test domain unloads.
+    Private Shared Sub Shutdown(sender As Object, e As EventArgs)
+        Try
+            _marshal.Invoke(New Action(Sub()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               f.Dispose()
+                                           Next
+                                           Application.ExitThread()
+                                       End Sub))
+            _thread.Join(10000)
+        Catch
+        End Try
     End Sub
 
     Private Shared Sub AnswerMessageBoxes(sender As Object, e As EventArgs)
