@@ -465,7 +465,9 @@ CREATE OR REPLACE VIEW vwpelanggan AS
 SELECT p.kodepelanggan AS KodePelanggan, p.namapelanggan AS NamaPelanggan, p.alamat AS Alamat, p.telp AS Telp, p.wa,
        p.kodeoutlet, o.jenisoutlet AS JenisOutlet, p.jalursales, j.namajalur AS NamaJalur, p.salescreated,
        s.namasales AS NamaSales, p.kodetingkat, t.tingkatharga AS TingkatHarga, p.limithari AS LimitHari,
-       p.limitpiutang AS LimitPiutang, p.piutang, p.avgomset, p.avgpelunasan, p.aktif
+       p.limitpiutang AS LimitPiutang,
+       IFNULL((SELECT SUM(l.Sisa) FROM vwlistpiutang l WHERE l.kodepelanggan = p.kodepelanggan), 0) AS piutang,
+       p.avgomset, p.avgpelunasan, p.aktif
 FROM mspelanggan p
 LEFT JOIN msjenisoutlet o ON o.kodeoutlet = p.kodeoutlet
 LEFT JOIN msjalur j ON j.kodejalur = p.jalursales

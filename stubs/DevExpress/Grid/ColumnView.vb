@@ -505,7 +505,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim field = FieldOf(column)
             Dim col = ResolveColumn(column)
             Dim drv = TryCast(item, DataRowView)
-            Dim unboundCol = col IsNot Nothing AndAlso col.UnboundType <> UnboundColumnType.Bound
+            ' As in reading: a column marked unbound whose field the data source holds writes that field.
+            Dim unboundCol = col IsNot Nothing AndAlso col.UnboundType <> UnboundColumnType.Bound AndAlso (drv Is Nothing OrElse drv.Row.Table.Columns.IndexOf(field) < 0)
             If drv IsNot Nothing AndAlso Not unboundCol Then
                 Dim dc = drv.Row.Table.Columns(field)
                 If dc IsNot Nothing Then
