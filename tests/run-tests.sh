@@ -20,18 +20,27 @@ fi
 
 RUNNER=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe | head -1)
 passed=0; failed=0
-for proj in $(grep -o "tests/[^\"]*\.vbproj" TALDEDOR.slnx); do
-  name=$(basename "$proj" .vbproj)
-  dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
-  xml=/tmp/ci-$name.xml
+run_xunit() {  # run_xunit DLL XML [xunit args...]: one Mono process; adds its counts (no XML = a failure)
+  local dll=$1 xml=$2; shift 2
   rm -f "$xml"
-  xvfb-run -a -s "-screen 0 1366x768x24" mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none 2>&1 | tail -40
+  xvfb-run -a -s "-screen 0 1366x768x24" mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none "$@" 2>&1 | tail -40
   if [ -f "$xml" ]; then
     p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*'); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*')
     e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*')
     passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0} + ${e:-0}))
   else
     failed=$((failed + 1))
+  fi
+}
+for proj in $(grep -o "tests/[^\"]*\.vbproj" TALDEDOR.slnx); do
+  name=$(basename "$proj" .vbproj)
+  dll="$(dirname "$proj")/bin/Debug/net48/$name.dll"
+  classes=$(grep -ho "^Public Class [A-Za-z0-9_]*Tests\b" "$(dirname "$proj")"/*.vb | awk '{print $3}')
+  if [ "$name" = "TALDEDOR.Tests" ]; then
+    # The program's forms: one process a test class, each with a fresh database and main window of its own.
+    for c in $classes; do run_xunit "$dll" "/tmp/ci-$name-$c.xml" -class "TALDEDOR.Tests.$c"; done
+  else
+    run_xunit "$dll" "/tmp/ci-$name.xml"
   fi
 done
 echo "$passed passed, $failed failed"
