@@ -212,7 +212,7 @@ Public Module CetakDokumenHelper
         ' form is disposed once its dialog has ended, so the next print opens a fresh default instance.
         Dim modal As Boolean = frm.Modal
         frm.Close()
-        If False AndAlso modal AndAlso Threading.SynchronizationContext.Current IsNot Nothing Then Threading.SynchronizationContext.Current.Post(Sub(state) frm.Dispose(), Nothing)
+        If modal AndAlso Threading.SynchronizationContext.Current IsNot Nothing Then Threading.SynchronizationContext.Current.Post(Sub(state) frm.Dispose(), Nothing)
     End Sub
 
     ''' <summary>

@@ -108,7 +108,7 @@ Module PiutangReportDataHelper
                "where ifnull(r.dlt,'0')='0' and upper(ifnull(r.potongfaktur,'Y'))='Y' " & _
                "and GREATEST(ABS(IFNULL(r.total,0)) - IFNULL(u.total_pakai,0),0) > 0.01" & _
                ") src " & _
-               "where src.tanggalfaktur <= @sampaitanggal " & _
+               "where DATE(src.tanggalfaktur) <= @sampaitanggal " & _
                "order by src.kodepelanggan, src.tanggalfaktur, src.kodesi"
     End Function
 

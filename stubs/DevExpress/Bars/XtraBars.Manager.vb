@@ -279,6 +279,11 @@ Namespace DevExpress.XtraBars
                                            ToolStripLayoutStyle.VerticalStackWithOverflow,
                                            ToolStripLayoutStyle.HorizontalStackWithOverflow)
                     strip.Visible = onSide(i).Visible
+                    If side = DockStyle.Top OrElse side = DockStyle.Bottom Then
+                        ' Mono sizes a docked ToolStrip by its text alone; a bar row takes its tallest item.
+                        strip.AutoSize = False
+                        strip.Height = StripHeight(strip)
+                    End If
                     dock.Controls.Add(strip)
                 Next
                 dock.ResumeLayout(False)
@@ -294,8 +299,13 @@ Namespace DevExpress.XtraBars
             Dim total = 0
             For Each b In bars
                 If Not b.Visible Then Continue For
-                Dim pref = b.Strip.GetPreferredSize(Size.Empty)
-                total += If(side = DockStyle.Left OrElse side = DockStyle.Right, pref.Width, Math.Max(pref.Height, 25))
+                If side = DockStyle.Left OrElse side = DockStyle.Right Then
+                    total += b.Strip.GetPreferredSize(Size.Empty).Width
+                Else
+                    b.Strip.AutoSize = False
+                    b.Strip.Height = StripHeight(b.Strip)
+                    total += b.Strip.Height
+                End If
             Next
             If side = DockStyle.Left OrElse side = DockStyle.Right Then
                 dock.Width = total
@@ -305,6 +315,14 @@ Namespace DevExpress.XtraBars
             dock.Visible = total > 0
             dock.PerformLayout()
         End Sub
+
+        Private Shared Function StripHeight(strip As ToolStrip) As Integer
+            Dim h = 25
+            For Each it As ToolStripItem In strip.Items
+                If it.Available Then h = Math.Max(h, it.GetPreferredSize(Size.Empty).Height + it.Margin.Vertical + strip.Padding.Vertical + 2)
+            Next
+            Return h
+        End Function
 
         ''' <summary>Sizes the dock holding a bar again after its items changed.</summary>
         Friend Sub BarChanged(bar As Bar)
