@@ -132,6 +132,14 @@ UNION ALL SELECT h.kodeopname, h.kodeakun,
     SUM(CASE WHEN UPPER(IFNULL(h.stock,'')) LIKE '%TAMBAH%' OR h.stock='+' THEN IFNULL(d.totalharga,0) ELSE 0 END), '', 'OPNAME'
   FROM tropnamedetail d JOIN tropnameheader h ON h.kodeopname = d.kodeopname
   WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY h.kodeopname, h.kodeakun
+UNION ALL SELECT d.kodehf, b.kodeakunpersediaan,
+    SUM(GREATEST(IFNULL(d.selisih,0)*IFNULL(d.harga,0),0)), SUM(GREATEST(-IFNULL(d.selisih,0)*IFNULL(d.harga,0),0)), '', 'HITUNG FISIK'
+  FROM trhitungfisikdetail d JOIN trhitungfisikheader h ON h.kodehf = d.kodehf LEFT JOIN msbarang b ON b.kodebarang = d.kodebarang
+  WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY d.kodehf, b.kodeakunpersediaan
+UNION ALL SELECT h.kodehf, h.kodeakun,
+    SUM(GREATEST(-IFNULL(d.selisih,0)*IFNULL(d.harga,0),0)), SUM(GREATEST(IFNULL(d.selisih,0)*IFNULL(d.harga,0),0)), '', 'HITUNG FISIK'
+  FROM trhitungfisikdetail d JOIN trhitungfisikheader h ON h.kodehf = d.kodehf
+  WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY h.kodehf, h.kodeakun
 UNION ALL SELECT p.kode, p.kodeakun, IFNULL(p.nominal,0), 0, '', 'PENCAIRAN BG MASUK' FROM trpelunasanbgmasuk p WHERE IFNULL(p.dlt,'0')='0'
 UNION ALL SELECT p.kode, b.kodeakun, 0, IFNULL(p.nominal,0), '', 'PENCAIRAN BG MASUK' FROM trpelunasanbgmasuk p JOIN trbgmasuk b ON b.kodebg = p.kodebg WHERE IFNULL(p.dlt,'0')='0'
 UNION ALL SELECT p.kode, b.kodeakun, IFNULL(p.nominal,0), 0, '', 'PENCAIRAN BG KELUAR' FROM trpelunasanbgkeluar p JOIN trbgkeluar b ON b.kodebg = p.kodebg WHERE IFNULL(p.dlt,'0')='0'

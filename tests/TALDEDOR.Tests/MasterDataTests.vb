@@ -1,0 +1,460 @@
+Imports DevExpress.XtraBars
+Imports DevExpress.XtraGrid.Views.Grid
+
+' Steps the master-data and stock tests share: reach a form as the user does and wait for it.
+Friend Module Steps
+    ' Clicks on the UI thread after this call returns, so a modal dialog the click opens does not hold the test.
+    Sub ClickLater(item As BarItem)
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() item.PerformClick())))
+    End Sub
+
+    Sub PressLater(button As Control)
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() DirectCast(button, Object).PerformClick())))
+    End Sub
+
+    ' The newest visible form of type T (an MDI child, a window or a dialog).
+    Function Find(Of T As Form)(Optional seconds As Integer = 30) As T
+        Dim f As T = Nothing
+        Ui.WaitUntil(Function()
+                         f = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(x) x.Visible AndAlso Not x.IsDisposed)
+                         Return f IsNot Nothing
+                     End Function, seconds)
+        Assert.True(f IsNot Nothing, GetType(T).Name & " did not open: " & String.Join(" | ", Ui.Messages))
+        Return f
+    End Function
+
+    Function Gone(f As Form, Optional seconds As Integer = 30) As Boolean
+        Return Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible, seconds)
+    End Function
+
+    ' Focuses the grid row whose field holds the value, as a click on it would; False when no row holds it.
+    Function FocusRow(view As GridView, field As String, value As Object) As Boolean
+        Return Ui.Get(Function()
+                          Dim h As Integer = view.LocateByValue(field, value)
+                          If h < 0 Then Return False
+                          view.FocusedRowHandle = h
+                          Return True
+                      End Function)
+    End Function
+
+    ' Waits for the list to show the row (a refresh may still be on its way), then focuses it.
+    Function Listed(view As GridView, field As String, value As Object, Optional seconds As Integer = 10) As Boolean
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
+        Do
+            If FocusRow(view, field, value) Then Return True
+            Threading.Thread.Sleep(200)
+        Loop While DateTime.Now < deadline
+        Return False
+    End Function
+
+    Sub CloseForm(f As Form)
+        If f IsNot Nothing Then Ui.Run(Sub() If Not f.IsDisposed Then f.Dispose())
+    End Sub
+
+    Function Count(sql As String, ParamArray args As Object()) As Long
+        Return CLng(TestDb.Scalar(sql, args))
+    End Function
+End Module
+
+' Jobs of issue 14: the master-data lists and editors reached from the ribbon.
+Public Class MasterDataTests
+
+    Private Shared Function Unique(prefix As String) As String
+        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpperInvariant()
+    End Function
+
+    <Fact>
+    Public Sub BrandIsAddedListedEditedAndDeleted()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim name As String = Unique("MERK ")
+        Ui.Run(Sub() App.Main.BRMERK.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTMERK)()
+        Try
+            ClickLater(list.brtambah)
+            Dim ed = Find(Of TALDEDOR.FEDITMERK)()
+            Ui.Run(Sub()
+                       ed.TextEdit2.Text = name
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Dim kode As String = CStr(TestDb.Scalar("SELECT kodemerk FROM msmerk WHERE merk=@p0", name))
+            Assert.Matches("^M\d{5}$", kode)
+            Assert.True(Listed(list.GridView1, "kodemerk", kode), "new brand not listed")
+
+            ClickLater(list.bredit)
+            ed = Find(Of TALDEDOR.FEDITMERK)()
+            Assert.Equal(name, Ui.Get(Function() ed.TextEdit2.Text))
+            Ui.Run(Sub()
+                       ed.TextEdit2.Text = name & " X"
+                       ed.chkAktif.Checked = False
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msmerk WHERE kodemerk=@p0 AND merk=@p1 AND aktif='TIDAK'", kode, name & " X"))
+
+            ' A brand an item still uses stays; once free it is deleted.
+            TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, kodemerk) VALUES (@p0, 'USES BRAND', @p1)", kode, kode)
+            Assert.True(FocusRow(list.GridView1, "kodemerk", kode))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msmerk WHERE kodemerk=@p0", kode))
+            TestDb.Exec("DELETE FROM msbarang WHERE kodebarang=@p0", kode)
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM msmerk WHERE kodemerk=@p0", kode))
+            Assert.False(FocusRow(list.GridView1, "kodemerk", kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JournalTypeIsAddedListedEditedAndDeleted()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim tipe As String = Unique("TIPE ")
+        Ui.Run(Sub() App.Main.BRTIPEJURNAL.PerformClick())
+        Dim list = Find(Of TALDEDOR.FlistTipeJurnal)()
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITTIPEJURNAL)()
+            Dim kode As String = Ui.Get(Function() ed.txtkodejurnal.Text)
+            Assert.StartsWith("TP", kode)
+            Ui.Run(Sub()
+                       ed.ComboBox1.Text = "KAS KELUAR"
+                       ed.TextBox1.Text = tipe
+                       ed.GridView1.SetRowCellValue(ed.GridView1.LocateByValue("kodeakun", "610101"), "Post", True)
+                       ed.GridView2.SetRowCellValue(ed.GridView2.LocateByValue("kodeakun", "110101"), "Post", True)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trtipejurnalheader WHERE kodetipe=@p0 AND tipe=@p1 AND jurnal='KAS KELUAR'", kode, tipe))
+            Assert.Equal("610101 D,110101 K", CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(kodeakun,' ',posisi) ORDER BY posisi) FROM trtipejurnaldetail WHERE kodetipe=@p0", kode)))
+            Assert.True(Listed(list.GridView1, "kodetipe", kode), "new type not listed")
+
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITTIPEJURNAL)()
+            Assert.Equal(tipe, Ui.Get(Function() ed.TextBox1.Text))
+            Assert.True(Ui.Get(Function() CBool(ed.GridView1.GetRowCellValue(ed.GridView1.LocateByValue("kodeakun", "610101"), "Post"))))
+            Ui.Run(Sub()
+                       ed.GridView1.SetRowCellValue(ed.GridView1.LocateByValue("kodeakun", "610102"), "Post", True)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed))
+            Assert.Equal(3L, Count("SELECT COUNT(*) FROM trtipejurnaldetail WHERE kodetipe=@p0", kode))
+
+            Assert.True(FocusRow(list.GridView1, "kodetipe", kode))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trtipejurnalheader WHERE kodetipe=@p0", kode) + Count("SELECT COUNT(*) FROM trtipejurnaldetail WHERE kodetipe=@p0", kode))
+            Assert.False(FocusRow(list.GridView1, "kodetipe", kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AccountGroupIsAddedListedEditedAndDeletedWhileNoAccountUsesIt()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim grup As String = Unique("GRUP ")
+        Ui.Run(Sub() App.Main.BRGRUPAKUN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTGRUPAKUN)()
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FGROUPAKUNEDIT)()
+            Dim kode As String = Ui.Get(Function() ed.txtkodegroup.Text)
+            Assert.True(CLng(kode) > 6101, kode)
+            Ui.Run(Sub()
+                       ed.txtgroup.Text = grup
+                       ed.lookupeditjudul.EditValue = "4"
+                       ed.lookupsubjudul.EditValue = "42"
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msgrupakun WHERE kodegrup=@p0 AND grup=@p1 AND kodejudul='4' AND namajudul='PENDAPATAN' AND subjudul='PENDAPATAN LAIN-LAIN'", kode, grup))
+            Assert.True(Listed(list.GridView1, "KodeGrup", kode), "new group not listed")
+
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FGROUPAKUNEDIT)()
+            Assert.Equal("42", Ui.Get(Function() CStr(ed.lookupsubjudul.EditValue)))
+            Ui.Run(Sub()
+                       ed.txtgroup.Text = grup & " X"
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msgrupakun WHERE kodegrup=@p0 AND grup=@p1 AND kodesubjudul='42'", kode, grup & " X"))
+
+            TestDb.Exec("INSERT INTO msakun (kodeakun, namaakun, kodegrup, dlt) VALUES (@p0, 'USES GROUP', @p0, '0')", kode)
+            Assert.True(FocusRow(list.GridView1, "KodeGrup", kode))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Contains("Sudah Terdapat Data Pada Akun. Hapus terlebih dahulu Akun!", Ui.Messages)
+            TestDb.Exec("DELETE FROM msakun WHERE kodeakun=@p0", kode)
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM msgrupakun WHERE kodegrup=@p0", kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ItemWithTwoUnitsIsAddedListedEditedAndDeleted()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim nama As String = Unique("BARANG ")
+        Ui.Run(Sub() App.Main.BRBARANG.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTBARANG)()
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FBarangEdit2)()
+            Dim kode As String = Ui.Get(Function() ed.txtkodebarang.Text)
+            Assert.Matches("^B\d{5}$", kode)
+            ' A unit without a name is refused; then the base unit PCS and the box of 12 per price level.
+            Ui.Run(Sub()
+                       ed.txtnamabarang.Text = nama
+                       ed.btntambahsatuan.PerformClick()
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.Contains("Setiap satuan harus punya nama dan konversi lebih dari 0.", Ui.Messages)
+            Ui.Run(Sub()
+                       Dim v = ed.GridView1
+                       For h As Integer = 0 To v.RowCount - 1
+                           v.SetRowCellValue(h, "satuan", "PCS")
+                           v.SetRowCellValue(h, "hjkonversi", 5000D)
+                       Next
+                       ed.btntambahsatuan.PerformClick()
+                       For h As Integer = 0 To v.RowCount - 1
+                           If CStr(v.GetRowCellValue(h, "satuan")) <> "" Then Continue For
+                           v.SetRowCellValue(h, "satuan", "DUS")
+                           v.SetRowCellValue(h, "konversi", 12D)
+                           v.SetRowCellValue(h, "hjkonversi", 55000D)
+                       Next
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal("PCS", CStr(TestDb.Scalar("SELECT satuan FROM msbarang WHERE kodebarang=@p0 AND namabarang=@p1 AND HJ=5000", kode, nama)))
+            Assert.Equal("DUS 12 55000,PCS 1 5000", CStr(TestDb.Scalar("SELECT GROUP_CONCAT(DISTINCT CONCAT(satuan,' ',CAST(konversi AS SIGNED),' ',CAST(hjkonversi AS SIGNED)) ORDER BY satuan) FROM msbarangkonversi WHERE kodebarang=@p0 AND kodetingkat='T00001'", kode)))
+            Assert.True(Listed(list.GridView1, "kodebarang", kode), "new item not listed")
+
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FBarangEdit2)()
+            Assert.Equal(nama, Ui.Get(Function() ed.txtnamabarang.Text))
+            Assert.True(Ui.Get(Function() ed.GridView1.RowCount) >= 2)
+            Ui.Run(Sub()
+                       ed.txtnamabarang.Text = nama & " X"
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msbarang WHERE kodebarang=@p0 AND namabarang=@p1", kode, nama & " X"))
+            Assert.True(Count("SELECT COUNT(*) FROM msbarangkonversi WHERE kodebarang=@p0 AND satuan='DUS'", kode) >= 1)
+
+            Assert.True(Listed(list.GridView1, "kodebarang", kode))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM msbarang WHERE kodebarang=@p0", kode) + Count("SELECT COUNT(*) FROM msbarangkonversi WHERE kodebarang=@p0", kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CustomerIsAddedListedEditedAndDeletedUnlessSold()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim nama As String = Unique("PELANGGAN ")
+        Ui.Run(Sub() App.Main.BRPELANGGAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPELANGGAN)()
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITPELANGGAN)()
+            Dim kode As String = Ui.Get(Function() ed.txtkodepelanggan.Text)
+            Assert.Matches("^P\d{5}$", kode)
+            Ui.Run(Sub()
+                       ed.txtnamasupplier.Text = nama
+                       ed.txtalamat.Text = "JL. MAWAR 1"
+                       ed.txttelp.Text = "0811"
+                       ed.txtlimithari.Text = "30"
+                       ed.txtlimitpiutang.Text = "1000000"
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM mspelanggan WHERE kodepelanggan=@p0 AND namapelanggan=@p1 AND limithari=30 AND limitpiutang=1000000 AND kodetingkat='T00001' AND aktif='AKTIF'", kode, nama))
+            Assert.True(Listed(list.GridView1, "KodePelanggan", kode), "new customer not listed")
+
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITPELANGGAN)()
+            Assert.Equal("JL. MAWAR 1", Ui.Get(Function() ed.txtalamat.Text))
+            Ui.Run(Sub()
+                       ed.txtlimitpiutang.Text = "2500000"
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM mspelanggan WHERE kodepelanggan=@p0 AND namapelanggan=@p1 AND limitpiutang=2500000", kode, nama))
+
+            ' A customer with a sale stays; without one it is deleted.
+            TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan) VALUES (@p0, @p0)", kode)
+            Assert.True(Listed(list.GridView1, "KodePelanggan", kode))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Contains("Sudah Terdapat Data Pada Penjualan!!", Ui.Messages)
+            TestDb.Exec("DELETE FROM trsiheader WHERE kodesi=@p0", kode)
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM mspelanggan WHERE kodepelanggan=@p0", kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+    ' Adds one journal line through the editor's account lookup and amount boxes.
+    Private Shared Sub Line(ed As TALDEDOR.FJurnalEdit, akun As String, d As Decimal, k As Decimal)
+        ed.lookupakun.EditValue = akun
+        ed.txtdebet.Text = d.ToString()
+        ed.txtkredit.Text = k.ToString()
+        ed.btntambahbaris.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub GeneralAndCashOutJournalsAreRefusedWhileUnbalancedThenSavedListedEditedAndDeleted()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim subjek As String = Unique("SUBJEK ")
+        ' The ribbon keeps JURNAL UMUM / KAS KELUAR hidden; the user reaches them through LIST JURNAL.
+        Ui.Run(Sub() App.Main.BRLISTJURNAL.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTJURNAL)()
+        Try
+            ' General journal: 100.000 debit against 90.000 credit is refused, a third line balances it.
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FJurnalEdit)()
+            Dim kodeJu As String = Ui.Get(Function() ed.txtkodejurnal.Text)
+            Assert.StartsWith("JU", kodeJu)
+            Ui.Run(Sub()
+                       ed.txtsubjek.Text = subjek
+                       Line(ed, "110101", 100000D, 0D)
+                       Line(ed, "410101", 0D, 90000D)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Jurnal belum balance"))
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trjurnalheader WHERE kodejurnal=@p0", kodeJu))
+            Ui.Run(Sub()
+                       Line(ed, "420101", 0D, 10000D)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trjurnalheader WHERE kodejurnal=@p0 AND jurnal='JURNAL UMUM' AND D=100000 AND K=100000 AND subjek=@p1", kodeJu, subjek))
+            Assert.Equal(3L, Count("SELECT COUNT(*) FROM trjurnaldetail WHERE kodejurnal=@p0", kodeJu))
+            Assert.True(Listed(list.GridView1, "KodeJurnal", kodeJu), "general journal not listed")
+
+            ' Cash out: the same editor with KAS KELUAR chosen.
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            ed = Find(Of TALDEDOR.FJurnalEdit)()
+            Dim kodeKk As String = Ui.Get(Function() ed.txtkodejurnal.Text)
+            Assert.NotEqual(kodeJu, kodeKk)
+            Ui.Run(Sub()
+                       ed.cbojurnal.EditValue = "KAS KELUAR"
+                       ed.txtsubjek.Text = subjek & " KK"
+                       Line(ed, "610101", 25000D, 0D)
+                       Line(ed, "110101", 0D, 20000D)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.Contains(Ui.Messages, Function(m) m.Contains("20,000.00") OrElse m.Contains("20.000,00"))
+            Ui.Run(Sub()
+                       ed.GridView1.FocusedRowHandle = 1
+                       ed.btnhapusbaris.PerformClick()
+                       Line(ed, "110101", 0D, 25000D)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trjurnalheader WHERE kodejurnal=@p0 AND jurnal='KAS KELUAR' AND D=25000 AND K=25000", kodeKk))
+            Assert.Equal("110101 0 25000,610101 25000 0", CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(kodeakun,' ',CAST(D AS SIGNED),' ',CAST(K AS SIGNED)) ORDER BY kodeakun) FROM trjurnaldetail WHERE kodejurnal=@p0", kodeKk)))
+            Assert.True(Listed(list.GridView1, "KodeJurnal", kodeKk), "cash-out journal not listed")
+
+            ' Edit reopens the lines; delete removes header and lines.
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FJurnalEdit)()
+            Assert.Equal(2, Ui.Get(Function() ed.GridView1.RowCount))
+            Ui.Run(Sub()
+                       ed.txtketerangan.Text = "DIEDIT"
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trjurnalheader WHERE kodejurnal=@p0 AND keterangan='DIEDIT' AND jurnal='KAS KELUAR'", kodeKk))
+            Assert.True(Listed(list.GridView1, "KodeJurnal", kodeKk))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trjurnalheader WHERE kodejurnal=@p0", kodeKk) + Count("SELECT COUNT(*) FROM trjurnaldetail WHERE kodejurnal=@p0", kodeKk))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub SubsidiaryLedgersOpenForTheChosenCustomerAndSupplier()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim sup As String = Unique("S")
+        TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, alamat, telp, aktif, dlt) VALUES (@p0, @p1, '-', '-', 'AKTIF', '0')", sup, "SUPPLIER " & sup)
+
+        Ui.Run(Sub() App.Main.BRPELANGGAN.PerformClick())
+        Dim pel = Find(Of TALDEDOR.FLISTPELANGGAN)()
+        Ui.Run(Sub() App.Main.BRSUPPLIER.PerformClick())
+        Dim supList = Find(Of TALDEDOR.FLISTSUPPLIER)()
+        Dim piutang As TALDEDOR.FBUKUBESARPEMBANTUPIUTANGUSAHA = Nothing
+        Dim hutang As TALDEDOR.FBUKUBESARPEMBANTUHUTANGUSAHA = Nothing
+        Try
+            Assert.True(Listed(pel.GridView1, "KodePelanggan", "P00001"))
+            Ui.Run(Sub() pel.BUKUBESARPEMBANTUPIUTANGToolStripMenuItem.PerformClick())
+            Dim fp = Find(Of TALDEDOR.FFILTERBUKUBESARPEMBANTUPIUTANG)()
+            Assert.Equal("UMUM", Ui.Get(Function() fp.LookUpEdit1.Text))
+            Ui.Run(Sub() fp.btntampil.PerformClick())
+            piutang = Find(Of TALDEDOR.FBUKUBESARPEMBANTUPIUTANGUSAHA)()
+            Assert.True(Gone(fp))
+            Assert.Contains("'P00001'", Ui.Get(Function() piutang.viewPelanggan.ActiveFilterString))
+            Assert.Contains("'P00001'", Ui.Get(Function() piutang.viewDokumen.ActiveFilterString))
+
+            Assert.True(Listed(supList.GridView1, "kodesupplier", sup))
+            Ui.Run(Sub() supList.BUKUBESARPEMBANTUHUTANGToolStripMenuItem.PerformClick())
+            Dim fh = Find(Of TALDEDOR.FFILTERBUKUBESARPEMBANTUHUTANG)()
+            Assert.Equal("SUPPLIER " & sup, Ui.Get(Function() fh.LookUpEdit1.Text))
+            Ui.Run(Sub() fh.btntampil.PerformClick())
+            hutang = Find(Of TALDEDOR.FBUKUBESARPEMBANTUHUTANGUSAHA)()
+            Assert.Contains("'" & sup & "'", Ui.Get(Function() hutang.viewSupplier.ActiveFilterString))
+            ' Whatever the ledger loads, only the chosen party's rows stay visible.
+            Threading.Thread.Sleep(2000)
+            Assert.True(Ui.Get(Function() Enumerable.Range(0, hutang.viewSupplier.RowCount).All(Function(h) CStr(hutang.viewSupplier.GetRowCellValue(h, "kodesupplier")) = sup)))
+            Assert.True(Ui.Get(Function() Enumerable.Range(0, piutang.viewPelanggan.RowCount).All(Function(h) CStr(piutang.viewPelanggan.GetRowCellValue(h, "kodepelanggan")) = "P00001")))
+        Finally
+            CloseForm(piutang)
+            CloseForm(hutang)
+            CloseForm(pel)
+            CloseForm(supList)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BarcodeLabelsPreviewForTheChosenItemAfterSkippedPositions()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("BC")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, HJ, aktif, DLT) VALUES (@p0, @p1, @p2, 'PCS', 12500, 'AKTIF', '0')", kode, "899" & kode, "LABEL " & kode)
+        Ui.Run(Sub() App.Main.BRBARCODE.PerformClick())
+        Dim list = Find(Of TALDEDOR.FPREVIEWDATABARANG)()
+        Try
+            Assert.True(Listed(list.GridView1, "KodeBarang", kode))
+            Ui.Run(Sub() list.CETAKBARCODEToolStripMenuItem.PerformClick())
+            Dim filter = Find(Of TALDEDOR.FFILTERCETAKKANBARCODE)()
+            Assert.Contains("LABEL " & kode, Ui.Get(Function() filter.lblbarang.Text))
+            Ui.Run(Sub()
+                       filter.SpinEdit1.Value = 2
+                       filter.SpinEdit2.Value = 3
+                   End Sub)
+            PressLater(filter.btnpreview)
+            Dim preview = Find(Of TALDEDOR.FPREVIEWCETAKBARCODE2)()
+            Assert.Equal(5, Ui.Get(Function() preview.GridView1.RowCount))
+            Assert.Equal("", Ui.Get(Function() CStr(preview.GridView1.GetRowCellValue(1, "barcode"))))
+            Assert.Equal("899" & kode, Ui.Get(Function() CStr(preview.GridView1.GetRowCellValue(2, "barcode"))))
+            DevExpress.XtraPrinting.TextDocument.LastPreviewed = Nothing
+            Ui.Run(Sub() preview.btnpreview.PerformClick())
+            Dim text As String = String.Join(vbLf, DevExpress.XtraPrinting.TextDocument.LastPreviewed.AllLines())
+            Assert.Equal(3, System.Text.RegularExpressions.Regex.Matches(text, "LABEL " & kode).Count)
+            Assert.Contains("899" & kode, text)
+            Assert.Contains("12,500", text)
+            Ui.Run(Sub() preview.btnkeluar.PerformClick())
+            Assert.True(Gone(preview))
+            CloseForm(filter)
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,193 @@
+Imports System.Reflection
+
+' Jobs of issue 16: physical count, the internal item picker, DO stock and moving an item's transactions.
+Public Class StockFormsTests
+
+    ' An item with the units PCS (1) and DUS (12) at purchase price 1.500.
+    Private Shared Function NewItem(prefix As String) As String
+        Dim kode As String = prefix & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpperInvariant()
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, satuandefault, HB, HJ, hpp, aktif, DLT) VALUES (@p0, @p0, @p1, 'PCS', 'PCS', 1500, 2000, 1500, 'AKTIF', '0')", kode, "ITEM " & kode)
+        TestDb.Exec("INSERT INTO msbarangkonversi (ID, kodebarang, satuan, konversi, kodetingkat, hbkonversi, hjkonversi, DLT) VALUES (CONCAT(@p0,'-PCS'), @p0, 'PCS', 1, 'T00001', 1500, 2000, '0'), (CONCAT(@p0,'-DUS'), @p0, 'DUS', 12, 'T00001', 18000, 24000, '0')", kode)
+        Return kode
+    End Function
+
+    Private Shared Function Stock(kode As String) As Decimal
+        Return CDec(TestDb.Scalar("SELECT sisastock FROM vwbarang WHERE kodebarang=@p0", kode))
+    End Function
+
+    ' The Enter key in a box or grid, as the user presses it.
+    Private Shared Sub PressEnter(c As Control)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    ' Types the name into the caller's item box, presses Enter and picks the item in FLISTBARANGINTERNAL.
+    Private Shared Sub PickInternal(box As Control, kode As String)
+        Ui.Run(Sub()
+                   box.Text = "ITEM " & kode
+                   PressEnter(box)
+               End Sub)
+        Dim picker = Find(Of TALDEDOR.FLISTBARANGINTERNAL)()
+        Assert.True(Listed(picker.GridView1, "KodeBarang", kode), "item not offered by FLISTBARANGINTERNAL")
+        Assert.Equal(1, Ui.Get(Function() picker.GridView1.RowCount))
+        Ui.Run(Sub() PressEnter(picker.GridControl1))
+        Assert.True(Gone(picker))
+    End Sub
+
+    <Fact>
+    Public Sub PhysicalCountIsEnteredSavedPostedAndRepostedFromTheList()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = NewItem("HF")
+        Ui.Run(Sub() App.Main.BRHITUNGFISIK.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTHITUNGFISIK)()
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FHITUNGFISIKEDIT)()
+            Dim kodeHf As String = Ui.Get(Function() ed.txtkodepo.Text)
+            Assert.StartsWith("HF", kodeHf)
+            PickInternal(ed.txtnmbarang, kode)
+            Assert.Equal("PCS", Ui.Get(Function() ed.cbosatuan.Text))
+            Assert.Equal(1500D, Ui.Get(Function() CDec(ed.txtharga.Text)))
+            ' 2 boxes counted where the system holds nothing: +24 PCS at 18.000 a box.
+            Ui.Run(Sub()
+                       ed.cbosatuan.Text = "DUS"
+                       ed.txtharga.Text = "18000"
+                       ed.txtqty.Text = "2"
+                       PressEnter(ed.txtqty)
+                   End Sub)
+            Assert.Equal(1, Ui.Get(Function() ed.GridView1.RowCount))
+            Ui.Run(Sub() ed.Button1.PerformClick())
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trhitungfisikdetail WHERE kodehf=@p0 AND kodebarang=@p1 AND selisih=2 AND konversi=12 AND harga=18000", kodeHf, kode))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trfifo_layer WHERE source_no=@p0 AND kodebarang=@p1 AND qty_awal=24", kodeHf, kode))
+            Assert.Equal(24D, Stock(kode))
+            Assert.True(Listed(list.GridView1, "kodehf", kodeHf), "count not listed")
+
+            ' Re-posting from the list rebuilds the same layer, not a second one.
+            Dim fifo As DevExpress.XtraBars.BarItem = Ui.Get(Function() list.Bar3.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().Select(Function(l) l.Item).First(Function(i) i.Caption = "FIFO HITUNG FISIK"))
+            Ui.ClearMessages()
+            Ui.Run(Sub() fifo.PerformClick())
+            Assert.True(Ui.WaitUntil(Function() Ui.Messages.Contains("FIFO Hitung Fisik berhasil diposting ulang."), 20), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trfifo_layer WHERE source_no=@p0", kodeHf))
+            Assert.Equal(24D, Stock(kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpnameAndAssemblyEditorsPickItemsThroughTheInternalList()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim a As String = NewItem("OP")
+        Dim b As String = NewItem("RK")
+        Ui.Run(Sub() App.Main.BROPNAME.PerformClick())
+        Dim opnames = Find(Of TALDEDOR.FLISTOPNAME)()
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim rakitans = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Try
+            Ui.Run(Sub() opnames.brtambah.PerformClick())
+            Dim op = Find(Of TALDEDOR.FEDITOPNAME)()
+            PickInternal(op.txtnmbarang, a)
+            Assert.Equal("ITEM " & a, Ui.Get(Function() op.txtnmbarang.Text))
+            Assert.Equal("PCS", Ui.Get(Function() op.cbosatuan.Text))
+            Assert.Equal(1500D, Ui.Get(Function() CDec(op.txtharga.Text)))
+            CloseForm(op)
+
+            Ui.Run(Sub() rakitans.brtambah.PerformClick())
+            Dim rk = Find(Of TALDEDOR.FEDITRAKITAN)()
+            PickInternal(rk.txtnmbarang1, a)
+            PickInternal(rk.txtnmbarang2, b)
+            Assert.Equal("ITEM " & a, Ui.Get(Function() rk.txtnmbarang1.Text))
+            Assert.Equal("ITEM " & b, Ui.Get(Function() rk.txtnmbarang2.Text))
+            Assert.Equal("PCS|DUS", Ui.Get(Function() String.Join("|", rk.CBOSATUAN2.Properties.Items.Cast(Of Object)())))
+            Assert.Equal("PCS", Ui.Get(Function() rk.CBOSATUAN1.Text))
+            CloseForm(rk)
+        Finally
+            CloseForm(opnames)
+            CloseForm(rakitans)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DoStockLineIsTakenUpToWhatIsLeft()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = NewItem("DO")
+        Dim pel As String = "PD" & kode
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, alamat, aktif, kodetingkat, DLT) VALUES (@p0, @p1, '-', 'AKTIF', 'T00001', '0')", pel, "PELANGGAN " & pel)
+        ' An invoice whose goods stay in the warehouse (kb set): 10 PCS of DO stock.
+        TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan, tanggalfaktur, kb, DLT) VALUES (@p0, @p1, NOW(), 'Y', '0')", "SI" & kode, pel)
+        TestDb.Exec("INSERT INTO trsidetail (ID, kodesi, kodebarang, kodelokasi, qty, satuan, DLT) VALUES (@p0, @p0, @p1, 'L0001', 10, 'PCS', '0')", "SI" & kode, kode)
+
+        Ui.Run(Sub() App.Main.BarButtonItem26.PerformClick())
+        Dim ed = Find(Of TALDEDOR.FEDITDO)()
+        Try
+            Ui.Run(Sub()
+                       ed.LookupEditPelanggan.EditValue = pel
+                       PressEnter(ed.txtnmbarang)
+                   End Sub)
+            Dim stock = Find(Of TALDEDOR.FLISTPERSEDIAANDO)()
+            Assert.True(Listed(stock.GridView1, "kodebarang", kode))
+            Assert.Equal(1, Ui.Get(Function() stock.GridView1.RowCount))
+            Ui.Run(Sub() PressEnter(stock.GridControl1))
+            Assert.True(Gone(stock))
+            Assert.Equal("ITEM " & kode, Ui.Get(Function() ed.txtnmbarang.Text))
+            Assert.Equal("L0001", Ui.Get(Function() CStr(ed.lookuplokasi.EditValue)))
+
+            Ui.Run(Sub()
+                       ed.txtqty.Text = "12"
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Qty harus lebih dari 0 dan tidak melebihi sisa DO"))
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trdodetail WHERE kodebarang=@p0", kode))
+            Ui.Run(Sub()
+                       ed.txtqty.Text = "4"
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.Contains("Pengambilan barang DO tersimpan.", Ui.Messages)
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trdodetail WHERE kodebarang=@p0 AND kodepelanggan=@p1 AND qty=4 AND kodelokasi='L0001' AND satuan='PCS'", kode, pel))
+            Assert.Equal(6D, CDec(TestDb.Scalar("SELECT SUM(qty) FROM vwtransaksido WHERE kodebarang=@p0 AND kodepelanggan=@p1", kode, pel)))
+        Finally
+            CloseForm(ed)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemTransactionsMoveToAnotherItemAndTheStockFollows()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim lama As String = NewItem("MA")
+        Dim baru As String = NewItem("MB")
+        TestDb.Exec("INSERT INTO trfifo_layer (tanggal_masuk, kodebarang, kodelokasi, source_type, source_no, source_detail_id, qty_awal, qty_sisa, hpp_unit, status_layer, created_at) VALUES (NOW(), @p0, 'L0001', 'HITUNG_FISIK', @p1, @p1, 7, 7, 1500, 'OPEN', NOW())", lama, "X" & lama)
+        TestDb.Exec("INSERT INTO trstock_movement (tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi, qty_in, qty_out, nilai_in, nilai_out, created_at) VALUES (NOW(), 'HITUNG_FISIK', @p1, @p1, @p0, 'L0001', 7, 0, 10500, 0, NOW())", lama, "X" & lama)
+        Assert.Equal(7D, Stock(lama))
+
+        Ui.Run(Sub() App.Main.BRSTOCKGUDANG.PerformClick())
+        Dim gudang = Find(Of TALDEDOR.FSTOCKGUDANG)()
+        Try
+            Assert.True(Listed(gudang.GridView1, "KodeBarang", lama, 30), "item not in the stock list")
+            Ui.Run(Sub() gudang.PINDAHKANTRANSAKSIBARANGKEBARANGToolStripMenuItem.PerformClick())
+            Dim mutasi = Find(Of TALDEDOR.FMUTASITRANSAKSIBARANG)()
+            Assert.Equal(lama, Ui.Get(Function() mutasi.TextEdit1.Text))
+            ' Moving an item onto itself is refused.
+            Ui.Run(Sub()
+                       mutasi.LookUpEdit1.EditValue = lama
+                       mutasi.Button1.PerformClick()
+                   End Sub)
+            Assert.Contains("Barang tujuan sama dengan barang asal.", Ui.Messages)
+            Ui.Run(Sub()
+                       mutasi.LookUpEdit1.EditValue = baru
+                       mutasi.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(mutasi), String.Join(" | ", Ui.Messages))
+            Assert.Contains("Transaksi barang berhasil dipindahkan.", Ui.Messages)
+            Assert.Equal(0D, Stock(lama))
+            Assert.Equal(7D, Stock(baru))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trstock_movement WHERE transaksi_no=@p0 AND kodebarang=@p1", "X" & lama, baru))
+            Assert.Equal(7D, CDec(TestDb.Scalar("SELECT SUM(qty_saldo) FROM msstok_saldo_fifo WHERE kodebarang=@p0", baru)))
+        Finally
+            CloseForm(gudang)
+        End Try
+    End Sub
+End Class
