@@ -723,7 +723,7 @@ Public Class FEDITKONSINYASIMASUK
         ' Spaces become wildcards, so "kopi susu" matches "%kopi%susu%" in either the name or the
         ' barcode.
         s = txtnmbarang.Text.Replace(" ", "%")
-        FLISTBARANGJUAL.GridView1.ActiveFilterString = "[NamaBarang] like '%" & s & "%' or [Barcode] like '%" & s & "%' "
+        FLISTBARANGKONSINYASI.GridView1.ActiveFilterString = "[NamaBarang] like '%" & s & "%' or [Barcode] like '%" & s & "%' "
     End Sub
     Private Sub Panel3_Paint(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
 

@@ -6,15 +6,6 @@ Imports MySql.Data.MySqlClient
 ''' </summary>
 Public Class FLISTTARIF
 
-    Private Sub button()
-        AccessControlHelper.ApplyButtonAccess("SEWA GUDANG", New Dictionary(Of String, DevExpress.XtraBars.BarItem) From {
-            {"TAMBAH", brtambah},
-            {"EDIT", bredit},
-            {"HAPUS", brhapus},
-            {"REPORT", brexport}
-        })
-    End Sub
-
     Private Sub Read_only()
         For i As Integer = 0 To GridView1.Columns.Count - 1
             GridView1.Columns(i).OptionsColumn.AllowEdit = False
@@ -44,7 +35,6 @@ Public Class FLISTTARIF
 
     Private Sub FLISTTARIF_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         data_record()
-        button()
     End Sub
 
     Private Sub brtambah_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brtambah.ItemClick
