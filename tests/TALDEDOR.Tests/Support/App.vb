@@ -28,14 +28,28 @@ Public NotInheritable Class App
 
     ' Types the user and password into FLOGIN and presses its login button, then waits for the login to finish.
     Public Shared Sub Login(user As String, password As String)
-        Ui.Run(Sub()
-                   Dim f As TALDEDOR.FLOGIN = TALDEDOR.My.MyProject.Forms.FLOGIN
-                   f.TextBox1.Text = user
-                   f.TextBox2.Text = password
-                   f.SimpleButton1.PerformClick()
-               End Sub)
-        Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.m_FLOGIN Is Nothing OrElse TALDEDOR.My.MyProject.Forms.FLOGIN.SimpleButton1.Enabled, 120)
+        Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FLOGIN.Visible AndAlso TALDEDOR.My.MyProject.Forms.FLOGIN.SimpleButton1.CanSelect, 30)
+        Dim before As Integer = Ui.Messages.Count
+        For attempt As Integer = 1 To 2
+            Ui.Run(Sub()
+                       Dim f As TALDEDOR.FLOGIN = TALDEDOR.My.MyProject.Forms.FLOGIN
+                       f.TextBox1.Text = user
+                       f.TextBox2.Text = password
+                       f.SimpleButton1.PerformClick()
+                   End Sub)
+            Ui.WaitUntil(Function() Not LoginRunning(), 120)
+            ' A click that the window did not take yet (still being shown) leaves no trace: press again once.
+            If Ui.Get(Function() Main.ribbonControl.Enabled) OrElse Ui.Messages.Count > before Then Exit For
+        Next
     End Sub
+
+    ' On the UI thread: the login worker is still busy, or a message box it raised is still open.
+    Private Shared Function LoginRunning() As Boolean
+        Dim field = GetType(TALDEDOR.Form1).GetField("_loginBackgroundWorker", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim worker = TryCast(field.GetValue(Main), ComponentModel.BackgroundWorker)
+        Return (worker IsNot Nothing AndAlso worker.IsBusy) OrElse
+               Application.OpenForms.Cast(Of Form)().Any(Function(x) x.GetType().Name.Contains("MessageBox"))
+    End Function
 
     ' The main window with the seeded OWNER logged in.
     Public Shared Sub LoginAsOwner()
