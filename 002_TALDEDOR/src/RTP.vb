@@ -59,6 +59,7 @@ Public Class RTP
             jlr = ""
         End If
         Try
+            Call bukaDB()
             sqlCommand = New MySqlCommand("select kodesi, tanggalfaktur, namapelanggan, format(total,0), format(returan,0), format(bayar,0), format((total-returan-bayar),0) as sisa, kodeakuntotal, 'TUNAI' as status from vwlistpiutang where tanggalfaktur <= '" & Format(sdtanggal.Value, "yyyy-MM-dd 23:59:59") & "' and tanggalfaktur >= '" & Format(dttanggal.Value, "yyyy-MM-dd 00:00:00") & "' " & filter & " " + fSales + " " + fJalur & "", sqlConnection)
             If CheckBox2.Checked = True Then sqlCommand.Parameters.AddWithValue("@kodesales", sls)
             If CheckBox3.Checked = True Then sqlCommand.Parameters.AddWithValue("@jalursales", jlr)
@@ -309,6 +310,7 @@ Public Class RTP
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
+        Call bukaDB()
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
