@@ -1246,7 +1246,7 @@ CREATE TABLE trinheader (
   kodeakun VARCHAR(50) NULL,
   kodeakunppn VARCHAR(50) NULL,
   kodepelanggan VARCHAR(50) NULL,
-  ppn VARCHAR(5) NULL,
+  ppn DECIMAL(18,2) NULL DEFAULT 0,
   subtotal DECIMAL(18,2) NULL DEFAULT 0,
   tanggal DATETIME NULL,
   tanggaledit DATETIME NULL,

@@ -821,7 +821,7 @@ Public Class FEDITBARANGKELUAR
         bukaDB()
         sqlCommand.Connection = sqlConnection
         sqlCommand.CommandType = CommandType.Text
-        sqlCommand.CommandText = "select * from mstutupbuku where bulan = '" & Format(dttanggal.Value, "MM") & "' and tahun = '" & Format(dttanggal.Value, "yyyy") & "' and dlt  '0'"
+        sqlCommand.CommandText = "select * from mstutupbuku where bulan = '" & Format(dttanggal.Value, "MM") & "' and tahun = '" & Format(dttanggal.Value, "yyyy") & "' and dlt = '0'"
         sqlReader = sqlCommand.ExecuteReader
         If sqlReader.HasRows Then
             Do While sqlReader.Read

@@ -1,0 +1,310 @@
+Imports System.Reflection
+
+' Jobs of issues 14 and 16 beyond the main lists: the opname journal check, the activity history, the daily
+' closing, the customer menus, the consignment item picker and the warehouse-rental lists with their picker.
+Public Class MoreFormsTests
+
+    Private Shared Function Unique(prefix As String) As String
+        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpperInvariant()
+    End Function
+
+    ' The Enter key in a box or grid, as the user presses it.
+    Private Shared Sub PressEnter(c As Control)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    <Fact>
+    Public Sub OpnameJournalButtonShowsTheDocumentsBalancedJournal()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("OPJ")
+        ' A stock decrease of 3.000: cost account debit, stock account credit.
+        TestDb.Exec("INSERT INTO tropnameheader (kodeopname, tanggal, stock, kodeakun, keterangan, total, DLT) VALUES (@p0, NOW(), 'KURANG', '610101', 'CEK JURNAL', 3000, '0')", kode)
+        TestDb.Exec("INSERT INTO tropnamedetail (ID, kodeopname, kodebarang, kodeakun, qty, konversi, harga, totalharga, DLT) VALUES (@p0, @p0, 'X', '110401', 2, 1, 1500, 3000, '0')", kode)
+        Ui.Run(Sub() App.Main.BROPNAME.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTOPNAME)()
+        Try
+            Assert.True(Listed(list.GridView1, "KodeOpname", kode), "opname not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim op = Find(Of TALDEDOR.FEDITOPNAME)()
+            Assert.Equal(kode, Ui.Get(Function() op.txtkodepo.Text))
+            PressLater(op.Button3)
+            Dim cek = Find(Of TALDEDOR.FCekJurnal)()
+            Assert.Equal(kode, Ui.Get(Function() cek.lblkode.Text))
+            Assert.Equal("BALANCE", Ui.Get(Function() cek.lblstatus.Text))
+            Assert.Equal("610101 3000/0|110401 0/3000", Ui.Get(Function() String.Join("|", Enumerable.Range(0, cek.GridView1.RowCount).Select(Function(h) $"{cek.GridView1.GetRowCellValue(h, "kodeakun")} {CDec(cek.GridView1.GetRowCellValue(h, "SALDOD")):0}/{CDec(cek.GridView1.GetRowCellValue(h, "SALDOK")):0}"))))
+            Ui.Run(Sub() cek.btnkeluar.PerformClick())
+            Assert.True(Gone(cek))
+            CloseForm(op)
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HistoryShowsTheActivityOfTheChosenDays()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim today As String = Unique("HT")
+        Dim older As String = Unique("HO")
+        TestDb.Exec("INSERT INTO xyz (kodepengguna, namapengguna, kodetransaksi, status, jumlahedit, tanggal) VALUES ('U00001', 'OWNER', @p0, 'SIMPAN TEST', 0, NOW()), ('U00001', 'OWNER', @p1, 'EDIT TEST', 2, NOW() - INTERVAL 3 DAY)", today, older)
+        Ui.Run(Sub() App.Main.BarButtonItem3.PerformClick())
+        Dim f = Find(Of TALDEDOR.FHISTORY)()
+        Try
+            ' It opens on today, to its last second.
+            Assert.True(Listed(f.GridView1, "kodetransaksi", today), "today's activity not shown")
+            Assert.False(FocusRow(f.GridView1, "kodetransaksi", older))
+            Ui.Run(Sub()
+                       f.dtawal.Value = Date.Today.AddDays(-5)
+                       f.dtakhir.Value = Date.Today.AddDays(-3)
+                       f.btntampil.PerformClick()
+                   End Sub)
+            Assert.True(FocusRow(f.GridView1, "kodetransaksi", older))
+            Assert.Equal("EDIT TEST", Ui.Get(Function() CStr(f.GridView1.GetFocusedRowCellValue("status"))))
+            Assert.False(FocusRow(f.GridView1, "kodetransaksi", today))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DailyClosingLocksTheChosenDaysInvoicesThenTheProgramCloses()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        ' A day of its own, so no other test's invoices are locked.
+        Dim day As Date = New Date(1990, 1, 1).AddDays(New Random().Next(0, 3000))
+        Dim kodesi As String = Unique("SITB")
+        Dim other As String = Unique("SITX")
+        TestDb.Exec("INSERT INTO trsiheader (kodesi, tanggalfaktur, DLT, tutup) VALUES (@p0, @p1, '0', '0'), (@p2, @p3, '0', '0')", kodesi, day.AddHours(10), other, day.AddDays(1))
+        ' (App.Main is read on the UI thread: My.Forms keeps its default instances per thread.)
+        ClickLater(Ui.Get(Function() App.Main.BarButtonItem48))
+        Dim f = Find(Of TALDEDOR.TUTUPBUKUHARIAN)()
+        Ui.Run(Sub()
+                   f.dttanggal.Value = day
+                   f.btnproses.PerformClick()
+               End Sub)
+        Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Tutup buku harian tanggal " & day.ToString("dd-MM-yyyy")))
+        Assert.Equal("1", CStr(TestDb.Scalar("SELECT tutup FROM trsiheader WHERE kodesi=@p0", kodesi)))
+        Assert.Equal("0", CStr(TestDb.Scalar("SELECT tutup FROM trsiheader WHERE kodesi=@p0", other)))
+        Assert.Contains("Memproses 1 dokumen", Ui.Get(Function() f.txthasil.Text))
+        ' Leaving the dialog ends the program: the daily closing is the last step of the day.
+        Ui.Run(Sub() f.btnkeluar.PerformClick())
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.m_Form1 Is Nothing OrElse App.Main.IsDisposed OrElse Not App.Main.Visible, 120), "the main window stayed open")
+        ' A dialog is only hidden when it closes.
+        CloseForm(f)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerMenusShowTheDepositAndTheOverdueNotes()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim pel As String = Unique("PD")
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, alamat, telp, wa, aktif, kodetingkat, DLT) VALUES (@p0, @p1, '-', '0812', '62812', 'AKTIF', 'T00001', '0')", pel, "PELANGGAN " & pel)
+        ' Return credit: 50.000 of which 20.000 is used, and one return not to be set against invoices.
+        TestDb.Exec("INSERT INTO trsrheader (kodesr, kodepelanggan, tanggalfaktur, potongfaktur, total, DLT) VALUES (@p0, @p2, NOW(), 'Y', 50000, '0'), (@p1, @p2, NOW(), 'N', 9000, '0')", "SR" & pel, "SN" & pel, pel)
+        TestDb.Exec("INSERT INTO trshdetail (ID, kodesi, bayar, status, DLT) VALUES (@p0, @p0, 20000, 'RETUR', '0')", "SR" & pel)
+        ' Two open invoices: one due yesterday, one due tomorrow.
+        TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan, tanggalfaktur, tanggaljatuhtempo, biaya, DLT) VALUES (@p0, @p2, NOW() - INTERVAL 30 DAY, CURDATE() - INTERVAL 1 DAY, 75000, '0'), (@p1, @p2, NOW(), CURDATE() + INTERVAL 1 DAY, 40000, '0')", "SL" & pel, "SB" & pel, pel)
+        Ui.Run(Sub() App.Main.BRPELANGGAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPELANGGAN)()
+        Dim dep As TALDEDOR.FCEKDEPOSITDANPOIN = Nothing
+        Dim notif As TALDEDOR.FNOTIFNOTAPELANGGAN = Nothing
+        Try
+            Assert.True(Listed(list.GridView1, "KodePelanggan", pel), "customer not listed")
+            Ui.Run(Sub() list.CEKPOINToolStripMenuItem.PerformClick())
+            dep = Find(Of TALDEDOR.FCEKDEPOSITDANPOIN)()
+            Assert.Equal("PELANGGAN " & pel, Ui.Get(Function() dep.lblnamapelanggan.Text))
+            Assert.Equal(Format(30000D, "N2"), Ui.Get(Function() dep.lbldeposit.Text))
+            Assert.Equal(1, Ui.Get(Function() dep.GridView1.RowCount))
+
+            Ui.Run(Sub() list.NOTIFPIUTANGToolStripMenuItem.PerformClick())
+            notif = Find(Of TALDEDOR.FNOTIFNOTAPELANGGAN)()
+            Assert.True(Listed(notif.GridView1, "KodeSi", "SL" & pel), "overdue note not shown")
+            Assert.Equal("62812", Ui.Get(Function() CStr(notif.GridView1.GetFocusedRowCellValue("wa"))))
+            Assert.Equal(75000D, Ui.Get(Function() CDec(notif.GridView1.GetFocusedRowCellValue("Sisa"))))
+            Assert.Equal(1L, Ui.Get(Function() CLng(notif.GridView1.GetFocusedRowCellValue("HariLewat"))))
+            Assert.False(FocusRow(notif.GridView1, "KodeSi", "SB" & pel))
+        Finally
+            CloseForm(dep)
+            CloseForm(notif)
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConsignmentEntryPicksTheTypedItemThroughItsList()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("KS")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, HB, HJ, aktif, DLT) VALUES (@p0, @p0, @p1, 'PCS', 1500, 2000, 'AKTIF', '0')", kode, "TITIPAN " & kode)
+        TestDb.Exec("INSERT INTO msbarangkonversi (ID, kodebarang, satuan, konversi, kodetingkat, hbkonversi, hjkonversi, DLT) VALUES (CONCAT(@p0,'-PCS'), @p0, 'PCS', 1, 'T00001', 1500, 2000, '0'), (CONCAT(@p0,'-DUS'), @p0, 'DUS', 12, 'T00001', 18000, 24000, '0')", kode)
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, aktif, DLT) VALUES (@p0, @p0, 'TITIPAN LAIN', 'PCS', 'AKTIF', '0')", Unique("KL"))
+        Ui.Run(Sub() App.Main.BRKONSINYASI.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTKONSINYASIMASUK)()
+        Try
+            Ui.Run(Sub() list.BarButtonItem12.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITKONSINYASIMASUK)()
+            Ui.Run(Sub()
+                       ed.txtnmbarang.Text = kode
+                       PressEnter(ed.txtnmbarang)
+                   End Sub)
+            Dim picker = Find(Of TALDEDOR.FLISTBARANGKONSINYASI)()
+            Assert.True(Listed(picker.GridView1, "KodeBarang", kode), "item not offered")
+            ' Only what the user typed is offered.
+            Assert.Equal(1, Ui.Get(Function() picker.GridView1.RowCount))
+            Ui.Run(Sub() PressEnter(picker.GridControl1))
+            Assert.True(Gone(picker))
+            Assert.Equal("TITIPAN " & kode, Ui.Get(Function() ed.txtnmbarang.Text))
+            Assert.Equal("PCS|DUS", Ui.Get(Function() String.Join("|", ed.cbosatuan.Properties.Items.Cast(Of Object)())))
+            Assert.Equal("PCS", Ui.Get(Function() ed.cbosatuan.Text))
+            Assert.Equal(1500D, Ui.Get(Function() CDec(ed.txtharga.Text)))
+            CloseForm(ed)
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    ' Types part of the goods' name into the rental editor's item box and picks it in FBarangMasukSewa.
+    Private Shared Sub PickRentalGoods(box As Control, typed As String, kode As String)
+        Ui.Run(Sub()
+                   box.Text = typed
+                   PressEnter(box)
+               End Sub)
+        Dim picker = Find(Of TALDEDOR.FBarangMasukSewa)()
+        Assert.True(Listed(picker.GridView1, "KodeBarang", kode), "goods not offered by FBarangMasukSewa")
+        Assert.Equal(1, Ui.Get(Function() picker.GridView1.RowCount))
+        Ui.Run(Sub() PressEnter(picker.GridControl1))
+        Assert.True(Gone(picker))
+    End Sub
+
+    <Fact>
+    Public Sub RentalListsAddEditAndDeleteThroughTheirEditors()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim pel As String = Unique("PS")
+        Dim gudang As String = Unique("GS")
+        Dim nama As String = Unique("PALET ")
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, alamat, aktif, kodetingkat, DLT) VALUES (@p0, @p1, '-', 'AKTIF', 'T00001', '0')", pel, "PENYEWA " & pel)
+        TestDb.Exec("INSERT INTO msgudangpenampung (kodegudang, namagudang) VALUES (@p0, @p0)", gudang)
+        Dim tarif, masuk, keluar, invoices As Form
+        Ui.Run(Sub()
+                   tarif = App.Main.ShowMdi(Of TALDEDOR.FLISTTARIF)()
+                   masuk = App.Main.ShowMdi(Of TALDEDOR.FLISTBARANGMASUK)()
+                   keluar = App.Main.ShowMdi(Of TALDEDOR.FLISTBARANGKELUAR)()
+                   invoices = App.Main.ShowMdi(Of TALDEDOR.FLISTINVOICES)()
+               End Sub)
+        Dim lt = DirectCast(tarif, TALDEDOR.FLISTTARIF), lm = DirectCast(masuk, TALDEDOR.FLISTBARANGMASUK)
+        Dim lk = DirectCast(keluar, TALDEDOR.FLISTBARANGKELUAR), li = DirectCast(invoices, TALDEDOR.FLISTINVOICES)
+        Try
+            ' The tariff: added, listed, its price edited.
+            Ui.Run(Sub() lt.brtambah.PerformClick())
+            Dim et = Find(Of TALDEDOR.FEDITTARIFSEWA)()
+            Dim kode As String = Ui.Get(Function() et.TextBox1.Text)
+            Assert.Matches("^B\d{5}$", kode)
+            Ui.Run(Sub()
+                       et.TextBox2.Text = nama
+                       et.TextBox3.Text = "15000"
+                       et.TextBox4.Text = "PALET"
+                       et.LookUpEdit1.EditValue = "410101"
+                       et.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(et), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msbarangtitip WHERE kodebarang=@p0 AND namabarang=@p1 AND hargasatuan=15000 AND satuan='PALET' AND kodeakunpenghasilan='410101'", kode, nama))
+            Assert.True(Listed(lt.GridView1, "kodebarang", kode), "tariff not listed")
+            Ui.Run(Sub() lt.bredit.PerformClick())
+            et = Find(Of TALDEDOR.FEDITTARIFSEWA)()
+            Assert.Equal(nama, Ui.Get(Function() et.TextBox2.Text))
+            Ui.Run(Sub()
+                       et.TextBox3.Text = "17500"
+                       et.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(et), String.Join(" | ", Ui.Messages))
+            Assert.Equal(17500D, CDec(TestDb.Scalar("SELECT hargasatuan FROM msbarangtitip WHERE kodebarang=@p0", kode)))
+            ' The history holds the save, then the first edit.
+            Assert.Equal("0 SIMPAN BARANG-" & nama & "|1 EDIT BARANG-'" & nama, CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(jumlahedit,' ',status) ORDER BY id SEPARATOR '|') FROM xyz WHERE kodetransaksi=@p0", kode)))
+
+            ' Goods in: 10 pallets for the customer, picked through FBarangMasukSewa.
+            Ui.Run(Sub() lm.brtambah.PerformClick())
+            Dim em = Find(Of TALDEDOR.FEDITBARANGMASUK)()
+            Dim kodeMasuk As String = Ui.Get(Function() em.txtkodepo.Text)
+            Assert.StartsWith("MS", kodeMasuk)
+            Ui.Run(Sub()
+                       em.LookUpEdit2.EditValue = pel
+                       em.lookuplokasi.EditValue = gudang
+                   End Sub)
+            PickRentalGoods(em.txtnmbarang, nama.Substring(6), kode)
+            Assert.Equal("PALET", Ui.Get(Function() em.cbosatuan.Text))
+            Assert.Equal(17500D, Ui.Get(Function() CDec(em.txtharga.Text)))
+            Ui.Run(Sub()
+                       em.txtqty.Text = "10"
+                       PressEnter(em.txtqty)
+                       em.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(em), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trmasukbarangheader WHERE kodemasuk=@p0 AND kodepelanggan=@p1 AND total=175000", kodeMasuk, pel))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trmasukbarang WHERE kodemasuk=@p0 AND kodebarang=@p1 AND qty=10 AND harga=17500 AND kodelokasi=@p2 AND kodeakun='410101'", kodeMasuk, kode, gudang))
+            Assert.True(Listed(lm.GridView1, "kodemasuk", kodeMasuk), "goods in not listed")
+            ' EDIT reopens it with its line; a new note is saved without losing the line.
+            Ui.Run(Sub() lm.bredit.PerformClick())
+            em = Find(Of TALDEDOR.FEDITBARANGMASUK)()
+            Assert.Equal(1, Ui.Get(Function() em.ListView1.Items.Count))
+            Ui.Run(Sub()
+                       em.txtketerangan.Text = "REVISI"
+                       em.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(em), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trmasukbarangheader WHERE kodemasuk=@p0 AND keterangan='REVISI'", kodeMasuk))
+            Assert.Equal(10D, CDec(TestDb.Scalar("SELECT SUM(qty) FROM trmasukbarang WHERE kodemasuk=@p0", kodeMasuk)))
+
+            ' Goods out: 4 of them.
+            Ui.Run(Sub() lk.brtambah.PerformClick())
+            Dim ek = Find(Of TALDEDOR.FEDITBARANGKELUAR)()
+            Dim kodeKeluar As String = Ui.Get(Function() ek.txtkodepo.Text)
+            Ui.Run(Sub()
+                       ek.LookUpEdit2.EditValue = pel
+                       ek.lookuplokasi.EditValue = gudang
+                   End Sub)
+            PickRentalGoods(ek.txtnmbarang, nama.Substring(6), kode)
+            Ui.Run(Sub()
+                       ek.txtqty.Text = "4"
+                       PressEnter(ek.txtqty)
+                       ek.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ek), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trkeluarbarang WHERE kodekeluar=@p0 AND kodebarang=@p1 AND qty=4 AND kodelokasi=@p2", kodeKeluar, kode, gudang))
+            Assert.True(Listed(lk.GridView1, "kodekeluar", kodeKeluar), "goods out not listed")
+
+            ' The invoice bills the 6 left in the warehouse, with 10% VAT.
+            Ui.Run(Sub() li.brtambah.PerformClick())
+            Dim ei = Find(Of TALDEDOR.FinvoicesSewa)()
+            Dim kodeIn As String = Ui.Get(Function() ei.txtkodepo.Text)
+            Ui.Run(Sub()
+                       ei.LookUpEdit2.EditValue = pel
+                       ei.Button3.PerformClick()
+                   End Sub)
+            Assert.Equal(1, Ui.Get(Function() ei.ListView1.Items.Count))
+            Ui.Run(Sub() ei.Button1.PerformClick())
+            Assert.True(Gone(ei), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trinheader WHERE kodeinvoices=@p0 AND kodepelanggan=@p1 AND subtotal=105000 AND total=115500", kodeIn, pel))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trindetail WHERE kodeinvoices=@p0 AND kodebarang=@p1 AND qty=6 AND totalharga=105000", kodeIn, kode))
+            Assert.True(Listed(li.GridView1, "kodeinvoices", kodeIn), "invoice not listed")
+
+            ' HAPUS removes each document with its lines, and the tariff.
+            Ui.Run(Sub() li.brhapus.PerformClick())
+            Assert.True(Listed(lk.GridView1, "kodekeluar", kodeKeluar))
+            Ui.Run(Sub() lk.brhapus.PerformClick())
+            Assert.True(Listed(lm.GridView1, "kodemasuk", kodeMasuk))
+            Ui.Run(Sub() lm.brhapus.PerformClick())
+            Assert.True(Listed(lt.GridView1, "kodebarang", kode))
+            Ui.Run(Sub() lt.brhapus.PerformClick())
+            Assert.Equal(0L, Count("SELECT (SELECT COUNT(*) FROM trinheader WHERE kodeinvoices=@p0) + (SELECT COUNT(*) FROM trindetail WHERE kodeinvoices=@p0) + (SELECT COUNT(*) FROM trkeluarbarangheader WHERE kodekeluar=@p1) + (SELECT COUNT(*) FROM trkeluarbarang WHERE kodekeluar=@p1) + (SELECT COUNT(*) FROM trmasukbarangheader WHERE kodemasuk=@p2) + (SELECT COUNT(*) FROM trmasukbarang WHERE kodemasuk=@p2) + (SELECT COUNT(*) FROM msbarangtitip WHERE kodebarang=@p3)", kodeIn, kodeKeluar, kodeMasuk, kode))
+            Assert.False(FocusRow(lm.GridView1, "kodemasuk", kodeMasuk))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM xyz WHERE kodetransaksi=@p0 AND status=@p1", kode, "HAPUS TARIF-" & kode))
+        Finally
+            CloseForm(tarif)
+            CloseForm(masuk)
+            CloseForm(keluar)
+            CloseForm(invoices)
+        End Try
+    End Sub
+End Class
