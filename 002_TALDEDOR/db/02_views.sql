@@ -404,7 +404,7 @@ CREATE OR REPLACE VIEW vwlistpiutang AS
 SELECT y.* FROM (
   SELECT v.kodesi AS KodeSi, v.kodepelanggan, v.NamaPelanggan, v.TanggalFaktur, v.TanggalJatuhTempo, v.total AS Total,
          IFNULL(p.bayar,0) - IFNULL(p.returan,0) AS Bayar, IFNULL(p.returan,0) AS Returan,
-         v.total - IFNULL(p.bayar,0) AS Sisa, v.kodeakuntotal, v.kodesales, v.kodedivisi
+         v.total - IFNULL(p.bayar,0) AS Sisa, v.kodeakuntotal, v.kodesales, v.kodedivisi, v.jalursales
   FROM vwsiheader v LEFT JOIN vwpiutang2 p ON p.kodesi = v.kodesi) y
 WHERE ROUND(y.Sisa, 2) > 0;
 
