@@ -19,11 +19,25 @@ if [ -f 002_TALDEDOR/db/localdb.sh ]; then
 fi
 
 RUNNER=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe | head -1)
+
+# One X server of our own for the whole run (the forms need a display).
+for n in $(seq 91 140); do [ -e /tmp/.X$n-lock ] || [ -e /tmp/.X11-unix/X$n ] || { DISP=$n; break; }; done
+Xvfb ":$DISP" -screen 0 1366x768x24 -nolisten tcp > /tmp/ci-xvfb.log 2>&1 &
+XVFB_PID=$!
+trap 'kill $XVFB_PID 2>/dev/null' EXIT
+for i in $(seq 1 50); do [ -e "/tmp/.X11-unix/X$DISP" ] && break; sleep 0.2; done
+export DISPLAY=":$DISP"
+
 passed=0; failed=0
 run_xunit() {  # run_xunit DLL XML [xunit args...]: one Mono process; adds its counts (no XML = a failure)
   local dll=$1 xml=$2; shift 2
-  rm -f "$xml"
-  xvfb-run -a -s "-screen 0 1366x768x24" mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none "$@" 2>&1 | tail -40
+  for attempt in 1 2; do
+    rm -f "$xml"
+    timeout 300 mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none "$@" 2>&1 | tail -40
+    [ -f "$xml" ] && break
+    # No result at all: the process died (Mono's libgdiplus can crash freeing fonts); run the class once more.
+    echo "(no result from this run; running it again)"
+  done
   if [ -f "$xml" ]; then
     p=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*'); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*')
     e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*')
