@@ -12,6 +12,9 @@ bash 002_TALDEDOR/db/localdb.sh start "$DATADIR" "$PORT"
 bash 002_TALDEDOR/db/localdb.sh load "$DATADIR" "$PORT" "$DB"
 # Line 3 is the password of the database user taldedor, written the way Koneksi.bacanote reads it.
 printf '127.0.0.1\ntaldedor\nnT_WX^be\n%s\n%s\n' "$DB" "$PORT" > "$EXE_DIR/Koneksi.ini"
+# The closing check's update addresses point at a folder of this machine (put an update there to try one).
+UPD="${TALDEDOR_UPDATE_DIR:-$HOME/.taldedor-update}"
+sed -i -E "s#(key=\"UpdateVersionUrl\" value=\")[^\"]*#\1file://$UPD/version.txt#; s#(key=\"UpdateZipUrl\" value=\")[^\"]*#\1file://$UPD/update.zip#; s#(key=\"UpdateZipSha256Url\" value=\")[^\"]*#\1file://$UPD/update.sha256#" "$EXE_DIR/TALDEDOR.exe.config"
 export MONO_IOMAP=all
 cd "$EXE_DIR"
 if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1366x768x24" mono TALDEDOR.exe; fi
