@@ -22,7 +22,7 @@ RUNNER=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9
 
 # One X server of our own for the whole run (the forms need a display).
 for n in $(seq 91 140); do [ -e /tmp/.X$n-lock ] || [ -e /tmp/.X11-unix/X$n ] || { DISP=$n; break; }; done
-Xvfb ":$DISP" -screen 0 1366x768x24 -nolisten tcp > /tmp/ci-xvfb.log 2>&1 &
+Xvfb ":$DISP" -screen 0 1366x768x24 -nolisten tcp -noreset > /tmp/ci-xvfb.log 2>&1 &
 XVFB_PID=$!
 trap 'kill $XVFB_PID 2>/dev/null' EXIT
 for i in $(seq 1 50); do [ -e "/tmp/.X11-unix/X$DISP" ] && break; sleep 0.2; done
