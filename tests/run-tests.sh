@@ -31,11 +31,11 @@ export DISPLAY=":$DISP"
 passed=0; failed=0
 run_xunit() {  # run_xunit DLL XML [xunit args...]: one Mono process; adds its counts (no XML = a failure)
   local dll=$1 xml=$2; shift 2
-  for attempt in 1 2; do
+  for attempt in 1 2 3; do
     rm -f "$xml"
-    timeout 300 mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none "$@" 2>&1 | tail -40
+    timeout -k 15 150 mono "$RUNNER" "$dll" -xml "$xml" -noshadow -parallel none "$@" 2>&1 | tail -40
     [ -f "$xml" ] && break
-    # No result at all: the process died (Mono's libgdiplus can crash freeing fonts); run the class once more.
+    # No result at all: the process died or hung (Mono's libgdiplus can crash freeing fonts); run the class again.
     echo "(no result from this run; running it again)"
   done
   if [ -f "$xml" ]; then
