@@ -14,26 +14,14 @@ Module LaporanPembelianHelper
     ''' query shows its message and gives an empty table.
     ''' </summary>
     Friend Function BacaData(sql As String, ParamArray nilai() As Object) As DataTable
-        Dim dt As New DataTable("laporan")
-        Try
-            Call bukaDB()
-            Using cmd As New MySqlCommand(sql, sqlConnection)
-                For i = 0 To nilai.Length - 2 Step 2
-                    cmd.Parameters.AddWithValue(CStr(nilai(i)), nilai(i + 1))
-                Next
-                Using da As New MySqlDataAdapter(cmd)
-                    da.Fill(dt)
-                End Using
-            End Using
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        Finally
-            Try
-                Call TutupDB()
-            Catch
-            End Try
-        End Try
-        Return dt
+        Using cmd As New MySqlCommand(sql)
+            For i = 0 To nilai.Length - 2 Step 2
+                cmd.Parameters.AddWithValue(CStr(nilai(i)), nilai(i + 1))
+            Next
+            Dim dt As DataTable = AmbilLaporan(cmd)
+            dt.TableName = "laporan"
+            Return dt
+        End Using
     End Function
 
     ''' <summary>
