@@ -423,6 +423,105 @@ BEGIN
   COMMIT;
 END //
 
+-- Stock transfer (FTRANSFERSTOCKEDIT): undo the earlier posting, then each outgoing row (qty < 0)
+-- consumes open layers of its item at its source location oldest first, and each piece consumed
+-- becomes a layer at the header's location with the same unit cost and age (out_type, source_type
+-- and transaksi_type TRANSFER_STOCK; movements dated on the transfer). A deleted transfer (dlt '1')
+-- is only undone.
+CREATE PROCEDURE sp_fifo_post_transfer_stock(IN p_kode VARCHAR(50), IN p_user VARCHAR(50))
+BEGIN
+  DECLARE v_done INT DEFAULT 0;
+  DECLARE v_id VARCHAR(100);
+  DECLARE v_barang VARCHAR(50);
+  DECLARE v_lokasi VARCHAR(50);
+  DECLARE v_need DECIMAL(18,6);
+  DECLARE v_layer BIGINT;
+  DECLARE v_sisa DECIMAL(18,6);
+  DECLARE v_hpp DECIMAL(18,6);
+  DECLARE v_masuk DATETIME;
+  DECLARE v_pakai DECIMAL(18,6);
+  DECLARE v_tujuan VARCHAR(50);
+  DECLARE v_tanggal DATETIME;
+  DECLARE cur CURSOR FOR
+    SELECT d.id, d.kodebarang, COALESCE(d.kodelokasi,''), -IFNULL(d.qty,0) * COALESCE(NULLIF(d.konversi,0),1)
+    FROM trtransferstockdetail d JOIN trtransferstockheader h ON h.kodetransfer = d.kodetransfer
+    WHERE d.kodetransfer = p_kode AND IFNULL(d.qty,0) < 0 AND IFNULL(d.dlt,'0') = '0' AND IFNULL(h.dlt,'0') = '0'
+    ORDER BY d.id;
+  DECLARE CONTINUE HANDLER FOR NOT FOUND SET v_done = 1;
+
+  IF EXISTS (SELECT 1 FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id
+             WHERE l.source_type = 'TRANSFER_STOCK' AND l.source_no = p_kode) THEN
+    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Stok hasil transfer sudah terpakai transaksi lain';
+  END IF;
+  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
+      l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
+      l.updated_at = NOW(), l.updated_by = p_user
+  WHERE c.out_type = 'TRANSFER_STOCK' AND c.out_no = p_kode;
+  DELETE FROM trfifo_consumption WHERE out_type = 'TRANSFER_STOCK' AND out_no = p_kode;
+  DELETE FROM trfifo_layer WHERE source_type = 'TRANSFER_STOCK' AND source_no = p_kode;
+  CALL sp_fifo_refresh_saldo('TRANSFER_STOCK', p_kode);
+  DELETE FROM trstock_movement WHERE transaksi_type = 'TRANSFER_STOCK' AND transaksi_no = p_kode;
+
+  SELECT COALESCE(kodelokasi,''), COALESCE(tanggal, NOW()) INTO v_tujuan, v_tanggal
+  FROM trtransferstockheader WHERE kodetransfer = p_kode;
+  SET v_done = 0;
+
+  OPEN cur;
+  detail_loop: LOOP
+    SET v_done = 0;
+    FETCH cur INTO v_id, v_barang, v_lokasi, v_need;
+    IF v_done = 1 THEN LEAVE detail_loop; END IF;
+    WHILE v_need > 0 DO
+      SET v_layer = NULL;
+      SELECT layer_id, qty_sisa, hpp_unit, tanggal_masuk INTO v_layer, v_sisa, v_hpp, v_masuk
+      FROM trfifo_layer
+      WHERE kodebarang = v_barang AND kodelokasi = v_lokasi AND qty_sisa > 0
+      ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE;
+      SET v_done = 0;
+      IF v_layer IS NULL THEN
+        CLOSE cur;
+        SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Stok FIFO tidak cukup untuk transfer stock';
+      END IF;
+      SET v_pakai = LEAST(v_need, v_sisa);
+      INSERT INTO trfifo_consumption (tanggal_keluar, out_type, out_no, out_detail_id, kodebarang, kodelokasi, layer_id,
+                                      qty_pakai, hpp_unit, nilai_hpp, created_at, created_by)
+      VALUES (v_tanggal, 'TRANSFER_STOCK', p_kode, v_id, v_barang, v_lokasi, v_layer, v_pakai, v_hpp, v_pakai * v_hpp, NOW(), p_user);
+      UPDATE trfifo_layer
+      SET qty_sisa = qty_sisa - v_pakai,
+          status_layer = CASE WHEN qty_sisa <= 0 THEN 'CLOSED' ELSE 'OPEN' END,
+          updated_at = NOW(), updated_by = p_user
+      WHERE layer_id = v_layer;
+      INSERT INTO trfifo_layer (tanggal_masuk, kodebarang, kodelokasi, source_type, source_no, source_detail_id,
+                                qty_awal, qty_sisa, hpp_unit, status_layer, created_at, created_by)
+      VALUES (v_masuk, v_barang, v_tujuan, 'TRANSFER_STOCK', p_kode, v_id, v_pakai, v_pakai, v_hpp, 'OPEN', NOW(), p_user);
+      INSERT INTO trstock_movement (tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi,
+                                    qty_in, qty_out, nilai_in, nilai_out, created_at, created_by)
+      VALUES (v_tanggal, 'TRANSFER_STOCK', p_kode, v_id, v_barang, v_lokasi, 0, v_pakai, 0, v_pakai * v_hpp, NOW(), p_user),
+             (v_tanggal, 'TRANSFER_STOCK', p_kode, v_id, v_barang, v_tujuan, v_pakai, 0, v_pakai * v_hpp, 0, NOW(), p_user);
+      SET v_need = v_need - v_pakai;
+    END WHILE;
+  END LOOP;
+  CLOSE cur;
+
+  CALL sp_fifo_refresh_saldo('TRANSFER_STOCK', p_kode);
+END //
+
+-- Delete a stock transfer (FLISTTRANSFERSTOCK through FTRANSFERSTOCKEDIT.HapusTransferStockDokumen):
+-- its header and rows are marked deleted and its FIFO posting is undone.
+CREATE PROCEDURE sp_fifo_delete_transfer_stock(IN p_kode VARCHAR(50), IN p_user VARCHAR(50))
+BEGIN
+  DECLARE EXIT HANDLER FOR SQLEXCEPTION BEGIN ROLLBACK; RESIGNAL; END;
+  START TRANSACTION;
+  IF NOT EXISTS (SELECT 1 FROM trtransferstockheader WHERE kodetransfer = p_kode AND IFNULL(dlt,'0') = '0') THEN
+    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen transfer stock tidak ditemukan / sudah dihapus';
+  END IF;
+  UPDATE trtransferstockheader SET dlt = '1' WHERE kodetransfer = p_kode;
+  UPDATE trtransferstockdetail SET dlt = '1' WHERE kodetransfer = p_kode;
+  CALL sp_fifo_post_transfer_stock(p_kode, p_user);
+  COMMIT;
+END //
+
 -- Quantity sold of an item: sales lines less sales-return lines, both not deleted
 -- (the formula of the fallback in Koneksi.TampilkanInfoBarang).
 CREATE FUNCTION fx_qtyterjual(p_kodebarang VARCHAR(50)) RETURNS DECIMAL(18,3)

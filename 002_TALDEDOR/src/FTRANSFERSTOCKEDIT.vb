@@ -1023,6 +1023,14 @@ Public Class FTRANSFERSTOCKEDIT
                 End Using
             Next
 
+            ' The FIFO layers follow the goods: each row's source layers are consumed and the
+            ' destination gets layers at the same cost. A shortage throws and rolls the save back.
+            Using cmdFifo As New MySqlCommand("CALL sp_fifo_post_transfer_stock(@kode, @user)", sqlConnection, transaction)
+                cmdFifo.Parameters.AddWithValue("@kode", txtkodepo.Text)
+                cmdFifo.Parameters.AddWithValue("@user", If(String.IsNullOrWhiteSpace(Form1.KODE.Caption), "SYSTEM", Form1.KODE.Caption.Trim()))
+                cmdFifo.ExecuteNonQuery()
+            End Using
+
             ' The history row, the receipt and the list refresh all run after Commit. If one of
             ' them throws, the Catch attempts a rollback that cannot undo the committed rows, and
             ' the transfer stays saved.
@@ -1056,6 +1064,22 @@ Public Class FTRANSFERSTOCKEDIT
             Catch
             End Try
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Deletes a transfer for FLISTTRANSFERSTOCK on a connection of its own: the header and rows are
+    ''' marked deleted and the FIFO posting is undone. Errors reach the caller.
+    ''' </summary>
+    Public Sub HapusTransferStockDokumen(kodeTransfer As String, userName As String)
+        Koneksi.bacanote()
+        Using conn As New MySqlConnection(Koneksi.konek)
+            conn.Open()
+            Using cmd As New MySqlCommand("CALL sp_fifo_delete_transfer_stock(@kode, @user)", conn)
+                cmd.Parameters.AddWithValue("@kode", kodeTransfer)
+                cmd.Parameters.AddWithValue("@user", userName)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

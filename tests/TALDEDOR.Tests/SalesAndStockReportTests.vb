@@ -302,7 +302,8 @@ Public Class SalesAndStockReportTests
     End Sub
 
     ' Job: stock reports per item and warehouse: 10 @ 1,000 bought into G1 and 10 @ 1,200 into G2, 4 sold
-    ' from G1, an opname adding 2 @ 1,100 in G2; the count, request, DO, assembly lists of the month.
+    ' from G1, an opname adding 2 @ 1,100 in G2, 3 moved from G1 to G2 (posted as the transfer editor posts
+    ' it); the count, request, DO, assembly lists of the month.
     <Fact>
     Public Sub StockReportsShowQuantityAndValuePerItemAndWarehouse()
         App.LoginAsOwner()
@@ -317,6 +318,9 @@ Public Class SalesAndStockReportTests
         TestDb.Exec("INSERT INTO tropnameheader (kodeopname, tanggal, stock, keterangan, total, DLT) VALUES (@p0, '2004-05-15', 'TAMBAH', 'OPNAME', 2200, '0')", "O1" & k)
         TestDb.Exec("INSERT INTO tropnamedetail (ID, kodeopname, kodebarang, kodelokasi, qty, satuan, konversi, harga, totalharga, urut, DLT) VALUES (@p0, @p0, @p1, @p2, 2, 'PCS', 1, 1100, 2200, 1, '0')", "O1" & k, a, g2)
         Ui.Run(Sub() TALDEDOR.FEDITOPNAME.RePostFifoOpname("O1" & k))
+        TestDb.Exec("INSERT INTO trtransferstockheader (kodetransfer, tanggal, keterangan, kodelokasi, dlt) VALUES (@p0, '2004-05-20', 'PINDAH', @p1, '0')", "T1" & k, g2)
+        TestDb.Exec("INSERT INTO trtransferstockdetail (id, kodetransfer, kodebarang, qty, satuan, konversi, kodelokasi, dlt) VALUES (@p0, @p0, @p1, -3, 'PCS', 1, @p2, '0'), (@p3, @p0, @p1, 3, 'PCS', 1, @p4, '0')", "T1" & k, a, g1, "T1I" & k, g2)
+        TestDb.Exec("CALL sp_fifo_post_transfer_stock(@p0, 'TEST')", "T1" & k)
         TestDb.Exec("INSERT INTO trhitungfisikheader (kodehf, tanggal, keterangan, DLT) VALUES (@p0, '2004-05-16', 'HF', '0')", "F1" & k)
         TestDb.Exec("INSERT INTO trhitungfisikdetail (ID, kodehf, kodebarang, kodelokasi, selisih, harga, konversi, DLT) VALUES (@p0, @p0, @p1, @p2, -1, 1000, 1, '0')", "F1" & k, a, g1)
         TestDb.Exec("INSERT INTO trrequestheader (kodero, tanggal, dlt) VALUES (@p0, '2004-05-17', '0')", "Q1" & k)
@@ -330,16 +334,16 @@ Public Class SalesAndStockReportTests
         Dim dari = #5/1/2004#, sampai = #5/31/2004#
         Try
             Dim r As Form = Preview(Of TALDEDOR.FCETAKPERSEDIAANBARANGHARGABELI)(f, "PERSEDIAAN BARANG HARGA BELI", dari, sampai)
-            Assert.Equal(6D, Cell(r, "qty", "kodebarang", a, "kodelokasi", g1))
-            Assert.Equal(6000D, Cell(r, "nilai", "kodebarang", a, "kodelokasi", g1))
-            Assert.Equal(12D, Cell(r, "qty", "kodebarang", a, "kodelokasi", g2))
-            Assert.Equal(14200D, Cell(r, "nilai", "kodebarang", a, "kodelokasi", g2))
+            Assert.Equal(3D, Cell(r, "qty", "kodebarang", a, "kodelokasi", g1))
+            Assert.Equal(3000D, Cell(r, "nilai", "kodebarang", a, "kodelokasi", g1))
+            Assert.Equal(15D, Cell(r, "qty", "kodebarang", a, "kodelokasi", g2))
+            Assert.Equal(17200D, Cell(r, "nilai", "kodebarang", a, "kodelokasi", g2))
 
             r = Preview(Of TALDEDOR.FCETAKPERSEDIAANBARANGHARGAJUAL)(f, "PERSEDIAAN BARANG HARGA JUAL", dari, sampai)
-            Assert.Equal(18000D, Cell(r, "nilai", "kodebarang", a, "kodelokasi", g2))
+            Assert.Equal(22500D, Cell(r, "nilai", "kodebarang", a, "kodelokasi", g2))
 
             r = Preview(Of TALDEDOR.FCETAKPERSEDIAANBARANGTANPAHARGA)(f, "PERSEDIAAN BARANG TANPA HARGA", dari, sampai)
-            Assert.Equal(6D, Cell(r, "qty", "kodebarang", a, "kodelokasi", g1))
+            Assert.Equal(3D, Cell(r, "qty", "kodebarang", a, "kodelokasi", g1))
             Assert.DoesNotContain("B" & k, Keys(r, "kodebarang"))
             ' QTY = 0 ticked also lists the items without stock.
             Ui.Run(Sub() f.CHQTY.Checked = True)
@@ -351,14 +355,14 @@ Public Class SalesAndStockReportTests
             Assert.Equal(18D, Cell(r, "qty", "kodebarang", a))
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANMUTASISTOCK)(f, "MUTASI STOCK", dari, sampai)
-            Assert.Equal(4D, Cell(r, "keluar", "kodebarang", a, "kodelokasi", g1))
-            Assert.Equal(12D, Cell(r, "masuk", "kodebarang", a, "kodelokasi", g2))
-            Assert.Equal(14200D, Cell(r, "nilaiakhir", "kodebarang", a, "kodelokasi", g2))
+            Assert.Equal(7D, Cell(r, "keluar", "kodebarang", a, "kodelokasi", g1))
+            Assert.Equal(15D, Cell(r, "masuk", "kodebarang", a, "kodelokasi", g2))
+            Assert.Equal(17200D, Cell(r, "nilaiakhir", "kodebarang", a, "kodelokasi", g2))
 
             ' KARTU STOCK has a PREVIEW branch and a link handler but no link in the nav bar's designer.
             Ui.Run(Sub() f.laporan = "KARTU STOCK")
             r = Press(Of TALDEDOR.FCETAKKARTUSTOCK)(f, dari, sampai)
-            Assert.Equal(6D, Cell(r, "saldo", "kodebarang", a, "kodelokasi", g1))
+            Assert.Equal(3D, Cell(r, "saldo", "kodebarang", a, "kodelokasi", g1))
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANOPNAME)(f, "OPNAME BARANG", dari, sampai)
             Assert.Equal(2200D, Cell(r, "totalharga", "kodeopname", "O1" & k))

@@ -1,6 +1,7 @@
 Imports System.Reflection
 
-' Jobs of issue 16: physical count, the internal item picker, DO stock and moving an item's transactions.
+' Jobs of issue 16: physical count, the internal item picker, DO stock, moving an item's transactions and
+' stock transfers.
 Public Class StockFormsTests
 
     ' An item with the units PCS (1) and DUS (12) at purchase price 1.500.
@@ -188,6 +189,68 @@ Public Class StockFormsTests
             Assert.Equal(7D, CDec(TestDb.Scalar("SELECT SUM(qty_saldo) FROM msstok_saldo_fifo WHERE kodebarang=@p0", baru)))
         Finally
             CloseForm(gudang)
+        End Try
+    End Sub
+
+    Private Shared Function StockAt(kode As String, lokasi As String) As Decimal
+        Return CDec(TestDb.Scalar("SELECT IFNULL(SUM(qty_sisa),0) FROM trfifo_layer WHERE kodebarang=@p0 AND kodelokasi=@p1", kode, lokasi))
+    End Function
+
+    ' Job: a transfer entered in its editor moves the FIFO stock to the destination at its cost, which the
+    ' list shows; more than the source holds is refused; deleting it from the list moves the stock back.
+    <Fact>
+    Public Sub StockTransferMovesTheFifoStockAndItsDeletionMovesItBack()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = NewItem("TS")
+        Dim asal As String = "ZA" & kode, tujuan As String = "ZB" & kode
+        TestDb.Exec("INSERT INTO mslokasi (kodelokasi, lokasi, dlt) VALUES (@p0, @p0, '0'), (@p1, @p1, '0')", asal, tujuan)
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, tanggalfaktur, status, metodeppn, DLT) VALUES (@p0, '', NOW(), 'TUNAI', 'TANPA PPN', '0')", "PI" & kode)
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, konversi, hargasatuan, hargatotal, PPN, kodelokasi, DLT) VALUES (@p0, @p1, 10, 'PCS', 1, 1000, 10000, 'N', @p2, '0')", "PI" & kode, kode, asal)
+        TestDb.Exec("CALL sp_fifo_post_pembelian(@p0, 'TEST')", "PI" & kode)
+
+        Ui.Run(Sub() App.Main.BRTRANSFERSTOCK.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTTRANSFERSTOCK)()
+        Try
+            Dim enter = Function(qty As Decimal) As String
+                            Ui.Run(Sub() list.brtambah.PerformClick())
+                            Dim ed = Find(Of TALDEDOR.FTRANSFERSTOCKEDIT)()
+                            Ui.Run(Sub()
+                                       ed.LookUpEdit1.EditValue = tujuan
+                                       ed.GridView1.AddNewRow()
+                                       Dim h = ed.GridView1.FocusedRowHandle
+                                       ed.GridView1.SetRowCellValue(h, "namabarang", kode)
+                                       ed.GridView1.SetRowCellValue(h, "qty", qty)
+                                       ed.GridView1.SetRowCellValue(h, "kodelokasi", asal)
+                                       ed.GridView1.UpdateCurrentRow()
+                                       ed.Button1.PerformClick()
+                                   End Sub)
+                            Dim kodeBaru = Ui.Get(Function() ed.txtkodepo.Text)
+                            CloseForm(ed)
+                            Return kodeBaru
+                        End Function
+
+            Dim kodeTransfer As String = enter(4D)
+            Assert.Equal(6D, StockAt(kode, asal))
+            Assert.Equal(4D, StockAt(kode, tujuan))
+            ' The list shows the FIFO cost of the goods moved (4 @ 1.000), not the editor's price (1.500).
+            Assert.True(Listed(list.GridView1, "kodetransfer", kodeTransfer), String.Join(" | ", Ui.Messages))
+            Assert.Equal(4000D, Ui.Get(Function() CDec(list.GridView1.GetFocusedRowCellValue("totalharga"))))
+
+            Ui.ClearMessages()
+            Dim lebih As String = enter(7D)
+            Assert.Contains(Ui.Messages, Function(m) m.Contains("Stok FIFO tidak cukup untuk transfer stock"))
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trtransferstockheader WHERE kodetransfer=@p0", lebih))
+            Assert.Equal(6D, StockAt(kode, asal))
+
+            Assert.True(Listed(list.GridView1, "kodetransfer", kodeTransfer))
+            Ui.Run(Sub() list.brhapus.PerformClick())
+            Assert.Equal(10D, StockAt(kode, asal))
+            Assert.Equal(0D, StockAt(kode, tujuan))
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trstock_movement WHERE transaksi_no=@p0", kodeTransfer))
+            Assert.False(Listed(list.GridView1, "kodetransfer", kodeTransfer, 1))
+        Finally
+            CloseForm(list)
         End Try
     End Sub
 End Class
