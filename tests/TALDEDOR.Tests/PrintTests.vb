@@ -239,7 +239,7 @@ Public Class PrintTests
     Public Sub StockTransferPrintsFromItsList()
         Start("Z7R6")
         TestDb.Exec("INSERT INTO trtransferstockheader (kodetransfer, tanggal, keterangan, kodelokasi, totalharga, dlt) VALUES ('TSZ7R6', NOW(), 'PINDAH Z7R6', 'L0001', 8000, '0')")
-        TestDb.Exec("INSERT INTO trtransferstockdetail (id, kodetransfer, kodebarang, kodelokasi, qty, satuan, konversi, harga, totalharga, dlt) VALUES ('TSZ7R6-1', 'TSZ7R6', 'IZ7R6', 'L0001', 8, 'PCS', 1, 1000, 8000, '0')")
+        TestDb.Exec("INSERT INTO trtransferstockdetail (id, kodetransfer, kodebarang, kodelokasi, qty, satuan, konversi, harga, totalharga, dlt) VALUES ('TSZ7R6-O', 'TSZ7R6', 'IZ7R6', 'L0002', -8, 'PCS', 1, 1000, 8000, '0'), ('TSZ7R6-I', 'TSZ7R6', 'IZ7R6', 'L0001', 8, 'PCS', 1, 1000, 8000, '0')")
         Dim text = PrintFromList(Of TALDEDOR.FLISTTRANSFERSTOCK)(Function(m) m.BRTRANSFERSTOCK, "kodetransfer", "TSZ7R6", Sub(l) l.CETAKBUKTITRANSFERSTOCKToolStripMenuItem.PerformClick())
         HasLine(text, "BARANG Z7R6", "8", "1,000", "8,000")
         HasLine(text, "Total", "8,000")

@@ -464,6 +464,16 @@ Namespace DevExpress.XtraBars
             TabStop = False
         End Sub
 
+        ' The manager sizes the dock and its bars from their items; a form's font scaling leaves them alone.
+        Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
+        End Sub
+
+        Protected Overrides ReadOnly Property ScaleChildren As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
         Public ReadOnly Property Appearance As New DevExpress.Utils.AppearanceObject()
 
         Public Property Manager As BarManager

@@ -312,6 +312,13 @@ Namespace DevExpress.XtraNavBar
         Public Event LinkClicked As NavBarLinkEventHandler
         Public Event ActiveGroupChanged As EventHandler
 
+        ' Group headers and link rows keep their sizes when a form scales by its font.
+        Protected Overrides ReadOnly Property ScaleChildren As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
         Public Sub New()
             Groups = New NavBarGroupCollection(Me)
             Items = New NavItemCollection(Me)

@@ -41,6 +41,13 @@ Namespace DevExpress.XtraGrid
         Private _committing As Boolean
         Private _selectorColumn As DataGridViewCheckBoxColumn
 
+        ' The grid's own parts (filter row, find panel, navigator) keep their sizes when a form scales by its font.
+        Protected Overrides ReadOnly Property ScaleChildren As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
         Public Sub New()
             _nav = New GridControlNavigator(Me)
             ViewCollection = New BaseViewCollection(Me)
