@@ -318,7 +318,7 @@ Partial Public Class FOrderPenjualanEdit
             Dim ekspresiJatuhTempo As String = If(hasKolomTglJt, "tanggaljatuhtempo", "tanggaledit")
             Dim ekspresiKeterangan As String = If(hasKolomKeterangan, "COALESCE(keterangan,'')", If(hasKolomCatatan, "COALESCE(catatan,'')", "''"))
 
-            Using cmdH As New MySqlCommand("SELECT kodeso, kodepelanggan, " & ekspresiSales & " AS kodesales, " & ekspresiRute & " AS koderute, " & ekspresiFaktur & " AS tanggalfaktur, " & ekspresiJatuhTempo & " AS tanggaljatuhtempo, biaya, " & ekspresiKeterangan & " AS keterangan FROM trsoheader WHERE kodeso=@kode", sqlConnection)
+            Using cmdH As New MySqlCommand("SELECT kodeso, kodepelanggan, " & ekspresiSales & " AS kodesales, " & ekspresiRute & " AS koderute, " & ekspresiFaktur & " AS tanggalfaktur, " & ekspresiJatuhTempo & " AS tanggaljatuhtempo, biaya, potongan, " & ekspresiKeterangan & " AS keterangan FROM trsoheader WHERE kodeso=@kode", sqlConnection)
                 cmdH.Parameters.AddWithValue("@kode", kodeSo)
                 Using rdH As MySqlDataReader = cmdH.ExecuteReader()
                     ' When no header row matches, the header fields keep their previous values,
@@ -352,6 +352,7 @@ Partial Public Class FOrderPenjualanEdit
                         If hdrBiaya IsNot Nothing AndAlso Not IsDBNull(hdrBiaya) Then
                             txtbiayalain.EditValue = hdrBiaya
                         End If
+                        If Not IsDBNull(rdH("potongan")) Then txtpotongan.EditValue = rdH("potongan")
 
                         Dim hdrKeterangan = rdH("keterangan")
                         If hdrKeterangan IsNot Nothing AndAlso Not IsDBNull(hdrKeterangan) Then
@@ -756,9 +757,9 @@ Partial Public Class FOrderPenjualanEdit
 
             Dim sqlHeader As String
             If headerAda Then
-                sqlHeader = "update trsoheader set kodepelanggan=@kodepelanggan, kodesales=@kodesales, koderute=@koderute, biaya=@biaya, tanggaledit=now(), tanggalfaktur=@tanggalfaktur, tanggaljatuhtempo=@tanggaljatuhtempo, metodeppn=@metodeppn, persenppn=@persenppn, keterangan=@keterangan, catatan=@keterangan, subtotal=@subtotal, pajak=@pajak, total=@total where kodeso=@kodeso"
+                sqlHeader = "update trsoheader set kodepelanggan=@kodepelanggan, kodesales=@kodesales, koderute=@koderute, biaya=@biaya, potongan=@potongan, tanggaledit=now(), tanggalfaktur=@tanggalfaktur, tanggaljatuhtempo=@tanggaljatuhtempo, metodeppn=@metodeppn, persenppn=@persenppn, keterangan=@keterangan, catatan=@keterangan, subtotal=@subtotal, pajak=@pajak, total=@total where kodeso=@kodeso"
             Else
-                sqlHeader = "insert into trsoheader(kodeso, tanggalcreated, kodepelanggan, kodesales, koderute, status, biaya, tanggaledit, tanggalfaktur, tanggaljatuhtempo, metodeppn, persenppn, kodedivisi, keterangan, catatan, subtotal, pajak, total) values(@kodeso, now(), @kodepelanggan, @kodesales, @koderute, 'ORDER', @biaya, now(), @tanggalfaktur, @tanggaljatuhtempo, @metodeppn, @persenppn, @kodedivisi, @keterangan, @keterangan, @subtotal, @pajak, @total)"
+                sqlHeader = "insert into trsoheader(kodeso, tanggalcreated, kodepelanggan, kodesales, koderute, status, biaya, potongan, tanggaledit, tanggalfaktur, tanggaljatuhtempo, metodeppn, persenppn, kodedivisi, keterangan, catatan, subtotal, pajak, total) values(@kodeso, now(), @kodepelanggan, @kodesales, @koderute, 'ORDER', @biaya, @potongan, now(), @tanggalfaktur, @tanggaljatuhtempo, @metodeppn, @persenppn, @kodedivisi, @keterangan, @keterangan, @subtotal, @pajak, @total)"
             End If
             Using cmd As New MySqlCommand(sqlHeader, sqlConnection, tx)
                 cmd.Parameters.AddWithValue("@kodeso", kodeSo)
@@ -766,6 +767,7 @@ Partial Public Class FOrderPenjualanEdit
                 cmd.Parameters.AddWithValue("@kodesales", If(String.IsNullOrWhiteSpace(salesSimpan), DBNull.Value, CType(salesSimpan, Object)))
                 cmd.Parameters.AddWithValue("@koderute", If(String.IsNullOrWhiteSpace(currentKodeRute), "BEBAS", currentKodeRute))
                 cmd.Parameters.AddWithValue("@biaya", ToDec(txtbiayalain.EditValue))
+                cmd.Parameters.AddWithValue("@potongan", ToDec(txtpotongan.EditValue))
                 cmd.Parameters.AddWithValue("@tanggalfaktur", dttanggal.Value)
                 cmd.Parameters.AddWithValue("@tanggaljatuhtempo", dtjatuhtempo.Value.Date)
                 cmd.Parameters.AddWithValue("@metodeppn", metode)

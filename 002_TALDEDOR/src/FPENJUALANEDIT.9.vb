@@ -52,6 +52,8 @@ Partial Public Class FPenjualanEdit
         Public Property TanggalFaktur As Date
         Public Property TanggalJatuhTempo As Date
         Public Property BiayaLain As Decimal
+        Public Property Potongan As Decimal
+        Public Property Total As Decimal
         Public Property Keterangan As String
         Public Property KodeAkunPajak As String
         Public Property MetodePpn As String
@@ -388,15 +390,17 @@ Partial Public Class FPenjualanEdit
                     ReportSaveProgress(bw, 20, "Menyimpan header " & kodeSi & "...")
                     Dim sqlHeader As String
                     If headerAda Then
-                        sqlHeader = "update trsiheader set kodepelanggan=@kodepelanggan, kodesales=@kodesales, biaya=@biaya, tanggaledit=now(), tanggalfaktur=@tanggalfaktur, tanggaljatuhtempo=@tanggaljatuhtempo, kodeakunpajak=@kodeakunpajak, metodeppn=@metodeppn, persenppn=@persenppn, kodeakunbiaya=@kodeakunbiaya, kodeakuntotal=@kodeakuntotal, keterangan=@keterangan, koderute=@koderute where kodesi=@kodesi"
+                        sqlHeader = "update trsiheader set kodepelanggan=@kodepelanggan, kodesales=@kodesales, biaya=@biaya, potongan=@potongan, total=@total, tanggaledit=now(), tanggalfaktur=@tanggalfaktur, tanggaljatuhtempo=@tanggaljatuhtempo, kodeakunpajak=@kodeakunpajak, metodeppn=@metodeppn, persenppn=@persenppn, kodeakunbiaya=@kodeakunbiaya, kodeakuntotal=@kodeakuntotal, keterangan=@keterangan, koderute=@koderute where kodesi=@kodesi"
                     Else
-                        sqlHeader = "insert into trsiheader(kodesi, tanggalcreated, kodepelanggan, kodesales, status, biaya, tanggaledit, tanggalfaktur, tanggaljatuhtempo, kodeakunpajak, metodeppn, persenppn, kodeakunbiaya, kodeakuntotal, kodedivisi, keterangan, koderute) values(@kodesi, now(), @kodepelanggan, @kodesales, 'KREDIT', @biaya, now(), @tanggalfaktur, @tanggaljatuhtempo, @kodeakunpajak, @metodeppn, @persenppn, @kodeakunbiaya, @kodeakuntotal, @kodedivisi, @keterangan, @koderute)"
+                        sqlHeader = "insert into trsiheader(kodesi, tanggalcreated, kodepelanggan, kodesales, status, biaya, potongan, total, tanggaledit, tanggalfaktur, tanggaljatuhtempo, kodeakunpajak, metodeppn, persenppn, kodeakunbiaya, kodeakuntotal, kodedivisi, keterangan, koderute) values(@kodesi, now(), @kodepelanggan, @kodesales, 'KREDIT', @biaya, @potongan, @total, now(), @tanggalfaktur, @tanggaljatuhtempo, @kodeakunpajak, @metodeppn, @persenppn, @kodeakunbiaya, @kodeakuntotal, @kodedivisi, @keterangan, @koderute)"
                     End If
                     Using cmd As New MySqlCommand(sqlHeader, conn, tx)
                         cmd.Parameters.AddWithValue("@kodesi", kodeSi)
                         cmd.Parameters.AddWithValue("@kodepelanggan", request.KodePelanggan)
                         cmd.Parameters.AddWithValue("@kodesales", If(String.IsNullOrWhiteSpace(request.KodeSales), DBNull.Value, CType(request.KodeSales, Object)))
                         cmd.Parameters.AddWithValue("@biaya", request.BiayaLain)
+                        cmd.Parameters.AddWithValue("@potongan", request.Potongan)
+                        cmd.Parameters.AddWithValue("@total", request.Total)
                         cmd.Parameters.AddWithValue("@tanggalfaktur", request.TanggalFaktur)
                         cmd.Parameters.AddWithValue("@tanggaljatuhtempo", request.TanggalJatuhTempo)
                         cmd.Parameters.AddWithValue("@kodeakunpajak", request.KodeAkunPajak)
@@ -410,6 +414,15 @@ Partial Public Class FPenjualanEdit
                         cmd.ExecuteNonQuery()
                     End Using
                     saveHeaderMs = sw.ElapsedMilliseconds : sw.Restart()
+
+                    ' An edit keeps the lines it replaces in trsidetail_history: each edit's lines take
+                    ' consecutive keys after a gap, which is how LAPORAN KINERJA tells the edits apart.
+                    If headerAda Then
+                        Using cmd As New MySqlCommand("insert into trsidetail_history(`key`, kodesi, kodebarang, qty, satuan, hargasatuan, diskon1, diskon2, diskon3, potongan, hargatotal) select (select ifnull(max(`key`), -1) + 1 from trsidetail_history where kodesi=@kodesi) + row_number() over (order by urutan, ID), kodesi, kodebarang, qty, satuan, hargasatuan, diskon1, diskon2, diskon3, potongan, hargatotal from trsidetail where kodesi=@kodesi", conn, tx)
+                            cmd.Parameters.AddWithValue("@kodesi", kodeSi)
+                            cmd.ExecuteNonQuery()
+                        End Using
+                    End If
 
                     ' Lines are replaced wholesale; the FIFO step below undoes the old consumption.
                     Using cmd As New MySqlCommand("delete from trsidetail where kodesi=@kodesi", conn, tx)

@@ -294,6 +294,8 @@ Partial Public Class FPenjualanEdit
         ' Text that does not parse as a decimal leaves the other cost at 0.
         Decimal.TryParse(txtbiayalain.Text, biayaLain)
         request.BiayaLain = biayaLain
+        Decimal.TryParse(txtpotongan.Text, request.Potongan)
+        request.Total = CDec(txttotalakhir.EditValue)
 
         For i As Integer = 0 To GridView1.DataRowCount - 1
             Dim kodeBarang As String = Convert.ToString(GridView1.GetRowCellValue(i, "KodeBarang"))

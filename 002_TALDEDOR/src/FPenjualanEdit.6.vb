@@ -27,6 +27,7 @@ Partial Public Class FPenjualanEdit
             Dim kodeSales As String = ""
             Dim kodeRute As String = "BEBAS"
             Dim totalBiaya As Decimal = 0D
+            Dim potongan As Decimal = 0D
             Dim keterangan As String = ""
             Dim tanggal As Date = Date.Now
             Dim jatuhTempo As Date = Date.Now
@@ -50,7 +51,7 @@ Partial Public Class FPenjualanEdit
             ' The aliases keep the reader's field names the same whichever source column was
             ' chosen. Only kodeSo comes from outside, and it is passed as a parameter; the other
             ' pieces are fixed literals picked above.
-            Using headerCmd As New MySqlCommand("SELECT kodeso, kodepelanggan, " & selectSales & " AS kodesales, " & selectRute & " AS koderute, " & selectTanggal & " AS tanggalfaktur, " & selectJatuhTempo & " AS tanggaljatuhtempo, biaya, " & selectKeterangan & " AS keterangan FROM trsoheader WHERE kodeso=@kode", sqlConnection)
+            Using headerCmd As New MySqlCommand("SELECT kodeso, kodepelanggan, " & selectSales & " AS kodesales, " & selectRute & " AS koderute, " & selectTanggal & " AS tanggalfaktur, " & selectJatuhTempo & " AS tanggaljatuhtempo, biaya, potongan, " & selectKeterangan & " AS keterangan FROM trsoheader WHERE kodeso=@kode", sqlConnection)
                 headerCmd.Parameters.AddWithValue("@kode", kodeSo)
                 Using headerReader As MySqlDataReader = headerCmd.ExecuteReader
                     ' With no header row, the defaults above are used, but the grid is still
@@ -89,6 +90,8 @@ Partial Public Class FPenjualanEdit
                             Decimal.TryParse(Convert.ToString(biayaValue), totalBiaya)
                         End If
 
+                        If Not IsDBNull(headerReader("potongan")) Then potongan = Convert.ToDecimal(headerReader("potongan"))
+
                         Dim keteranganValue = headerReader("keterangan")
                         If keteranganValue IsNot Nothing AndAlso Not IsDBNull(keteranganValue) Then
                             keterangan = Convert.ToString(keteranganValue)
@@ -112,6 +115,7 @@ Partial Public Class FPenjualanEdit
             dttanggal.Value = tanggal
             dtjatuhtempo.Value = jatuhTempo
             txtbiayalain.EditValue = totalBiaya
+            txtpotongan.EditValue = potongan
             txtketerangan.EditValue = keterangan
 
             ' A blank customer or salesman leaves the current lookup selection unchanged.

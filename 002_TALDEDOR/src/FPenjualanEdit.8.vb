@@ -22,10 +22,11 @@ Partial Public Class FPenjualanEdit
             Dim tanggalfaktur As DateTime = dttanggal.Value
             Dim tanggaljatuhtempo As DateTime = dtjatuhtempo.Value
             Dim biaya As Decimal = 0
+            Dim potongan As Decimal = 0
             Dim keterangan As String = ""
 
             Using cmdHeader As New MySql.Data.MySqlClient.MySqlCommand(
-            "SELECT kodesi, kodepelanggan, kodesales, koderute, tanggalfaktur, tanggaljatuhtempo, biaya, keterangan FROM trsiheader WHERE kodesi=@kode", sqlConnection)
+            "SELECT kodesi, kodepelanggan, kodesales, koderute, tanggalfaktur, tanggaljatuhtempo, biaya, potongan, keterangan FROM trsiheader WHERE kodesi=@kode", sqlConnection)
 
                 cmdHeader.Parameters.AddWithValue("@kode", kodeSi)
 
@@ -65,6 +66,8 @@ Partial Public Class FPenjualanEdit
                             Decimal.TryParse(Convert.ToString(biayaValue), biaya)
                         End If
 
+                        If Not IsDBNull(r("potongan")) Then potongan = Convert.ToDecimal(r("potongan"))
+
                         Dim ketValue As Object = r("keterangan")
                         If ketValue IsNot Nothing AndAlso Not IsDBNull(ketValue) Then
                             keterangan = Convert.ToString(ketValue)
@@ -89,6 +92,7 @@ Partial Public Class FPenjualanEdit
             dttanggal.Value = tanggalfaktur
             dtjatuhtempo.Value = tanggaljatuhtempo
             txtbiayalain.EditValue = biaya
+            txtpotongan.EditValue = potongan
             txtketerangan.EditValue = keterangan
 
             Dim dt As New DataTable()

@@ -1796,6 +1796,9 @@ Module Koneksi
             "SELECT d.kodesi AS kodesi, d.kodeakunpotongan AS kodeakunbiaya, SUM(IFNULL(d.qty,0)*IFNULL(d.hargasatuan,0)-IFNULL(d.hargatotal,0)) AS D, 0 AS K, '' AS kodedivisi " &
             "FROM trsidetail d JOIN trsiheader h ON h.kodesi=d.kodesi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodesi,d.kodeakunpotongan " &
             "UNION ALL " &
+            "SELECT h.kodesi AS kodesi, (SELECT MAX(d.kodeakunpotongan) FROM trsidetail d WHERE d.kodesi=h.kodesi) AS kodeakunbiaya, IFNULL(h.potongan,0) AS D, 0 AS K, h.kodedivisi AS kodedivisi " &
+            "FROM trsiheader h WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(h.potongan,0)<>0 " &
+            "UNION ALL " &
             "SELECT d.kodesi AS kodesi, d.kodeakunhpp AS kodeakunbiaya, SUM(IFNULL(d.hbkonversi,0)*IFNULL(d.qty,0)) AS D, 0 AS K, '' AS kodedivisi " &
             "FROM trsidetail d JOIN trsiheader h ON h.kodesi=d.kodesi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodesi,d.kodeakunhpp"
         Using cmd As New MySqlCommand(sqlCreate, sqlConnection)

@@ -101,23 +101,24 @@ Public Class SalesTests
                    f.lookuppelanggan.EditValue = "CS1"
                    AddLine(f.GridView1, f.CLNamaBarang, "JS1A", 3D)
                    AddLine(f.GridView1, f.CLNamaBarang, "JS1B", 2D)
-                   Assert.Equal(57300D, D(f.txttotalakhir.EditValue))          ' 30000 + 3300 PPN + 24000 untaxed
+                   f.txtpotongan.EditValue = 7500D
+                   Assert.Equal(49800D, D(f.txttotalakhir.EditValue))          ' 30000 + 3300 PPN + 24000 untaxed - 7500 cut
                    f.SimpleButton1.PerformClick()
                End Sub)
         Assert.Contains("Data order penjualan tersimpan: " & kodeSo, Ui.Messages)
-        Assert.Equal("CS1|ORDER|54000.00|3300.00|57300.00", TestDb.Scalar("SELECT CONCAT_WS('|', kodepelanggan, status, subtotal, pajak, total) FROM trsoheader WHERE kodeso=@p0", kodeSo))
+        Assert.Equal("CS1|ORDER|54000.00|3300.00|7500.00|49800.00", TestDb.Scalar("SELECT CONCAT_WS('|', kodepelanggan, status, subtotal, pajak, potongan, total) FROM trsoheader WHERE kodeso=@p0", kodeSo))
         Assert.Equal("JS1A 3 30000.00;JS1B 2 24000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, ROUND(qty), hargatotal) ORDER BY urutan SEPARATOR ';') FROM trsodetail WHERE kodeso=@p0", kodeSo))
 
-        ' Listed with its total; EDIT reopens it with both lines.
+        ' Listed with its total; EDIT reopens it with both lines and the cut.
         Ui.Run(Sub()
                    Dim i = FocusRow(lst.GridView1, "KodeSo", kodeSo)
-                   Assert.Equal(57300D, D(lst.GridView1.GetRowCellValue(i, "Total")))
+                   Assert.Equal(49800D, D(lst.GridView1.GetRowCellValue(i, "Total")))
                    lst.bredit.PerformClick()
                    Dim f = TALDEDOR.My.MyProject.Forms.FOrderPenjualanEdit
                    Assert.Equal(kodeSo, f.txtkodepo.Text)
                    Assert.Equal("CS1", Convert.ToString(f.lookuppelanggan.EditValue))
                    Assert.Equal(2, f.GridView1.DataRowCount)
-                   Assert.Equal(57300D, D(f.txttotalakhir.EditValue))
+                   Assert.Equal(49800D, D(f.txttotalakhir.EditValue))
                    TextDocument.LastPreviewed = Nothing
                    f.SimpleButton3.PerformClick()
                End Sub)
@@ -126,21 +127,33 @@ Public Class SalesTests
         Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.FOrderPenjualanEdit.SimpleButton4.PerformClick())
         Assert.False(Ui.Get(Function() TALDEDOR.My.MyProject.Forms.m_FOrderPenjualanEdit IsNot Nothing AndAlso TALDEDOR.My.MyProject.Forms.FOrderPenjualanEdit.Visible))
 
-        ' KE PENJUALAN: the invoice editor takes the order's customer and lines; its save closes the order.
+        ' KE PENJUALAN: the invoice editor takes the order's customer, lines and cut; its save closes the order and
+        ' books the receivable net of the cut, the cut debited to the discount account.
         Ui.Run(Sub()
                    FocusRow(lst.GridView1, "KodeSo", kodeSo)
                    lst.KEPENJUALANToolStripMenuItem.PerformClick()
                    Dim si = TALDEDOR.My.MyProject.Forms.FPenjualanEdit
                    Assert.Equal("CS1", Convert.ToString(si.lookupsupplier.EditValue))
                    Assert.Equal(2, si.GridView1.DataRowCount)
-                   Assert.Equal(57300D, D(si.txttotalakhir.EditValue))
+                   Assert.Equal(49800D, D(si.txttotalakhir.EditValue))
                End Sub)
         SimpanPenjualan()
         Dim kodeSi = SavedKodeSi()
         Assert.Equal("FINISH|" & kodeSi, TestDb.Scalar("SELECT CONCAT_WS('|', status, kodesi) FROM trsoheader WHERE kodeso=@p0", kodeSo))
-        Assert.Equal("CS1|57300.00", TestDb.Scalar("SELECT CONCAT_WS('|', kodepelanggan, total) FROM vwsiheader WHERE kodesi=@p0", kodeSi))
+        Assert.Equal("CS1|49800.00|7500.00|49800.00", TestDb.Scalar("SELECT CONCAT_WS('|', v.kodepelanggan, v.total, h.potongan, h.total) FROM vwsiheader v JOIN trsiheader h ON h.kodesi=v.kodesi WHERE v.kodesi=@p0", kodeSi))
+        Assert.Equal(49800D, D(TestDb.Scalar("SELECT Sisa FROM vwlistpiutang WHERE KodeSi=@p0", kodeSi)))
+        Assert.Equal("110201 49800.00 0.00;110301 0.00 31000.00;210201 0.00 3300.00;410101 0.00 54000.00;410103 7500.00 0.00;510101 31000.00 0.00",
+                     TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, ROUND(D,2), ROUND(K,2)) ORDER BY kodeakun SEPARATOR ';') FROM (SELECT kodeakun, SUM(SALDOD) AS D, SUM(SALDOK) AS K FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0) GROUP BY kodeakun) j", kodeSi))
         Assert.Equal("JS1A 3;JS1B 2", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, ROUND(qty)) ORDER BY urutan SEPARATOR ';') FROM trsidetail WHERE kodesi=@p0", kodeSi))
         Ui.Run(Sub() Assert.Equal("FINISH", Convert.ToString(lst.GridView1.GetRowCellValue(FocusRow(lst.GridView1, "KodeSo", kodeSo), "Status"))))
+        ' The invoice's EDIT reopens it with the cut.
+        Dim sl = OpenList(Of TALDEDOR.FLISTPENJUALAN)(Function(m) m.BRPENJUALAN)
+        Ui.Run(Sub()
+                   FocusRow(sl.GridView1, "kodesi", kodeSi)
+                   sl.bredit.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FPenjualanEdit.GridView1.DataRowCount = 2, 30))
+        Ui.Run(Sub() Assert.Equal(49800D, D(TALDEDOR.My.MyProject.Forms.FPenjualanEdit.txttotalakhir.EditValue)))
         CloseAll()
     End Sub
 
@@ -319,5 +332,46 @@ Public Class SalesTests
             SettingStock("0", "0")
             CloseAll()
         End Try
+    End Sub
+
+    ' Each save of an existing invoice keeps the lines it replaces (trsidetail_history, one run of keys per
+    ' edit); LAPORAN KINERJA counts the edits and sets the final lines against the last edit.
+    <Fact>
+    Public Sub InvoiceEditKeepsTheReplacedLinesForLaporanKinerja()
+        Start("S6")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPENJUALAN)(Function(m) m.BRPENJUALAN)
+        Ui.Run(Sub()
+                   lst.BRTAMBAH.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPenjualanEdit
+                   f.lookupsupplier.EditValue = "CS6"
+                   AddLine(f.GridView1, f.CLNamaBarang, "JS6A", 2D)
+               End Sub)
+        SimpanPenjualan()
+        Dim kode = SavedKodeSi()
+        For Each qty In {3D, 4D}
+            Ui.Run(Sub()
+                       FocusRow(lst.GridView1, "kodesi", kode)
+                       lst.bredit.PerformClick()
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FPenjualanEdit.GridView1.DataRowCount = 1, 30))
+            Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.FPenjualanEdit.GridView1.SetRowCellValue(0, "Qty", qty))
+            SimpanPenjualan()
+        Next
+        Assert.Equal("1 JS6A 2;3 JS6A 3", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', `key`, kodebarang, ROUND(qty)) ORDER BY `key` SEPARATOR ';') FROM trsidetail_history WHERE kodesi=@p0", kode))
+
+        Ui.Run(Sub() lst.BeginInvoke(Sub() lst.btnLaporanKinerja.PerformClick()))
+        Dim lap As TALDEDOR.FLAPORANKINJERJAPENYIMPANANBARANG = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     lap = Application.OpenForms.OfType(Of TALDEDOR.FLAPORANKINJERJAPENYIMPANANBARANG)().FirstOrDefault(Function(x) x.Visible)
+                                     Return lap IsNot Nothing
+                                 End Function, 60), "LAPORAN KINERJA not shown: " & String.Join(" | ", Ui.Messages))
+        Ui.Run(Sub()
+                   Dim gv = CType(DirectCast(lap.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
+                   Dim i = FocusRow(gv, "KodeSI", kode)
+                   Assert.Equal(2, CInt(gv.GetRowCellValue(i, "JumlahEditDetail")))
+                   Assert.Equal(1, CInt(gv.GetRowCellValue(i, "BerubahQtyHarga")))
+                   lap.Close()
+               End Sub)
+        CloseAll()
     End Sub
 End Class
