@@ -203,9 +203,14 @@ Partial Friend Class FKASIR
                 hasKodeAkunBayar,
                 "insert into trshdetail(kodesh, kodesi, tanggal, namapelanggan, totalfaktur, returan, totalbayar, potongan, bayar, kodeakun, kodeakunbayar, status, ID) values(@kodesh, @kodesi, curdate(), @namapelanggan, @totalfaktur, 0, @totalbayar, 0, @bayar, @kodeakun, @kodeakunbayar, 'LUNAS', @id)",
                 "insert into trshdetail(kodesh, kodesi, tanggal, namapelanggan, totalfaktur, returan, totalbayar, potongan, bayar, kodeakun, status, ID) values(@kodesh, @kodesi, curdate(), @namapelanggan, @totalfaktur, 0, @totalbayar, 0, @bayar, @kodeakun, 'LUNAS', @id)")
+            ' The rows pay at most what the invoice owes, in the order given; the excess is change.
+            Dim sisaTagihan As Decimal = totalInvoiceDasar
             Using cmd As New MySqlCommand(sqlInsertPembayaran, sqlConnection, trans)
                 For pembayaranIndex As Integer = 0 To pembayaranList.Count - 1
                     Dim pembayaranItem As KasirSplitPaymentEntry = pembayaranList(pembayaranIndex)
+                    Dim bayarBaris As Decimal = Math.Min(pembayaranItem.Nominal, sisaTagihan)
+                    If bayarBaris <= 0D Then Continue For
+                    sisaTagihan -= bayarBaris
                     ' The command is reused across rows, so parameters are cleared to avoid adding
                     ' the same names twice.
                     cmd.Parameters.Clear()
@@ -215,8 +220,8 @@ Partial Friend Class FKASIR
                     ' Every payment row repeats the full invoice total. Only totalbayar and bayar
                     ' carry that row's own amount.
                     cmd.Parameters.AddWithValue("@totalfaktur", totalInvoiceDasar)
-                    cmd.Parameters.AddWithValue("@totalbayar", pembayaranItem.Nominal)
-                    cmd.Parameters.AddWithValue("@bayar", pembayaranItem.Nominal)
+                    cmd.Parameters.AddWithValue("@totalbayar", bayarBaris)
+                    cmd.Parameters.AddWithValue("@bayar", bayarBaris)
                     ' When the kodeakunbayar column exists, kodeakun holds the total account and
                     ' each method's own account goes into kodeakunbayar. Without that column, the
                     ' method's account goes into kodeakun.

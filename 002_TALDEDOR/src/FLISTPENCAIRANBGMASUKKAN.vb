@@ -154,6 +154,12 @@ Public Class FLISTPENCAIRANBGMASUKKAN
                 sqlCommand.Parameters.AddWithValue("@kode", GridView1.GetFocusedDataRow()("kode"))
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
+                sqlReader.Close()
+                ' FPELUNASANBGMASUK set the giro LUNAS when it was cleared; without its clearing it
+                ' is open again, as the receipt that made it left it.
+                sqlCommand = New MySqlCommand("update trbgmasuk set status = 'KREDIT' where kodebg = @kodebg", sqlConnection)
+                sqlCommand.Parameters.AddWithValue("@kodebg", GridView1.GetFocusedDataRow()("kodebg"))
+                sqlCommand.ExecuteNonQuery()
             Catch ex As Exception
                 Call MsgBox(ex.ToString)
             Finally
@@ -164,6 +170,7 @@ Public Class FLISTPENCAIRANBGMASUKKAN
             End Try
             ' Reloads even when the delete failed, so the grid always reflects the database.
             Call data_record()
+            AccessControlHelper.RefreshOpenFormDataRecord(GetType(FLISTBGMASUKKAN))
         End If
     End Sub
     Private Sub FormatTanggalColumns()

@@ -189,6 +189,11 @@ Partial Public Class FReturPenjualanEdit
                         If satuanDefault <> "" Then
                             GridView1.SetFocusedRowCellValue("Satuan", satuanDefault)
                         End If
+                        ' The Satuan branch below is skipped while the flag is set, so the line's
+                        ' konversi is filled here for the unit it now has.
+                        cmd.CommandText = "select konversi from msbarangkonversi where kodebarang = @kode and satuan = @satuan limit 1"
+                        cmd.Parameters.AddWithValue("@satuan", Convert.ToString(GridView1.GetFocusedRowCellValue("Satuan")))
+                        GridView1.SetFocusedRowCellValue(CLKonversi, cmd.ExecuteScalar())
 
                         AturPosisiKolomQty()
                     Catch ex As Exception

@@ -1791,7 +1791,7 @@ Module Koneksi
             "FROM trsidetail d JOIN trsiheader h ON h.kodesi=d.kodesi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodesi,d.kodeakunpersediaan " &
             "UNION ALL " &
             "SELECT d.kodesi AS kodesi, d.kodeakunpenjualan AS kodeakunbiaya, 0 AS D, SUM(CASE WHEN UPPER(IFNULL(h.metodeppn,'TANPA PPN'))='INCLUSIVE' AND UPPER(IFNULL(d.PPN,'Y'))<>'N' THEN IFNULL(d.qty,0)*IFNULL(d.hargasatuan,0)-IFNULL(d.pajakdetail,0) ELSE IFNULL(d.qty,0)*IFNULL(d.hargasatuan,0) END) AS K, '' AS kodedivisi " &
-            "FROM trsidetail d JOIN trsiheader h ON h.kodesi=d.kodesi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodesi,d.kodeakunpenjualan " &
+            "FROM trsidetail d JOIN trsiheader h ON h.kodesi=d.kodesi WHERE IFNULL(h.DLT,'0')='0' AND UPPER(TRIM(IFNULL(h.keterangan,'')))<>'PIUTANG AWAL'" & detailDltFilter & " GROUP BY d.kodesi,d.kodeakunpenjualan " &
             "UNION ALL " &
             "SELECT d.kodesi AS kodesi, d.kodeakunpotongan AS kodeakunbiaya, SUM(IFNULL(d.qty,0)*IFNULL(d.hargasatuan,0)-IFNULL(d.hargatotal,0)) AS D, 0 AS K, '' AS kodedivisi " &
             "FROM trsidetail d JOIN trsiheader h ON h.kodesi=d.kodesi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodesi,d.kodeakunpotongan " &

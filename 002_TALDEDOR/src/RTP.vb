@@ -378,7 +378,7 @@ Public Class RTP
                         sqlCommand = New MySqlCommand("insert into trrtpdetail(kodertp, kodesi, tanggal, namapelanggan, totalfaktur, returan, totalbayar, bayar, kodeakun, status, ID) values(@kodertp, @kodesi, @tanggal, @namapelanggan, @totalfaktur, @returan, @totalbayar, @bayar, @kodeakun, @status, @ID)", sqlConnection)
                         sqlCommand.Parameters.AddWithValue("@kodertp", txtkodertp.Text)
                         sqlCommand.Parameters.AddWithValue("@kodesi", ListView1.CheckedItems(n).SubItems(0).Text)
-                        sqlCommand.Parameters.AddWithValue("@tanggal", ListView1.CheckedItems(n).SubItems(1).Text)
+                        sqlCommand.Parameters.AddWithValue("@tanggal", CDate(ListView1.CheckedItems(n).SubItems(1).Text))
                         sqlCommand.Parameters.AddWithValue("@namapelanggan", ListView1.CheckedItems(n).SubItems(2).Text)
                         sqlCommand.Parameters.AddWithValue("@totalfaktur", CDec(ListView1.CheckedItems(n).SubItems(3).Text))
                         sqlCommand.Parameters.AddWithValue("@returan", CDec(ListView1.CheckedItems(n).SubItems(4).Text))
@@ -404,7 +404,7 @@ Public Class RTP
                     Try
                         id = ListView1.CheckedItems(n).SubItems(0).Text & txtkodertp.Text & "-" & n
                         sqlCommand = New MySqlCommand("update trrtpdetail set tanggal=@tanggal, namapelanggan=@namapelanggan, totalfaktur=@totalfaktur, returan=@returan, totalbayar=@totalbayar, bayar=@bayar, kodeakun=@kodeakun, status=@status, dlt='0' where kodertp = @kodertp and kodesi = @kodesi", sqlConnection)
-                        sqlCommand.Parameters.AddWithValue("@tanggal", ListView1.CheckedItems(n).SubItems(1).Text)
+                        sqlCommand.Parameters.AddWithValue("@tanggal", CDate(ListView1.CheckedItems(n).SubItems(1).Text))
                         sqlCommand.Parameters.AddWithValue("@namapelanggan", ListView1.CheckedItems(n).SubItems(2).Text)
                         sqlCommand.Parameters.AddWithValue("@totalfaktur", CDec(ListView1.CheckedItems(n).SubItems(3).Text))
                         sqlCommand.Parameters.AddWithValue("@returan", CDec(ListView1.CheckedItems(n).SubItems(4).Text))
@@ -488,7 +488,7 @@ Public Class RTP
                         sqlCommand = New MySqlCommand("insert into trrtpdetail(kodertp, kodesi, tanggal, namapelanggan, totalfaktur, returan, totalbayar, bayar, kodeakun, status, ID) values(@kodertp, @kodesi, @tanggal, @namapelanggan, @totalfaktur, @returan, @totalbayar, @bayar, @kodeakun, @status, @ID)", sqlConnection)
                         sqlCommand.Parameters.AddWithValue("@kodertp", txtkodertp.Text)
                         sqlCommand.Parameters.AddWithValue("@kodesi", ListView1.CheckedItems(n).SubItems(0).Text)
-                        sqlCommand.Parameters.AddWithValue("@tanggal", ListView1.CheckedItems(n).SubItems(1).Text)
+                        sqlCommand.Parameters.AddWithValue("@tanggal", CDate(ListView1.CheckedItems(n).SubItems(1).Text))
                         sqlCommand.Parameters.AddWithValue("@namapelanggan", ListView1.CheckedItems(n).SubItems(2).Text)
                         sqlCommand.Parameters.AddWithValue("@totalfaktur", CDec(ListView1.CheckedItems(n).SubItems(3).Text))
                         sqlCommand.Parameters.AddWithValue("@returan", CDec(ListView1.CheckedItems(n).SubItems(4).Text))
@@ -515,7 +515,7 @@ Public Class RTP
                     Try
                         id = ListView1.CheckedItems(n).SubItems(0).Text & txtkodertp.Text & "-E" & editan & n
                         sqlCommand = New MySqlCommand("update trrtpdetail set tanggal=@tanggal, namapelanggan=@namapelanggan, totalfaktur=@totalfaktur, returan=@returan, totalbayar=@totalbayar, bayar=@bayar, kodeakun=@kodeakun, status=@status, dlt='0' where kodertp = @kodertp and kodesi = @kodesi", sqlConnection)
-                        sqlCommand.Parameters.AddWithValue("@tanggal", ListView1.CheckedItems(n).SubItems(1).Text)
+                        sqlCommand.Parameters.AddWithValue("@tanggal", CDate(ListView1.CheckedItems(n).SubItems(1).Text))
                         sqlCommand.Parameters.AddWithValue("@namapelanggan", ListView1.CheckedItems(n).SubItems(2).Text)
                         sqlCommand.Parameters.AddWithValue("@totalfaktur", CDec(ListView1.CheckedItems(n).SubItems(3).Text))
                         sqlCommand.Parameters.AddWithValue("@returan", CDec(ListView1.CheckedItems(n).SubItems(4).Text))

@@ -93,8 +93,8 @@ Public Class CashierAndAccountsTests
     End Sub
 
     ' BAYAR: 12 x 10000 + 11% = 133200 paid 100000 cash and 50000 bank; the invoice, one payment row per
-    ' account, the stock taken oldest layer first (10 @5000, 2 @6000) and the receipt printed with the item, the
-    ' total and the change.
+    ' account up to what the invoice owes (the 16800 change is not paid in), the stock taken oldest layer first
+    ' (10 @5000, 2 @6000) and the receipt printed with the item, the total and the change.
     <Fact>
     Public Sub CashierSaleIsPaidWithTwoAccountsStockTakenAndReceiptPrinted()
         Start("K1")
@@ -121,7 +121,7 @@ Public Class CashierAndAccountsTests
                    End Sub)
             Dim kodeSi = Saved("Transaksi tersimpan: ")
             Assert.Equal("CK1|LUNAS|133200.00", TestDb.Scalar("SELECT CONCAT_WS('|', kodepelanggan, Status, total) FROM vwsiheader WHERE kodesi=@p0", kodeSi))
-            Assert.Equal("110101 100000.00;110102 50000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', IFNULL(kodeakunbayar, kodeakun), bayar) ORDER BY ID SEPARATOR ';') FROM trshdetail WHERE kodesi=@p0", kodeSi))
+            Assert.Equal("110101 100000.00;110102 33200.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', IFNULL(kodeakunbayar, kodeakun), bayar) ORDER BY ID SEPARATOR ';') FROM trshdetail WHERE kodesi=@p0", kodeSi))
             Assert.Equal("JK1A 10.000 5000.00;JK1A 2.000 6000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, qty_pakai, ROUND(hpp_unit,2)) ORDER BY hpp_unit SEPARATOR ';') FROM trfifo_consumption WHERE out_no=@p0", kodeSi))
             Assert.Equal("0.000 8.000", TestDb.Scalar("SELECT GROUP_CONCAT(qty_sisa ORDER BY hpp_unit SEPARATOR ' ') FROM trfifo_layer WHERE kodebarang='JK1A'"))
             Assert.NotNull(TextDocument.LastPrinted)
@@ -394,6 +394,45 @@ Public Class CashierAndAccountsTests
                    Assert.Equal("GAJI K6|110101", Convert.ToString(gaji.GridView1.GetRowCellValue(i, "Keterangan")) & "|" & Convert.ToString(gaji.GridView1.GetRowCellValue(i, "KodeAkun")))
                End Sub)
         Assert.Equal("GAJI POKOK 3000000.00;LEMBUR 450000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', d.jenisupah, d.biaya) ORDER BY d.biaya DESC SEPARATOR ';') FROM trgajidetail d JOIN trgajiheader h ON h.id = d.id WHERE h.idpekerja='PK6'"))
+        CloseAll()
+    End Sub
+
+    ' PIUTANG AWAL (a dialog on the ribbon): a row saved for a customer books D piutang / K modal and nothing
+    ' else, so the opening entry balances.
+    <Fact>
+    Public Sub OpeningReceivableBooksABalancedEntry()
+        Start()
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, aktif, DLT) VALUES ('CK8', 'TOKO K8', 'AKTIF', '0')")
+        TestDb.Exec("INSERT INTO mssales (kodesales, namasales, status, dlt) VALUES ('SK8', 'SALES K8', 'AKTIF', '0')")
+        Dim f = ClickToDialog(Of TALDEDOR.FINPUTPIUTANGAWAL)(Sub() App.Main.BRPIUTANGAWAL.PerformClick())
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   Dim v = f.GridView1
+                   v.AddNewRow()
+                   kode = CStr(v.GetRowCellValue(v.FocusedRowHandle, f.colKodePiutang))
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colPelanggan, "CK8")
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colSalesman, "SK8")
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colNominal, 1500000D)
+                   f.LookUpAkunPiutang.EditValue = "110201"
+                   f.LookUpAkunModal.EditValue = "310101"
+                   f.Button1.PerformClick()
+               End Sub)
+        WaitClosed(f)
+        Assert.Equal("110201 1500000.00 0.00;310101 0.00 1500000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, ROUND(SALDOD,2), ROUND(SALDOK,2)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
+    End Sub
+
+    ' LIST PENCAIRAN BG MASUK: HAPUS of a clearing (after its question) opens its giro again.
+    <Fact>
+    Public Sub DeletedGiroClearingOpensTheGiroAgain()
+        Start()
+        TestDb.Exec("INSERT INTO trbgmasuk (kodebg, kodesh, dari, tanggalcreated, tanggaljatuhtempo, nominal, kodeakun, status, dlt) VALUES ('BGM-K9', 'BGM-K9', 'TOKO K9', NOW(), NOW(), 250000, '110201', 'LUNAS', '0')")
+        TestDb.Exec("INSERT INTO trpelunasanbgmasuk (kode, kodebg, tanggalbayar, tanggalcreated, tanggaljatuhtempo, dari, nominal, kodeakun, dlt) VALUES ('PBM-K9', 'BGM-K9', NOW(), NOW(), NOW(), 'TOKO K9', 250000, '110102', '0')")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPENCAIRANBGMASUKKAN)(Function(m) m.BRPENCAIRANBGMASUK)
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "kode", "PBM-K9")
+                   lst.BarButtonItem14.PerformClick()
+               End Sub)
+        Assert.Equal("KREDIT|0", TestDb.Scalar("SELECT CONCAT_WS('|', status, (SELECT COUNT(*) FROM trpelunasanbgmasuk WHERE kodebg='BGM-K9')) FROM trbgmasuk WHERE kodebg='BGM-K9'"))
         CloseAll()
     End Sub
 

@@ -352,6 +352,53 @@ Public Class PaymentTests
         CloseAll()
     End Sub
 
+    ' RETUR PENJUALAN: a line picked from the customer's invoice takes its unit's konversi, so SIMPAN puts the
+    ' returned items back in stock (a RETUR_JUAL layer at the invoice's cost) and the line carries that cost.
+    <Fact>
+    Public Sub SalesReturnLineCarriesItsConversionAndPutsTheStockBack()
+        Start()
+        Customer("R5", "SIR5", 50000D, 0)
+        TestDb.Exec("UPDATE trsidetail SET kodebarang='JR5', qty=5, satuan='PCS', konversi=1, hargasatuan=10000, hbkonversi=6000, kodelokasi='L0001' WHERE kodesi='SIR5'")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, ppn, aktif, DLT, kodeakunpersediaan, kodeakunhpp, kodeakunpenjualan) VALUES ('JR5', 'SABUN R5', 'PCS', 'N', 'AKTIF', '0', '110301', '510101', '410101')")
+        TestDb.Exec("INSERT INTO msbarangkonversi (kodebarang, satuan, konversi, hbkonversi, hjkonversi) VALUES ('JR5', 'PCS', 1, 6000, 10000)")
+        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPENJUALAN)(Function(m) m.BRRETURPENJUALAN)
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   lst.BRTAMBAH.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPenjualanEdit
+                   kode = f.txtkodepo.Text
+                   f.lookuppelanggan.EditValue = "CR5"
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLNamaBarang, "JR5")
+                   f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLQty, 2)
+                   f.GridView1.UpdateCurrentRow()
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.Contains("Data retur penjualan tersimpan.", Ui.Messages)
+        Assert.Equal("2 1.000 6000.00", TestDb.Scalar("SELECT CONCAT_WS(' ', qty, konversi, hbkonversi) FROM trsrdetail WHERE kodesr=@p0", kode))
+        Assert.Equal("JR5 L0001 2.000 6000.00", TestDb.Scalar("SELECT CONCAT_WS(' ', kodebarang, kodelokasi, qty_sisa, ROUND(hpp_unit,2)) FROM trfifo_layer WHERE source_type='RETUR_JUAL' AND source_no=@p0", kode))
+        CloseAll()
+    End Sub
+
+    ' RTP: SIMPAN keeps each invoice's own date on the task list's lines (the list shows it as text).
+    <Fact>
+    Public Sub CollectionTaskListKeepsTheInvoiceDates()
+        Start()
+        Customer("R6", "SIR6", 40000D, 3)
+        Dim lst = OpenList(Of TALDEDOR.FLISTRTP)(Function(m) m.BRRTP)
+        Ui.Run(Sub() lst.brtambah.PerformClick())
+        Dim rtp = Ui.Get(Function() App.Main.MdiChildren.OfType(Of TALDEDOR.RTP)().First())
+        Dim kode = Ui.Get(Function() rtp.txtkodertp.Text)
+        Ui.Run(Sub()
+                   rtp.dttanggal.Value = Today.AddDays(-3)
+                   rtp.Button3.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() rtp.ListView1.Items.Count > 0 AndAlso Not rtp.BackgroundWorker1.IsBusy, 30), "no invoice found: " & String.Join(" | ", Ui.Messages))
+        Ui.Run(Sub() rtp.Button1.PerformClick())
+        Assert.Equal(Today.AddDays(-3), CDate(TestDb.Scalar("SELECT tanggal FROM trrtpdetail WHERE kodertp=@p0 AND kodesi='SIR6'", kode)))
+        CloseAll()
+    End Sub
+
     ' FHAKAKSES (ribbon HAK AKSES) shows the PENGIRIMAN tab after INTERNAL, lists that module's forms, and its
     ' grid is editable only while "AKSES PENGIRIMAN" is ticked.
     <Fact>
