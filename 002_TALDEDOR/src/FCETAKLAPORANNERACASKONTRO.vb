@@ -2,11 +2,12 @@
 ''' LAPORAN NERACA (SKONTRO): the balance sheet as of the filter's end date in two columns, assets
 ''' on the left and liabilities and equity on the right, printed through the NERACASKONTRO report
 ''' (its rows: LeftType/LeftKode/LeftNama/LeftSaldo and the Right* twins; saldo is debit less credit,
-''' which the report turns round for codes 2 and 3).
+''' which the report turns round for codes 2 and 3). The grid shows the figures as printed, totals below.
 ''' </summary>
 Public Class FCETAKLAPORANNERACASKONTRO
 
     Private sampai As Date
+    Private cetak As DataTable
 
     Private Sub FCETAKLAPORANNERACASKONTRO_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim f = FFILTERLAPORANAKUNTANSI.ActiveInstance
@@ -44,12 +45,19 @@ Public Class FCETAKLAPORANNERACASKONTRO
             dt.Rows.Add(l(0), l(1), l(2), l(3), r(0), r(1), r(2), r(3))
         Next
         LabelKeterangan.Text = "Per Tanggal : " & sampai.ToString("dd-MM-yyyy")
-        TampilkanGrid(GridControl1, GridView1, dt)
+        ' The report gets the rows as they are; the grid a copy turned round as the report prints it.
+        cetak = dt
+        dt = dt.Copy()
+        For Each r As DataRow In dt.Rows
+            If Convert.ToString(r("RightKode")).StartsWith("2") Then r("RightSaldo") = Math.Abs(CDec(r("RightSaldo")))
+            If Convert.ToString(r("RightKode")).StartsWith("3") Then r("RightSaldo") = -CDec(r("RightSaldo"))
+        Next
+        TampilkanGrid(GridControl1, GridView1, dt, "LeftSaldo", "RightSaldo")
     End Sub
 
     Private Sub BtnCetak_Click(sender As Object, e As EventArgs) Handles BtnCetak.Click
         Dim report As New NERACASKONTRO()
-        report.DataSource = GridControl1.DataSource
+        report.DataSource = cetak
         report.namaperusahaan.Value = NamaPerusahaanLaporan()
         report.sampaitanggal.Value = sampai
         CetakReport(report)

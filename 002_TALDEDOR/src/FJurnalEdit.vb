@@ -293,6 +293,23 @@ Public Class FJurnalEdit
                         If Not baru AndAlso statusjurnal <> "EDIT" Then Throw New Exception("Kode jurnal " & kode & " sudah dipakai.")
                         If Not baru AndAlso Convert.ToInt32(tutup) = 1 Then Throw New Exception("Jurnal " & kode & " sudah ditutup dan tidak bisa diedit.")
 
+                        ' An edit keeps the lines it replaces, with the header they stood under, as the next
+                        ' revision (0 = the lines first saved) of trjurnaldetail_history, which CEK JURNAL
+                        ' EXPERT (FPemeriksaanJurnal) reads: side DEBET/KREDIT and its line number in ID order.
+                        If Not baru Then
+                            Using hist As New MySqlCommand("insert into trjurnaldetail_history(id, iddetail, kodejurnal, revisi, tanggalhistory, kodepengguna, namapengguna, tanggal, jurnal, tipe, subjek, keterangan, posisi, urutan, kodeakun, debet, kredit, kodedivisi) " &
+                                                           "select concat(d.ID, '-', r.revisi), d.ID, d.kodejurnal, r.revisi, NOW(), @kp, @np, h.tanggal, h.jurnal, h.tipe, h.subjek, h.keterangan, d.posisi, " &
+                                                           "row_number() over (partition by d.posisi order by d.ID), d.kodeakun, d.D, d.K, d.kodedivisi " &
+                                                           "from (select *, if(ifnull(D,0) > 0, 'DEBET', 'KREDIT') as posisi from trjurnaldetail where kodejurnal = @kode) d " &
+                                                           "join trjurnalheader h on h.kodejurnal = d.kodejurnal " &
+                                                           "join (select ifnull(max(revisi) + 1, 0) as revisi from trjurnaldetail_history where kodejurnal = @kode) r", conn, tx)
+                                hist.Parameters.AddWithValue("@kode", kode)
+                                hist.Parameters.AddWithValue("@kp", Form1.KODE.Caption)
+                                hist.Parameters.AddWithValue("@np", Form1.NAMA.Caption)
+                                hist.ExecuteNonQuery()
+                            End Using
+                        End If
+
                         Dim sql As String
                         If baru Then
                             sql = "insert into trjurnalheader(kodejurnal, tanggal, tanggalcreated, keterangan, D, K, kodepengguna, subjek, tanggaledit, jurnal, tipe, kodedivisi, tutup, DLT) " &

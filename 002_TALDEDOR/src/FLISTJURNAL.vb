@@ -267,7 +267,7 @@ Public Class FLISTJURNAL
     End Sub
 
     Private Sub BarButtonItem15_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brkeluar.ItemClick
-
+        If MsgBox("Yakin Ingin Keluar Dari List Jurnal?", vbYesNo, "Exit") = vbYes Then Me.Close()
     End Sub
 
     Private Sub CBOBULAN_ItemClick(sender As Object, e As ItemClickEventArgs) Handles CBOBULAN.ItemClick

@@ -212,6 +212,8 @@ Public Class FLISTTUTUPJURNAL
                     sqlCommand.Parameters.AddWithValue("@tahun", tahun)
                     sqlCommand.ExecuteNonQuery()
                 End Using
+                ' The history row is written on the still open shared connection, once the month is reopened.
+                Call hapustrhistori()
             Catch ex As Exception
                 MsgBox(ex.ToString)
             Finally
@@ -223,9 +225,6 @@ Public Class FLISTTUTUPJURNAL
                 Catch
                 End Try
             End Try
-            ' Runs after the Finally, so the history row is written whether or not the rollback
-            ' and delete succeeded.
-            Call hapustrhistori()
             Call data_record()
         End If
     End Sub

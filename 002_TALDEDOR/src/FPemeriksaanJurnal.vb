@@ -154,8 +154,9 @@ Public Class FPemeriksaanJurnal
             Next
             cboEdit.Properties.Items.Add("Final")
 
-            ' Math.Max keeps the count at 0 when GetMaxRevision returns -1.
-            lblInfo.Text = "  " & _kodeJurnal & " | Jumlah edit jurnal: " & Math.Max(0, maxRevision).ToString("N0") & " kali" &
+            ' Each edit keeps the lines it replaced as one revision from 0 up, so the edits are
+            ' maxRevision + 1 (0 when GetMaxRevision returns -1).
+            lblInfo.Text = "  " & _kodeJurnal & " | Jumlah edit jurnal: " & (maxRevision + 1).ToString("N0") & " kali" &
                 " | History detail: " & historyTable.Rows.Count.ToString("N0") & " baris"
             cboEdit.SelectedIndex = cboEdit.Properties.Items.Count - 1
         Catch ex As Exception

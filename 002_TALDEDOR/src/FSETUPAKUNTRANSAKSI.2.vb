@@ -117,8 +117,9 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         End Try
     End Sub
     ''' <summary>
-    ''' Purchase settings go to LookUpEdit1 for the expense code, LookUpEdit2 for the tax code,
-    ''' TXTKDAKUNPOTONGANPB for the discount code and LookUpEdit3 for the payment code. The same
+    ''' Purchase settings go to LookUpEdit3 for the expense code, LookUpEdit2 for the tax code,
+    ''' TXTKDAKUNPOTONGANPB for the discount code and LookUpEdit1 for the payment code (the boxes
+    ''' beside the labels KODE AKUN BIAYA and KODE AKUN BAYAR, as the save writes them). The same
     ''' rules apply as for sales: one Try per lookup, and the last matching row wins.
     ''' </summary>
     Sub ISIAKUNPEMBELIAN()
@@ -130,7 +131,7 @@ Partial Public Class FSETUPAKUNTRANSAKSI
             sqlReader = sqlCommand.ExecuteReader
             If sqlReader.HasRows Then
                 Do While sqlReader.Read
-                    LookUpEdit1.EditValue = sqlReader.Item("kodeakun")
+                    LookUpEdit3.EditValue = sqlReader.Item("kodeakun")
                 Loop
             End If
             TutupDB()
@@ -185,7 +186,7 @@ Partial Public Class FSETUPAKUNTRANSAKSI
             sqlReader = sqlCommand.ExecuteReader
             If sqlReader.HasRows Then
                 Do While sqlReader.Read
-                    LookUpEdit3.EditValue = sqlReader.Item("kodeakun")
+                    LookUpEdit1.EditValue = sqlReader.Item("kodeakun")
                 Loop
             End If
             TutupDB()

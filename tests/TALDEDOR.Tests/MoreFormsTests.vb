@@ -1,7 +1,8 @@
 Imports System.Reflection
 
 ' Jobs of issues 14 and 16 beyond the main lists: the opname journal check, the activity history, the daily
-' closing, the customer menus, the consignment item picker and the warehouse-rental lists with their picker.
+' closing, the customer menus, the consignment item picker and the warehouse-rental lists with their picker;
+' of issue 27: the purchase setup accounts, reopening a month, the journal edit history.
 Public Class MoreFormsTests
 
     Private Shared Function Unique(prefix As String) As String
@@ -305,6 +306,86 @@ Public Class MoreFormsTests
             CloseForm(masuk)
             CloseForm(keluar)
             CloseForm(invoices)
+        End Try
+    End Sub
+
+    ' SETUP AKUN, PEMBELIAN tab: each stored account shows beside its own label (KODE AKUN BAYAR by
+    ' LookUpEdit1, KODE AKUN BIAYA by LookUpEdit3) and SIMPAN writes them back as they were.
+    <Fact>
+    Public Sub PurchaseSetupAccountsShowAndSaveBesideTheirLabels()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Ui.Run(Sub() App.Main.BRSETUPAKUN.PerformClick())
+        Dim f = Find(Of TALDEDOR.FSETUPAKUNTRANSAKSI)()
+        Try
+            Assert.Equal("210101|610101", Ui.Get(Function() f.LookUpEdit1.EditValue & "|" & f.LookUpEdit3.EditValue))
+            Ui.Run(Sub() f.Button1.PerformClick())
+            Assert.True(Gone(f), String.Join(" | ", Ui.Messages))
+            Assert.Equal("KODE AKUN BAYAR 210101|KODE AKUN BIAYA 610101", CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(deskripsi,' ',kodeakun) ORDER BY deskripsi SEPARATOR '|') FROM mssetupakun WHERE form='PEMBELIAN' AND deskripsi IN ('KODE AKUN BAYAR','KODE AKUN BIAYA')")))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    ' TUTUP JURNAL -> HAPUS reopens the month and keeps its history row.
+    <Fact>
+    Public Sub ReopeningAClosedMonthRemovesTheLockAndKeepsItsHistory()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        ' A month of this year (the list opens on it) other than today's.
+        Dim tahun As Integer = Date.Today.Year, bulan As Integer = If(Date.Today.Month = 1, 2, 1)
+        TestDb.Exec("INSERT INTO mstutupbuku (tahun, bulan, DLT, tanggalcreated) VALUES (@p0, @p1, '0', NOW())", tahun, bulan)
+        Ui.Run(Sub() App.Main.BRTUTUPJURNAL.PerformClick())
+        Dim f = Find(Of TALDEDOR.FLISTTUTUPJURNAL)()
+        Try
+            Assert.True(Listed(f.GridView1, "Bulan", bulan), "closed month not listed")
+            Ui.Run(Sub() f.BRHAPUS.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM mstutupbuku WHERE tahun=@p0 AND bulan=@p1", tahun, bulan))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM xyz WHERE kodetransaksi=@p0 AND status=@p1 AND kodepengguna='U00001'", bulan.ToString(), "HAPUS TUTUP JURNAL-" & tahun))
+            Assert.DoesNotContain(Ui.Messages, Function(m) m.Contains("Exception"))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    ' An edit through LIST JURNAL keeps the lines it replaces; CEK JURNAL EXPERT counts the edit and sets
+    ' today's lines against them. KELUAR closes the list.
+    <Fact>
+    Public Sub JournalEditKeepsTheReplacedLinesForTheJournalCheck()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("JE")
+        TestDb.Exec("INSERT INTO trjurnalheader (kodejurnal, tanggal, jurnal, subjek, D, K, tutup, DLT) VALUES (@p0, NOW(), 'JURNAL UMUM', 'AWAL', 50000, 50000, 0, '0')", kode)
+        TestDb.Exec("INSERT INTO trjurnaldetail (ID, kodejurnal, kodeakun, D, K, DLT) VALUES (CONCAT(@p0,'-0001'), @p0, '610101', 50000, 0, '0'), (CONCAT(@p0,'-0002'), @p0, '110101', 0, 50000, '0')", kode)
+        Ui.Run(Sub() App.Main.BRLISTJURNAL.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTJURNAL)()
+        Dim cek As TALDEDOR.FPemeriksaanJurnal = Nothing
+        Try
+            Assert.True(Listed(list.GridView1, "KodeJurnal", kode), "journal not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FJurnalEdit)()
+            Ui.Run(Sub()
+                       ed.GridView1.SetRowCellValue(0, "D", 60000D)
+                       ed.GridView1.SetRowCellValue(1, "K", 60000D)
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal("0 DEBET 1 610101 50000/0 U00001|0 KREDIT 1 110101 0/50000 U00001", CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(revisi,' ',posisi,' ',urutan,' ',kodeakun,' ',CAST(debet AS SIGNED),'/',CAST(kredit AS SIGNED),' ',kodepengguna) ORDER BY posisi SEPARATOR '|') FROM trjurnaldetail_history WHERE kodejurnal=@p0", kode)))
+            ' What CEK JURNAL EXPERT opens for the code it asks for.
+            cek = Ui.Get(Function()
+                             Dim c As New TALDEDOR.FPemeriksaanJurnal(kode) With {.MdiParent = App.Main}
+                             c.Show()
+                             Return c
+                         End Function)
+            Assert.EndsWith("Jumlah edit jurnal: 1 kali | History detail: 2 baris", Ui.Get(Function() cek.lblInfo.Text))
+            Dim status = Ui.Get(Function() Enumerable.Range(0, cek.GridViewEdit.RowCount).Select(Function(h) CStr(cek.GridViewEdit.GetRowCellValue(h, "StatusBanding"))).ToArray())
+            Assert.Equal(2, status.Length)
+            Assert.All(status, Sub(x) Assert.StartsWith("NOMINAL DIUBAH", x))
+            Ui.Run(Sub() list.brkeluar.PerformClick())
+            Assert.True(Gone(list), "LIST JURNAL stayed open")
+        Finally
+            CloseForm(cek)
+            CloseForm(list)
         End Try
     End Sub
 End Class

@@ -284,6 +284,10 @@ Public Class PurchaseAndAccountingReportTests
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANNERACASKONTRO)(f, "LAPORAN NERACA (SKONTRO)", dari, sampai)
             Assert.Equal(55000D, Cell(r, "RightNama", "LABA RUGI BERJALAN", "RightSaldo"))
+            ' On screen as printed: capital credit-positive, both totals under the columns.
+            Assert.Equal(1000000D, Cell(r, "RightKode", "310101", "RightSaldo"))
+            Assert.Equal(1055000D, Footer(r, "LeftSaldo"))
+            Assert.Equal(1055000D, Footer(r, "RightSaldo"))
             ' CETAK prints it through the NERACASKONTRO report: both sides' totals.
             TextDocument.LastPreviewed = Nothing
             Ui.Run(Sub() DirectCast(r, TALDEDOR.FCETAKLAPORANNERACASKONTRO).BtnCetak.PerformClick())
