@@ -90,7 +90,7 @@ Public Class FLISTKARYAWAN
         FKARYAWANEDIT.txtnamapekerja.Text = GridView1.GetFocusedDataRow()("namapekerja")
         FKARYAWANEDIT.txtalamat.Text = GridView1.GetFocusedDataRow()("alamatpekerja")
         FKARYAWANEDIT.txttelp.Text = GridView1.GetFocusedDataRow()("telppekerja")
-        FKARYAWANEDIT.dttanggal.Text = GridView1.GetFocusedDataRow()("tanggalbekerja").ToString()
+        FKARYAWANEDIT.dttanggal.Value = CDate(GridView1.GetFocusedDataRow()("tanggalbekerja"))
         FKARYAWANEDIT.data_record()
         FKARYAWANEDIT.txtnamapekerja.Focus()
 
@@ -103,6 +103,7 @@ Public Class FLISTKARYAWAN
             If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then
                 sqlReader.Close()
             End If
+            bukaDB()
 
             Try
                 sqlCommand = New MySqlCommand("delete from mspekerja where idpekerja = @idpekerja", sqlConnection)

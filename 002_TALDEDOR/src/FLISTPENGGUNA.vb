@@ -66,10 +66,10 @@ Public Class FLISTPENGGUNA
         ' query changes which field lands where.
         EDITPENGGUNA.TXTKODEPENGGUNA.Text = GridView1.GetFocusedDataRow().Item(0)
         EDITPENGGUNA.TXTNAMAPENGGUNA.Text = GridView1.GetFocusedDataRow().Item(1)
-        EDITPENGGUNA.ComboBox1.Text = GridView1.GetFocusedDataRow()(2)
         EDITPENGGUNA.LookUpEdit1.EditValue = GridView1.GetFocusedDataRow().Item(3)
 
         EDITPENGGUNA.Show()
+        EDITPENGGUNA.ComboBox1.Text = GridView1.GetFocusedDataRow()(2)
         EDITPENGGUNA.DATA_RECORD()
         EDITPENGGUNA.Focus()
     End Sub

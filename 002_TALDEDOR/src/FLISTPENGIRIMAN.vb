@@ -193,7 +193,7 @@ Public Class FLISTPENGIRIMAN
         FEDITPENGIRIMAN.Show()
         FEDITPENGIRIMAN.Focus()
         FEDITPENGIRIMAN.txtkodepo.Text = GridView1.GetFocusedDataRow()("kodekirim").ToString
-        FEDITPENGIRIMAN.dttanggal.Text = GridView1.GetFocusedDataRow()("tanggal").ToString
+        FEDITPENGIRIMAN.dttanggal.Value = CDate(GridView1.GetFocusedDataRow()("tanggal"))
         FEDITPENGIRIMAN.ComboBoxEdit1.Text = GridView1.GetFocusedDataRow()("sopir").ToString
         FEDITPENGIRIMAN.ComboBoxEdit2.Text = GridView1.GetFocusedDataRow()("notruk").ToString
         FEDITPENGIRIMAN.TextBox1.Text = GridView1.GetFocusedDataRow()("keterangan").ToString

@@ -308,8 +308,9 @@ Public Class FLISTRAKITAN
         ' The form is filled from the focused row before data_record1 and data_record2 are called.
         FEDITRAKITAN.txtkodejurnal.Text = GridView1.GetFocusedDataRow()("koderakitan").ToString()
         FEDITRAKITAN.txtketerangan.Text = GridView1.GetFocusedDataRow()("keterangan").ToString()
-        FEDITRAKITAN.DateTimePicker1.Text = GridView1.GetFocusedDataRow()("tanggal").ToString()
+        FEDITRAKITAN.DateTimePicker1.Value = CDate(GridView1.GetFocusedDataRow()("tanggal"))
         FEDITRAKITAN.ComboBox1.Text = GridView1.GetFocusedDataRow()("subjek").ToString()
+        bukaDB()
         FEDITRAKITAN.data_record1()
         FEDITRAKITAN.data_record2()
     End Sub

@@ -109,8 +109,8 @@ Public Class FORMHUTANGEDIT
                 While sqlReader.Read
                     lookupdivisi.EditValue = sqlReader.Item("divisi")
                     lookupsupplier.EditValue = sqlReader.Item("kodesupplier")
-                    DateTimePicker1.Text = sqlReader.Item("tanggal")
-                    DateTimePicker2.Text = sqlReader.Item("tanggalJT")
+                    DateTimePicker1.Value = CDate(sqlReader.Item("tanggal"))
+                    DateTimePicker2.Value = CDate(sqlReader.Item("tanggalJT"))
                     txtket.Text = sqlReader.Item("Keterangan")
                     txttotal.Text = sqlReader.Item("total")
                     txtkdakunhutang.EditValue = sqlReader.Item("kodeakunhutang")

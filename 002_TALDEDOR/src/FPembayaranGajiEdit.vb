@@ -269,7 +269,7 @@ Public Class FPembayaranGajiEdit
         If sqlReader.HasRows Then
             While sqlReader.Read
                 lookuppekerja.EditValue = sqlReader("idpekerja")
-                DateTimePicker1.Text = sqlReader("tanggal")
+                DateTimePicker1.Value = CDate(sqlReader("tanggal"))
                 txtket.Text = sqlReader("keterangan")
                 txttotal.Text = sqlReader("nominal")
                 lookupdivisi.EditValue = sqlReader("kodedivisi")

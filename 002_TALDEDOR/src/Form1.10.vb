@@ -685,14 +685,15 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Returns the open MDI child of type T, or opens a new one. A closed child is disposed, so the
-    ''' next call opens a fresh one.
+    ''' Returns the open MDI child of type T, or opens the form's default instance (My.Forms), so
+    ''' code that names the form reads the one on screen. A closed child is disposed, so the next
+    ''' call gets a fresh default instance.
     ''' </summary>
     Public Function ShowMdi(Of T As {Form, New})(Optional ByVal bringToFront As Boolean = True) As T
         Dim key As String = GetType(T).FullName
         Dim f As Form = Nothing
         If Not _mdiCache.TryGetValue(key, f) OrElse f Is Nothing OrElse f.IsDisposed Then
-            f = New T()
+            f = CType(CallByName(My.Forms, GetType(T).Name, CallType.Get), Form)
             f.MdiParent = Me
             _mdiCache(key) = f
             f.Show()

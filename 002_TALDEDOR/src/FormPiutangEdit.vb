@@ -113,9 +113,9 @@ Public Class FormPiutangEdit
                 While sqlReader.Read
                     lookupdivisi.EditValue = sqlReader.Item("kodedivisi")
                     lookupsupplier.EditValue = sqlReader.Item("kodepelanggan")
-                    ' The stored date goes through text, so it is parsed with the current culture.
-                    DateTimePicker1.Text = sqlReader.Item("tanggal").ToString
-                    DateTimePicker2.Text = sqlReader.Item("tanggaljt").ToString
+                    ' The stored date reaches the pickers as a date (no text parsing).
+                    DateTimePicker1.Value = CDate(sqlReader.Item("tanggal"))
+                    DateTimePicker2.Value = CDate(sqlReader.Item("tanggaljt"))
                     txtket.Text = sqlReader.Item("keterangan")
                     txttotal.Text = sqlReader.Item("total")
                     txtkdakunpiutang.EditValue = sqlReader.Item("kodeakunpiutang")

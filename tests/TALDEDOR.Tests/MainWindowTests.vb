@@ -32,6 +32,8 @@ Public Class MainWindowTests
         Dim opened = Ui.Get(Function() App.Main.MdiChildren.OfType(Of TALDEDOR.FLISTMATAUANG)().ToList())
         Assert.Single(opened)
         Dim list As TALDEDOR.FLISTMATAUANG = opened(0)
+        ' The child on screen is the form's default instance, the one the program's code names.
+        Assert.Same(list, Ui.Get(Function() TALDEDOR.My.MyProject.Forms.FLISTMATAUANG))
         Assert.True(Ui.Get(Function() DirectCast(list.GridControl1.DataSource, DataTable).Select("kodematauang='" & kode & "'").Length = 1))
 
         ' A second click (ShowMdi) brings back the child that is open instead of opening another.
@@ -44,6 +46,7 @@ Public Class MainWindowTests
         Dim reopened = Ui.Get(Function() App.Main.ShowMdi(Of TALDEDOR.FLISTMATAUANG)())
         Assert.NotSame(list, reopened)
         Assert.False(Ui.Get(Function() reopened.IsDisposed))
+        Assert.Same(reopened, Ui.Get(Function() TALDEDOR.My.MyProject.Forms.FLISTMATAUANG))
         Ui.Run(Sub() reopened.Close())
 
         ' LIST DO opens the DO form whose DO stock list reads the customer from it.
@@ -52,6 +55,23 @@ Public Class MainWindowTests
         Assert.True(Ui.Get(Function() App.Main.ActiveMdiChild Is TALDEDOR.My.MyProject.Forms.FEDITDO))
         Assert.Empty(Ui.Messages)
         Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.FEDITDO.Close())
+    End Sub
+
+    ' SETUP PERUSAHAAN on a fresh install: the settings files ship with the program, so Load reads on to the
+    ' PPN method and the qty decimals.
+    <Fact>
+    Public Sub CompanySetupLoadsItsSettingsOnAFreshInstall()
+        App.LoginAsOwner()
+        ' The program's folder (AppDomain.BaseDirectory) ends with a separator when it runs; the test domain's does not.
+        TALDEDOR.Koneksi.myPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+        ClickLater(Ui.Get(Function() App.Main.BRSETUPPERUSAHAAN))
+        Dim f = Find(Of TALDEDOR.FSETUPPERUSAHAAN)()
+        Try
+            Assert.NotEqual("", Ui.Get(Function() f.ComboBox1.Text))
+            Assert.NotEqual("", Ui.Get(Function() f.TextBox7.Text))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
     End Sub
 
     <Fact>

@@ -457,4 +457,107 @@ Public Class MasterDataTests
             CloseForm(list)
         End Try
     End Sub
+
+    ' KARYAWAN: HAPUS deletes the employee; EDIT puts the stored start date in the editor's picker.
+    <Fact>
+    Public Sub EmployeeIsDeletedAndEditShowsItsStartDate()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim id As String = Unique("PK")
+        TestDb.Exec("INSERT INTO mspekerja (idpekerja, namapekerja, alamatpekerja, telppekerja, tanggalbekerja, aktif) VALUES (@p0, 'PEKERJA UJI', 'JL. UJI', '0812', '2019-03-05 08:15:00', 'AKTIF'), (@p1, 'PEKERJA HAPUS', '', '', NOW(), 'AKTIF')", id, id & "H")
+        Ui.Run(Sub() App.Main.BRKARYAWAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTKARYAWAN)()
+        Try
+            Assert.True(Listed(list.GridView1, "idpekerja", id & "H"))
+            Ui.Run(Sub() list.BarButtonItem9.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM mspekerja WHERE idpekerja=@p0", id & "H"))
+            Assert.False(FocusRow(list.GridView1, "idpekerja", id & "H"), String.Join(" | ", Ui.Messages))
+
+            Assert.True(FocusRow(list.GridView1, "idpekerja", id))
+            Ui.Run(Sub() list.BarButtonItem8.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FKARYAWANEDIT)()
+            Assert.Equal(New Date(2019, 3, 5), Ui.Get(Function() ed.dttanggal.Value.Date))
+            CloseForm(ed)
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    ' RAKITAN, PENGIRIMAN and HUTANG INTERNAL: EDIT opens the editor with the stored date in its picker.
+    <Fact>
+    Public Sub TransactionEditorsShowTheStoredDate()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim tanggal As New DateTime(Now.Year, Now.Month, If(Now.Day = 1, 2, 1), 10, 30, 0)
+        Dim kode As String = Unique("DT")
+        TestDb.Exec("INSERT INTO trrakitanheader (koderakitan, tanggal, keterangan, subjek, DLT) VALUES (@p0, @p1, 'UJI', 'UJI', '0')", kode, tanggal)
+        TestDb.Exec("INSERT INTO trkirimheader (kodekirim, tanggal, sopir, notruk, keterangan, dlt) VALUES (@p0, @p1, 'SOPIR', 'B 1', 'UJI', '0')", kode, tanggal)
+        TestDb.Exec("INSERT INTO trhutangpihakketiga (kodehutang, tanggal, tanggalJT, keterangan, total, dlt) VALUES (@p0, @p1, @p2, 'UJI', 1000, '0')", kode, tanggal, tanggal.AddDays(30))
+        Dim rakitan = OpenEditor(Of TALDEDOR.FLISTRAKITAN, TALDEDOR.FEDITRAKITAN)(Function(m) m.BRRAKITAN, "KodeRakitan", kode, Function(l) l.bredit)
+        Assert.Equal(tanggal.Date, Ui.Get(Function() rakitan.DateTimePicker1.Value.Date))
+        Dim kirim = OpenEditor(Of TALDEDOR.FLISTPENGIRIMAN, TALDEDOR.FEDITPENGIRIMAN)(Function(m) m.BRPENGIRIMAN, "Kodekirim", kode, Function(l) l.bredit)
+        Assert.Equal(tanggal.Date, Ui.Get(Function() kirim.dttanggal.Value.Date))
+        Dim hutang = OpenEditor(Of TALDEDOR.LISTHUTANG, TALDEDOR.FORMHUTANGEDIT)(Function(m) m.BarButtonItem27, "KodeHutang", kode, Function(l) l.bredit)
+        Assert.Equal(tanggal.AddDays(30).Date, Ui.Get(Function() hutang.DateTimePicker2.Value.Date))
+        Assert.Empty(Ui.Messages)
+        For Each f As Form In New Form() {rakitan, kirim, hutang, Find(Of TALDEDOR.FLISTRAKITAN)(), Find(Of TALDEDOR.FLISTPENGIRIMAN)(), Find(Of TALDEDOR.LISTHUTANG)()}
+            CloseForm(f)
+        Next
+    End Sub
+
+    ' Opens the list from the ribbon, focuses the row and presses its EDIT; returns the editor.
+    Private Shared Function OpenEditor(Of TList As Form, TEdit As Form)(item As Func(Of TALDEDOR.Form1, BarItem), field As String, value As String, edit As Func(Of TList, BarItem)) As TEdit
+        Ui.Run(Sub() item(App.Main).PerformClick())
+        Dim list = Find(Of TList)()
+        Assert.True(Listed(DirectCast(list.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, field, value), value & " not listed")
+        Ui.Run(Sub() edit(list).PerformClick())
+        Return Find(Of TEdit)()
+    End Function
+
+    ' PENGGUNA: EDIT of a CASHIER shows the role and saving keeps it.
+    <Fact>
+    Public Sub UserEditKeepsTheRole()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("UR")
+        TestDb.Exec("INSERT INTO mspengguna (kodepengguna, namapengguna, password, hakakses, kodedivisi, DLT) VALUES (@p0, 'KASIR PERAN', 'x', 'CASHIER', '000001', '0')", kode)
+        Ui.Run(Sub() App.Main.BRPENGGUNA.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPENGGUNA)()
+        Try
+            Assert.True(Listed(list.GridView1, "KodePengguna", kode))
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITPENGGUNA)()
+            Assert.Equal("CASHIER", Ui.Get(Function() ed.ComboBox1.Text))
+            Ui.Run(Sub() ed.BtnSimpanFix1.PerformClick())
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal("CASHIER", CStr(TestDb.Scalar("SELECT hakakses FROM mspengguna WHERE kodepengguna=@p0", kode)))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    ' CETAK BARCODE BY PEMBELIAN reads the item focused in the BARCODE list that the ribbon opened.
+    <Fact>
+    Public Sub BarcodeLabelsByPurchaseReadTheListOnScreen()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("BP")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, HJ, aktif, DLT) VALUES (@p0, @p1, @p2, 'PCS', 9000, 'AKTIF', '0')", kode, "B" & kode, "BELI " & kode)
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, tanggalfaktur, DLT) VALUES (@p0, NOW(), '0')", "PI" & kode)
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, konversi, DLT) VALUES (@p0, @p1, 2, 1, '0')", "PI" & kode, kode)
+        Ui.Run(Sub() App.Main.BRBARCODE.PerformClick())
+        Dim list = Find(Of TALDEDOR.FPREVIEWDATABARANG)()
+        Try
+            Assert.True(Listed(list.GridView1, "KodeBarang", kode))
+            Ui.Run(Sub() list.CETAKBARCODEBYPEMBELIANToolStripMenuItem.PerformClick())
+            Dim byPi = Find(Of TALDEDOR.FBARCODEBYPEMBELIAN)()
+            PressLater(byPi.SimpleButton2)
+            Dim preview = Find(Of TALDEDOR.FPREVIEWCETAKBARCODE2)()
+            Assert.Equal(2L, Count("SELECT COUNT(*) FROM mscetakbarcode WHERE barcode=@p0 AND dlt='0'", "B" & kode))
+            Ui.Run(Sub() preview.btnkeluar.PerformClick())
+            Assert.True(Gone(byPi), String.Join(" | ", Ui.Messages))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
 End Class
