@@ -5,6 +5,8 @@ Partial Class FKASIR
     Inherits DevExpress.XtraEditors.XtraForm
 
     Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
+        ' The list may be open from the ribbon (the same default instance): dispose of it so it can be shown as a dialog.
+        If FLISTPENDING.MdiParent IsNot Nothing Then FLISTPENDING.Dispose()
         FLISTPENDING.SetReferensiKasir(Me)
         ' Clear the selection first so that closing the list without choosing does not reload an
         ' earlier sale.
@@ -254,6 +256,7 @@ Partial Class FKASIR
         ElseIf e.KeyCode = Keys.F4 Then
             FSIMPANPENDING.ShowDialog()
         ElseIf e.KeyCode = Keys.F5 Then
+            If FLISTPENDING.MdiParent IsNot Nothing Then FLISTPENDING.Dispose()
             FLISTPENDING.SetReferensiKasir(Me)
             FLISTPENDING._kodeSoTerpilih = ""
             FLISTPENDING.ShowDialog()
