@@ -234,6 +234,43 @@ Public Class EditorsAndBarsTests
         End Try
     End Sub
 
+    ' HAK AKSES on a 1366x768 screen: its layout (designed taller than the screen) fits the maximized form, so the
+    ' user lookup, SIMPAN and KELUAR lie inside it; KELUAR asks and closes the form.
+    <Fact>
+    Public Sub AccessRightsLayoutFitsTheFormAndKeepsItsButtonsInReach()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Ui.Run(Sub() App.Main.BRHAKAKSES.PerformClick())
+        Dim f = Ui.Get(Function() OpenOf(Of TALDEDOR.FHAKAKSES)())
+        Ui.Run(Sub() f.WindowState = FormWindowState.Maximized)
+        Ui.Run(Sub()
+                   For Each c As Control In {f.LPPENGGUNA, f.SimpleButton2, f.SimpleButton4}
+                       Assert.True(f.LayoutControl2.ClientRectangle.Contains(c.Bounds), c.Name & " at " & c.Bounds.ToString())
+                       Assert.True(Screen.PrimaryScreen.Bounds.Contains(c.RectangleToScreen(c.ClientRectangle)), c.Name & " off the screen")
+                   Next
+               End Sub)
+        Dim closed = Later(Sub() ClickOn(f.SimpleButton4))
+        Assert.True(Ui.WaitUntil(closed))
+        Assert.Contains("Yakin keluar dari HAK AKSES ?", Ui.Messages)
+        Assert.True(Ui.Get(Function() f.IsDisposed OrElse Not f.Visible))
+    End Sub
+
+    ' TUTUP BUKU HARIAN's result memo is drawn at its designer size, many lines high.
+    <Fact>
+    Public Sub DailyCloseResultMemoShowsItsLines()
+        App.LoginAsOwner()
+        Dim f = Ui.Get(Function() TALDEDOR.My.MyProject.Forms.TUTUPBUKUHARIAN)
+        Ui.Run(Sub() f.Show())
+        Try
+            Ui.Run(Sub()
+                       Dim memo = f.txthasil
+                       Assert.True(memo.MaskBox.Height >= memo.Height - 4 AndAlso memo.Height > 5 * memo.Font.Height, memo.MaskBox.Height & " of " & memo.Height)
+                   End Sub)
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
     Private Shared Iterator Function AllControls(root As Control) As IEnumerable(Of Control)
         For Each c As Control In root.Controls
             Yield c

@@ -318,4 +318,95 @@ Public Class GridAndReportTests
         Assert.Matches("^Total\s+1\.0\s+7,000$", totals(1).Item2)
         Assert.Matches("^Total\s+57,000$", totals(2).Item2)
     End Sub
+
+    ' The physical count's item picker takes the row the user points at: Enter picks the focused row (the grid does not
+    ' move on first), and a double click on a row picks it and closes the picker with the program still running.
+    <Fact>
+    Public Sub ItemPickerTakesTheFocusedRowOnEnterAndTheDoubleClickedRow()
+        App.LoginAsOwner()
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, HB, aktif, DLT) VALUES ('BR23A','PILIH T23 A','PCS',1000,'AKTIF','0'),('BR23B','PILIH T23 B','PCS',2000,'AKTIF','0')")
+        Dim call_ = Sub(c As Control, name As String, arg As Object) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {arg})
+        Ui.Run(Sub() App.Main.BRHITUNGFISIK.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTHITUNGFISIK)()
+        Ui.Run(Sub() list.brtambah.PerformClick())
+        Dim ed = Find(Of TALDEDOR.FHITUNGFISIKEDIT)()
+        Try
+            For Each pick In {"BR23A", "BR23B"}
+                Ui.Run(Sub()
+                           ed.txtnmbarang.Text = "PILIH T23"
+                           call_(ed.txtnmbarang, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                       End Sub)
+                Dim picker = Find(Of TALDEDOR.FLISTBARANGINTERNAL)()
+                Assert.True(Listed(picker.GridView1, "KodeBarang", "BR23A"))
+                Ui.Run(Sub()
+                           Dim dgv = picker.GridControl1.DisplayGrid
+                           If pick = "BR23A" Then
+                               call_(dgv, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                               call_(dgv, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                           Else
+                               Dim r = dgv.GetCellDisplayRectangle(0, 1, False)
+                               Cursor.Position = dgv.PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                               call_(dgv, "OnDoubleClick", EventArgs.Empty)
+                           End If
+                       End Sub)
+                Assert.True(Gone(picker))
+                Assert.Equal(If(pick = "BR23A", "PILIH T23 A", "PILIH T23 B"), Ui.Get(Function() ed.txtnmbarang.Text))
+            Next
+        Finally
+            CloseForm(ed)
+            CloseForm(list)
+        End Try
+    End Sub
+
+    ' The journal list's designer asks for 3-pixel rows; each row is still drawn one line of text high.
+    <Fact>
+    Public Sub JournalListRowsAreOneLineOfTextHigh()
+        App.LoginAsOwner()
+        TestDb.Exec("INSERT INTO trjurnalheader (kodejurnal, tanggal, jurnal, tipe, subjek, kodepengguna, DLT) VALUES ('JU23A',NOW(),'JURNAL UMUM','JU','SUBJEK T23','U00001','0')")
+        Ui.Run(Sub() App.Main.BRLISTJURNAL.PerformClick())
+        Dim f = MdiChild(Of TALDEDOR.FLISTJURNAL)()
+        Try
+            Assert.True(Listed(f.GridView1, "KodeJurnal", "JU23A"))
+            Ui.Run(Sub()
+                       Dim dgv = f.GridControl1.DisplayGrid
+                       Assert.True(dgv.Rows.Cast(Of DataGridViewRow)().All(Function(r) r.Height >= dgv.Font.Height + 5), "rows lower than their text")
+                   End Sub)
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' A list's print preview (EXCEL): Print writes the pages to the temp folder where no printer is installed, and
+    ' Export writes the rows to the .xlsx file the user names.
+    <Fact>
+    Public Sub ListPreviewPrintsWithoutAPrinterAndExportsToExcel()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        TestDb.Exec("INSERT INTO mskategori (kodekategori, kategori, aktif) VALUES ('KG23','CETAK T23','AKTIF')")
+        Ui.Run(Sub() App.Main.BRKATEGORI.PerformClick())
+        Dim f = MdiChild(Of TALDEDOR.FLISTKATEGORI)()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "t23-kategori.xlsx")
+        If IO.File.Exists(path) Then IO.File.Delete(path)
+        TextDocument.SuppressPreviewWindow = False
+        Dim preview As Form = Nothing
+        Try
+            Ui.Run(Sub() f.brexport.PerformClick())
+            preview = Ui.Get(Function() Application.OpenForms.Cast(Of Form)().Last(Function(x) x.Text = "Print Preview"))
+            Dim button = Function(caption As String) preview.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = caption)
+            TextDocument.LastPrintedFile = ""
+            Ui.Run(Sub() button("Print").PerformClick())
+            Assert.Empty(Ui.Messages)
+            Assert.Contains("CETAK T23", IO.File.ReadAllText(TextDocument.LastPrintedFile))
+            WithFileDialogAnswered(path, Sub() button("Export").PerformClick())
+            Using wb As New XLWorkbook(path)
+                Assert.Contains(wb.Worksheets.First().CellsUsed(), Function(c) c.GetString() = "CETAK T23")
+            End Using
+        Finally
+            TextDocument.SuppressPreviewWindow = True
+            Ui.Run(Sub()
+                       If preview IsNot Nothing Then preview.Close()
+                       f.Close()
+                   End Sub)
+        End Try
+    End Sub
 End Class

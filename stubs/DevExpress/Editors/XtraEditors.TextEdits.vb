@@ -380,6 +380,8 @@ Namespace DevExpress.XtraEditors
             Box.Multiline = True
             Box.AcceptsReturn = True
             Box.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+            ' Mono's TextBox goes back to the height it was made with when its handle is made or its font changes; the memo refills it.
+            AddHandler Box.Resize, Sub() If Box.Height <> DisplayRectangle.Height Then PerformLayout()
         End Sub
 
         Protected Overrides Function CreateRepositoryItem() As RepositoryItem

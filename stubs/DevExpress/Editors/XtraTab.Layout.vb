@@ -323,6 +323,32 @@ Namespace DevExpress.XtraLayout
             Next
         End Function
 
+        Public Sub New()
+            AutoScroll = True
+        End Sub
+
+        ' The items scale with the form's font, as the controls in them do.
+        Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
+            MyBase.ScaleControl(factor, specified)
+            Dim sc = Function(s As Size) New Size(CInt(s.Width * factor.Width), CInt(s.Height * factor.Height))
+            For Each it In AllItems(Root, Point.Empty).Select(Function(t) t.Item1).Concat({Root}).ToList()
+                it.Location = New Point(CInt(it.Location.X * factor.Width), CInt(it.Location.Y * factor.Height))
+                it.Size = sc(it.Size)
+                it.TextSize = sc(it.TextSize)
+            Next
+        End Sub
+
+        ' The root fills the client area: the items stretch to its width, and the empty space items give or take the height
+        ' it lacks or leaves over (down to nothing; what still does not fit scrolls).
+        Private Function Fit(r As Rectangle) As Rectangle
+            Dim sx = If(Root.Size.Width > 0, CSng(ClientSize.Width) / Root.Size.Width, 1.0F)
+            Dim empties = AllItems(Root, Point.Empty).Where(Function(t) TypeOf t.Item1 Is EmptySpaceItem).Select(Function(t) t.Item2).ToList()
+            Dim e = empties.Sum(Function(x) x.Height)
+            Dim d = If(e > 0 AndAlso Root.Size.Height > 0, Math.Max(ClientSize.Height - Root.Size.Height, -e), 0)
+            Dim fy = Function(y As Integer) y + If(e > 0, CInt(CLng(d) * empties.Sum(Function(x) Math.Max(0, Math.Min(y, x.Bottom) - x.Top)) \ e), 0)
+            Return New Rectangle(CInt(r.X * sx) + AutoScrollPosition.X, fy(r.Y) + AutoScrollPosition.Y, CInt(r.Width * sx), fy(r.Bottom) - fy(r.Y))
+        End Function
+
         Private Function CaptionWidth(it As BaseLayoutItem) As Integer
             If Not it.TextVisible OrElse String.IsNullOrEmpty(it.Text) OrElse TypeOf it Is LayoutControlGroup Then Return 0
             If it.TextSize.Width > 0 Then Return it.TextSize.Width + 5
@@ -335,7 +361,7 @@ Namespace DevExpress.XtraLayout
             For Each t In AllItems(_root, Point.Empty)
                 Dim lci = TryCast(t.Item1, LayoutControlItem)
                 If lci Is Nothing OrElse lci.Control Is Nothing Then Continue For
-                Dim r = t.Item2
+                Dim r = Fit(t.Item2)
                 Dim cw = CaptionWidth(lci)
                 r = New Rectangle(r.X + cw + 2, r.Y + 2, Math.Max(0, r.Width - cw - 4), Math.Max(0, r.Height - 4))
                 If lci.Control.Bounds <> r Then lci.Control.Bounds = r
@@ -346,12 +372,13 @@ Namespace DevExpress.XtraLayout
             MyBase.OnPaint(e)
             If _root Is Nothing Then Return
             For Each t In AllItems(_root, Point.Empty)
+                Dim r = Fit(t.Item2)
                 Dim cw = CaptionWidth(t.Item1)
-                If cw > 0 Then TextRenderer.DrawText(e.Graphics, t.Item1.Text, Font, New Rectangle(t.Item2.X + 2, t.Item2.Y, cw, t.Item2.Height), ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+                If cw > 0 Then TextRenderer.DrawText(e.Graphics, t.Item1.Text, Font, New Rectangle(r.X + 2, r.Y, cw, r.Height), ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
                 Dim g = TryCast(t.Item1, LayoutControlGroup)
                 If g IsNot Nothing AndAlso g.GroupBordersVisible Then
-                    e.Graphics.DrawRectangle(SystemPens.ControlDark, New Rectangle(t.Item2.X, t.Item2.Y, t.Item2.Width - 1, t.Item2.Height - 1))
-                    TextRenderer.DrawText(e.Graphics, g.Text, Font, New Point(t.Item2.X + 4, t.Item2.Y + 4), ForeColor)
+                    e.Graphics.DrawRectangle(SystemPens.ControlDark, New Rectangle(r.X, r.Y, r.Width - 1, r.Height - 1))
+                    TextRenderer.DrawText(e.Graphics, g.Text, Font, New Point(r.X + 4, r.Y + 4), ForeColor)
                 End If
             Next
         End Sub

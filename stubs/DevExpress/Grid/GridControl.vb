@@ -364,8 +364,9 @@ Namespace DevExpress.XtraGrid
             Dim mode = If(fullRow, DataGridViewSelectionMode.FullRowSelect, DataGridViewSelectionMode.CellSelect)
             If _dgv.SelectionMode <> mode Then _dgv.SelectionMode = mode
             _dgv.AutoSizeColumnsMode = If(v.OptionsView.ColumnAutoWidth, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
-            If v.RowHeight > 0 Then _dgv.RowTemplate.Height = v.RowHeight
             If v.Appearance.Row.HasFont Then _dgv.DefaultCellStyle.Font = v.Appearance.Row.Font
+            ' A row is never drawn lower than one line of its text (the DataGridView's own row height for its font).
+            If v.RowHeight > 0 Then _dgv.RowTemplate.Height = Math.Max(v.RowHeight, If(_dgv.DefaultCellStyle.Font, _dgv.Font).Height + 9)
             If v.Appearance.HeaderPanel.HasFont Then _dgv.ColumnHeadersDefaultCellStyle.Font = v.Appearance.HeaderPanel.Font
             Dim showFilter = v.OptionsView.ShowAutoFilterRow
             If _filterRow.Visible <> showFilter Then _filterRow.Visible = showFilter
@@ -632,10 +633,13 @@ Namespace DevExpress.XtraGrid
                                           If _view IsNot Nothing Then _view.RaiseKeyPress(e)
                                           If Not e.Handled Then OnKeyPress(e)
                                       End Sub
+            ' Raised once the DataGridView has finished its own double-click handling: a handler may close the form.
             AddHandler _dgv.DoubleClick, Sub(s, e)
                                              Dim me2 = ToGridMouse(TryCast(e, MouseEventArgs))
-                                             If _view IsNot Nothing Then _view.RaiseDoubleClick(me2)
-                                             OnDoubleClick(me2)
+                                             BeginInvoke(New MethodInvoker(Sub()
+                                                                               If _view IsNot Nothing Then _view.RaiseDoubleClick(me2)
+                                                                               OnDoubleClick(me2)
+                                                                           End Sub))
                                          End Sub
             AddHandler _dgv.Click, Sub(s, e)
                                        Dim me2 = ToGridMouse(TryCast(e, MouseEventArgs))
@@ -1200,6 +1204,12 @@ Namespace DevExpress.XtraGrid
         Public Sub New()
             DoubleBuffered = True
         End Sub
+        ' Enter ends the cell's edit and keeps the focused row, as the real grid does (no move to the next row).
+        Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+            If e.KeyData <> Keys.Enter Then Return MyBase.ProcessDataGridViewKey(e)
+            EndEdit()
+            Return True
+        End Function
     End Class
 
     ''' <summary>The views of a grid control (designer: ViewCollection.AddRange).</summary>

@@ -29,16 +29,21 @@ Namespace DevExpress.XtraGrid
             Return String.Join("    ", parts)
         End Function
 
-        Public Sub ShowPreview(owner As Control, view As ColumnView)
-            If view Is Nothing Then Return
+        ''' <summary>The rows as text lines, read back by runs through TextDocument.LastPreviewed.</summary>
+        Private Function TextOf(view As ColumnView) As DevExpress.XtraPrinting.TextDocument
             Dim snap = Snapshot(view)
-            ' The rows as text lines, read back by runs through TextDocument.LastPreviewed.
             Dim doc As New DevExpress.XtraPrinting.TextDocument With {.Title = "Print Preview"}
             Dim lines As New List(Of String) From {String.Join(" | ", snap.Item1.Select(Function(c) c.Caption))}
             lines.AddRange(snap.Item2.Select(Function(r) String.Join(" | ", r)))
             lines.Add(FooterText(view))
             doc.Pages.Add(lines)
-            DevExpress.XtraPrinting.TextDocument.LastPreviewed = doc
+            Return doc
+        End Function
+
+        Public Sub ShowPreview(owner As Control, view As ColumnView)
+            If view Is Nothing Then Return
+            Dim snap = Snapshot(view)
+            DevExpress.XtraPrinting.TextDocument.LastPreviewed = TextOf(view)
             If DevExpress.XtraPrinting.TextDocument.SuppressPreviewWindow Then Return
             Dim f As New Form() With {.Text = "Print Preview", .Width = 1000, .Height = 650, .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
             Dim dgv As New DataGridView() With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
@@ -52,9 +57,17 @@ Namespace DevExpress.XtraGrid
             Dim bar As New ToolStrip()
             Dim printBtn As New ToolStripButton("Print")
             AddHandler printBtn.Click, Sub() PrintRows(view)
+            ' Export, as the real preview's, writes the rows to the .xlsx file the user names.
+            Dim exportBtn As New ToolStripButton("Export")
+            AddHandler exportBtn.Click, Sub()
+                                            Using dlg As New SaveFileDialog() With {.Filter = "Excel (*.xlsx)|*.xlsx", .DefaultExt = "xlsx"}
+                                                If dlg.ShowDialog(f) = DialogResult.OK Then ExportXlsx(view, dlg.FileName)
+                                            End Using
+                                        End Sub
             Dim closeBtn As New ToolStripButton("Close")
             AddHandler closeBtn.Click, Sub() f.Close()
             bar.Items.Add(printBtn)
+            bar.Items.Add(exportBtn)
             bar.Items.Add(closeBtn)
             Dim foot As New Label() With {.Dock = DockStyle.Bottom, .Height = 22, .Text = FooterText(view), .TextAlign = ContentAlignment.MiddleRight}
             f.Controls.Add(dgv)
@@ -95,7 +108,8 @@ Namespace DevExpress.XtraGrid
             Try
                 doc.Print()
             Catch ex As Exception
-                MessageBox.Show("Tidak dapat mencetak: " & ex.Message)
+                ' No printer (or it failed): the pages go to a text file in the temp folder, as a report's printing does.
+                TextOf(view).Print()
             End Try
         End Sub
 
