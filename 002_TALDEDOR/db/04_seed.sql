@@ -1,6 +1,6 @@
 -- Rows a fresh install needs to start and log in: one OWNER user, the access rows the forms check
--- even for OWNER, one division, location, price level and the walk-in customer P00001, the stock
--- settings, and the posting-account map with a small chart of accounts for it.
+-- even for OWNER, one division, location, price level, sales route and the walk-in customer P00001,
+-- the stock settings, and the posting-account map with a small chart of accounts for it.
 -- OWNER login: user code U00001, password owner123 (bcrypt $2y$, checked by Koneksi.VerifyPassword).
 
 INSERT INTO msdivisi (kodedivisi, namadivisi, aktif, dlt, tanggalcreated, tanggaledit) VALUES ('000001', 'PUSAT', 'AKTIF', '0', NOW(), NOW());
@@ -11,6 +11,8 @@ VALUES ('U00001', 'OWNER', '$2y$10$XxXj6R1dONE6fdipZcIw8.O5MuhaihseomYPLj4O9CHgm
 INSERT INTO mslokasi (kodelokasi, lokasi, kodedivisi, dlt, tanggalcreated, tanggaledit) VALUES ('L0001', 'GUDANG UTAMA', '000001', '0', NOW(), NOW());
 
 INSERT INTO mstingkatharga (kodetingkat, tingkatharga, persen, dlt, tanggalcreated, tanggaledit) VALUES ('T00001', 'UMUM', 0, '0', NOW(), NOW());
+
+INSERT INTO msrutesales (koderute, rute) VALUES ('R00001', 'UMUM');
 
 INSERT INTO mspelanggan (kodepelanggan, namapelanggan, alamat, aktif, kodetingkat, limithari, limitpiutang, piutang, DLT)
 VALUES ('P00001', 'UMUM', '-', 'AKTIF', 'T00001', 0, 0, 0, '0');

@@ -574,7 +574,7 @@ Public Class FDASHBOARD
         Return val
     End Function
     Private Sub datapembelian()
-        Dim sql = "SELECT IFNULL(SUM(total),0) FROM vwpiheader WHERE tanggalfaktur = @tgl"
+        Dim sql = "SELECT IFNULL(SUM(total),0) FROM vwpiheader WHERE DATE(tanggalfaktur) = @tgl"
 
         Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
         lblsimpanan.Text = Rp(val)
@@ -596,7 +596,7 @@ Public Class FDASHBOARD
 
     Private Sub datapinjaman()
 
-        Dim sql As String = "SELECT IFNULL(SUM(total),0) FROM vwsiheader WHERE tanggalfaktur = @tgl"
+        Dim sql As String = "SELECT IFNULL(SUM(total),0) FROM vwsiheader WHERE DATE(tanggalfaktur) = @tgl"
 
         Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
         lblpinjaman.Text = Rp(val)

@@ -32,6 +32,7 @@ Partial Class FFILTERLAPORANSTOCK
         Me.CHMERK = New System.Windows.Forms.CheckBox()
         Me.NavBarGroup2 = New DevExpress.XtraNavBar.NavBarGroup()
         Me.MUTASISTOCK = New DevExpress.XtraNavBar.NavBarItem()
+        Me.LAPORANRETURPENJUALANHEADER = New DevExpress.XtraNavBar.NavBarItem()
         Me.Button2 = New DevExpress.XtraEditors.SimpleButton()
         Me.Button1 = New DevExpress.XtraEditors.SimpleButton()
         Me.LOOKUPSUPPLIER = New DevExpress.XtraEditors.SearchLookUpEdit()
@@ -140,13 +141,18 @@ Partial Class FFILTERLAPORANSTOCK
         '
         Me.NavBarGroup2.Caption = "KARTU STOCK"
         Me.NavBarGroup2.Expanded = True
-        Me.NavBarGroup2.ItemLinks.AddRange(New DevExpress.XtraNavBar.NavBarItemLink() {New DevExpress.XtraNavBar.NavBarItemLink(Me.MUTASISTOCK)})
+        Me.NavBarGroup2.ItemLinks.AddRange(New DevExpress.XtraNavBar.NavBarItemLink() {New DevExpress.XtraNavBar.NavBarItemLink(Me.LAPORANRETURPENJUALANHEADER), New DevExpress.XtraNavBar.NavBarItemLink(Me.MUTASISTOCK)})
         Me.NavBarGroup2.Name = "NavBarGroup2"
         '
         'MUTASISTOCK
         '
         Me.MUTASISTOCK.Caption = "MUTASI STOCK"
         Me.MUTASISTOCK.Name = "MUTASISTOCK"
+        '
+        'LAPORANRETURPENJUALANHEADER
+        '
+        Me.LAPORANRETURPENJUALANHEADER.Caption = "KARTU STOCK"
+        Me.LAPORANRETURPENJUALANHEADER.Name = "LAPORANRETURPENJUALANHEADER"
         '
         'Button2
         '
@@ -360,7 +366,7 @@ Partial Class FFILTERLAPORANSTOCK
         Me.NavBarControl1.ActiveGroup = Me.NavBarGroup2
         Me.NavBarControl1.Dock = System.Windows.Forms.DockStyle.Left
         Me.NavBarControl1.Groups.AddRange(New DevExpress.XtraNavBar.NavBarGroup() {Me.NavBarGroup1, Me.NavBarGroup2, Me.NavBarGroup3, Me.NavBarGroup5, Me.NavBarGroup4})
-        Me.NavBarControl1.Items.AddRange(New DevExpress.XtraNavBar.NavBarItem() {Me.LAPORANPENJUALANHEADER, Me.LAPORANPENUALANDETAIL, Me.LAPORANPENJUALANPERSUPPLIER, Me.LAPORANPERUBAHANHARGABARANG, Me.MUTASISTOCK, Me.NavBarItem1, Me.NavBarItem2, Me.NavBarItem3, Me.NavBarItem4, Me.NVKATALOGHARGA, Me.NavBarItem5})
+        Me.NavBarControl1.Items.AddRange(New DevExpress.XtraNavBar.NavBarItem() {Me.LAPORANPENJUALANHEADER, Me.LAPORANPENUALANDETAIL, Me.LAPORANPENJUALANPERSUPPLIER, Me.LAPORANPERUBAHANHARGABARANG, Me.MUTASISTOCK, Me.LAPORANRETURPENJUALANHEADER, Me.NavBarItem1, Me.NavBarItem2, Me.NavBarItem3, Me.NavBarItem4, Me.NVKATALOGHARGA, Me.NavBarItem5})
         Me.NavBarControl1.Location = New System.Drawing.Point(0, 0)
         Me.NavBarControl1.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.NavBarControl1.Name = "NavBarControl1"
@@ -562,6 +568,7 @@ Partial Class FFILTERLAPORANSTOCK
     Friend WithEvents LOOKUPMERKVIEW As DevExpress.XtraGrid.Views.Grid.GridView
     Friend WithEvents LOOKUPKATEGORIVIEW As DevExpress.XtraGrid.Views.Grid.GridView
     Friend WithEvents MUTASISTOCK As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents LAPORANRETURPENJUALANHEADER As DevExpress.XtraNavBar.NavBarItem
     Friend WithEvents NavBarItem1 As DevExpress.XtraNavBar.NavBarItem
     Friend WithEvents NavBarGroup4 As DevExpress.XtraNavBar.NavBarGroup
     Friend WithEvents NavBarItem2 As DevExpress.XtraNavBar.NavBarItem

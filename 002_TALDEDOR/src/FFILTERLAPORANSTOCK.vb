@@ -353,7 +353,7 @@ Public Class FFILTERLAPORANSTOCK
         SAMPAITANGGAL.Enabled = False
     End Sub
 
-    Private Sub LAPORANRETURPENJUALANHEADER_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs)
+    Private Sub LAPORANRETURPENJUALANHEADER_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles LAPORANRETURPENJUALANHEADER.LinkClicked
         laporan = "KARTU STOCK"
         CHMERK.Enabled = True
         CHKATEGORI.Enabled = True

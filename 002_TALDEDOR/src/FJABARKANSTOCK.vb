@@ -167,16 +167,16 @@ Public Class FJABARKANSTOCK
             Call bukaDB()
 
             ' The first branch yields a single opening-balance row dated at midnight of the start
-            ' date. Movement rows all come after @dari, which is later, so the ORDER BY keeps the
-            ' opening row first.
-            Dim da As New MySqlDataAdapter("select 'SALDO AWAL' as kodesi, @awal as tanggalfaktur, ifnull(0,sum(qtyin)) as qtyin, ifnull(sum(qtyout),0) as qtyout, ifnull(sum(saldo),0) as saldo FROM vwjabarkando where tanggalfaktur < @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan union all select kodesi, tanggalfaktur, qtyin, qtyout, saldo FROM vwjabarkando where tanggalfaktur <= @sampai and tanggalfaktur > @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan order by tanggalfaktur", konek)
+            ' date: everything before @dari. Movement rows are those from @dari on, so the ORDER BY
+            ' keeps the opening row first.
+            Dim da As New MySqlDataAdapter("select 'SALDO AWAL' as kodesi, @awal as tanggalfaktur, ifnull(sum(qtyin),0) as qtyin, ifnull(sum(qtyout),0) as qtyout, ifnull(sum(saldo),0) as saldo FROM vwjabarkando where tanggalfaktur < @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan union all select kodesi, tanggalfaktur, qtyin, qtyout, saldo FROM vwjabarkando where tanggalfaktur <= @sampai and tanggalfaktur >= @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan order by tanggalfaktur", konek)
             Dim dt As New DataTable
             ' The timeout is in seconds.
             da.SelectCommand.CommandTimeout = 1000
             da.SelectCommand.Parameters.AddWithValue("@awal", Format(dttanggal.Value, "yyyy-MM-dd 00:00:00"))
-            ' @dari is the start date plus one day, as a date only. The opening row sums
-            ' everything before this bound, and movements are taken strictly after it.
-            da.SelectCommand.Parameters.AddWithValue("@dari", Format(dttanggal.Value.AddDays(1), "yyyy-MM-dd"))
+            ' @dari is the start date, as a date only. The opening row sums everything before
+            ' this bound, and movements are taken from it on, so the start day counts as a movement.
+            da.SelectCommand.Parameters.AddWithValue("@dari", Format(dttanggal.Value, "yyyy-MM-dd"))
             ' GetColumnValue returns Nothing when no row is selected, and .ToString then throws.
             ' The Catch below reports this and the grid keeps its old data.
             da.SelectCommand.Parameters.AddWithValue("@kodebarang", LookUpBarang.GetColumnValue("kodebarang").ToString)

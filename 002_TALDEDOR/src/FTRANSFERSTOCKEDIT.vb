@@ -627,13 +627,12 @@ Public Class FTRANSFERSTOCKEDIT
             End If
 
             bukaDB()
+            Dim tanggal As Object = DBNull.Value
             Using headerCmd As New MySqlCommand("select tanggal, keterangan, kodelokasi from trtransferstockheader where kodetransfer=@kode limit 1", sqlConnection)
                 headerCmd.Parameters.AddWithValue("@kode", txtkodepo.Text)
                 Using headerReader = headerCmd.ExecuteReader()
                     If headerReader.Read() Then
-                        If headerReader("tanggal") IsNot DBNull.Value Then
-                            dttanggal.Value = Convert.ToDateTime(headerReader("tanggal"))
-                        End If
+                        tanggal = headerReader("tanggal")
                         txtketerangan.Text = Convert.ToString(headerReader("keterangan"))
                         ' The header location is the destination. The grid's kodelokasi column
                         ' holds each row's source.
@@ -641,6 +640,11 @@ Public Class FTRANSFERSTOCKEDIT
                     End If
                 End Using
             End Using
+            ' The date is set once the header reader is closed: dttanggal_ValueChanged runs its own
+            ' query and reopens the shared connection.
+            If tanggal IsNot DBNull.Value Then
+                dttanggal.Value = Convert.ToDateTime(tanggal)
+            End If
 
             Dim dt As New DataTable()
             ' Only the outgoing halves (qty below zero) are loaded, and abs() turns them positive,

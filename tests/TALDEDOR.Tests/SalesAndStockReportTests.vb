@@ -303,7 +303,7 @@ Public Class SalesAndStockReportTests
 
     ' Job: stock reports per item and warehouse: 10 @ 1,000 bought into G1 and 10 @ 1,200 into G2, 4 sold
     ' from G1, an opname adding 2 @ 1,100 in G2, 3 moved from G1 to G2 (posted as the transfer editor posts
-    ' it); the count, request, DO, assembly lists of the month.
+    ' it); the count, request, DO, DO pickup (as FEDITDO saves it), assembly lists of the month.
     <Fact>
     Public Sub StockReportsShowQuantityAndValuePerItemAndWarehouse()
         App.LoginAsOwner()
@@ -325,8 +325,7 @@ Public Class SalesAndStockReportTests
         TestDb.Exec("INSERT INTO trhitungfisikdetail (ID, kodehf, kodebarang, kodelokasi, selisih, harga, konversi, DLT) VALUES (@p0, @p0, @p1, @p2, -1, 1000, 1, '0')", "F1" & k, a, g1)
         TestDb.Exec("INSERT INTO trrequestheader (kodero, tanggal, dlt) VALUES (@p0, '2004-05-17', '0')", "Q1" & k)
         TestDb.Exec("INSERT INTO trrequestdetail (kodero, kodebarang, satuan, selisih) VALUES (@p0, @p1, 'PCS', 5)", "Q1" & k, a)
-        TestDb.Exec("INSERT INTO trkeluarbarangheader (kodekeluar, kodepelanggan, tanggaledit, total) VALUES (@p0, @p1, '2004-05-22', 3000)", "K1" & k, "C1" & k)
-        TestDb.Exec("INSERT INTO trkeluarbarang (ID, kodekeluar, kodebarang, qty, satuan, harga, totalharga, konversi, kodelokasi) VALUES (@p0, @p0, @p1, 2, 'PCS', 1500, 3000, 1, @p2)", "K1" & k, a, g1)
+        TestDb.Exec("INSERT INTO trdodetail (kodesi, tanggal, kodepelanggan, kodebarang, satuan, kodelokasi, qty, DLT) VALUES ('', '2004-05-22 10:30', @p0, @p1, 'PCS', @p2, 2, '0')", "C1" & k, a, g1)
         TestDb.Exec("INSERT INTO trrakitanheader (koderakitan, tanggal, subjek, keterangan, total, DLT) VALUES (@p0, '2004-05-25', 'RAKIT', 'RAKIT', 1000, '0')", "Z1" & k)
         TestDb.Exec("INSERT INTO trrakitandetail (ID, koderakitan, kodebarang, kodelokasi, qty, satuan, harga, total, konversi) VALUES (@p0, @p0, @p1, @p2, 1, 'PCS', 1000, 1000, 1)", "Z1" & k, a, g1)
 
@@ -359,9 +358,7 @@ Public Class SalesAndStockReportTests
             Assert.Equal(15D, Cell(r, "masuk", "kodebarang", a, "kodelokasi", g2))
             Assert.Equal(17200D, Cell(r, "nilaiakhir", "kodebarang", a, "kodelokasi", g2))
 
-            ' KARTU STOCK has a PREVIEW branch and a link handler but no link in the nav bar's designer.
-            Ui.Run(Sub() f.laporan = "KARTU STOCK")
-            r = Press(Of TALDEDOR.FCETAKKARTUSTOCK)(f, dari, sampai)
+            r = Preview(Of TALDEDOR.FCETAKKARTUSTOCK)(f, "KARTU STOCK", dari, sampai)
             Assert.Equal(3D, Cell(r, "saldo", "kodebarang", a, "kodelokasi", g1))
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANOPNAME)(f, "OPNAME BARANG", dari, sampai)
@@ -374,7 +371,7 @@ Public Class SalesAndStockReportTests
             Assert.Equal(5D, Cell(r, "selisih", "kodero", "Q1" & k))
 
             r = Preview(Of TALDEDOR.FCETAKPENGELUARANBARANGBARANGDO)(f, "PENGELUARAN  BARANG DO", dari, sampai)
-            Assert.Equal(3000D, Cell(r, "totalharga", "kodekeluar", "K1" & k))
+            Assert.Equal(2D, Cell(r, "qty", "kodepelanggan", "C1" & k, "kodebarang", a))
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANDO)(f, "DO", dari, sampai)
             Assert.Equal(4D, Cell(r, "qty", "kodesi", "I1" & k))
@@ -383,6 +380,66 @@ Public Class SalesAndStockReportTests
             Assert.Equal(1000D, Cell(r, "total", "koderakitan", "Z1" & k))
         Finally
             CloseAll(f)
+        End Try
+    End Sub
+
+    ' Job: the dashboard's PEMBELIAN and PENJUALAN "HARI INI" cards sum today's invoices, saved with the time of day.
+    <Fact>
+    Public Sub DashboardTodayCardsSumTodaysInvoices()
+        App.LoginAsOwner()
+        Dim k = "D" & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        Master(k)
+        Beli("PA" & k, Date.Today.AddHours(10.5), "A" & k, "L0001", 12, 130000)
+        Jual("I1" & k, "C1" & k, "S1" & k, Date.Today.AddHours(14.25), Date.Today.AddDays(30), "L0001", False, "A" & k, 3, 179000)
+        Ui.Run(Sub() App.Main.BarButtonItem2.PerformClick())
+        Dim d = Find(Of TALDEDOR.FDASHBOARD)()
+        Try
+            Assert.Equal("Rp 1.560.000,-|Rp 537.000,-", Ui.Get(Function() d.lblsimpanan.Text & "|" & d.lblpinjaman.Text))
+        Finally
+            CloseForm(d)
+        End Try
+    End Sub
+
+    ' Job: DATA > JALUR SALES: a route saved with the seeded rute is listed, edited and deleted.
+    <Fact>
+    Public Sub SalesRouteIsSavedListedEditedAndDeleted()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode = "J" & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        Ui.Run(Sub() App.Main.BRJALURSALES.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTJALURSALES)()
+        Dim ed As TALDEDOR.FEDITJALURSALESvb = Nothing
+        Try
+            ClickLater(list.BRTAMBAH)
+            ed = Find(Of TALDEDOR.FEDITJALURSALESvb)()
+            Assert.Equal("R00001", Ui.Get(Function() CStr(ed.LookUpEdit1.EditValue)))
+            Ui.Run(Sub()
+                       ed.TextEdit1.Text = kode
+                       ed.TextEdit2.Text = "JALUR " & kode
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.True(Listed(list.GridView1, "KodeJalur", kode), "route not listed")
+            Assert.Equal("UMUM", Ui.Get(Function() CStr(list.GridView1.GetFocusedRowCellValue("Rute"))))
+
+            Ui.Run(Sub() list.BREDIT.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITJALURSALESvb)()
+            Assert.Equal(kode, Ui.Get(Function() ed.TextEdit1.Text))
+            Ui.Run(Sub()
+                       ed.TextEdit2.Text = "JALUR X " & kode
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM msjalur WHERE kodejalur=@p0 AND namajalur=@p1 AND koderute='R00001'", kode, "JALUR X " & kode))
+
+            Assert.True(Listed(list.GridView1, "KodeJalur", kode))
+            Ui.Run(Sub() list.BRHAPUS.PerformClick())
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM msjalur WHERE kodejalur=@p0", kode))
+            Assert.False(FocusRow(list.GridView1, "KodeJalur", kode))
+        Finally
+            ' Closed, not disposed: a modal dialog that is disposed leaves the main window disabled.
+            Ui.Run(Sub() If ed IsNot Nothing AndAlso Not ed.IsDisposed Then ed.Close())
+            CloseForm(list)
         End Try
     End Sub
 

@@ -152,6 +152,27 @@ Public Class StockFormsTests
         Finally
             CloseForm(ed)
         End Try
+
+        ' STOCK SISA DO from today to today: a month-old DO sale of 3 is the opening row, today's sale and pickup follow.
+        TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan, tanggalfaktur, kb, DLT) VALUES (@p0, @p1, NOW() - INTERVAL 1 MONTH, 'Y', '0')", "SJ" & kode, pel)
+        TestDb.Exec("INSERT INTO trsidetail (ID, kodesi, kodebarang, kodelokasi, qty, satuan, DLT) VALUES (@p0, @p0, @p1, 'L0001', 3, 'PCS', '0')", "SJ" & kode, kode)
+        Ui.Run(Sub() App.Main.BarButtonItem25.PerformClick())
+        Dim sisa = Find(Of TALDEDOR.FJABARKANSTOCK)()
+        Try
+            Ui.Run(Sub()
+                       sisa.LookUpBarang.EditValue = kode
+                       sisa.LookUpLokasi.EditValue = "L0001"
+                       sisa.LookupPelanggan.EditValue = pel
+                       sisa.dttanggal.Value = Date.Today
+                       sisa.sampaitanggal.Value = Date.Today
+                       sisa.Button3.PerformClick()
+                   End Sub)
+            Assert.Equal(3, Ui.Get(Function() sisa.GridView1.RowCount))
+            Assert.Equal("SALDO AWAL 3", Ui.Get(Function() $"{sisa.GridView1.GetRowCellValue(0, "kodesi")} {sisa.GridView1.GetRowCellValue(0, "qtyin"):0}"))
+            Assert.Equal(9D, Ui.Get(Function() CDec(sisa.txtsaldo.Text)))
+        Finally
+            CloseForm(sisa)
+        End Try
     End Sub
 
     <Fact>
@@ -197,7 +218,8 @@ Public Class StockFormsTests
     End Function
 
     ' Job: a transfer entered in its editor moves the FIFO stock to the destination at its cost, which the
-    ' list shows; more than the source holds is refused; deleting it from the list moves the stock back.
+    ' list shows; EDIT reopens it and its save moves the new qty; more than the source holds is refused;
+    ' deleting it from the list moves the stock back.
     <Fact>
     Public Sub StockTransferMovesTheFifoStockAndItsDeletionMovesItBack()
         App.LoginAsOwner()
@@ -237,11 +259,28 @@ Public Class StockFormsTests
             Assert.True(Listed(list.GridView1, "kodetransfer", kodeTransfer), String.Join(" | ", Ui.Messages))
             Assert.Equal(4000D, Ui.Get(Function() CDec(list.GridView1.GetFocusedRowCellValue("totalharga"))))
 
+            ' EDIT opens the saved transfer (note, destination, its line from the source); saving 5 moves one more.
+            TestDb.Exec("UPDATE trtransferstockheader SET keterangan='PINDAH' WHERE kodetransfer=@p0", kodeTransfer)
+            Ui.ClearMessages()
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim edit = Find(Of TALDEDOR.FTRANSFERSTOCKEDIT)()
+            Assert.Empty(Ui.Messages)
+            Assert.Equal("PINDAH|" & tujuan, Ui.Get(Function() edit.txtketerangan.Text & "|" & CStr(edit.LookUpEdit1.EditValue)))
+            Assert.Equal(1, Ui.Get(Function() edit.GridView1.DataRowCount))
+            Assert.Equal(kode & "|" & asal & "|4", Ui.Get(Function() $"{edit.GridView1.GetRowCellValue(0, "kodebarang")}|{edit.GridView1.GetRowCellValue(0, "kodelokasi")}|{edit.GridView1.GetRowCellValue(0, "qty"):0}"))
+            Ui.Run(Sub()
+                       edit.GridView1.SetRowCellValue(0, "qty", 5D)
+                       edit.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(edit), String.Join(" | ", Ui.Messages))
+            Assert.Equal(5D, StockAt(kode, asal))
+            Assert.Equal(5D, StockAt(kode, tujuan))
+
             Ui.ClearMessages()
             Dim lebih As String = enter(7D)
             Assert.Contains(Ui.Messages, Function(m) m.Contains("Stok FIFO tidak cukup untuk transfer stock"))
             Assert.Equal(0L, Count("SELECT COUNT(*) FROM trtransferstockheader WHERE kodetransfer=@p0", lebih))
-            Assert.Equal(6D, StockAt(kode, asal))
+            Assert.Equal(5D, StockAt(kode, asal))
 
             Assert.True(Listed(list.GridView1, "kodetransfer", kodeTransfer))
             Ui.Run(Sub() list.brhapus.PerformClick())
