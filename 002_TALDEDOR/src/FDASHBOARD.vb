@@ -581,14 +581,14 @@ Public Class FDASHBOARD
     End Sub
     Private Sub datapelunasanpi()
         ' Rows with a dlt other than '0' are excluded; null counts as '0'.
-        Dim sql As String = "SELECT IFNULL(SUM(bayar),0) FROM trphheader WHERE tanggal = @tgl AND IFNULL(dlt,'0')='0'"
+        Dim sql As String = "SELECT IFNULL(SUM(bayar),0) FROM trphheader WHERE DATE(tanggal) = @tgl AND IFNULL(dlt,'0')='0'"
 
         Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
         lbltarikkan.Text = Rp(val)
     End Sub
     Private Sub datapelunasansi()
         Dim sql = "SELECT IFNULL(SUM(bayar),0) FROM trshheader " &
-              "WHERE tanggal = @tgl AND IFNULL(dlt,'0')='0'"
+              "WHERE DATE(tanggal) = @tgl AND IFNULL(dlt,'0')='0'"
 
         Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
         lblpelunasansi.Text = Rp(val)
