@@ -539,6 +539,7 @@ CREATE TABLE trbukubesar (
 CREATE TABLE trpoheader (
   kodepo VARCHAR(50) NOT NULL,
   biaya DECIMAL(18,2) NULL DEFAULT 0,
+  potongan DECIMAL(18,2) NULL DEFAULT 0,
   dpp DECIMAL(18,2) NULL DEFAULT 0,
   keterangan VARCHAR(500) NULL,
   kodeasli VARCHAR(50) NULL,

@@ -45,13 +45,13 @@ LEFT JOIN mspelanggan p ON p.kodepelanggan = h.kodepelanggan
 LEFT JOIN mssales s ON s.kodesales = h.kodesales
 WHERE IFNULL(h.DLT,'0') = '0';
 
--- vwpiheader
+-- vwpiheader (biaya is the header cut net of other costs, as the purchase editor saves it: Total = netto)
 CREATE OR REPLACE VIEW vwpiheader AS
 SELECT h.kodepi AS KodePi, h.kodeasli AS KodeAsli, h.kodesupplier, s.namasupplier AS NamaSupplier,
        h.tanggalfaktur AS TanggalFaktur, h.tanggaljatuhtempo AS TanggalJatuhTempo, h.tanggaledit AS TanggalEdit,
        h.tanggalmasuk, h.status AS Status, h.kodedivisi, h.kodeakuntotal, h.keterangan, h.metodeppn,
        IFNULL(t.subtotal,0) AS Subtotal, IFNULL(t.pajak,0) AS Pajak, IFNULL(h.biaya,0) AS biaya,
-       IFNULL(t.subtotal,0) + IFNULL(t.pajak,0) + IFNULL(h.biaya,0) AS Total
+       IFNULL(t.subtotal,0) + IFNULL(t.pajak,0) - IFNULL(h.biaya,0) AS Total
 FROM trpiheader h
 LEFT JOIN (
   SELECT d.kodepi,
@@ -110,11 +110,12 @@ CREATE OR REPLACE VIEW vwtglexportjurnal AS SELECT kodepi AS kodepi, tanggalfakt
 
 -- vwdsrakuntansigabungan
 CREATE OR REPLACE VIEW vwdsrakuntansigabungan AS
-SELECT kodepi AS kodeph, kodeakunbiaya AS kodeakun, D, K, kodedivisi AS divisi, 'PEMBELIAN' AS keterangan FROM vwdsrakuntansipihaeder
+SELECT kodepi AS kodeph, kodeakunbiaya AS kodeakun, D, K, kodedivisi AS divisi, 'PEMBELIAN' AS keterangan FROM vwdsrakuntansipihaeder WHERE IFNULL(kodeakunbiaya,'') <> ''
 UNION ALL SELECT kodesi, kodeakunbiaya, D, K, kodedivisi, 'PENJUALAN' FROM vwdsrakuntansisihaeder
 UNION ALL SELECT kodesr, kodeakunbiaya, D, K, kodedivisi, 'RETUR PENJUALAN' FROM vwdsrakuntansisrheader
 UNION ALL SELECT kodepr, kodeakuntotal, IFNULL(total,0), 0, kodedivisi, 'RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0'
-UNION ALL SELECT kodepr, kodeakunretur, 0, IFNULL(subtotal,0), kodedivisi, 'RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0'
+UNION ALL SELECT d.kodepr, d.kodeakunpersediaan, 0, SUM(IFNULL(d.hargatotal,0)), h.kodedivisi, 'RETUR PEMBELIAN' FROM trprdetail d JOIN trprheader h ON h.kodepr = d.kodepr
+  WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY d.kodepr, d.kodeakunpersediaan, h.kodedivisi
 UNION ALL SELECT kodepr, kodeakunpajak, 0, IFNULL(pajak,0), kodedivisi, 'PAJAK RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0' AND IFNULL(pajak,0)<>0
 UNION ALL SELECT kodepr, kodeakunbiaya, 0, IFNULL(biaya,0), kodedivisi, 'BIAYA RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0' AND IFNULL(biaya,0)<>0
 UNION ALL SELECT kodeph, kodeakun, d, k, divisi, keterangan FROM vwdsrakuntansiph

@@ -330,7 +330,7 @@ Public Class FLISTBARANG
                 Dim newHPP As Decimal = 0D
 
                 Using cmd As New MySqlCommand("
-                SELECT IFNULL(SUM(qty * harga_beli) / NULLIF(SUM(qty),0), 0)
+                SELECT IFNULL(SUM(qty * hpp) / NULLIF(SUM(qty),0), 0)
                 FROM trpidetail
                 WHERE kodebarang = @kb;
             ", sqlConnection)

@@ -74,6 +74,7 @@ Partial Public Class FOrderPembelianEdit
 
             ' The table and column names come only from the fixed literals above. Only the order
             ' code is passed as a parameter.
+            Dim nilaiKodeSupplier As Object = Nothing
             Using cmdheader As New MySqlCommand(
             "SELECT * FROM " & namaTabelHeader &
             " WHERE " & kolomKodeHeader & "=@kode LIMIT 1",
@@ -106,18 +107,10 @@ Partial Public Class FOrderPembelianEdit
                         If existingColumnsHeader.Contains(
                         "kodesupplier") Then
 
-                            Dim nilaiKodeSupplier =
+                            ' Set once the reader is closed: the supplier's change reloads
+                            ' other data over the same connection.
+                            nilaiKodeSupplier =
                             dr("kodesupplier")
-
-                            ' A NULL leaves the control's current value in place rather than
-                            ' clearing it.
-                            If nilaiKodeSupplier IsNot Nothing AndAlso
-                           Not IsDBNull(nilaiKodeSupplier) Then
-
-                                lookupsupplier.EditValue =
-                                nilaiKodeSupplier.ToString()
-
-                            End If
 
                         End If
 
@@ -153,6 +146,12 @@ Partial Public Class FOrderPembelianEdit
 
                         End If
 
+                        ' biaya was saved as Potongan less Biaya Lain; both boxes come back.
+                        If existingColumnsHeader.Contains(
+                        "potongan") Then
+                            txtpotongan.EditValue = Koneksi.ToDecimalSafe(dr("potongan"))
+                        End If
+
                         If existingColumnsHeader.Contains(
                         "biaya") Then
 
@@ -163,7 +162,7 @@ Partial Public Class FOrderPembelianEdit
                            Not IsDBNull(nilaiBiaya) Then
 
                                 txtbiayalain.EditValue =
-                                nilaiBiaya
+                                Koneksi.ToDecimalSafe(txtpotongan.EditValue) - Koneksi.ToDecimalSafe(nilaiBiaya)
 
                             End If
 
@@ -268,6 +267,16 @@ Partial Public Class FOrderPembelianEdit
 
                 End Using
             End Using
+
+            ' A NULL leaves the control's current value in place rather than
+            ' clearing it.
+            If nilaiKodeSupplier IsNot Nothing AndAlso
+           Not IsDBNull(nilaiKodeSupplier) Then
+
+                lookupsupplier.EditValue =
+                nilaiKodeSupplier.ToString()
+
+            End If
 
             Dim namaTabelDetail As String = "trpodetail"
             Dim existingColumnsDetail As HashSet(Of String) =

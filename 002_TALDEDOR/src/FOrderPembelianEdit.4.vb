@@ -31,10 +31,12 @@ Partial Public Class FOrderPembelianEdit
         Dim biayaLainSimpan As Decimal = 0
         ' On a parse failure this leaves 0, so empty or invalid text counts as no other costs.
         Decimal.TryParse(txtbiayalain.Text, biayaLainSimpan)
+        ' The stored biaya is the header cut net of other costs (Potongan less Biaya Lain), as the
+        ' screen's Total Akhir takes them.
+        biayaLainSimpan = Koneksi.ToDecimalSafe(txtpotongan.Text) - biayaLainSimpan
 
-        ' Other costs are subtracted from the goods total before tax is added. For example, goods
-        ' of 1,000,000 minus other costs of 50,000 give 950,000, and adding tax of 95,000 gives
-        ' 1,045,000.
+        ' biaya is subtracted from the goods total before tax is added. For example, goods of
+        ' 1,000,000 minus biaya 50,000 give 950,000, and adding tax of 95,000 gives 1,045,000.
         Dim TotDiskon As Decimal = ttlbarang - biayaLainSimpan
         Dim grandtotal As Decimal = TotDiskon + ttlPPN
 
@@ -652,6 +654,7 @@ Partial Public Class FOrderPembelianEdit
         map("tanggalfaktur") = dttanggal.Value
         map("tanggaljatuhtempo") = dtjatuhtempo.Value.Date
         map("biaya") = biayaLain
+        map("potongan") = Koneksi.ToDecimalSafe(txtpotongan.Text)
         map("subtotal") = subtotal
         map("dpp") = dpp
         map("pajak") = pajak

@@ -138,32 +138,32 @@ Partial Public Class FOrderPembelianEdit
         Dim tahun = Format(Now, "yy")
         Try
             seri = 6
-            tbl = "trpiheader"
+            tbl = "trpoheader"
             bukaDB()
             sqlCommand.Connection = sqlConnection
             sqlCommand.CommandType = CommandType.Text
-            sqlCommand.CommandText = "Select * from " & tbl & " where left(kodepi, 8)= '" & "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "' order by right(kodepi, 6) asc"
+            sqlCommand.CommandText = "Select * from " & tbl & " where left(kodepo, 8)= '" & "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "' order by right(kodepo, 6) asc"
             sqlReader = sqlCommand.ExecuteReader
             If sqlReader.HasRows Then
                 Do While sqlReader.Read
-                    txtkodepo.Text = sqlReader("kodepi").ToString
+                    txtkodepo.Text = sqlReader("kodepo").ToString
                 Loop
                 txtkodepo.Text = Val(Microsoft.VisualBasic.Right(txtkodepo.Text, seri)) + 1
                 If Len(txtkodepo.Text) = 1 Then
-                    txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00000" & txtkodepo.Text
+                    txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00000" & txtkodepo.Text
                 ElseIf Len(txtkodepo.Text) = 2 Then
-                    txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0000" & txtkodepo.Text
+                    txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0000" & txtkodepo.Text
                 ElseIf Len(txtkodepo.Text) = 3 Then
-                    txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000" & txtkodepo.Text
+                    txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000" & txtkodepo.Text
                 ElseIf Len(txtkodepo.Text) = 4 Then
-                    txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00" & txtkodepo.Text
+                    txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00" & txtkodepo.Text
                 ElseIf Len(txtkodepo.Text) = 5 Then
-                    txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0" & txtkodepo.Text
+                    txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0" & txtkodepo.Text
                 ElseIf Len(txtkodepo.Text) = 6 Then
-                    txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & txtkodepo.Text
+                    txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & txtkodepo.Text
                 End If
             Else
-                txtkodepo.Text = "PI" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000001"
+                txtkodepo.Text = "PO" & tahun & bulan & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000001"
             End If
         Catch ex As Exception
             PopupHelper.Show(ex.Message)

@@ -239,7 +239,7 @@ Partial Public Class FPembelianEdit
 
             ' Header values overwrite controls only when not null. Totals shown here are later
             ' replaced by KalkulasiTotal from the loaded lines.
-            Using cmdHead As New MySqlCommand("SELECT kodepi, kodesupplier, kodeasli, tanggalfaktur, tanggaljatuhtempo, tanggalmasuk, biaya, subtotal, dpp, pajak, netto, COALESCE(metodeppn,'') AS metodeppn, IFNULL(persenppn,0) AS persenppn, COALESCE(keterangan,'') AS keterangan FROM trpiheader WHERE kodepi=@kode", sqlConnection)
+            Using cmdHead As New MySqlCommand("SELECT kodepi, kodesupplier, kodeasli, tanggalfaktur, tanggaljatuhtempo, tanggalmasuk, biaya, potongan, subtotal, dpp, pajak, netto, COALESCE(metodeppn,'') AS metodeppn, IFNULL(persenppn,0) AS persenppn, COALESCE(keterangan,'') AS keterangan FROM trpiheader WHERE kodepi=@kode", sqlConnection)
                 cmdHead.Parameters.AddWithValue("@kode", kodePi)
                 Using readHead As MySqlDataReader = cmdHead.ExecuteReader()
                     If readHead.HasRows AndAlso readHead.Read() Then
@@ -265,9 +265,11 @@ Partial Public Class FPembelianEdit
                             Me.tanggalmasuk.Value = Convert.ToDateTime(dtmasuk)
                         End If
 
+                        ' biaya was saved as Potongan less Biaya Lain; both boxes come back.
                         Dim biaya = readHead("biaya")
+                        Me.txtpotongan.EditValue = ToDec(readHead("potongan"))
                         If biaya IsNot Nothing AndAlso Not IsDBNull(biaya) Then
-                            Me.txtbiayalain.EditValue = biaya
+                            Me.txtbiayalain.EditValue = ToDec(readHead("potongan")) - ToDec(biaya)
                         End If
                         Dim subt = readHead("subtotal")
                         If subt IsNot Nothing AndAlso Not IsDBNull(subt) Then

@@ -28,10 +28,12 @@ Partial Public Class FPembelianEdit
 
         Dim subtotalValue As Decimal = ToDec(txtsubtotal.EditValue)
         Dim pajakValue As Decimal = ToDec(txtpajak.EditValue)
-        Dim biayaValue As Decimal = ToDec(txtbiayalain.EditValue)
-        ' DPP is the subtotal minus other costs, and netto adds tax back. For example, a subtotal
-        ' of 1,100,000 with biaya 100,000 gives a DPP of 1,000,000. With pajak 110,000, netto is
-        ' 1,110,000.
+        ' biaya is the header cut net of other costs (Potongan less Biaya Lain), as the screen's
+        ' Total Akhir takes them. DPP is the subtotal minus biaya, and netto adds tax back. For
+        ' example, a subtotal of 1,100,000 with Potongan 150,000 and Biaya Lain 50,000 gives biaya
+        ' 100,000 and a DPP of 1,000,000. With pajak 110,000, netto is 1,110,000.
+        Dim potonganValue As Decimal = ToDec(txtpotongan.EditValue)
+        Dim biayaValue As Decimal = potonganValue - ToDec(txtbiayalain.EditValue)
         Dim dppValue As Decimal = subtotalValue - biayaValue
         Dim nettoValue As Decimal = dppValue + pajakValue
 
@@ -67,7 +69,7 @@ Partial Public Class FPembelianEdit
             End If
 
             If Not punyaHeader Then
-                Using cmdHead As New MySqlCommand("insert into trpiheader(kodepi, kodeasli, tanggalcreated, kodesupplier, status, biaya, tanggaledit, tanggalfaktur, tanggaljatuhtempo, kodeakunbiaya, kodeakunpajak, metodeppn, persenppn, kodeakuntotal, kodedivisi, tanggalmasuk, subtotal, dpp, pajak, netto, keterangan) values(@kodepi, @kodeasli, @tglcreated, @kdsupp, 'KREDIT', @biaya, @tgledit, @tglfaktur, @tgljatuhtempo, @akunbiaya, @akunpajak, @metodeppn, @persenppn, @akuntotal, @divisi, @tglmasuk, @subtotal, @dpp, @pajak, @netto, @keterangan)", sqlConnection, tx)
+                Using cmdHead As New MySqlCommand("insert into trpiheader(kodepi, kodeasli, tanggalcreated, kodesupplier, status, biaya, tanggaledit, tanggalfaktur, tanggaljatuhtempo, kodeakunbiaya, kodeakunpajak, metodeppn, persenppn, kodeakuntotal, kodedivisi, tanggalmasuk, subtotal, dpp, pajak, netto, keterangan, potongan) values(@kodepi, @kodeasli, @tglcreated, @kdsupp, 'KREDIT', @biaya, @tgledit, @tglfaktur, @tgljatuhtempo, @akunbiaya, @akunpajak, @metodeppn, @persenppn, @akuntotal, @divisi, @tglmasuk, @subtotal, @dpp, @pajak, @netto, @keterangan, @potongan)", sqlConnection, tx)
                     cmdHead.Parameters.AddWithValue("@kodepi", txtkodepo.Text)
                     cmdHead.Parameters.AddWithValue("@kodeasli", txtnoasli.Text)
                     cmdHead.Parameters.AddWithValue("@tglcreated", Date.Now)
@@ -88,10 +90,11 @@ Partial Public Class FPembelianEdit
                     cmdHead.Parameters.AddWithValue("@pajak", pajakValue)
                     cmdHead.Parameters.AddWithValue("@netto", nettoValue)
                     cmdHead.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
+                    cmdHead.Parameters.AddWithValue("@potongan", potonganValue)
                     cmdHead.ExecuteNonQuery()
                 End Using
             Else
-                Using cmdHeadUpd As New MySqlCommand("update trpiheader set kodesupplier=@kdsupp, kodeasli=@kodeasli, biaya=@biaya, tanggaledit=@tgledit, tanggalfaktur=@tglfaktur, tanggaljatuhtempo=@tgljatuhtempo, kodeakunbiaya=@akunbiaya, kodeakunpajak=@akunpajak, metodeppn=@metodeppn, persenppn=@persenppn, kodeakuntotal=@akuntotal, kodedivisi=@divisi, tanggalmasuk=@tglmasuk, subtotal=@subtotal, dpp=@dpp, pajak=@pajak, netto=@netto, keterangan=@keterangan where kodepi=@kodepi", sqlConnection, tx)
+                Using cmdHeadUpd As New MySqlCommand("update trpiheader set kodesupplier=@kdsupp, kodeasli=@kodeasli, biaya=@biaya, tanggaledit=@tgledit, tanggalfaktur=@tglfaktur, tanggaljatuhtempo=@tgljatuhtempo, kodeakunbiaya=@akunbiaya, kodeakunpajak=@akunpajak, metodeppn=@metodeppn, persenppn=@persenppn, kodeakuntotal=@akuntotal, kodedivisi=@divisi, tanggalmasuk=@tglmasuk, subtotal=@subtotal, dpp=@dpp, pajak=@pajak, netto=@netto, keterangan=@keterangan, potongan=@potongan where kodepi=@kodepi", sqlConnection, tx)
                     cmdHeadUpd.Parameters.AddWithValue("@kodepi", txtkodepo.Text)
                     cmdHeadUpd.Parameters.AddWithValue("@kodeasli", txtnoasli.Text)
                     cmdHeadUpd.Parameters.AddWithValue("@kdsupp", lookupsupplier.GetColumnValue("KodeSupplier").ToString)
@@ -111,6 +114,7 @@ Partial Public Class FPembelianEdit
                     cmdHeadUpd.Parameters.AddWithValue("@pajak", pajakValue)
                     cmdHeadUpd.Parameters.AddWithValue("@netto", nettoValue)
                     cmdHeadUpd.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
+                    cmdHeadUpd.Parameters.AddWithValue("@potongan", potonganValue)
                     cmdHeadUpd.ExecuteNonQuery()
                 End Using
             End If

@@ -20,6 +20,7 @@ Partial Public Class FReturPembelianEdit
             Dim kolomReferensiRetur As String = GetKolomReferensiRetur()
             ' The reference column name is spliced into the SQL text. Aliasing it as kodepi lets
             ' the reader below use one fixed name whatever column it is.
+            Dim supplierVal As Object = Nothing
             Using cmdHead As New MySql.Data.MySqlClient.MySqlCommand(
         "SELECT kodepr, kodesupplier, " & kolomReferensiRetur & " as kodepi, tanggalfaktur, biaya, subtotal, pajak, total, kodeakuntotal, COALESCE(keterangan,'') AS keterangan " &
         "FROM trprheader WHERE kodepr=@kode", sqlConnection)
@@ -30,10 +31,8 @@ Partial Public Class FReturPembelianEdit
                     If r.HasRows AndAlso r.Read Then
                         txtkodepo.Text = Convert.ToString(r("kodepr"))
                         txtnoasli.Text = Convert.ToString(r("kodepi"))
-                        ' Supplier
-                        Dim supplierVal = r("kodesupplier")
-                        ' A NULL column leaves its control unchanged rather than clearing it.
-                        If supplierVal IsNot Nothing AndAlso Not IsDBNull(supplierVal) Then lookupsupplier.EditValue = supplierVal.ToString()
+                        ' Supplier (set once the reader is closed: its change reloads other data)
+                        supplierVal = r("kodesupplier")
                         ' Tanggal
                         Dim tglVal = r("tanggalfaktur")
                         If tglVal IsNot Nothing AndAlso Not IsDBNull(tglVal) Then dttanggal.Value = Convert.ToDateTime(tglVal)
@@ -54,6 +53,8 @@ Partial Public Class FReturPembelianEdit
                     End If
                 End Using
             End Using
+            ' A NULL column leaves its control unchanged rather than clearing it.
+            If supplierVal IsNot Nothing AndAlso Not IsDBNull(supplierVal) Then lookupsupplier.EditValue = supplierVal.ToString()
 
             ' --- 2. Load Detail Retur Pembelian ---
             Dim dtDetail As New DataTable

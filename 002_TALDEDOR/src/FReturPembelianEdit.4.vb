@@ -114,8 +114,8 @@ Partial Public Class FReturPembelianEdit
                             Koneksi.sqlReader.Close()
                         End If
 
-                        ' If the item has a unit with conversion 1, that unit replaces the
-                        ' lookup's default unit.
+                        ' If the item has a unit with conversion 1, that unit (and its conversion)
+                        ' replaces the lookup's default unit.
                         Dim satuanDefaultKonversi As String = ""
                         Dim cmdSatuan As MySqlCommand = New MySqlCommand("select satuan from msbarangkonversi where kodebarang = @kode and konversi = 1 limit 1", Koneksi.sqlConnection)
                         cmdSatuan.Parameters.AddWithValue("@kode", value1)
@@ -125,6 +125,7 @@ Partial Public Class FReturPembelianEdit
                         End If
                         If satuanDefaultKonversi <> "" Then
                             GridView1.SetFocusedRowCellValue("Satuan", satuanDefaultKonversi)
+                            GridView1.SetFocusedRowCellValue(CLKonversi, 1)
                         End If
 
                         AturPosisiKolomQty()

@@ -30,13 +30,14 @@ Partial Public Class FReturPembelianEdit
     Private isCloseConfirmed As Boolean
 
     ''' <summary>
-    ''' Returns the reference column that actually exists in trprheader. kodeph wins over kodepi
-    ''' when both exist. If neither exists or the query throws, the default "kodepi" is returned.
+    ''' Returns the reference column that actually exists in trprheader. kodepi wins over kodeph
+    ''' when both exist (the supplier payment writes its own code into kodeph). If neither exists or
+    ''' the query throws, the default "kodepi" is returned.
     ''' </summary>
     Private Function GetKolomReferensiRetur() As String
         Dim kolomReferensi = "kodepi"
         Try
-            Using cmd As New MySqlCommand("SELECT column_name FROM information_schema.columns WHERE table_schema = DATABASE() AND table_name = 'trprheader' AND column_name IN ('kodeph','kodepi') ORDER BY CASE column_name WHEN 'kodeph' THEN 0 ELSE 1 END LIMIT 1", sqlConnection)
+            Using cmd As New MySqlCommand("SELECT column_name FROM information_schema.columns WHERE table_schema = DATABASE() AND table_name = 'trprheader' AND column_name IN ('kodeph','kodepi') ORDER BY CASE column_name WHEN 'kodepi' THEN 0 ELSE 1 END LIMIT 1", sqlConnection)
                 Dim hasilKolom = cmd.ExecuteScalar()
                 If hasilKolom IsNot Nothing AndAlso Not IsDBNull(hasilKolom) Then
                     kolomReferensi = Convert.ToString(hasilKolom)
@@ -53,7 +54,7 @@ Partial Public Class FReturPembelianEdit
     End Function
 
     ' Saat pertama kali form dibuka
-    Private Sub FReturPembelianEdit_Load(sender As Object, e As EventArgs)
+    Private Sub FReturPembelianEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Load also runs inside the Visual Studio designer. The database calls below must not run
         ' there.
         If IsInDesigner() Then Return
@@ -145,7 +146,7 @@ Partial Public Class FReturPembelianEdit
         Return False
     End Function
 
-    Private Sub FReturPembelianEdit_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub FReturPembelianEdit_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         If IsInDesigner() Then Return
         ' Once the user has confirmed, a repeated FormClosing does not ask again.
         If isCloseConfirmed Then Return

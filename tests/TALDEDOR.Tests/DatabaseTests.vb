@@ -114,7 +114,7 @@ Public Class DatabaseTests
         TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, DLT) VALUES (@p0, 'PEMASOK DB', '0')", supplier)
         AddItem(barang)
         TestDb.Exec("INSERT INTO trpiheader (kodepi, kodeasli, kodesupplier, tanggalfaktur, tanggaljatuhtempo, metodeppn, biaya, kodeakuntotal, status, DLT) " &
-                    "VALUES (@p0, 'F-1', @p1, NOW(), NOW(), 'TANPA PPN', 2500, '210101', 'KREDIT', '0')", kodepi, supplier)
+                    "VALUES (@p0, 'F-1', @p1, NOW(), NOW(), 'TANPA PPN', -2500, '210101', 'KREDIT', '0')", kodepi, supplier)
         TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, konversi, hargasatuan, hargatotal, PPN, kodelokasi, DLT) VALUES " &
                     "(@p0, @p1, 4, 1, 10000, 40000, 'N', 'L0001', '0'), (@p0, @p1, 1, 1, 7500, 7500, 'N', 'L0001', '0')", kodepi, barang)
 

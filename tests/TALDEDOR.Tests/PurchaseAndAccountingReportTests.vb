@@ -116,7 +116,7 @@ Public Class PurchaseAndAccountingReportTests
         Dim sup = "S" & k, lain = "T" & k, a = "A" & k, b = "B" & k
         TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, DLT) VALUES (@p0, @p1, '0'), (@p2, @p3, '0')", sup, "SUPP " & k, lain, "LAIN " & k)
         TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, aktif, DLT) VALUES (@p0, @p1, 'PCS', 'AKTIF', '0'), (@p2, @p3, 'PCS', 'AKTIF', '0')", a, "SABUN " & k, b, "KOPI " & k)
-        AddInvoice("P1" & k, sup, #2/5/2009#, #3/5/2009#, 500D, a, 10, 1000, b, 2, 2500)
+        AddInvoice("P1" & k, sup, #2/5/2009#, #3/5/2009#, -500D, a, 10, 1000, b, 2, 2500)
         AddInvoice("P2" & k, sup, #2/20/2009#, #3/20/2009#, 0D, a, 5, 1200)
         AddInvoice("P3" & k, sup, #3/2/2009#, #4/2/2009#, 0D, a, 1, 9999)
         AddInvoice("P4" & k, lain, #2/12/2009#, #3/12/2009#, 0D, b, 1, 3000)

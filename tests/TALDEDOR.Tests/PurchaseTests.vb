@@ -346,4 +346,200 @@ Public Class PurchaseTests
         Ui.Run(Sub() f6.brkeluar.PerformClick())
         Assert.True(Ui.Get(Function() f6.IsDisposed OrElse Not f6.Visible), "KELUAR left the screen open")
     End Sub
+
+    ' RETUR PEMBELIAN -> TAMBAH (a modal editor): 3 of the 10 PCS bought go back; the return is saved, its FIFO
+    ' takes them out of the purchase's layer, its journal lowers the payable against stock, and the list prints it.
+    <Fact>
+    Public Sub PurchaseReturnIsSavedWithStockJournalAndPrint()
+        Start("P7")
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, metodeppn, tanggalfaktur, DLT) VALUES ('PIP7', 'SP7', 'KREDIT', 'TANPA PPN', NOW(), '0')")
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, PPN, kodelokasi, kodeakunpersediaan) VALUES ('PIP7', 'BP7B', 10, 'PCS', 2000, 20000, 1, 'N', 'L0001', '110301')")
+        TestDb.Exec("CALL sp_fifo_post_pembelian('PIP7', 'U00001')")
+        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPEMBELIAN)(Function(m) m.BRRETURPEMBELIAN)
+        Ui.Run(Sub() lst.BeginInvoke(New Action(Sub() lst.BRTAMBAH.PerformClick())))
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.CLLokasi.ColumnEdit IsNot Nothing, 30), "TAMBAH opened no editor")
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
+                   kode = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SP7"
+                   f.txtnoasli.Text = "PIP7"
+                   Dim gv = f.GridView1
+                   gv.AddNewRow()
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLNamaBarang, "BP7B")
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLQty, 3D)
+                   gv.UpdateCurrentRow()
+                   Assert.Equal("SAMPO P7", gv.GetRowCellDisplayText(0, f.CLNamaBarang))
+                   Assert.Equal(6000D, D(f.txttotalakhir.EditValue))
+                   f.SimpleButton1.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.StartsWith("PR", kode)
+        Assert.True(Ui.Messages.Contains("Data retur pembelian tersimpan."), String.Join(" | ", Ui.Messages))
+        Assert.Equal("SP7|PIP7|6000", TestDb.Scalar("SELECT CONCAT_WS('|', kodesupplier, kodepi, CAST(total AS DOUBLE)) FROM trprheader WHERE kodepr=@p0", kode))
+        Assert.Equal(7D, D(TestDb.Scalar("SELECT qty_sisa FROM trfifo_layer WHERE source_no='PIP7'")))
+        Assert.Equal(3D, D(TestDb.Scalar("SELECT SUM(qty_out) FROM trstock_movement WHERE transaksi_type='RETUR_BELI' AND transaksi_no=@p0", kode)))
+        Assert.Equal("110301 0 6000;210101 6000 0", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(SALDOD AS DOUBLE), CAST(SALDOK AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
+        ' EDIT reopens it (a second modal run of the same editor).
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodePr", kode)
+                   lst.BeginInvoke(New Action(Sub() lst.bredit.PerformClick()))
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() Rows(TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.GridView1) = "BP7B,3,PCS,1.000,2000,0,6000,N,0", 30), "EDIT loaded: " & Ui.Get(Function() Rows(TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.GridView1)))
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
+                   Assert.Equal(kode, f.txtkodepo.Text)
+                   Assert.Equal(6000D, D(f.txttotalakhir.EditValue))
+                   f.SimpleButton4.PerformClick()
+               End Sub)
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodePr", kode)
+                   TextDocument.LastPreviewed = Nothing
+                   lst.CETAKRETURPEMBELIANToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TextDocument.LastPreviewed IsNot Nothing, 30), "CETAK rendered nothing")
+        Dim text = TextDocument.LastPreviewed.GetText()
+        Assert.Contains("PIP7", text)
+        Assert.Contains("SAMPO P7", text)
+        Assert.Contains("6,000", text)
+    End Sub
+
+    ' Two orders saved one after the other (no invoice between them) take two PO numbers of their own.
+    <Fact>
+    Public Sub PurchaseOrdersAreNumberedFromTheOrders()
+        Start("P8")
+        Dim lst = OpenList(Of TALDEDOR.FLISTORDERPEMBELIAN)(Function(m) m.BRORDERPEMBELIAN)
+        Dim kode As New List(Of String)
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FOrderPembelianEdit
+                   For Each kb In {"BP8A", "BP8B"}
+                       kode.Add(f.txtkodepo.Text)
+                       f.lookupsupplier.EditValue = "SP8"
+                       f.GridView1.AddNewRow()
+                       f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLNamaBarang, kb)
+                       f.GridView1.UpdateCurrentRow()
+                       f.SimpleButton1.PerformClick()
+                   Next
+               End Sub)
+        Assert.All(kode, Sub(x) Assert.StartsWith("PO", x))
+        Assert.Equal(kode(0) & " BP8A;" & kode(1) & " BP8B", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', h.kodepo, d.kodebarang) ORDER BY h.kodepo SEPARATOR ';') FROM trpoheader h JOIN trpodetail d ON d.kodepo = h.kodepo WHERE h.kodesupplier='SP8'"))
+    End Sub
+
+    ' Potongan 500 and Biaya Lain 1,000 on 19,000 of goods: the 19,500 on screen is what the invoice stores (biaya
+    ' = Potongan less Biaya Lain), lists, owes, prints and journals (balanced), and EDIT brings both boxes back;
+    ' an order keeps its figures the same way.
+    <Fact>
+    Public Sub HeaderCutAndOtherCostsAgreeEverywhere()
+        Start("P9")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   kode = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SP9"
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(0, f.CLNamaBarang, "BP9B")
+                   f.GridView1.SetRowCellValue(0, f.CLQty, 10D)
+                   f.GridView1.SetRowCellValue(0, f.CLDisk1, 5D)
+                   f.GridView1.UpdateCurrentRow()
+                   f.txtpotongan.EditValue = 500D
+                   f.txtbiayalain.EditValue = 1000D
+                   Assert.Equal(19500D, D(f.txttotalakhir.EditValue))
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.Equal("19000|500|-500|19500|19500", TestDb.Scalar("SELECT CONCAT_WS('|', CAST(subtotal AS DOUBLE), CAST(potongan AS DOUBLE), CAST(biaya AS DOUBLE), CAST(dpp AS DOUBLE), CAST(netto AS DOUBLE)) FROM trpiheader WHERE kodepi=@p0", kode))
+        Assert.Equal(19500D, D(TestDb.Scalar("SELECT sisa FROM vwlisthutang WHERE Kodepi=@p0", kode)))
+        Assert.Equal("110301 19000 0;210101 0 19500;610101 0 -500", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(SALDOD AS DOUBLE), CAST(SALDOK AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodePi", kode)
+                   Assert.Equal(19500D, D(lst.GridView1.GetFocusedRowCellValue("Total")))
+                   lst.bredit.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   Assert.Equal("500|1000|19500", String.Join("|", {f.txtpotongan, f.txtbiayalain, f.txttotalakhir}.Select(Function(t) D(t.EditValue).ToString("0"))))
+                   TextDocument.LastPreviewed = Nothing
+                   f.SimpleButton3.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TextDocument.LastPreviewed IsNot Nothing, 30), "CETAK rendered nothing")
+        Dim lines = TextDocument.LastPreviewed.GetText().Split(ChrW(10))
+        For Each part In {"DPP", "NETTO"}
+            Assert.True(lines.Any(Function(l) l.Contains(part) AndAlso l.Contains("19,500")), part & " not 19,500: " & String.Join(ChrW(10), lines))
+        Next
+        CloseAll()
+
+        Dim lstPo = OpenList(Of TALDEDOR.FLISTORDERPEMBELIAN)(Function(m) m.BRORDERPEMBELIAN)
+        Dim kodePo As String = Nothing
+        Ui.Run(Sub()
+                   lstPo.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FOrderPembelianEdit
+                   kodePo = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SP9"
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(0, f.CLNamaBarang, "BP9B")
+                   f.GridView1.SetRowCellValue(0, f.CLQty, 10D)
+                   f.GridView1.UpdateCurrentRow()
+                   f.txtpotongan.EditValue = 500D
+                   f.txtbiayalain.EditValue = 2000D
+                   Assert.Equal(21500D, D(f.txttotalakhir.EditValue))
+                   f.SimpleButton1.PerformClick()
+                   f.statusorderpembelian = "EDIT"
+                   f.txtkodepo.Text = kodePo
+                   f.data_record()
+                   Assert.Equal("500|2000|21500", String.Join("|", {f.txtpotongan, f.txtbiayalain, f.txttotalakhir}.Select(Function(t) D(t.EditValue).ToString("0"))))
+               End Sub)
+        Assert.Equal("-1500|21500", TestDb.Scalar("SELECT CONCAT_WS('|', CAST(biaya AS DOUBLE), CAST(total AS DOUBLE)) FROM trpoheader WHERE kodepo=@p0", kodePo))
+    End Sub
+
+    ' AUTO HPP averages the unit cost the purchase save writes (3 PCS at 2,000 less 10% = 1,800); SIMPAN HPP keeps it.
+    <Fact>
+    Public Sub AutoHppTakesTheSavedPurchaseCost()
+        Start("PA")
+        Dim lstPi = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Ui.Run(Sub()
+                   lstPi.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   f.lookupsupplier.EditValue = "SPA"
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(0, f.CLNamaBarang, "BPAB")
+                   f.GridView1.SetRowCellValue(0, f.CLQty, 3D)
+                   f.GridView1.SetRowCellValue(0, f.CLDisk1, 10D)
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        CloseAll()
+        Dim lst = OpenList(Of TALDEDOR.FLISTBARANG)(Function(m) m.BRBARANG)
+        Ui.Run(Sub()
+                   lst.AUTOHPPToolStripMenuItem.PerformClick()
+                   FocusRow(lst.GridView1, "kodebarang", "BPAB")
+                   Assert.Equal(1800D, D(lst.GridView1.GetFocusedRowCellValue("hpp1")))
+                   lst.SIMPANHPPToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.Equal(1800D, D(TestDb.Scalar("SELECT hpp FROM msbarang WHERE kodebarang='BPAB'")))
+    End Sub
+
+    ' HUTANG AWAL -> SIMPAN: the opening payable's journal is modal against payable, nothing else, and balances.
+    <Fact>
+    Public Sub OpeningPayableJournalBalances()
+        Start("PC")
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault()
+                                     Return f IsNot Nothing AndAlso f.Visible
+                                 End Function, 30), "HUTANG AWAL did not open")
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   f.LookUpAkunModal.EditValue = "310101"
+                   f.LookUpAkunPiutang.EditValue = "210101"
+                   f.GridView1.AddNewRow()
+                   Dim h = f.GridView1.FocusedRowHandle
+                   f.GridView1.SetRowCellValue(h, f.colSupplier, "SPC")
+                   f.GridView1.SetRowCellValue(h, f.colNominal, 75000D)
+                   f.GridView1.UpdateCurrentRow()
+                   kode = Convert.ToString(f.GridView1.GetRowCellValue(0, f.colKodeHutang))
+                   f.Button1.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible, 60), String.Join(" | ", Ui.Messages))
+        Assert.Equal("210101 0 75000;310101 75000 0", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(SALDOD AS DOUBLE), CAST(SALDOK AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
+    End Sub
 End Class
