@@ -1762,7 +1762,7 @@ Module Koneksi
             "FROM trpiheader h JOIN vwpiheader v ON h.kodepi=v.kodepi WHERE IFNULL(h.DLT,'0')='0' " &
             "UNION ALL " &
             "SELECT d.kodepi AS kodepi, d.kodeakunpersediaan AS kodeakunbiaya, SUM(CASE WHEN UPPER(IFNULL(h.metodeppn,'TANPA PPN'))='INCLUSIVE' AND UPPER(IFNULL(d.PPN,'Y'))<>'N' THEN IFNULL(d.hargatotal,0) - IFNULL(d.pajakdetail,0) ELSE IFNULL(d.hargatotal,0) END) AS D, 0 AS K, '' AS kodedivisi " &
-            "FROM trpidetail d JOIN trpiheader h ON h.kodepi=d.kodepi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodepi,d.kodeakunpersediaan " &
+            "FROM trpidetail d JOIN trpiheader h ON h.kodepi=d.kodepi WHERE IFNULL(h.DLT,'0')='0' AND UPPER(TRIM(IFNULL(h.keterangan,'')))<>'HUTANG AWAL'" & detailDltFilter & " GROUP BY d.kodepi,d.kodeakunpersediaan " &
             "UNION ALL " &
             "SELECT d.kodepi AS kodepi, d.kodeakunpotongan AS kodeakunbiaya, 0 AS D, SUM(IFNULL(d.hargatotal,0) - IFNULL(d.hargatotal,0)) AS K, '' AS kodedivisi " &
             "FROM trpidetail d JOIN trpiheader h ON h.kodepi=d.kodepi WHERE IFNULL(h.DLT,'0')='0'" & detailDltFilter & " GROUP BY d.kodepi,d.kodeakunpotongan"
