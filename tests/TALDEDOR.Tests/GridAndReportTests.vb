@@ -358,6 +358,38 @@ Public Class GridAndReportTests
         End Try
     End Sub
 
+    ' HUTANG AWAL's grid moves on to the next column on Enter (OptionsNavigation.EnterMoveNextColumn), posting the
+    ' open editor and staying on its row.
+    <Fact>
+    Public Sub EnterPostsTheEditorAndMovesToTheNextColumnWhereTheGridAsksForIt()
+        App.LoginAsOwner()
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault(Function(x) x.Visible)
+                                     Return f IsNot Nothing
+                                 End Function, 30))
+        Try
+            Ui.Run(Sub()
+                       f.GridView1.AddNewRow()
+                       f.GridView1.FocusedColumn = f.colNominal
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function()
+                                         f.GridView1.ShowEditor()
+                                         Return f.GridView1.ActiveEditor IsNot Nothing
+                                     End Function, 10))
+            Ui.Run(Sub()
+                       f.GridView1.ActiveEditor.EditValue = 5000D
+                       GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.GridControl1.DisplayGrid, {New KeyEventArgs(Keys.Enter)})
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() f.GridView1.FocusedColumn Is f.colDelete, 10))
+            Assert.Equal(5000D, Ui.Get(Function() CDec(f.GridView1.GetRowCellValue(0, f.colNominal))))
+            Assert.Equal(0, Ui.Get(Function() f.GridView1.FocusedRowHandle))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
     ' The journal list's designer asks for 3-pixel rows; each row is still drawn one line of text high.
     <Fact>
     Public Sub JournalListRowsAreOneLineOfTextHigh()

@@ -1204,10 +1204,18 @@ Namespace DevExpress.XtraGrid
         Public Sub New()
             DoubleBuffered = True
         End Sub
-        ' Enter ends the cell's edit and keeps the focused row, as the real grid does (no move to the next row).
+        ' Enter posts the cell's editor (its own or the column's hosted one) and keeps the focused row, as the real
+        ' grid does (no move to the next row); with OptionsNavigation.EnterMoveNextColumn it goes on to the next column.
         Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
             If e.KeyData <> Keys.Enter Then Return MyBase.ProcessDataGridViewKey(e)
-            EndEdit()
+            Dim grid = TryCast(Parent, GridControl)
+            If grid IsNot Nothing Then grid.PostEditorCore(True) Else EndEdit()
+            Focus()
+            Dim v = TryCast(grid?.MainView, GridView)
+            If v IsNot Nothing AndAlso v.OptionsNavigation.EnterMoveNextColumn Then
+                Dim i = v.VisibleColumns.IndexOf(v.FocusedColumn)
+                If i >= 0 AndAlso i < v.VisibleColumns.Count - 1 Then v.FocusedColumn = v.VisibleColumns(i + 1)
+            End If
             Return True
         End Function
     End Class
