@@ -30,8 +30,7 @@ Namespace DevExpress.XtraGrid
         End Function
 
         ''' <summary>The rows as text lines, read back by runs through TextDocument.LastPreviewed.</summary>
-        Private Function TextOf(view As ColumnView) As DevExpress.XtraPrinting.TextDocument
-            Dim snap = Snapshot(view)
+        Private Function TextOf(view As ColumnView, snap As Tuple(Of List(Of GridColumn), List(Of String()))) As DevExpress.XtraPrinting.TextDocument
             Dim doc As New DevExpress.XtraPrinting.TextDocument With {.Title = "Print Preview"}
             Dim lines As New List(Of String) From {String.Join(" | ", snap.Item1.Select(Function(c) c.Caption))}
             lines.AddRange(snap.Item2.Select(Function(r) String.Join(" | ", r)))
@@ -43,7 +42,7 @@ Namespace DevExpress.XtraGrid
         Public Sub ShowPreview(owner As Control, view As ColumnView)
             If view Is Nothing Then Return
             Dim snap = Snapshot(view)
-            DevExpress.XtraPrinting.TextDocument.LastPreviewed = TextOf(view)
+            DevExpress.XtraPrinting.TextDocument.LastPreviewed = TextOf(view, snap)
             If DevExpress.XtraPrinting.TextDocument.SuppressPreviewWindow Then Return
             Dim f As New Form() With {.Text = "Print Preview", .Width = 1000, .Height = 650, .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
             Dim dgv As New DataGridView() With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
@@ -109,7 +108,7 @@ Namespace DevExpress.XtraGrid
                 doc.Print()
             Catch ex As Exception
                 ' No printer (or it failed): the pages go to a text file in the temp folder, as a report's printing does.
-                TextOf(view).Print()
+                TextOf(view, snap).Print()
             End Try
         End Sub
 
