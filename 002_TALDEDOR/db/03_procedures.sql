@@ -65,7 +65,8 @@ END //
 
 -- Sale: undo the earlier posting, then consume open layers oldest first (the row's own location
 -- first, then any location). A shortage raises "Stok FIFO tidak cukup untuk penjualan"; the callers
--- then fall back to their VB poster, which undoes whatever this call wrote.
+-- then fall back to their VB poster, which undoes whatever this call wrote. A line with no item
+-- (PIUTANG AWAL) moves no stock and is passed by.
 CREATE PROCEDURE sp_fifo_post_penjualan(IN p_kodesi VARCHAR(50), IN p_user VARCHAR(50))
 BEGIN
   DECLARE v_done INT DEFAULT 0;
@@ -80,7 +81,7 @@ BEGIN
   DECLARE v_pakai DECIMAL(18,6);
   DECLARE cur CURSOR FOR
     SELECT CAST(ID AS CHAR), kodebarang, COALESCE(kodelokasi,''), IFNULL(qty,0) * COALESCE(NULLIF(konversi,0),1)
-    FROM trsidetail WHERE kodesi = p_kodesi AND IFNULL(DLT,'0') = '0' ORDER BY ID;
+    FROM trsidetail WHERE kodesi = p_kodesi AND IFNULL(DLT,'0') = '0' AND IFNULL(kodebarang,'') <> '' ORDER BY ID;
   DECLARE CONTINUE HANDLER FOR NOT FOUND SET v_done = 1;
 
   IF NOT EXISTS (SELECT 1 FROM trsiheader WHERE kodesi = p_kodesi AND IFNULL(DLT,'0') = '0') THEN

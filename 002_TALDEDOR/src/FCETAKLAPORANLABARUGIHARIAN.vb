@@ -1,8 +1,8 @@
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' LAPORAN LABA RUGI HARIAN (FFILTERLAPORANPENJUALAN): per day, sales without PPN less their FIFO
-''' cost, less sales returns (without PPN) plus their cost.
+''' LAPORAN LABA RUGI HARIAN (FFILTERLAPORANPENJUALAN): per day, sales without PPN less the invoices'
+''' header cut (trsiheader.potongan) and their FIFO cost, less sales returns (without PPN) plus their cost.
 ''' </summary>
 Public Class FCETAKLAPORANLABARUGIHARIAN
 
@@ -16,6 +16,7 @@ Public Class FCETAKLAPORANLABARUGIHARIAN
             "SELECT DATE(v.tanggalfaktur) AS tanggal, v.penjualanbersih AS penjualan, " & HppFifo & " AS hpp, 0 AS retur, 0 AS hppretur " &
             "FROM vwpenjualandetail v" & HppFifoJoin & "WHERE 1=1" &
             SaringTanggal(cmd, "v.tanggalfaktur", f.DRTANGGAL.Value, f.SAMPAITANGGAL.Value) &
+            " UNION ALL SELECT DATE(h.tanggalfaktur), -IFNULL(h.potongan,0), 0, 0, 0 FROM trsiheader h WHERE IFNULL(h.DLT,'0')='0'" & AntaraTanggal("h.tanggalfaktur") &
             " UNION ALL SELECT DATE(h.tanggalfaktur), 0, 0, CASE WHEN UPPER(IFNULL(h.metodeppn,'TANPA PPN'))='INCLUSIVE' AND UPPER(IFNULL(d.PPN,'Y'))<>'N' " &
             "THEN IFNULL(d.hargatotal,0)-IFNULL(d.pajakdetail,0) ELSE IFNULL(d.hargatotal,0) END, IFNULL(d.hbkonversi,0) * IFNULL(d.qty,0) " &
             "FROM trsrdetail d JOIN trsrheader h ON h.kodesr = d.kodesr WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0'" & AntaraTanggal("h.tanggalfaktur") &

@@ -453,7 +453,8 @@ Partial Public Class FLISTPENJUALAN
     ''' <summary>
     ''' Checks that the invoice's base-unit quantity matches both FIFO consumption and stock
     ''' movement, within 0.01. Example: qty 3 × konversi 12 = 36; consumption 36 and movement 36
-    ''' pass, 35.98 fails. konversi 0 or NULL counts as 1. A blank kodesi counts as balanced.
+    ''' pass, 35.98 fails. konversi 0 or NULL counts as 1. A blank kodesi counts as balanced. Lines
+    ''' with no item (PIUTANG AWAL) move no stock and are left out.
     ''' </summary>
     Private Function IsFifoPenjualanBalanced(kodeSi As String, tx As MySqlTransaction) As Boolean
         If String.IsNullOrWhiteSpace(kodeSi) Then Return True
@@ -464,7 +465,7 @@ Partial Public Class FLISTPENJUALAN
 
         Using sqlCmd As New MySqlCommand(
             "SELECT " &
-            "COALESCE((SELECT SUM(COALESCE(d.qty,0) * COALESCE(NULLIF(d.konversi,0),1)) FROM trsidetail d WHERE d.kodesi = @kodesi" & dltFilter & "),0) AS qty_detail, " &
+            "COALESCE((SELECT SUM(COALESCE(d.qty,0) * COALESCE(NULLIF(d.konversi,0),1)) FROM trsidetail d WHERE d.kodesi = @kodesi AND COALESCE(d.kodebarang,'') <> ''" & dltFilter & "),0) AS qty_detail, " &
             "COALESCE((SELECT SUM(COALESCE(c.qty_pakai,0)) FROM trfifo_consumption c WHERE c.out_type = 'PENJUALAN' AND c.out_no = @kodesi),0) AS qty_consumption, " &
             "COALESCE((SELECT SUM(COALESCE(m.qty_out,0)) FROM trstock_movement m WHERE m.transaksi_type = 'PENJUALAN' AND m.transaksi_no = @kodesi),0) AS qty_movement",
             Koneksi.sqlConnection, tx)

@@ -421,6 +421,40 @@ Public Class CashierAndAccountsTests
         Assert.Equal("110201 1500000.00 0.00;310101 0.00 1500000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, ROUND(SALDOD,2), ROUND(SALDOK,2)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
     End Sub
 
+    ' TUTUP BUKU HARIAN on the day of an opening receivable (its one line has no item) locks it: no stock moves.
+    <Fact>
+    Public Sub DailyCloseLocksAnOpeningReceivable()
+        Start()
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, aktif, DLT) VALUES ('CK10', 'TOKO K10', 'AKTIF', '0')")
+        TestDb.Exec("INSERT INTO mssales (kodesales, namasales, status, dlt) VALUES ('SK10', 'SALES K10', 'AKTIF', '0')")
+        Dim hari = #6/14/2007#
+        Dim f = ClickToDialog(Of TALDEDOR.FINPUTPIUTANGAWAL)(Sub() App.Main.BRPIUTANGAWAL.PerformClick())
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   Dim v = f.GridView1
+                   f.DateTimePicker1.Value = hari
+                   v.AddNewRow()
+                   kode = CStr(v.GetRowCellValue(v.FocusedRowHandle, f.colKodePiutang))
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colPelanggan, "CK10")
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colSalesman, "SK10")
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colNominal, 750000D)
+                   f.LookUpAkunPiutang.EditValue = "110201"
+                   f.LookUpAkunModal.EditValue = "310101"
+                   f.Button1.PerformClick()
+               End Sub)
+        WaitClosed(f)
+        Dim t = Ui.Get(Function() TALDEDOR.My.MyProject.Forms.TUTUPBUKUHARIAN)
+        Ui.Run(Sub()
+                   t.Show()
+                   t.dttanggal.Value = hari
+                   t.btnproses.PerformClick()
+               End Sub)
+        Dim hasil = Ui.Get(Function() t.txthasil.Text)
+        Ui.Run(Sub() t.Close())
+        Assert.Contains("Berhasil dikunci: 1 dokumen.", hasil)
+        Assert.Equal("1|0", TestDb.Scalar("SELECT CONCAT_WS('|', tutup, (SELECT COUNT(*) FROM trstock_movement WHERE transaksi_no=@p0)) FROM trsiheader WHERE kodesi=@p0", kode))
+    End Sub
+
     ' LIST PENCAIRAN BG MASUK: HAPUS of a clearing (after its question) opens its giro again.
     <Fact>
     Public Sub DeletedGiroClearingOpensTheGiroAgain()

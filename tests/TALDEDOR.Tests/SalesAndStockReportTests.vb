@@ -230,6 +230,27 @@ Public Class SalesAndStockReportTests
         End Try
     End Sub
 
+    ' LAPORAN LABA RUGI HARIAN with header cuts (trsiheader.potongan, as the invoice editor saves them): 10 and 5 of
+    ' A @ 3,000 less cuts of 7,500 and 5,000, FIFO cost 1,000 each: penjualan 32,500, laba 17,500 as in the books.
+    <Fact>
+    Public Sub DailyProfitIsNetOfTheInvoiceCut()
+        App.LoginAsOwner()
+        Dim k = "X" & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        Master(k)
+        Beli("PA" & k, #5/2/2007#, "A" & k, "L0001", 20, 1000)
+        Jual("I1" & k, "C1" & k, "S1" & k, #5/10/2007#, #6/10/2007#, "L0001", True, "A" & k, 10, 3000)
+        Jual("I2" & k, "C1" & k, "S1" & k, #5/11/2007#, #6/11/2007#, "L0001", True, "A" & k, 5, 3000)
+        TestDb.Exec("UPDATE trsiheader SET potongan = CASE kodesi WHEN @p0 THEN 7500 ELSE 5000 END WHERE kodesi IN (@p0, @p1)", "I1" & k, "I2" & k)
+        Dim f = OpenFilter(Of TALDEDOR.FFILTERLAPORANPENJUALAN)("LAPORAN PENJUALAN")
+        Try
+            Dim r = Preview(Of TALDEDOR.FCETAKLAPORANLABARUGIHARIAN)(f, "LAPORAN LABA RUGI HARIAN", #5/1/2007#, #5/31/2007#)
+            Assert.Equal(32500D, Footer(r, "penjualan"))
+            Assert.Equal(17500D, Footer(r, "laba"))
+        Finally
+            CloseAll(f)
+        End Try
+    End Sub
+
     ' Job: receivables reports: one customer with a June invoice (10,000, long overdue, 4,000 paid in July),
     ' two July invoices (7,000 not yet due; 3,000 45 days overdue, saved at 14:30 on the period's last day,
     ' as the editor stores the picker's time) and a July return of 1,000. A salesman ticked narrows them.
