@@ -271,6 +271,80 @@ Public Class EditorsAndBarsTests
         End Try
     End Sub
 
+    ' PIUTANG AWAL (a dialog on the ribbon) with the customer E31 listed; its grid gets a new row.
+    Private Shared Function OpeningReceivables() As TALDEDOR.FINPUTPIUTANGAWAL
+        TestDb.Exec("DELETE FROM mspelanggan WHERE kodepelanggan='CE31'")
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, aktif, DLT) VALUES ('CE31', 'TOKO E31', 'AKTIF', '0')")
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRPIUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTPIUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = OpenOf(Of TALDEDOR.FINPUTPIUTANGAWAL)()
+                                     Return f IsNot Nothing
+                                 End Function, 30))
+        Ui.Run(Sub() f.GridView1.AddNewRow())
+        Return f
+    End Function
+
+    ' The Pelanggan cell's search lookup on the focused row, its drop-down grid open; the grid of the drop-down.
+    Private Shared Function DropDownPelanggan(f As TALDEDOR.FINPUTPIUTANGAWAL, ByRef ed As DevExpress.XtraEditors.SearchLookUpEdit) As DataGridView
+        Ui.Run(Sub() f.GridView1.FocusedColumn = f.colPelanggan)
+        Dim shown As DevExpress.XtraEditors.SearchLookUpEdit = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f.GridView1.ShowEditor()
+                                     shown = TryCast(f.GridView1.ActiveEditor, DevExpress.XtraEditors.SearchLookUpEdit)
+                                     Return shown IsNot Nothing
+                                 End Function, 10))
+        ed = shown
+        Ui.Run(Sub() shown.ShowPopup())
+        Return Ui.Get(Function() CType(shown.Properties.GetPopupGridControl(), DevExpress.XtraGrid.GridControl).DisplayGrid)
+    End Function
+
+    ' Job: PIUTANG AWAL — a click on a row of the Pelanggan drop-down's grid picks that customer for the cell.
+    <Fact>
+    Public Sub ClickOnARowOfTheLookupDropDownPicksIt()
+        App.LoginAsOwner()
+        Dim f = OpeningReceivables()
+        Try
+            Dim ed As DevExpress.XtraEditors.SearchLookUpEdit = Nothing
+            Dim dgv = DropDownPelanggan(f, ed)
+            Ui.Run(Sub()
+                       Dim r = ed.Properties.View.LocateByValue("kodepelanggan", "CE31")
+                       dgv.CurrentCell = dgv(0, r)
+                       GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).
+                           Invoke(dgv, {New DataGridViewCellMouseEventArgs(0, r, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() Not ed.IsPopupOpen, 10), "the drop-down stays open")
+            Ui.Run(Sub() f.GridView1.CloseEditor())
+            Assert.Equal("CE31", Ui.Get(Function() f.GridView1.GetRowCellValue(0, f.colPelanggan)))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' Job: PIUTANG AWAL — the grid closes the Pelanggan editor while its drop-down is still open; the next editor of
+    ' the column drops the same grid down again, and Enter on its row picks the customer.
+    <Fact>
+    Public Sub LookupDropDownStillWorksAfterAnEditorClosedWithItOpen()
+        App.LoginAsOwner()
+        Dim f = OpeningReceivables()
+        Try
+            Dim ed As DevExpress.XtraEditors.SearchLookUpEdit = Nothing
+            DropDownPelanggan(f, ed)
+            Ui.Run(Sub() f.GridView1.CloseEditor())
+            Assert.True(Ui.WaitUntil(Function() ed.IsDisposed, 10))
+            Dim dgv = DropDownPelanggan(f, ed)
+            Ui.Run(Sub()
+                       dgv.CurrentCell = dgv(0, ed.Properties.View.LocateByValue("kodepelanggan", "CE31"))
+                       GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {New KeyEventArgs(Keys.Enter)})
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() Not ed.IsPopupOpen, 10), "the drop-down stays open")
+            Ui.Run(Sub() f.GridView1.CloseEditor())
+            Assert.Equal("CE31", Ui.Get(Function() f.GridView1.GetRowCellValue(0, f.colPelanggan)))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
     Private Shared Iterator Function AllControls(root As Control) As IEnumerable(Of Control)
         For Each c As Control In root.Controls
             Yield c

@@ -405,11 +405,11 @@ Namespace DevExpress.XtraEditors
             End If
         End Sub
 
-        Private Sub View_Pick(sender As Object, e As EventArgs)
+        Protected Sub View_Pick(sender As Object, e As EventArgs)
             If IsPopupOpen Then BeginInvoke(New MethodInvoker(Sub() ClosePopup()))
         End Sub
 
-        Private Sub View_KeyDown(sender As Object, e As KeyEventArgs)
+        Protected Sub View_KeyDown(sender As Object, e As KeyEventArgs)
             If e.KeyCode = Keys.Enter AndAlso IsPopupOpen Then
                 e.Handled = True
                 BeginInvoke(New MethodInvoker(Sub() ClosePopup()))

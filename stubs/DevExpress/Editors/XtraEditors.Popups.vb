@@ -196,6 +196,7 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing AndAlso _popup IsNot Nothing Then
+                OnClosedPopup()
                 _popup.Dispose()
                 _popup = Nothing
             End If
