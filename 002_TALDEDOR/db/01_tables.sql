@@ -660,6 +660,7 @@ CREATE TABLE trprheader (
   kodesupplier VARCHAR(50) NULL,
   nomorfaktur VARCHAR(150) NULL,
   pajak DECIMAL(18,2) NULL DEFAULT 0,
+  potongan DECIMAL(18,2) NULL DEFAULT 0,
   status VARCHAR(100) NULL,
   subtotal DECIMAL(18,2) NULL DEFAULT 0,
   tanggalcreated DATETIME NULL,

@@ -108,7 +108,7 @@ CREATE OR REPLACE VIEW vwdsrakuntansishn AS SELECT x.kodesh, x.kodeakun, CASE WH
 CREATE OR REPLACE VIEW vwtglexportjurnal AS SELECT kodepi AS kodepi, tanggalfaktur AS tanggalfaktur, namasupplier AS objek FROM vwpiheader UNION ALL SELECT kodesi AS kodepi, tanggalfaktur AS tanggalfaktur, namapelanggan AS objek FROM vwsiheader UNION ALL SELECT kodepr AS kodepi, tanggalfaktur AS tanggalfaktur, namasupplier AS objek FROM vwprheader UNION ALL SELECT kodesr AS kodepi, tanggalfaktur AS tanggalfaktur, namapelanggan AS objek FROM vwsrheader UNION ALL SELECT kodeopname AS kodepi, tanggal AS tanggalfaktur, '' AS objek FROM tropnameheader WHERE DLT = '0' UNION ALL SELECT koderakitan AS kodepi, tanggal AS tanggalfaktur, subjek AS objek FROM trrakitanheader WHERE DLT = '0' UNION ALL SELECT kodekonsinyasi AS kodepi, tanggalcreated AS tanggalfaktur, namapenitip AS objek FROM vwkonsinyasiheader UNION ALL SELECT kodeph AS kodepi, tanggal AS tanggalfaktur, '' AS objek FROM trphheader WHERE DLT = '0' UNION ALL SELECT kodesh AS kodepi, tanggal AS tanggalfaktur, '' AS objek FROM trshheader WHERE DLT = '0' UNION ALL SELECT a.kodehf AS kodepi, a.tanggal AS tanggalfaktur, '' AS objek FROM trhitungfisikheader a WHERE a.DLT = '0' UNION ALL SELECT a.kode AS kodepi, a.tanggalbayar AS tanggalfaktur, a.dari AS objek FROM trpelunasanbgmasuk a;
 
 
--- vwdsrakuntansigabungan
+-- vwdsrakuntansigabungan (a purchase return's biaya is its Potongan less Biaya Lain, taken off its total: debited)
 CREATE OR REPLACE VIEW vwdsrakuntansigabungan AS
 SELECT kodepi AS kodeph, kodeakunbiaya AS kodeakun, D, K, kodedivisi AS divisi, 'PEMBELIAN' AS keterangan FROM vwdsrakuntansipihaeder
 UNION ALL SELECT kodesi, kodeakunbiaya, D, K, kodedivisi, 'PENJUALAN' FROM vwdsrakuntansisihaeder
@@ -117,7 +117,7 @@ UNION ALL SELECT kodepr, kodeakuntotal, IFNULL(total,0), 0, kodedivisi, 'RETUR P
 UNION ALL SELECT d.kodepr, d.kodeakunpersediaan, 0, SUM(IFNULL(d.hargatotal,0)), h.kodedivisi, 'RETUR PEMBELIAN' FROM trprdetail d JOIN trprheader h ON h.kodepr = d.kodepr
   WHERE IFNULL(h.DLT,'0')='0' AND IFNULL(d.DLT,'0')='0' GROUP BY d.kodepr, d.kodeakunpersediaan, h.kodedivisi
 UNION ALL SELECT kodepr, kodeakunpajak, 0, IFNULL(pajak,0), kodedivisi, 'PAJAK RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0' AND IFNULL(pajak,0)<>0
-UNION ALL SELECT kodepr, kodeakunbiaya, 0, IFNULL(biaya,0), kodedivisi, 'BIAYA RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0' AND IFNULL(biaya,0)<>0
+UNION ALL SELECT kodepr, kodeakunbiaya, IFNULL(biaya,0), 0, kodedivisi, 'BIAYA RETUR PEMBELIAN' FROM trprheader WHERE IFNULL(DLT,'0')='0' AND IFNULL(biaya,0)<>0
 UNION ALL SELECT kodeph, kodeakun, d, k, divisi, keterangan FROM vwdsrakuntansiph
 UNION ALL SELECT kodesh, kodeakun, D, k, divisi, keterangan FROM vwdsrakuntansishn
 UNION ALL SELECT d.kodejurnal, d.kodeakun, IFNULL(d.D,0), IFNULL(d.K,0), d.kodedivisi, h.keterangan

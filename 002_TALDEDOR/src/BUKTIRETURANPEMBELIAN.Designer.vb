@@ -812,7 +812,7 @@ Partial Class BUKTIRETURANPEMBELIAN
         '
         Me.XrLabel54.CanGrow = False
         Me.XrLabel54.CanShrink = True
-        Me.XrLabel54.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "sumSum([hargatotal])")})
+        Me.XrLabel54.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "sumMax([total])")})
         Me.XrLabel54.Font = New DevExpress.Drawing.DXFont("Times New Roman", 12.0!, DevExpress.Drawing.DXFontStyle.Bold)
         Me.XrLabel54.LocationFloat = New DevExpress.Utils.PointFloat(674.0162!, 12.94445!)
         Me.XrLabel54.Name = "XrLabel54"

@@ -22,7 +22,7 @@ Partial Public Class FReturPembelianEdit
             ' the reader below use one fixed name whatever column it is.
             Dim supplierVal As Object = Nothing
             Using cmdHead As New MySql.Data.MySqlClient.MySqlCommand(
-        "SELECT kodepr, kodesupplier, " & kolomReferensiRetur & " as kodepi, tanggalfaktur, biaya, subtotal, pajak, total, kodeakuntotal, COALESCE(keterangan,'') AS keterangan " &
+        "SELECT kodepr, kodesupplier, " & kolomReferensiRetur & " as kodepi, tanggalfaktur, biaya, IFNULL(potongan,0) AS potongan, subtotal, pajak, total, kodeakuntotal, COALESCE(keterangan,'') AS keterangan " &
         "FROM trprheader WHERE kodepr=@kode", sqlConnection)
                 cmdHead.Parameters.AddWithValue("@kode", kodePr)
                 Using r = cmdHead.ExecuteReader()
@@ -36,9 +36,10 @@ Partial Public Class FReturPembelianEdit
                         ' Tanggal
                         Dim tglVal = r("tanggalfaktur")
                         If tglVal IsNot Nothing AndAlso Not IsDBNull(tglVal) Then dttanggal.Value = Convert.ToDateTime(tglVal)
-                        ' Biaya Lain
+                        ' Potongan and Biaya Lain (biaya was saved as Potongan less Biaya Lain)
                         Dim biayaVal = r("biaya")
-                        If biayaVal IsNot Nothing AndAlso Not IsDBNull(biayaVal) Then txtbiayalain.EditValue = biayaVal
+                        txtpotongan.EditValue = r("potongan")
+                        If biayaVal IsNot Nothing AndAlso Not IsDBNull(biayaVal) Then txtbiayalain.EditValue = CDec(r("potongan")) - CDec(biayaVal)
                         ' Samakan logika Subtotal, Pajak, Total, Sisa
                         Dim subtotalVal = r("subtotal")
                         If subtotalVal IsNot Nothing AndAlso Not IsDBNull(subtotalVal) Then txtsubtotal.EditValue = subtotalVal

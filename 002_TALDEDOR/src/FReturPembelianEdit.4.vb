@@ -361,10 +361,14 @@ Partial Public Class FReturPembelianEdit
         Next
 
         Dim biaya As Decimal = 0D
+        Dim potonganHeader As Decimal = 0D
         Dim totalBayar As Decimal
-        ' An empty or unparsable cost entry becomes 0.
+        ' An empty or unparsable cost or cut entry becomes 0. biaya is the header cut net of other
+        ' costs (Potongan less Biaya Lain), taken off as the screen's Total Akhir takes them.
         Decimal.TryParse(txtbiayalain.Text, biaya)
-        totalBayar = totalRetur + totalPajakRetur + biaya
+        Decimal.TryParse(txtpotongan.Text, potonganHeader)
+        biaya = potonganHeader - biaya
+        totalBayar = totalRetur + totalPajakRetur - biaya
         Dim koderef As String = txtnoasli.Text.Trim()
         Dim tranOutlet As MySqlTransaction = Nothing
 
@@ -388,11 +392,11 @@ Partial Public Class FReturPembelianEdit
             If Not retExists Then
                 ' The column list and the values list must stay in the same order. The optional
                 ' keterangan is appended to both at matching positions.
-                Dim sqlInsert As String = "insert into trprheader(kodepr, tanggalcreated, kodesupplier, " & kolomReferensi & ", biaya, subtotal, pajak, total, tanggaledit, tanggalfaktur, kodeakunbiaya, kodeakunpajak, kodeakuntotal, kodeakunretur, kodedivisi"
+                Dim sqlInsert As String = "insert into trprheader(kodepr, tanggalcreated, kodesupplier, " & kolomReferensi & ", biaya, subtotal, pajak, total, tanggaledit, tanggalfaktur, kodeakunbiaya, kodeakunpajak, kodeakuntotal, kodeakunretur, kodedivisi, potongan"
                 If hasKeteranganHeader Then
                     sqlInsert &= ", keterangan"
                 End If
-                sqlInsert &= ") values(@kodepr, @tglcreated, @kdsupp, @koderef, @biaya, @subtotal, @pajak, @total, @tgledit, @tglfaktur, @akunbiaya, @akunpajak, @akuntotal, @akunretur, @divisi"
+                sqlInsert &= ") values(@kodepr, @tglcreated, @kdsupp, @koderef, @biaya, @subtotal, @pajak, @total, @tgledit, @tglfaktur, @akunbiaya, @akunpajak, @akuntotal, @akunretur, @divisi, @potongan"
                 If hasKeteranganHeader Then
                     sqlInsert &= ", @keterangan"
                 End If
@@ -415,13 +419,14 @@ Partial Public Class FReturPembelianEdit
                     cmdInsert.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                     cmdInsert.Parameters.AddWithValue("@akunretur", kodeakuntotal)
                     cmdInsert.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdInsert.Parameters.AddWithValue("@potongan", potonganHeader)
                     If hasKeteranganHeader Then
                         cmdInsert.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
                     End If
                     cmdInsert.ExecuteNonQuery()
                 End Using
             Else
-                Dim sqlUpdate As String = "update trprheader set kodesupplier=@kdsupp, " & kolomReferensi & "=@koderef, biaya=@biaya, subtotal=@subtotal, pajak=@pajak, total=@total, tanggaledit=@tgledit, tanggalfaktur=@tglfaktur, kodeakunbiaya=@akunbiaya, kodeakunpajak=@akunpajak, kodeakuntotal=@akuntotal, kodeakunretur=@akunretur, kodedivisi=@divisi"
+                Dim sqlUpdate As String = "update trprheader set kodesupplier=@kdsupp, " & kolomReferensi & "=@koderef, biaya=@biaya, subtotal=@subtotal, pajak=@pajak, total=@total, tanggaledit=@tgledit, tanggalfaktur=@tglfaktur, kodeakunbiaya=@akunbiaya, kodeakunpajak=@akunpajak, kodeakuntotal=@akuntotal, kodeakunretur=@akunretur, kodedivisi=@divisi, potongan=@potongan"
                 If hasKeteranganHeader Then
                     sqlUpdate &= ", keterangan=@keterangan"
                 End If
@@ -441,6 +446,7 @@ Partial Public Class FReturPembelianEdit
                     cmdUpdate.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                     cmdUpdate.Parameters.AddWithValue("@akunretur", kodeakuntotal)
                     cmdUpdate.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdUpdate.Parameters.AddWithValue("@potongan", potonganHeader)
                     If hasKeteranganHeader Then
                         cmdUpdate.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
                     End If

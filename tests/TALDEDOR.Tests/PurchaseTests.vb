@@ -404,6 +404,63 @@ Public Class PurchaseTests
         Assert.Contains("6,000", text)
     End Sub
 
+    ' A return of 7,000 with Potongan 200 and Biaya Lain 50: the 6,850 on screen is what the return stores (biaya =
+    ' Potongan less Biaya Lain), lists, prints and journals (balanced), and EDIT brings both boxes back.
+    <Fact>
+    Public Sub PurchaseReturnCutAgreesEverywhere()
+        Start("PD")
+        TestDb.Exec("UPDATE msbarang SET ppn='N' WHERE kodebarang='BPDA'")
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, metodeppn, tanggalfaktur, DLT) VALUES ('PIPD', 'SPD', 'KREDIT', 'TANPA PPN', NOW(), '0')")
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, PPN, kodelokasi, kodeakunpersediaan) VALUES ('PIPD', 'BPDA', 10, 'PCS', 1000, 10000, 1, 'N', 'L0001', '110301'), ('PIPD', 'BPDB', 10, 'PCS', 2000, 20000, 1, 'N', 'L0001', '110301')")
+        TestDb.Exec("CALL sp_fifo_post_pembelian('PIPD', 'U00001')")
+        ' A fresh editor, here and for the next test: the default instance outlives its dialog with the items it loaded.
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit?.Dispose())
+        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPEMBELIAN)(Function(m) m.BRRETURPEMBELIAN)
+        Ui.Run(Sub() lst.BeginInvoke(New Action(Sub() lst.BRTAMBAH.PerformClick())))
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.CLLokasi.ColumnEdit IsNot Nothing, 30), "TAMBAH opened no editor")
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
+                   kode = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SPD"
+                   f.txtnoasli.Text = "PIPD"
+                   Dim gv = f.GridView1
+                   For Each l In {New Object() {"BPDA", 1D}, New Object() {"BPDB", 3D}}
+                       gv.AddNewRow()
+                       gv.SetRowCellValue(gv.FocusedRowHandle, f.CLNamaBarang, l(0))
+                       gv.SetRowCellValue(gv.FocusedRowHandle, f.CLQty, l(1))
+                       gv.UpdateCurrentRow()
+                   Next
+                   f.txtpotongan.EditValue = 200D
+                   f.txtbiayalain.EditValue = 50D
+                   Assert.Equal(6850D, D(f.txttotalakhir.EditValue))
+                   f.SimpleButton1.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.True(Ui.Messages.Contains("Data retur pembelian tersimpan."), String.Join(" | ", Ui.Messages))
+        Assert.Equal("7000|200|150|6850", TestDb.Scalar("SELECT CONCAT_WS('|', CAST(subtotal AS DOUBLE), CAST(potongan AS DOUBLE), CAST(biaya AS DOUBLE), CAST(total AS DOUBLE)) FROM trprheader WHERE kodepr=@p0", kode))
+        Assert.Equal("110301 0 7000;210101 6850 0;610101 150 0", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(SALDOD AS DOUBLE), CAST(SALDOK AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodePr", kode)
+                   Assert.Equal(6850D, D(lst.GridView1.GetFocusedRowCellValue("Total")))
+                   lst.BeginInvoke(New Action(Sub() lst.bredit.PerformClick()))
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.GridView1.DataRowCount = 2, 30), "EDIT loaded no lines")
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
+                   Assert.Equal("200|50|6850", String.Join("|", {f.txtpotongan, f.txtbiayalain, f.txttotalakhir}.Select(Function(t) D(t.EditValue).ToString("0"))))
+                   f.SimpleButton4.PerformClick()
+               End Sub)
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodePr", kode)
+                   TextDocument.LastPreviewed = Nothing
+                   lst.CETAKRETURPEMBELIANToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.True(Ui.WaitUntil(Function() TextDocument.LastPreviewed IsNot Nothing, 30), "CETAK rendered nothing")
+        Assert.Contains("6,850", TextDocument.LastPreviewed.GetText())
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit.Dispose())
+    End Sub
+
     ' Two orders saved one after the other (no invoice between them) take two PO numbers of their own.
     <Fact>
     Public Sub PurchaseOrdersAreNumberedFromTheOrders()
