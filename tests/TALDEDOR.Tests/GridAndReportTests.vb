@@ -390,6 +390,75 @@ Public Class GridAndReportTests
         End Try
     End Sub
 
+    ' HUTANG AWAL: a date typed into the Tanggal JT cell and confirmed with Enter is posted as typed.
+    <Fact>
+    Public Sub EnterPostsTheDateTypedIntoAGridCell()
+        App.LoginAsOwner()
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault(Function(x) x.Visible)
+                                     Return f IsNot Nothing
+                                 End Function, 30))
+        Dim h As Integer
+        Try
+            Ui.Run(Sub()
+                       f.GridView1.AddNewRow()
+                       h = f.GridView1.FocusedRowHandle
+                       f.GridView1.FocusedColumn = f.colTanggalJT
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function()
+                                         f.GridView1.ShowEditor()
+                                         Return f.GridView1.ActiveEditor IsNot Nothing
+                                     End Function, 10))
+            Ui.Run(Sub()
+                       DirectCast(f.GridView1.ActiveEditor, DevExpress.XtraEditors.TextEdit).MaskBox.Text = "15/01/2027"
+                       GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.GridControl1.DisplayGrid, {New KeyEventArgs(Keys.Enter)})
+                   End Sub)
+            Assert.Equal(#1/15/2027#, Ui.Get(Function() CDate(f.GridView1.GetRowCellValue(h, f.colTanggalJT))))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' PIUTANG AWAL: typing 80000 into the Nominal cell (not yet in edit) opens its editor with the first key kept,
+    ' and Enter posts 80000. The keys go in as the message loop hands them on: WM_KEYDOWN, then WM_CHAR.
+    <Fact>
+    Public Sub FirstKeyTypedIntoAGridCellIsKept()
+        App.LoginAsOwner()
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRPIUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTPIUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTPIUTANGAWAL)().FirstOrDefault(Function(x) x.Visible)
+                                     Return f IsNot Nothing
+                                 End Function, 30))
+        Dim type = Sub(c As Control, ch As Char)
+                       For Each msg In {&H100, &H102}
+                           GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(AscW(ch)), IntPtr.Zero)})
+                       Next
+                   End Sub
+        Dim h As Integer
+        Try
+            Ui.Run(Sub()
+                       f.GridView1.AddNewRow()
+                       h = f.GridView1.FocusedRowHandle
+                       f.GridView1.FocusedColumn = f.colNominal
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() f.GridControl1.DisplayGrid.CurrentCell?.OwningColumn.Tag Is f.colNominal, 10))
+            Ui.Run(Sub() type(f.GridControl1.DisplayGrid, "8"c))
+            Assert.True(Ui.WaitUntil(Function() f.GridView1.ActiveEditor IsNot Nothing, 10))
+            Ui.Run(Sub()
+                       For Each ch In "0000"
+                           type(DirectCast(f.GridView1.ActiveEditor, DevExpress.XtraEditors.TextEdit).MaskBox, ch)
+                       Next
+                       GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.GridControl1.DisplayGrid, {New KeyEventArgs(Keys.Enter)})
+                   End Sub)
+            Assert.Equal(80000D, Ui.Get(Function() CDec(f.GridView1.GetRowCellValue(h, f.colNominal))))
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
     ' The journal list's designer asks for 3-pixel rows; each row is still drawn one line of text high.
     <Fact>
     Public Sub JournalListRowsAreOneLineOfTextHigh()

@@ -129,7 +129,7 @@ Namespace DevExpress.XtraEditors
             Return text
         End Function
 
-        Protected Overridable Sub CommitText()
+        Protected Friend Overridable Sub CommitText()
             If Not CommitsWhileTyping() Then SetEditValueCore(ParseEditText(Box.Text), False)
         End Sub
 

@@ -39,6 +39,7 @@ Namespace DevExpress.XtraGrid
         Private _hostedRow As Integer
         Private _hostedCol As GridColumn
         Private _committing As Boolean
+        Private _typedKeys As String
         Private _selectorColumn As DataGridViewCheckBoxColumn
 
         ' The grid's own parts (filter row, find panel, navigator) keep their sizes when a form scales by its font.
@@ -309,6 +310,21 @@ Namespace DevExpress.XtraGrid
         Protected Overrides Sub OnVisibleChanged(e As EventArgs)
             MyBase.OnVisibleChanged(e)
             If Visible AndAlso IsHandleCreated AndAlso _refreshQueued Then FullSync()
+        End Sub
+
+        ' A transparent label laid over the grid (a watermark) would hide the rows, which the DataGridView draws; the
+        ' real grid shows its rows through such a label. The label stays hidden and its text is drawn over the rows.
+        Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            Dim lbl = TryCast(e.Control, Label)
+            If lbl Is Nothing OrElse lbl.BackColor.A <> 0 Then Return
+            lbl.Visible = False
+            AddHandler _dgv.Paint, Sub(s, pe)
+                                       If lbl.Parent IsNot Me Then Return
+                                       Using b As New SolidBrush(lbl.ForeColor), sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+                                           pe.Graphics.DrawString(lbl.Text, lbl.Font, b, _dgv.ClientRectangle, sf)
+                                       End Using
+                                   End Sub
         End Sub
 
         Protected Overrides Sub OnContextMenuStripChanged(e As EventArgs)
@@ -632,6 +648,7 @@ Namespace DevExpress.XtraGrid
             AddHandler _dgv.KeyPress, Sub(s, e)
                                           If _view IsNot Nothing Then _view.RaiseKeyPress(e)
                                           If Not e.Handled Then OnKeyPress(e)
+                                          If Not e.Handled AndAlso _typedKeys IsNot Nothing AndAlso Not Char.IsControl(e.KeyChar) Then _typedKeys &= e.KeyChar
                                       End Sub
             ' Raised once the DataGridView has finished its own double-click handling: a handler may close the form.
             AddHandler _dgv.DoubleClick, Sub(s, e)
@@ -961,6 +978,9 @@ Namespace DevExpress.XtraGrid
             Dim item = _view.GetRowCellEdit(If(e.RowIndex < _view.RowCount, e.RowIndex, NewItemRowHandle), c)
             If item IsNot Nothing Then
                 e.Cancel = True
+                ' The key that began the edit (its WM_CHAR begins it again) is kept for the editor opened below.
+                If _typedKeys IsNot Nothing Then Return
+                _typedKeys = ""
                 Dim r = e.RowIndex
                 Dim ci = e.ColumnIndex
                 BeginInvoke(New MethodInvoker(Sub() ShowHostedEditor(r, ci, item)))
@@ -997,6 +1017,8 @@ Namespace DevExpress.XtraGrid
 
         ''' <summary>Opens the column's repository-item editor over the cell.</summary>
         Private Sub ShowHostedEditor(rowIndex As Integer, columnIndex As Integer, item As RepositoryItem)
+            Dim typed = _typedKeys
+            _typedKeys = Nothing
             If _view Is Nothing OrElse IsDisposed Then Return
             CloseHostedEditor(True)
             Dim c = ColOf(columnIndex)
@@ -1035,6 +1057,8 @@ Namespace DevExpress.XtraGrid
             AddHandler ed.Leave, AddressOf Hosted_Leave
             AddHandler ed.EditValueChanged, AddressOf Hosted_EditValueChanged
             ed.Focus()
+            Dim box = TryCast(ed, TextEdit)?.MaskBox
+            If typed <> "" AndAlso box IsNot Nothing AndAlso Not box.ReadOnly Then box.Text = typed : box.SelectionStart = typed.Length
             _view.RaiseShownEditor()
         End Sub
 
@@ -1076,6 +1100,8 @@ Namespace DevExpress.XtraGrid
             _committing = True
             Try
                 If _hosted IsNot Nothing Then
+                    ' Text typed into a date or lookup editor becomes its value first, as on leaving it.
+                    If _hosted.IsModified AndAlso TypeOf _hosted Is TextEdit Then DirectCast(_hosted, TextEdit).CommitText()
                     Dim v = _hosted.EditValue
                     Dim h = _hostedRow
                     Dim c = _hostedCol
