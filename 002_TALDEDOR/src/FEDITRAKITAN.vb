@@ -94,12 +94,12 @@ Public Class FEDITRAKITAN
     End Sub
     Sub data_record1()
         Try
-            ' Stock-out lines are stored with a negative qty. Selecting -qty with the qty < 0
-            ' filter shows them as positive numbers here, and Button1_Click negates qty, total and
-            ' qtyk again when it saves them. Column order must match list_view1 and the SubItems
+            ' Stock-out lines are stored with a negative qty, total and qtyk. Selecting -qty, -total
+            ' and -qtyk with the qty < 0 filter shows them as positive numbers here, and Button1_Click
+            ' negates all three again on save. Column order must match list_view1 and the SubItems
             ' indexes read in Button1_Click: 0 kodebarang, 2 qty, 3 satuan, 4 harga, 5 total, 6
             ' konversi, 7 qtyk, 8 kodelokasi, 9 id.
-            sqlCommand = New MySqlCommand("select kodebarang, namabarang, -qty, satuan, format(harga,0), format(total,0), konversi, qtyk, kodelokasi, id from vwrakitandetail where koderakitan = @koderakitan and qty < 0 order by namabarang", sqlConnection)
+            sqlCommand = New MySqlCommand("select kodebarang, namabarang, -qty, satuan, format(harga,0), format(-total,0), konversi, -qtyk, kodelokasi, id from vwrakitandetail where koderakitan = @koderakitan and qty < 0 order by namabarang", sqlConnection)
             sqlCommand.Parameters.AddWithValue("@koderakitan", txtkodejurnal.Text)
             sqlReader = sqlCommand.ExecuteReader
             sqlAdapter = New MySqlDataAdapter(sqlCommand)
@@ -949,6 +949,12 @@ Public Class FEDITRAKITAN
                 hitungsub2()
                 txtnmbarang2.Focus()
             End If
+        End If
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        If MsgBox("Yakin Ingin Keluar?", MsgBoxStyle.YesNo, "Exit") = vbYes Then
+            Me.Close()
         End If
     End Sub
 End Class

@@ -576,7 +576,10 @@ Partial Public Class Form1
         If String.IsNullOrWhiteSpace(statusText) Then
             statusText = BackgroundWorkerStatusHelper.BuildWorkerDefaultProgressText(AppCloseWorkerProcessName)
         End If
-        ShowAppCloseWait("MENUTUP APLIKASI", statusText)
+        ' Only the text changes, with no DoEvents (ShowCenteredWait has one): the check's result, which
+        ' closes the window, must not run inside it, because under Mono the DoEvents then takes the quit
+        ' message that ends the program once this window has gone.
+        If _appCloseWaitForm IsNot Nothing Then _appCloseWaitForm.SetDescription(statusText)
     End Sub
 
     ''' <summary>

@@ -129,6 +129,28 @@ Public Class MainWindowTests
         Assert.Equal(withFault - 1, FindingsReportedOnClose())
     End Sub
 
+    ' The program as it starts (My.Application on a thread of its own, Form1 its main form) ends once Form1 has
+    ' closed for real, also when the closing check's result comes in while its progress is being shown.
+    <Fact>
+    Public Sub ProgramEndsWhenTheMainWindowClosesWhileTheClosingCheckShowsItsProgress()
+        Ui.Run(AddressOf TestDb.EnsureReady)
+        Dim main As TALDEDOR.Form1 = Nothing
+        Dim program As New Threading.Thread(Sub()
+                                               main = TALDEDOR.My.MyProject.Forms.Form1
+                                               TALDEDOR.My.MyProject.Application.Run(New String() {})
+                                           End Sub) With {.IsBackground = True}
+        program.SetApartmentState(Threading.ApartmentState.STA)
+        program.Start()
+        Assert.True(Threading.SpinWait.SpinUntil(Function() main IsNot Nothing AndAlso main.IsHandleCreated, 30000), "the program did not start")
+        Dim handler = Function(name As String) GetType(TALDEDOR.Form1).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        main.Invoke(New Action(Sub()
+                                   ' The check's result is already queued when its progress is shown.
+                                   main.BeginInvoke(New Action(Sub() handler("AppCloseBackgroundWorker_RunWorkerCompleted").Invoke(main, {Nothing, New ComponentModel.RunWorkerCompletedEventArgs(Nothing, Nothing, False)})))
+                                   handler("AppCloseBackgroundWorker_ProgressChanged").Invoke(main, {Nothing, New ComponentModel.ProgressChangedEventArgs(50, "Memeriksa versi aplikasi...")})
+                               End Sub))
+        Assert.True(program.Join(20000), "the program's message loop went on: " & If(main.IsDisposed, "its main window had closed", "the main window did not close"))
+    End Sub
+
     ' Closes the main window as the user does and returns the number of lines the closing check reported.
     Private Shared Function FindingsReportedOnClose() As Integer
         App.Open()

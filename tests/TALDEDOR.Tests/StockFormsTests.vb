@@ -111,6 +111,40 @@ Public Class StockFormsTests
     End Sub
 
     <Fact>
+    Public Sub AssemblyEditSavedUnchangedKeepsItsSignsAndKeluarClosesIt()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim a As String = NewItem("RA"), b As String = NewItem("RB"), c As String = NewItem("RC")
+        Dim kode As String = "RK" & a
+        ' Saved as SIMPAN writes it: two components (qty, total, qtyk negative), one result, header total 35.000.
+        TestDb.Exec("INSERT INTO trrakitanheader (koderakitan, tanggal, keterangan, subjek, total, kodedivisi, DLT) VALUES (@p0, NOW(), 'UJI', 'UJI', 35000, '000001', '0')", kode)
+        TestDb.Exec("INSERT INTO trrakitandetail (ID, koderakitan, kodebarang, qty, satuan, harga, total, konversi, qtyk, kodelokasi) VALUES " &
+                    "(CONCAT(@p0,'-10'), @p0, @p1, -1, 'DUS', 18000, -18000, 12, -12, 'L0001'), (CONCAT(@p0,'-11'), @p0, @p2, -10, 'PCS', 1700, -17000, 1, -10, 'L0001'), " &
+                    "(CONCAT(@p0,'-20'), @p0, @p3, 1, 'PCS', 35000, 35000, 1, 1, 'L0001')", kode, a, b, c)
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Try
+            Assert.True(Listed(list.GridView1, "KodeRakitan", kode), "assembly not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITRAKITAN)()
+            Ui.Run(Sub() ed.Button1.PerformClick())
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(35000D, CDec(TestDb.Scalar("SELECT total FROM trrakitanheader WHERE koderakitan=@p0", kode)))
+            Assert.Equal("-1.000|-18000.00|-12.000;-10.000|-17000.00|-10.000;1.000|35000.00|1.000",
+                         CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS('|', qty, total, qtyk) ORDER BY kodebarang SEPARATOR ';') FROM trrakitandetail WHERE koderakitan=@p0", kode)))
+
+            ' KELUAR, answered Yes, closes the editor.
+            Assert.True(Listed(list.GridView1, "KodeRakitan", kode), "assembly not listed after the save")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITRAKITAN)()
+            Ui.Run(Sub() ed.Button2.PerformClick())
+            Assert.True(Gone(ed), "KELUAR left the assembly editor open")
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DoStockLineIsTakenUpToWhatIsLeft()
         App.LoginAsOwner()
         Ui.ClearMessages()
