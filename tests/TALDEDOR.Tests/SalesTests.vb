@@ -349,6 +349,7 @@ Public Class SalesTests
         SimpanPenjualan()
         Dim kode = SavedKodeSi()
         For Each qty In {3D, 4D}
+            Assert.True(Ui.WaitUntil(Function() lst.GridView1.LocateByValue("kodesi", kode) >= 0, 30), kode & " not listed")
             Ui.Run(Sub()
                        FocusRow(lst.GridView1, "kodesi", kode)
                        lst.bredit.PerformClick()
