@@ -397,37 +397,11 @@ Public Class CashierAndAccountsTests
         CloseAll()
     End Sub
 
-    ' PIUTANG AWAL (a dialog on the ribbon): a row saved for a customer books D piutang / K modal and nothing
-    ' else, so the opening entry balances.
-    <Fact>
-    Public Sub OpeningReceivableBooksABalancedEntry()
-        Start()
-        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, aktif, DLT) VALUES ('CK8', 'TOKO K8', 'AKTIF', '0')")
-        TestDb.Exec("INSERT INTO mssales (kodesales, namasales, status, dlt) VALUES ('SK8', 'SALES K8', 'AKTIF', '0')")
-        Dim f = ClickToDialog(Of TALDEDOR.FINPUTPIUTANGAWAL)(Sub() App.Main.BRPIUTANGAWAL.PerformClick())
-        Dim kode As String = Nothing
-        Ui.Run(Sub()
-                   Dim v = f.GridView1
-                   v.AddNewRow()
-                   kode = CStr(v.GetRowCellValue(v.FocusedRowHandle, f.colKodePiutang))
-                   v.SetRowCellValue(v.FocusedRowHandle, f.colPelanggan, "CK8")
-                   v.SetRowCellValue(v.FocusedRowHandle, f.colSalesman, "SK8")
-                   v.SetRowCellValue(v.FocusedRowHandle, f.colNominal, 1500000D)
-                   f.LookUpAkunPiutang.EditValue = "110201"
-                   f.LookUpAkunModal.EditValue = "310101"
-                   f.Button1.PerformClick()
-               End Sub)
-        WaitClosed(f)
-        Assert.Equal("110201 1500000.00 0.00;310101 0.00 1500000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, ROUND(SALDOD,2), ROUND(SALDOK,2)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
-    End Sub
-
-    ' TUTUP BUKU HARIAN on the day of an opening receivable (its one line has no item) locks it: no stock moves.
-    <Fact>
-    Public Sub DailyCloseLocksAnOpeningReceivable()
-        Start()
-        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, aktif, DLT) VALUES ('CK10', 'TOKO K10', 'AKTIF', '0')")
-        TestDb.Exec("INSERT INTO mssales (kodesales, namasales, status, dlt) VALUES ('SK10', 'SALES K10', 'AKTIF', '0')")
-        Dim hari = #6/14/2007#
+    ' PIUTANG AWAL (a dialog on the ribbon): one row of the nominal for customer C<k> and salesman S<k>, dated the
+    ' given day, saved on 110201 / 310101; returns its kode.
+    Private Shared Function SaveOpeningReceivable(k As String, nominal As Decimal, hari As Date) As String
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, aktif, DLT) VALUES (@p0, @p1, 'AKTIF', '0')", "C" & k, "TOKO " & k)
+        TestDb.Exec("INSERT INTO mssales (kodesales, namasales, status, dlt) VALUES (@p0, @p1, 'AKTIF', '0')", "S" & k, "SALES " & k)
         Dim f = ClickToDialog(Of TALDEDOR.FINPUTPIUTANGAWAL)(Sub() App.Main.BRPIUTANGAWAL.PerformClick())
         Dim kode As String = Nothing
         Ui.Run(Sub()
@@ -435,14 +409,31 @@ Public Class CashierAndAccountsTests
                    f.DateTimePicker1.Value = hari
                    v.AddNewRow()
                    kode = CStr(v.GetRowCellValue(v.FocusedRowHandle, f.colKodePiutang))
-                   v.SetRowCellValue(v.FocusedRowHandle, f.colPelanggan, "CK10")
-                   v.SetRowCellValue(v.FocusedRowHandle, f.colSalesman, "SK10")
-                   v.SetRowCellValue(v.FocusedRowHandle, f.colNominal, 750000D)
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colPelanggan, "C" & k)
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colSalesman, "S" & k)
+                   v.SetRowCellValue(v.FocusedRowHandle, f.colNominal, nominal)
                    f.LookUpAkunPiutang.EditValue = "110201"
                    f.LookUpAkunModal.EditValue = "310101"
                    f.Button1.PerformClick()
                End Sub)
         WaitClosed(f)
+        Return kode
+    End Function
+
+    ' A row saved for a customer books D piutang / K modal and nothing else, so the opening entry balances.
+    <Fact>
+    Public Sub OpeningReceivableBooksABalancedEntry()
+        Start()
+        Dim kode = SaveOpeningReceivable("K8", 1500000D, Date.Today)
+        Assert.Equal("110201 1500000.00 0.00;310101 0.00 1500000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, ROUND(SALDOD,2), ROUND(SALDOK,2)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
+    End Sub
+
+    ' TUTUP BUKU HARIAN on the day of an opening receivable (its one line has no item) locks it: no stock moves.
+    <Fact>
+    Public Sub DailyCloseLocksAnOpeningReceivable()
+        Start()
+        Dim hari = #6/14/2007#
+        Dim kode = SaveOpeningReceivable("K10", 750000D, hari)
         Dim t = Ui.Get(Function() TALDEDOR.My.MyProject.Forms.TUTUPBUKUHARIAN)
         Ui.Run(Sub()
                    t.Show()

@@ -9,6 +9,17 @@ Public Class GridAndReportTests
         Return Ui.Get(Function() App.Main.MdiChildren.OfType(Of T)().FirstOrDefault())
     End Function
 
+    ' The dialog a ribbon item shows (modal, so the click is queued on the main window).
+    Private Shared Function RibbonDialog(Of T As Form)(item As Func(Of TALDEDOR.Form1, DevExpress.XtraBars.BarItem)) As T
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() item(App.Main).PerformClick())))
+        Dim f As T = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                     Return f IsNot Nothing
+                                 End Function, 30))
+        Return f
+    End Function
+
     <Fact>
     Public Sub CategoryListShowsFiltersAndPreviewsItsRows()
         App.LoginAsOwner()
@@ -363,12 +374,7 @@ Public Class GridAndReportTests
     <Fact>
     Public Sub EnterPostsTheEditorAndMovesToTheNextColumnWhereTheGridAsksForIt()
         App.LoginAsOwner()
-        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
-        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
-        Assert.True(Ui.WaitUntil(Function()
-                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault(Function(x) x.Visible)
-                                     Return f IsNot Nothing
-                                 End Function, 30))
+        Dim f = RibbonDialog(Of TALDEDOR.FINPUTHUTANGAWAL)(Function(m) m.BRHUTANGAWAL)
         Try
             Ui.Run(Sub()
                        f.GridView1.AddNewRow()
@@ -394,12 +400,7 @@ Public Class GridAndReportTests
     <Fact>
     Public Sub EnterPostsTheDateTypedIntoAGridCell()
         App.LoginAsOwner()
-        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
-        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
-        Assert.True(Ui.WaitUntil(Function()
-                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault(Function(x) x.Visible)
-                                     Return f IsNot Nothing
-                                 End Function, 30))
+        Dim f = RibbonDialog(Of TALDEDOR.FINPUTHUTANGAWAL)(Function(m) m.BRHUTANGAWAL)
         Dim h As Integer
         Try
             Ui.Run(Sub()
@@ -426,12 +427,7 @@ Public Class GridAndReportTests
     <Fact>
     Public Sub FirstKeyTypedIntoAGridCellIsKept()
         App.LoginAsOwner()
-        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRPIUTANGAWAL.PerformClick())))
-        Dim f As TALDEDOR.FINPUTPIUTANGAWAL = Nothing
-        Assert.True(Ui.WaitUntil(Function()
-                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTPIUTANGAWAL)().FirstOrDefault(Function(x) x.Visible)
-                                     Return f IsNot Nothing
-                                 End Function, 30))
+        Dim f = RibbonDialog(Of TALDEDOR.FINPUTPIUTANGAWAL)(Function(m) m.BRPIUTANGAWAL)
         Dim type = Sub(c As Control, ch As Char)
                        For Each msg In {&H100, &H102}
                            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(AscW(ch)), IntPtr.Zero)})

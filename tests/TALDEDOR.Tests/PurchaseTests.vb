@@ -348,7 +348,8 @@ Public Class PurchaseTests
     End Sub
 
     ' RETUR PEMBELIAN -> TAMBAH (a modal editor): 3 of the 10 PCS bought go back; the return is saved, its FIFO
-    ' takes them out of the purchase's layer, its journal lowers the payable against stock, and the list prints it.
+    ' takes them out of the purchase's layer, its journal lowers the payable against stock, EDIT shows its line
+    ' under the form's watermark, and the list prints it.
     <Fact>
     Public Sub PurchaseReturnIsSavedWithStockJournalAndPrint()
         Start("P7")
@@ -390,6 +391,11 @@ Public Class PurchaseTests
                    Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
                    Assert.Equal(kode, f.txtkodepo.Text)
                    Assert.Equal(6000D, D(f.txttotalakhir.EditValue))
+                   ' The form's "EDIT" watermark (a transparent label over the line grid) leaves the line in sight.
+                   Dim dgv = f.GridControl1.DisplayGrid
+                   Dim cell = dgv.GetCellDisplayRectangle(dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is f.CLNamaBarang).Index, 0, False)
+                   Dim pt = f.GridControl1.PointToClient(dgv.PointToScreen(New Drawing.Point(cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2)))
+                   Assert.IsAssignableFrom(Of DataGridView)(f.GridControl1.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible))
                    f.SimpleButton4.PerformClick()
                End Sub)
         Ui.Run(Sub()
@@ -598,47 +604,5 @@ Public Class PurchaseTests
                End Sub)
         Assert.True(Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible, 60), String.Join(" | ", Ui.Messages))
         Assert.Equal("210101 0 75000;310101 75000 0", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(SALDOD AS DOUBLE), CAST(SALDOK AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
-    End Sub
-
-    ' EDIT of a saved purchase return lays the form's "EDIT" watermark (a transparent label) over the line grid;
-    ' the return's line stays in sight under it (the grid's rows are what the user meets at the line).
-    <Fact>
-    Public Sub PurchaseReturnLinesShowUnderTheEditWatermark()
-        Start("PW")
-        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, metodeppn, tanggalfaktur, DLT) VALUES ('PIPW', 'SPW', 'KREDIT', 'TANPA PPN', NOW(), '0')")
-        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, PPN, kodelokasi, kodeakunpersediaan) VALUES ('PIPW', 'BPWB', 10, 'PCS', 2000, 20000, 1, 'N', 'L0001', '110301')")
-        TestDb.Exec("CALL sp_fifo_post_pembelian('PIPW', 'U00001')")
-        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPEMBELIAN)(Function(m) m.BRRETURPEMBELIAN)
-        Ui.Run(Sub() lst.BeginInvoke(New Action(Sub() lst.BRTAMBAH.PerformClick())))
-        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.CLLokasi.ColumnEdit IsNot Nothing, 30), "TAMBAH opened no editor")
-        Dim kode As String = Nothing
-        Ui.Run(Sub()
-                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
-                   kode = f.txtkodepo.Text
-                   f.lookupsupplier.EditValue = "SPW"
-                   f.txtnoasli.Text = "PIPW"
-                   f.GridView1.AddNewRow()
-                   f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLNamaBarang, "BPWB")
-                   f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLQty, 3D)
-                   f.GridView1.UpdateCurrentRow()
-                   f.SimpleButton1.PerformClick()
-                   f.Close()
-               End Sub)
-        Assert.True(Ui.WaitUntil(Function() lst.GridView1.LocateByValue("KodePr", kode) >= 0, 30), String.Join(" | ", Ui.Messages))
-        Ui.Run(Sub()
-                   FocusRow(lst.GridView1, "KodePr", kode)
-                   lst.BeginInvoke(New Action(Sub() lst.bredit.PerformClick()))
-               End Sub)
-        Assert.True(Ui.WaitUntil(Function() Rows(TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.GridView1).StartsWith("BPWB,3,"), 30), "EDIT loaded: " & Ui.Get(Function() Rows(TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.GridView1)))
-        Dim atLine As Control = Nothing
-        Ui.Run(Sub()
-                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
-                   Dim dgv = f.GridControl1.DisplayGrid
-                   Dim cell = dgv.GetCellDisplayRectangle(dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is f.CLNamaBarang).Index, 0, False)
-                   Dim pt = f.GridControl1.PointToClient(dgv.PointToScreen(New Drawing.Point(cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2)))
-                   atLine = f.GridControl1.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
-                   f.SimpleButton4.PerformClick()
-               End Sub)
-        Assert.IsAssignableFrom(Of DataGridView)(atLine)
     End Sub
 End Class
