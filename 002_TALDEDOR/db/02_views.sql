@@ -79,7 +79,7 @@ LEFT JOIN mssales s ON s.kodesales = h.kodesales
 WHERE IFNULL(h.DLT,'0') = '0';
 
 -- vwprheader (same text as Koneksi.EnsureViewVwprheader, which replaces it at start)
-CREATE OR REPLACE VIEW vwprheader AS SELECT h.kodepr AS kodepr, h.kodeph AS kodepi, h.nomorfaktur AS nomorfaktur, h.tanggalfaktur AS tanggalfaktur, h.kodesupplier AS kodesupplier, s.namasupplier AS namasupplier, h.biaya AS biaya, h.subtotal AS subtotal, h.pajak AS pajak, h.total AS total, h.tanggaledit AS tanggaledit, h.kodeakuntotal AS kodeakuntotal FROM trprheader h JOIN mssupplier s ON h.kodesupplier = s.kodesupplier WHERE h.DLT = '0';
+CREATE OR REPLACE VIEW vwprheader AS SELECT h.kodepr AS kodepr, h.kodepi AS kodepi, h.nomorfaktur AS nomorfaktur, h.tanggalfaktur AS tanggalfaktur, h.kodesupplier AS kodesupplier, s.namasupplier AS namasupplier, h.biaya AS biaya, h.subtotal AS subtotal, h.pajak AS pajak, h.total AS total, h.tanggaledit AS tanggaledit, h.kodeakuntotal AS kodeakuntotal FROM trprheader h JOIN mssupplier s ON h.kodesupplier = s.kodesupplier WHERE h.DLT = '0';
 
 
 -- vwkonsinyasiheader

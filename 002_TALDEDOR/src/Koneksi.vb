@@ -1359,7 +1359,7 @@ Module Koneksi
         End If
 
         Dim sqlCreate As String = "CREATE OR REPLACE VIEW vwprheader AS " & _
-                                   "SELECT h.kodepr AS kodepr, h.kodeph AS kodepi, h.nomorfaktur AS nomorfaktur, " & _
+                                   "SELECT h.kodepr AS kodepr, h.kodepi AS kodepi, h.nomorfaktur AS nomorfaktur, " & _
                                    "h.tanggalfaktur AS tanggalfaktur, h.kodesupplier AS kodesupplier, " & _
                                    "s.namasupplier AS namasupplier, h.biaya AS biaya, h.subtotal AS subtotal, " & _
                                    "h.pajak AS pajak, h.total AS total, h.tanggaledit AS tanggaledit, " & _

@@ -147,6 +147,7 @@ Public Class PurchaseAndAccountingReportTests
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANRETURPEMBELIAN)(f, "LAPORAN RETUR PEMBELIAN HEADER", dari, sampai)
             Assert.Equal(2000D, Cell(r, "kodepr", "RB" & k, "total"))
+            Assert.Equal({"P1" & k}, Keys(r, "kodepi"))
 
             r = Preview(Of TALDEDOR.FCETAKLAPORANRETURPEMBELIANDETAIL)(f, "LAPORAN RETUR PEMBELIAN DETAIL", dari, sampai)
             Assert.Equal({"RB" & k}, Keys(r, "kodepr"))
