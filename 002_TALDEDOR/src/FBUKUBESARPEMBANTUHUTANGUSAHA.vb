@@ -189,7 +189,7 @@ Public Class FBUKUBESARPEMBANTUHUTANGUSAHA
         Dim purchaseDetailDlt As String = If(hasHutangPihakKetigaDlt, " AND COALESCE(hk.dlt,'0')='0'", "")
 
         Return "SELECT " &
-            "p.kodesupplier,s.namasupplier,p.kodepi AS KodeTransaksi,p.tanggalfaktur AS Tanggal,CONCAT('PEMBELIAN - ',s.namasupplier) AS Keterangan,0 AS D,(COALESCE(v.subtotal,p.subtotal,0)+COALESCE(v.pajak,p.pajak,0)-COALESCE(p.potongan,0)+COALESCE(p.biaya,0)) AS K,p.kodeakuntotal AS KodeAkun " &
+            "p.kodesupplier,s.namasupplier,p.kodepi AS KodeTransaksi,p.tanggalfaktur AS Tanggal,CONCAT('PEMBELIAN - ',s.namasupplier) AS Keterangan,0 AS D,(COALESCE(v.subtotal,p.subtotal,0)+COALESCE(v.pajak,p.pajak,0)-COALESCE(p.biaya,0)) AS K,p.kodeakuntotal AS KodeAkun " &
             "FROM trpiheader p JOIN mssupplier s ON s.kodesupplier=p.kodesupplier LEFT JOIN vwpiheader v ON v.kodepi=p.kodepi WHERE COALESCE(p.dlt,'0')='0' AND TRIM(COALESCE(p.kodeakuntotal,''))=@kodeakun " &
             "UNION ALL " &
             "SELECT h.kodesupplier,s.namasupplier,h.kodehutang,h.tanggal,CONCAT('HUTANG PIHAK KETIGA - ',s.namasupplier),0,COALESCE(h.total,0),COALESCE(NULLIF(h.kodeakunhutang,''),h.kodeakun,'') " &

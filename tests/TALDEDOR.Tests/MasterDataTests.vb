@@ -385,6 +385,25 @@ Public Class MasterDataTests
         Ui.ClearMessages()
         Dim sup As String = Unique("S")
         TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, alamat, telp, aktif, dlt) VALUES (@p0, @p1, '-', '-', 'AKTIF', '0')", sup, "SUPPLIER " & sup)
+        ' Its purchase of 50,000 with Potongan 1,000 and Biaya Lain 300 (PEMBELIAN -> TAMBAH) owes 49,300.
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, HB, HJ, ppn, aktif, DLT, kodeakunpersediaan, kodeakunhpp, kodeakunpenjualan) VALUES (@p0, @p0, 'PCS', 50000, 60000, 'N', 'AKTIF', '0', '110301', '510101', '410101')", sup & "B")
+        TestDb.Exec("INSERT INTO msbarangkonversi (ID, kodebarang, satuan, konversi, hbkonversi, hjkonversi, DLT) VALUES (@p0, @p0, 'PCS', 1, 50000, 60000, '0')", sup & "B")
+        Ui.Run(Sub() App.Main.BRPEMBELIAN.PerformClick())
+        Dim beli = Find(Of TALDEDOR.FLISTPEMBELIAN)()
+        Ui.Run(Sub()
+                   beli.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   f.lookupsupplier.EditValue = sup
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(0, f.CLNamaBarang, sup & "B")
+                   f.GridView1.UpdateCurrentRow()
+                   f.txtpotongan.EditValue = 1000D
+                   f.txtbiayalain.EditValue = 300D
+                   f.SimpleButton1.PerformClick()
+                   f.Dispose()
+               End Sub)
+        CloseForm(beli)
+        Assert.Contains("Data pembelian tersimpan.", Ui.Messages)
 
         Ui.Run(Sub() App.Main.BRPELANGGAN.PerformClick())
         Dim pel = Find(Of TALDEDOR.FLISTPELANGGAN)()
@@ -414,6 +433,9 @@ Public Class MasterDataTests
             Threading.Thread.Sleep(2000)
             Assert.True(Ui.Get(Function() Enumerable.Range(0, hutang.viewSupplier.RowCount).All(Function(h) CStr(hutang.viewSupplier.GetRowCellValue(h, "kodesupplier")) = sup)))
             Assert.True(Ui.Get(Function() Enumerable.Range(0, piutang.viewPelanggan.RowCount).All(Function(h) CStr(piutang.viewPelanggan.GetRowCellValue(h, "kodepelanggan")) = "P00001")))
+            ' The purchase is credited at its payable and agrees with the GL.
+            Ui.WaitUntil(Function() hutang.viewSupplier.RowCount > 0)
+            Assert.Equal("49300.00 Sesuai", Ui.Get(Function() String.Join(";", Enumerable.Range(0, hutang.viewSupplier.RowCount).Select(Function(h) CDec(hutang.viewSupplier.GetRowCellValue(h, "NilaiHutangSupplier")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CStr(hutang.viewSupplier.GetRowCellValue(h, "StatusPemeriksaan"))))))
         Finally
             CloseForm(piutang)
             CloseForm(hutang)
