@@ -234,6 +234,35 @@ Public Class EditorsAndBarsTests
         End Try
     End Sub
 
+    ' Job: LAPORAN PEMBELIAN — with SUPPLIER ticked, its lookup shows the drop-down button at its right edge,
+    ' and a click on that button drops the supplier list down.
+    <Fact>
+    Public Sub FilterLookupShowsItsDropDownButtonAndOpensOnAClickOfIt()
+        App.LoginAsOwner()
+        Ui.Run(Sub() App.Main.BRLPRPEMBELIAN.PerformClick())
+        Dim f = Ui.Get(Function() OpenOf(Of TALDEDOR.FFILTERLAPORANPEMBELIAN)())
+        Try
+            Ui.Run(Sub()
+                       f.CHSUPPLIER.Checked = True
+                       Dim pt As New Point(f.LOOKUPSUPPLIER.Width - 8, f.LOOKUPSUPPLIER.Height \ 2)
+                       Dim hit As Control = f.LOOKUPSUPPLIER
+                       While hit.GetChildAtPoint(pt) IsNot Nothing
+                           hit = hit.GetChildAtPoint(pt)
+                           pt.Offset(-hit.Left, -hit.Top)
+                       End While
+                       Using bmp As New Bitmap(hit.Width, hit.Height)
+                           hit.DrawToBitmap(bmp, New Rectangle(Point.Empty, hit.Size))
+                           Assert.True(Enumerable.Range(0, bmp.Width * bmp.Height).Any(Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).GetBrightness() < 0.5F),
+                                       "nothing drawn at the lookup's right edge")
+                       End Using
+                       ClickOn(hit)
+                   End Sub)
+            Assert.True(Ui.Get(Function() f.LOOKUPSUPPLIER.IsPopupOpen), "the click on the button did not drop the list down")
+        Finally
+            Ui.Run(Sub() f.Close())
+        End Try
+    End Sub
+
     ' HAK AKSES on a 1366x768 screen: its layout (designed taller than the screen) fits the maximized form, so the
     ' user lookup, SIMPAN and KELUAR lie inside it; KELUAR asks and closes the form.
     <Fact>

@@ -328,7 +328,7 @@ Namespace DevExpress.XtraEditors
             For Each eb In p.GetShownButtons()
                 If Not eb.Visible Then Continue For
                 Dim b As New Button() With {.Text = eb.GetDisplayCaption(), .Tag = eb, .Enabled = eb.Enabled, .TabStop = False,
-                    .Width = If(eb.Width > 0, eb.Width, 20), .Height = 18, .Margin = Padding.Empty, .FlatStyle = FlatStyle.Flat,
+                    .Width = If(eb.Width > 0, eb.Width, 20), .Height = 20, .Margin = Padding.Empty, .FlatStyle = FlatStyle.Flat,
                     .Font = New Font(SystemFonts.DefaultFont.FontFamily, 7.0!)}
                 b.FlatAppearance.BorderSize = 0
                 If eb.ImageOptions IsNot Nothing AndAlso eb.ImageOptions.Image IsNot Nothing Then b.Image = eb.ImageOptions.Image : b.Text = ""
