@@ -192,6 +192,35 @@ Public Class PurchaseAndAccountingReportTests
         End Try
     End Sub
 
+    ' Job: LAPORAN PEMBELIAN — the SUPPLIER lookup's drop-down, open, closes when the user clicks a ribbon page, and
+    ' that click still opens the page.
+    <Fact>
+    Public Sub AClickOnTheRibbonClosesTheSupplierDropDown()
+        Dim f = OpenFilter(Of TALDEDOR.FFILTERLAPORANPEMBELIAN)("LAPORAN PEMBELIAN")
+        Dim tabs = Ui.Get(Function() App.Main.ribbonControl.Controls.OfType(Of TabControl)().Single())
+        Try
+            Ui.Run(Sub()
+                       f.CHSUPPLIER.Checked = True
+                       f.LOOKUPSUPPLIER.Focus()
+                       f.LOOKUPSUPPLIER.ShowPopup()
+                   End Sub)
+            Assert.True(Ui.Get(Function() f.LOOKUPSUPPLIER.IsPopupOpen))
+            ' Press and release of the left button on the PEMBELIAN tab, posted to the message loop the way Mono's X11 driver queues a click.
+            Ui.Run(Sub()
+                       Dim r = tabs.GetTabRect(tabs.TabPages.IndexOf(tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "PEMBELIAN")))
+                       Dim xy = New IntPtr((r.Y + r.Height \ 2) << 16 Or (r.X + r.Width \ 2))
+                       Dim msg = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+                       Dim post = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.Static Or BindingFlags.NonPublic, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+                       post.Invoke(Nothing, {tabs.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), xy})
+                       post.Invoke(Nothing, {tabs.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, xy})
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() Not f.LOOKUPSUPPLIER.IsPopupOpen, 10), "the drop-down stays open")
+            Assert.Equal("PEMBELIAN", Ui.Get(Function() tabs.SelectedTab.Text))
+        Finally
+            CloseAll(f)
+        End Try
+    End Sub
+
     ' Job: payables reports — per supplier the payables as of the end date, the open invoices, the payments
     ' of the period, today's ageing buckets, and the period's opening/purchases/returns/payments/closing.
     <Fact>

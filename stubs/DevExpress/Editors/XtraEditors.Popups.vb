@@ -9,6 +9,7 @@ Namespace DevExpress.XtraEditors
     ''' <summary>The borderless window a popup editor drops down.</summary>
     Friend Class PopupWindow
         Inherits Form
+        Implements IMessageFilter
 
         Private ReadOnly _owner As PopupBaseEdit
         Private ReadOnly _activate As Boolean
@@ -24,6 +25,7 @@ Namespace DevExpress.XtraEditors
             BackColor = SystemColors.ControlDark
             content.Dock = DockStyle.Fill
             Controls.Add(content)
+            Application.AddMessageFilter(Me)
         End Sub
 
         Protected Overrides ReadOnly Property ShowWithoutActivation As Boolean
@@ -43,6 +45,20 @@ Namespace DevExpress.XtraEditors
                 e.Handled = True
                 _owner.ClosePopup(PopupCloseMode.Cancel)
             End If
+        End Sub
+
+        ''' <summary>A mouse press outside the drop-down and its editor closes it (CloseOnOuterMouseClick); the press still goes on to what was clicked.</summary>
+        Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            If (m.Msg = &H201 OrElse m.Msg = &H204 OrElse m.Msg = &HA1) AndAlso _owner.Properties.CloseOnOuterMouseClick Then
+                Dim c = Control.FromChildHandle(m.HWnd)
+                If c IsNot Nothing AndAlso c.TopLevelControl IsNot Me AndAlso c IsNot _owner AndAlso Not _owner.Contains(c) Then _owner.ClosePopup(PopupCloseMode.Cancel)
+            End If
+            Return False
+        End Function
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            Application.RemoveMessageFilter(Me)
+            MyBase.Dispose(disposing)
         End Sub
     End Class
 
