@@ -240,7 +240,7 @@ Namespace DevExpress.XtraEditors.Controls
         Default Public Overloads ReadOnly Property Item(fieldName As String) As LookUpColumnInfo
             Get
                 For Each c In Me
-                    If String.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase) Then Return c
+                    If String.Equals(c.FieldName, fieldName, StringComparison.Ordinal) Then Return c
                 Next
                 Return Nothing
             End Get
