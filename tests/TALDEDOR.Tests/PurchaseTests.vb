@@ -237,6 +237,20 @@ Public Class PurchaseTests
         Assert.Equal(2, Ui.Messages.Where(Function(m) m.StartsWith("Yakin Hapus SAMPO P4")).Count())
     End Sub
 
+    ' Job: PEMBELIAN -> TAMBAH — the item cell's drop-down shows each item's code and name beside its unit, price,
+    ' PPN and stock (PilihBarang hides KodeBarang/NamaBarang and captions kodebarang/namabarang).
+    <Fact>
+    Public Sub ItemLookupShowsCodeAndName()
+        Start("PE")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN)
+        Ui.Run(Sub()
+                   lst.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembelianEdit
+                   Dim item = DirectCast(f.CLNamaBarang.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
+                   Assert.Equal("Kode Barang,Nama Barang,Satuan,Harga,PPN,Qty", String.Join(",", item.Columns.Where(Function(c) c.Visible).Select(Function(c) c.Caption)))
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub OpnameIsSavedAndItsDifferencePosted()
         Start("P5")
