@@ -8,11 +8,16 @@ Module Program
 
     <STAThread>
     Sub Main(args As String())
+        Dim appDir As String = ""
+        Dim appExe As String = ""
+        Dim backupDir As String = ""
+        Dim appStopped As Boolean = False
+        Dim installing As Boolean = False
         Try
             Dim argMap As Dictionary(Of String, String) = ParseArgs(args)
             Dim pid As Integer = GetIntArg(argMap, "--pid")
-            Dim appDir As String = GetArg(argMap, "--app-dir")
-            Dim appExe As String = GetArg(argMap, "--app-exe")
+            appDir = GetArg(argMap, "--app-dir")
+            appExe = GetArg(argMap, "--app-exe")
             Dim zipUrl As String = GetArg(argMap, "--zip-url")
             Dim sha256Url As String = GetArg(argMap, "--sha256-url")
 
@@ -25,6 +30,7 @@ Module Program
                 Console.WriteLine("Aplikasi utama masih berjalan. Update dibatalkan.")
                 Return
             End If
+            appStopped = True
 
             Dim tempRoot As String = Path.Combine(Path.GetTempPath(), "TALDEDOR_UPDATER")
             Dim downloadZip As String = Path.Combine(tempRoot, "package.zip")
@@ -53,12 +59,31 @@ Module Program
             ZipFile.ExtractToDirectory(downloadZip, extractDir)
 
             Console.WriteLine("Pasang update...")
+            backupDir = Path.Combine(tempRoot, "backup")
+            CopyDirectory(appDir, backupDir)
+            installing = True
             CopyDirectory(extractDir, appDir)
+            installing = False
 
             Console.WriteLine("Menjalankan aplikasi...")
             Process.Start(New ProcessStartInfo(appExe) With {.WorkingDirectory = appDir})
         Catch ex As Exception
             Console.WriteLine("Update gagal: " & ex.Message)
+            Environment.ExitCode = 1
+            Try
+                If installing Then
+                    CopyDirectory(backupDir, appDir)
+                End If
+            Catch restoreEx As Exception
+                Console.WriteLine("Pemulihan gagal: " & restoreEx.Message)
+            End Try
+            Try
+                If appStopped AndAlso Not String.IsNullOrWhiteSpace(appExe) Then
+                    Process.Start(New ProcessStartInfo(appExe) With {.WorkingDirectory = appDir})
+                End If
+            Catch startEx As Exception
+                Console.WriteLine("Menjalankan aplikasi gagal: " & startEx.Message)
+            End Try
         End Try
     End Sub
 
@@ -101,10 +126,11 @@ Module Program
             Dim sw As Stopwatch = Stopwatch.StartNew()
             While sw.Elapsed < timeout
                 Try
-                    Dim proc As Process = Process.GetProcessById(pid)
-                    If proc.HasExited Then
-                        Return True
-                    End If
+                    Using proc As Process = Process.GetProcessById(pid)
+                        If proc.HasExited Then
+                            Return True
+                        End If
+                    End Using
                 Catch
                     Return True
                 End Try
