@@ -98,8 +98,9 @@ Public Module AccessControlHelper
     Public Sub RefreshOpenFormDataRecord(targetFormType As Type)
         If targetFormType Is Nothing Then Exit Sub
 
-        Try
-            For Each openForm As Form In Application.OpenForms
+        Dim openForms As New List(Of Form)(Application.OpenForms.OfType(Of Form)())
+        For Each openForm As Form In openForms
+            Try
                 If openForm Is Nothing OrElse openForm.IsDisposed Then Continue For
                 If Not targetFormType.IsAssignableFrom(openForm.GetType()) Then Continue For
 
@@ -120,9 +121,10 @@ Public Module AccessControlHelper
                     Next
                     methodInfo.Invoke(openForm, args)
                 End If
-            Next
-        Catch
-        End Try
+            Catch ex As Exception
+                PopupHelper.Show(If(ex.InnerException, ex).Message)
+            End Try
+        Next
     End Sub
 
 End Module
