@@ -1126,7 +1126,7 @@ Partial Class BUKTIPEMBELIAN
         'dpp
         '
         Me.dpp.DataMember = "vwpembeliandetail"
-        Me.dpp.Expression = "[dpp]"
+        Me.dpp.Expression = "[total] - [pajak]"
         Me.dpp.Name = "dpp"
         '
         'XrLabel40
