@@ -7,8 +7,9 @@ Public Class FBARCODEBYPEMBELIAN
         Try
             bukadb()
             ds = New DataSet
-            tabel = "select kodepi, tanggalfaktur, namasupplier, format(total,0) as total from vwpiheader where month(tanggalfaktur) = '" + Format(Now, "MM") + "'"
+            tabel = "select kodepi, tanggalfaktur, namasupplier, format(total,0) as total from vwpiheader where month(tanggalfaktur) = '" + Format(Now, "MM") + "' and year(tanggalfaktur) = @tahun"
             Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(tabel, sqlConnection)
+                da.SelectCommand.Parameters.AddWithValue("@tahun", Now.Year)
                 da.Fill(dt)
             End Using
             With LookUpEdit1
@@ -41,7 +42,7 @@ Public Class FBARCODEBYPEMBELIAN
         Dim dt As DataTable
         Try
             bukadb()
-            da = New MySql.Data.MySqlClient.MySqlDataAdapter("select kodebarang, barcode, namabarang, hj, qty from vwlistbarcodesesuaipembelian where left(barcode, 1) = 'B' and month(tanggalfaktur) = month(current_date())", konek)
+            da = New MySql.Data.MySqlClient.MySqlDataAdapter("select kodebarang, barcode, namabarang, hj, qty from vwlistbarcodesesuaipembelian where left(barcode, 1) = 'B' and month(tanggalfaktur) = month(current_date()) and year(tanggalfaktur) = year(current_date())", konek)
             dt = New DataTable
             da.Fill(dt)
             GridControl1.DataSource = dt
