@@ -50,6 +50,7 @@ Public Class FBUKUBESAR
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then
@@ -182,9 +183,9 @@ Public Class FBUKUBESAR
                 "FROM (" & vbCrLf &
                 "    SELECT *," & vbCrLf &
                 "           COALESCE(" & vbCrLf &
+                "               STR_TO_DATE(tanggal, '%d-%m-%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%Y-%m-%d')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%Y-%m-%d %H:%i:%s')," & vbCrLf &
-                "               STR_TO_DATE(tanggal, '%d-%m-%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%d/%m/%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%m-%d-%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%m/%d/%Y')" & vbCrLf &
@@ -207,9 +208,9 @@ Public Class FBUKUBESAR
                 "FROM (" & vbCrLf &
                 "    SELECT *," & vbCrLf &
                 "           COALESCE(" & vbCrLf &
+                "               STR_TO_DATE(tanggal, '%d-%m-%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%Y-%m-%d')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%Y-%m-%d %H:%i:%s')," & vbCrLf &
-                "               STR_TO_DATE(tanggal, '%d-%m-%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%d/%m/%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%m-%d-%Y')," & vbCrLf &
                 "               STR_TO_DATE(tanggal, '%m/%d/%Y')" & vbCrLf &
@@ -355,7 +356,7 @@ Public Class FBUKUBESAR
                     sqlCommand = New MySqlCommand("insert into trbukubesar(kodeakun, namaakun, kodetransaksi, tanggaltransaksi, keterangan, objek, d, k, saldo, divisi, daritanggal, sampaitanggal) values(@kodeakun, @namaakun, @kodetransaksi, @tanggaltransaksi, @keterangan, @objek, @d, @k, @saldo, @divisi, @daritanggal, @sampaitanggal)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpEdit1.GetColumnValue("kodeakun").ToString)
                     sqlCommand.Parameters.AddWithValue("@namaakun", LookUpEdit1.GetColumnValue("namaakun").ToString)
-                    sqlCommand.Parameters.AddWithValue("@kodetransaksi", Convert.ToString(GridView1.GetRowCellValue(i, "kodeph")))
+                    sqlCommand.Parameters.AddWithValue("@kodetransaksi", Convert.ToString(GridView1.GetRowCellValue(i, "KodeTransaksi")))
                     sqlCommand.Parameters.AddWithValue("@tanggaltransaksi", Convert.ToDateTime(GridView1.GetRowCellValue(i, "tanggal")).ToString("yyyy-MM-dd HH:mm:ss.fff"))
                     sqlCommand.Parameters.AddWithValue("@keterangan", Convert.ToString(GridView1.GetRowCellValue(i, "keterangan")))
                     sqlCommand.Parameters.AddWithValue("@objek", Convert.ToString(GridView1.GetRowCellValue(i, "objek")))
@@ -509,6 +510,8 @@ Public Class FBUKUBESAR
 
         ' Tampilkan preview
         link.ShowPreviewDialog()
+        link.Dispose()
+        ps.Dispose()
     End Sub
     Private Sub link_CreateMarginalFooterArea(ByVal sender As Object, ByVal e As DevExpress.XtraPrinting.CreateAreaEventArgs)
         ' The footer is split into two halves, with the print time on the left and the page number
