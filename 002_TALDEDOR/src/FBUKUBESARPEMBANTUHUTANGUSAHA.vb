@@ -212,7 +212,7 @@ Public Class FBUKUBESARPEMBANTUHUTANGUSAHA
     ''' and callers apply the cutoff to it.
     ''' </summary>
     Private Function BuildRawGroupedSql(ByVal hasHutangPihakKetigaDlt As Boolean) As String
-        Return "SELECT kodesupplier,MAX(namasupplier) AS namasupplier,KodeTransaksi,MAX(Tanggal) AS Tanggal,MAX(Keterangan) AS Keterangan,KodeAkun,SUM(COALESCE(K,0)-COALESCE(D,0)) AS NilaiHutangSupplier FROM (" & BuildRawTransactionsSql(hasHutangPihakKetigaDlt) & ") raw GROUP BY kodesupplier,KodeTransaksi,KodeAkun"
+        Return "SELECT kodesupplier,MAX(namasupplier) AS namasupplier,KodeTransaksi,MAX(Tanggal) AS Tanggal,MAX(Keterangan) AS Keterangan,TRIM(KodeAkun) AS KodeAkun,SUM(COALESCE(K,0)-COALESCE(D,0)) AS NilaiHutangSupplier FROM (" & BuildRawTransactionsSql(hasHutangPihakKetigaDlt) & ") raw GROUP BY kodesupplier,KodeTransaksi,TRIM(KodeAkun)"
     End Function
 
     ''' <summary>
