@@ -16,6 +16,7 @@ Public Class FBUKUBESARPEMBANTUPERSEDIAAN
     Private dokumenLoaded As Boolean
     Private jurnalLoaded As Boolean
     Private layerLoaded As Boolean
+    Private discardRunningLoad As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -76,7 +77,7 @@ Public Class FBUKUBESARPEMBANTUPERSEDIAAN
                 "FROM msakun a " &
                 "INNER JOIN msbarang b ON TRIM(b.kodeakunpersediaan)=TRIM(a.kodeakun) " &
                 "WHERE COALESCE(a.dlt,'0')='0' " &
-                "ORDER BY a.kodeakun"
+                "ORDER BY KodeAkun"
             Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(sql, conn)
                 da.Fill(dt)
             End Using
@@ -435,6 +436,13 @@ Public Class FBUKUBESARPEMBANTUPERSEDIAAN
         ' is usable again afterwards.
         WaitFormHelper.CloseCenteredWait(waitForm)
         SetLoadingState(False)
+        ' A load that was running when the account or date changed is not shown; the load queued
+        ' by the refresh runs instead.
+        If discardRunningLoad Then
+            discardRunningLoad = False
+            If pendingLoadMode <> "" Then StartLoad(pendingLoadMode)
+            Return
+        End If
         If e.Error IsNot Nothing Then
             DevExpress.XtraEditors.XtraMessageBox.Show(e.Error.Message,
                                                        "Buku Besar Pembantu Persediaan",
@@ -464,9 +472,11 @@ Public Class FBUKUBESARPEMBANTUPERSEDIAAN
         End Select
 
         ' Runs the load that was requested while the worker was busy, after the controls are
-        ' enabled again.
+        ' enabled again. Otherwise loads the visible tab if a refresh cleared it.
         If pendingLoadMode <> "" Then
             StartLoad(pendingLoadMode)
+        Else
+            tabControl_SelectedPageChanged(tabControl, Nothing)
         End If
     End Sub
 
@@ -547,7 +557,7 @@ Public Class FBUKUBESARPEMBANTUPERSEDIAAN
 
     ''' <summary>
     ''' Clears the other tabs so they reload for the current account and date the next time they are
-    ''' selected.
+    ''' selected, or after the item summary when one of them is visible.
     ''' </summary>
     Private Sub RefreshReconciliation()
         dokumenLoaded = False
@@ -556,11 +566,12 @@ Public Class FBUKUBESARPEMBANTUPERSEDIAAN
         gridDokumen.DataSource = Nothing
         gridJurnal.DataSource = Nothing
         gridLayer.DataSource = Nothing
+        discardRunningLoad = loadWorker.IsBusy
         StartLoad("BARANG")
     End Sub
 
     ''' <summary>
-    ''' The document, journal and layer tabs load on first selection only. Each flag is reset by
+    ''' The document, journal and layer tabs load on first selection, or after a refresh while visible. Each flag is reset by
     ''' RefreshReconciliation.
     ''' </summary>
     Private Sub tabControl_SelectedPageChanged(sender As Object,
