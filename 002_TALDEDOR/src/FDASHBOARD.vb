@@ -7,8 +7,13 @@ Imports DevExpress.XtraEditors
 
 Public Class FDASHBOARD
     Private ReadOnly fmtId As New Globalization.CultureInfo("id-ID")
-    Private ReadOnly today As String = Date.Now.ToString("yyyy-MM-dd")
+    Private ReadOnly Property today As String
+        Get
+            Return Date.Now.ToString("yyyy-MM-dd")
+        End Get
+    End Property
     Private _dashboardBody As TableLayoutPanel
+    Private _loadingSetting As Boolean
 
     ''' <summary>
     ''' The cards and groups are moved into their final containers before styling, and the captions
@@ -161,7 +166,7 @@ Public Class FDASHBOARD
             titleLabel.AutoSize = False
             titleLabel.Location = New Point(pad, 12)
             titleLabel.Size = New Size(Math.Max(60, cardWidth - (pad * 2) - iconSize - 14), titleHeight)
-            titleLabel.Font = New Font("Segoe UI Semibold", 8.75, FontStyle.Bold)
+            SetCardFont(titleLabel, New Font("Segoe UI Semibold", 8.75, FontStyle.Bold))
             titleLabel.TextAlign = ContentAlignment.MiddleLeft
             titleLabel.Visible = True
             titleLabel.BringToFront()
@@ -172,7 +177,7 @@ Public Class FDASHBOARD
 
         If iconLabel IsNot Nothing Then
             iconLabel.Text = GetSummaryIconText(title)
-            iconLabel.Font = New Font("Segoe UI Emoji", 13, FontStyle.Regular)
+            SetCardFont(iconLabel, New Font("Segoe UI Emoji", 13, FontStyle.Regular))
             iconLabel.AutoSize = False
             iconLabel.Location = New Point(cardWidth - pad - iconSize, 12)
             iconLabel.Size = New Size(iconSize, iconSize)
@@ -189,7 +194,7 @@ Public Class FDASHBOARD
             ' Longer amounts get smaller fonts: "Rp 1.234.567,-" has 14 characters and gets 13 pt;
             ' 18 or more get 12 pt. The size comes from the text present when this runs.
             Dim valueFontSize As Single = If(valueLabel.Text.Length >= 18, 12, If(valueLabel.Text.Length >= 14, 13, 14))
-            valueLabel.Font = New Font("Segoe UI", valueFontSize, FontStyle.Bold)
+            SetCardFont(valueLabel, New Font("Segoe UI", valueFontSize, FontStyle.Bold))
             valueLabel.Location = New Point(pad, topY)
             valueLabel.Size = New Size(cardWidth - (pad * 2), availableGap)
             valueLabel.TextAlign = ContentAlignment.MiddleRight
@@ -199,13 +204,24 @@ Public Class FDASHBOARD
 
         If subtitleLabel IsNot Nothing Then
             subtitleLabel.AutoSize = False
-            subtitleLabel.Font = New Font("Segoe UI", 8.5, FontStyle.Regular)
+            SetCardFont(subtitleLabel, New Font("Segoe UI", 8.5, FontStyle.Regular))
             subtitleLabel.Location = New Point(pad, subtitleY)
             subtitleLabel.Size = New Size(cardWidth - (pad * 2), 22)
             subtitleLabel.TextAlign = ContentAlignment.MiddleLeft
             subtitleLabel.BringToFront()
         End If
     End Sub
+
+    ''' <summary>
+    ''' The layout runs on every resize and refresh, so the font it replaces is disposed (each card
+    ''' label has its own; a font inherited from the card is left alone).
+    ''' </summary>
+    Private Shared Sub SetCardFont(lbl As Label, font As Font)
+        Dim old As Font = lbl.Font
+        lbl.Font = font
+        If old IsNot lbl.Parent.Font Then old.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Keep these texts in step with the list in GetCardTitle, otherwise a subtitle could be taken
     ''' for a card title.
@@ -381,6 +397,7 @@ Public Class FDASHBOARD
         Dim targetLabel = TryCast(controls(0), Label)
         If targetLabel IsNot Nothing Then
             targetLabel.Text = valueText
+            LayoutSummaryCard(TryCast(targetLabel.Parent, Panel))
         End If
     End Sub
 
@@ -436,7 +453,8 @@ Public Class FDASHBOARD
                     End While
                 End Using
             End Using
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             TutupDB()
         End Try
@@ -548,7 +566,7 @@ Public Class FDASHBOARD
     End Function
 
     ''' <summary>
-    ''' Returns 0 when the result is null or unparsable and on any error, which is not reported. The
+    ''' Returns 0 when the result is null or unparsable and on any error, which is shown in a message box. The
     ''' connection is opened and closed on every call.
     ''' </summary>
     Private Function GetSumDecimal(sql As String, ParamArray prms As MySqlParameter()) As Decimal
@@ -566,7 +584,8 @@ Public Class FDASHBOARD
                     Decimal.TryParse(obj.ToString(), val)
                 End If
             End Using
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             TutupDB()
         End Try
@@ -779,10 +798,11 @@ Public Class FDASHBOARD
 
     ''' <summary>
     ''' Only a first line equal to TRUE, trimmed and in any case, turns auto refresh on; a missing
-    ''' or unreadable file leaves it off. Setting Checked to True raises CheckedChanged, which saves
-    ''' the setting again.
+    ''' or unreadable file leaves it off. Setting Checked here raises CheckedChanged, which neither
+    ''' saves the setting nor shows a popup while loading.
     ''' </summary>
     Private Sub bacanote()
+        _loadingSetting = True
         Try
             sr = File.OpenText(myPath & "Dashboard.ini")
             Dim val As String = "FALSE"
@@ -793,6 +813,8 @@ Public Class FDASHBOARD
             CheckBox1.Checked = (val = "TRUE")
         Catch
             CheckBox1.Checked = False
+        Finally
+            _loadingSetting = False
         End Try
     End Sub
 
@@ -807,6 +829,7 @@ Public Class FDASHBOARD
     End Function
 
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
+        If _loadingSetting Then Return
         If savedashboard(If(CheckBox1.Checked, "TRUE", "FALSE")) Then
             If Not IsOwnerUser() Then
                 PopupHelper.Show("Auto Refresh telah disimpan..!!", "Sukses", MessageBoxButtons.OK, MessageBoxIcon.Information)
