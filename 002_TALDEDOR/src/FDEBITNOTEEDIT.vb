@@ -32,13 +32,14 @@ Public Class FDEBITNOTEEDIT
         ' Stored before Show so the Load handler, which runs on first show, opens this draft
         ' instead of generating a new number.
         pendingDebitNoteCode = NormalizeText(kodeDebitNote)
+        Dim alreadyLoaded = detailTable IsNot Nothing
         If Not Visible Then
             Show()
         End If
         Focus()
-        ' Once the detail table exists the draft is loaded directly, which covers a form that is
-        ' already open.
-        If detailTable IsNot Nothing AndAlso pendingDebitNoteCode <> "" Then
+        ' When the detail table existed before Show the Load handler has already run, so the draft
+        ' is loaded directly, which covers a form that is already open.
+        If alreadyLoaded AndAlso detailTable IsNot Nothing AndAlso pendingDebitNoteCode <> "" Then
             LoadDebitNoteDraft(pendingDebitNoteCode)
         End If
     End Sub
@@ -720,9 +721,9 @@ Public Class FDEBITNOTEEDIT
     End Sub
 
     Private Sub GridView1_CellValueChanged(sender As Object, e As CellValueChangedEventArgs) Handles GridView1.CellValueChanged
-        ' Skips writes made by the code itself, bulk loads, and rows with negative handles such as
-        ' the new-item row.
-        If internalChange OrElse loadingData OrElse e.RowHandle < 0 Then Exit Sub
+        ' Skips writes made by the code itself, bulk loads, and invalid row handles. The new-item
+        ' row is handled like any other row.
+        If internalChange OrElse loadingData OrElse e.RowHandle = DevExpress.XtraGrid.GridControl.InvalidRowHandle Then Exit Sub
         Dim row = GridView1.GetDataRow(e.RowHandle)
         If row Is Nothing Then Exit Sub
 
@@ -968,6 +969,8 @@ Public Class FDEBITNOTEEDIT
 
     Private Sub SavePreviewDraft()
         bukaDB()
+        ' A debit note not yet stored takes the next free number at save time.
+        If pendingDebitNoteCode = "" Then GenerateDebitNoteCode()
         Using tx = sqlConnection.BeginTransaction()
             Try
                 Dim existingStatus As Object
@@ -1012,7 +1015,12 @@ Public Class FDEBITNOTEEDIT
                     cmd.Parameters.AddWithValue("@ppndelta", ToDec(txtDampakPpn.EditValue))
                     cmd.Parameters.AddWithValue("@hutang", ToDec(txtDampakHutang.EditValue))
                     cmd.Parameters.AddWithValue("@user", NormalizeText(Form1.KODE.Caption))
-                    cmd.ExecuteNonQuery()
+                    Dim affected = cmd.ExecuteNonQuery()
+                    ' A new debit note must insert its own header row, so a number already stored
+                    ' by another save is rejected and that draft stays as it is.
+                    If pendingDebitNoteCode = "" AndAlso (existing OrElse affected <> 1) Then
+                        Throw New InvalidOperationException("Nomor debit note sudah dipakai. Silakan simpan ulang.")
+                    End If
                 End Using
 
                 ' Detail lines are replaced wholesale and renumbered from 1 in grid order, so rows
@@ -1042,6 +1050,7 @@ Public Class FDEBITNOTEEDIT
                 Next
 
                 tx.Commit()
+                pendingDebitNoteCode = txtKodeDebitNote.Text
             Catch
                 ' Any failure rolls back the header, detail and history writes together. The
                 ' exception is rethrown so the caller can report it.
