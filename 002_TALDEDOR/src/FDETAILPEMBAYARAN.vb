@@ -84,10 +84,10 @@ Public Class FDETAILPEMBAYARAN
         Read_only()
     End Sub
     Private Sub FDETAILPEMBAYARAN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' The month caption comes from the current culture's short month name, so it only hits a
-        ' bulan() case when that name matches the list. Each assignment also raises its
+        ' The month caption is the invariant-culture short month name, which matches the
+        ' bulan() cases. Each assignment also raises its
         ' EditValueChanged handler, so data_record may run before the explicit call below.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         GridControl1.ContextMenuStrip = ContextMenuStrip1
