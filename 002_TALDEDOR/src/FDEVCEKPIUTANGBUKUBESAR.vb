@@ -21,6 +21,7 @@ Public Class FDEVCEKPIUTANGBUKUBESAR
     ''' into one extra run.
     ''' </summary>
     Private reloadRequested As Boolean = False
+    Private boldRowFont As Font
 
     Public Property CurrentAktifFilter As String = "AKTIF"
     Public Property SelectedKodePelanggan As String = ""
@@ -310,6 +311,7 @@ Public Class FDEVCEKPIUTANGBUKUBESAR
     Private Sub CompareWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         ' The wait form is closed on every path, including errors, before any message or binding.
         CloseCompareWait()
+        If IsDisposed OrElse Disposing Then Exit Sub
         If e.Error IsNot Nothing Then
             MsgBox(e.Error.Message, MsgBoxStyle.OkOnly, Nothing)
         Else
@@ -397,7 +399,8 @@ Public Class FDEVCEKPIUTANGBUKUBESAR
         If selisihAbs > 0.01D Then
             e.Appearance.BackColor = Color.MistyRose
             e.Appearance.ForeColor = Color.Firebrick
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            If boldRowFont Is Nothing Then boldRowFont = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = boldRowFont
             ' Lets the mismatch colours override the even/odd row appearance enabled in Load.
             e.HighPriority = True
         End If
@@ -418,5 +421,9 @@ Public Class FDEVCEKPIUTANGBUKUBESAR
     Private Sub FDEVCEKPIUTANGBUKUBESAR_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' Closes the wait form if the window is closed while a load is still running.
         CloseCompareWait()
+        If boldRowFont IsNot Nothing Then
+            boldRowFont.Dispose()
+            boldRowFont = Nothing
+        End If
     End Sub
 End Class
