@@ -50,6 +50,7 @@ Public Class FDEVCEKPIUTANGLAPORANHEADER
     ''' Set when a load is requested while another is still running.
     ''' </summary>
     Private reloadRequested As Boolean = False
+    Private boldRowFont As Font
 
     Public Property CurrentAktifFilter As String = "AKTIF"
     Public Property SelectedKodePelanggan As String = ""
@@ -461,6 +462,11 @@ Public Class FDEVCEKPIUTANGLAPORANHEADER
         ' open after a run.
         CloseCompareWait()
 
+        If Me.IsDisposed OrElse Me.Disposing Then
+            reloadRequested = False
+            Exit Sub
+        End If
+
         If e.Error IsNot Nothing Then
             Koneksi.MsgBox(e.Error.Message, MsgBoxStyle.OkOnly, Nothing)
         Else
@@ -550,7 +556,8 @@ Public Class FDEVCEKPIUTANGLAPORANHEADER
         If Math.Abs(selisih) > 0.01D Then
             e.Appearance.BackColor = Color.MistyRose
             e.Appearance.ForeColor = Color.Firebrick
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            If boldRowFont Is Nothing Then boldRowFont = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = boldRowFont
             e.HighPriority = True
         ElseIf Not masukFilterList Then
             e.Appearance.BackColor = Color.LemonChiffon
@@ -584,5 +591,9 @@ Public Class FDEVCEKPIUTANGLAPORANHEADER
     ''' </summary>
     Private Sub FDEVCEKPIUTANGLAPORANHEADER_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         CloseCompareWait()
+        If boldRowFont IsNot Nothing Then
+            boldRowFont.Dispose()
+            boldRowFont = Nothing
+        End If
     End Sub
 End Class
