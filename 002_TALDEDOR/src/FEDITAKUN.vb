@@ -88,6 +88,7 @@ Public Class FEDITAKUN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             TutupDB()
         End Try
@@ -125,6 +126,8 @@ Public Class FEDITAKUN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            lookupsubjudul.Properties.DataSource = Nothing
+            Exit Sub
         Finally
             TutupDB()
         End Try
@@ -162,6 +165,8 @@ Public Class FEDITAKUN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            LookGroup.Properties.DataSource = Nothing
+            Exit Sub
         Finally
             TutupDB()
         End Try
@@ -237,8 +242,7 @@ Public Class FEDITAKUN
     Sub edittrhistori()
         ambiledit()
         ' ambiledit has just loaded the newest count, so a last row with jumlahedit 2 produces a
-        ' new row with 3. If the account has no history row, editan keeps the value it already
-        ' held.
+        ' new row with 3. If the account has no history row, editan is 0 and the row gets 1.
         editan = editan + 1
         Try
             If sqlReader IsNot Nothing Then
@@ -252,7 +256,7 @@ Public Class FEDITAKUN
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkdakun.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT AKUN'" & txtnamaakun.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT AKUN-" & txtnamaakun.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CStr(editan))
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -286,6 +290,7 @@ Public Class FEDITAKUN
             sqlCommand.Parameters.Clear()
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkdakun.Text)
             sqlReader = sqlCommand.ExecuteReader
+            editan = 0
             If sqlReader.HasRows Then
                 While sqlReader.Read
                     editan = sqlReader.Item("jumlahedit")
@@ -344,6 +349,7 @@ Public Class FEDITAKUN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If sqlReader IsNot Nothing Then
                     If Not sqlReader.IsClosed Then
@@ -384,6 +390,7 @@ Public Class FEDITAKUN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If sqlReader IsNot Nothing Then
                     If Not sqlReader.IsClosed Then
