@@ -187,9 +187,10 @@ Public Class FEDITBARANGMASUK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
-        ' Columns.Item(0) needs the query above to have succeeded. After a failed Fill the table
-        ' has no columns and this block throws.
+        ' Columns.Item(0) needs the query above to have succeeded. After a failed Fill the error
+        ' is shown and the picker is left unbound.
         With LookUpEdit1
             .Properties.DataSource = Nothing
             .Properties.DataSource = datatabel
@@ -229,6 +230,7 @@ Public Class FEDITBARANGMASUK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With lookuplokasi
             .Properties.DataSource = Nothing
@@ -258,6 +260,7 @@ Public Class FEDITBARANGMASUK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit2
             .Properties.DataSource = Nothing
@@ -324,7 +327,7 @@ Public Class FEDITBARANGMASUK
         Dim myString = txtnmbarang.Text
         ' Spaces become wildcards, so the words must appear in order with anything between them.
         ' For example, "baut besi" matches like '%baut%besi%'.
-        Dim myNewString = myString.Replace(" ", "%")
+        Dim myNewString = myString.Replace("'", "''").Replace(" ", "%")
         FBarangMasukSewa.GridView1.ActiveFilterString = "[NamaBarang] like '%" & myNewString & "%'"
     End Sub
     Private Sub txtharga_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtharga.KeyPress
@@ -440,7 +443,7 @@ Public Class FEDITBARANGMASUK
     End Sub
     ''' <summary>
     ''' Takes the latest logged edit count and writes it plus one; a last count of 2 logs 3. With no
-    ''' earlier log row, editan keeps whatever value it already held.
+    ''' earlier log row, editan is 0 and 1 is logged.
     ''' </summary>
     Public Sub edittrhistori()
         ambiledit()
@@ -453,7 +456,7 @@ Public Class FEDITBARANGMASUK
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT OPNAME-'" & txtkodepo.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT OPNAME-" & txtkodepo.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CDec(editan))
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -480,6 +483,7 @@ Public Class FEDITBARANGMASUK
         sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader!jumlahedit
@@ -495,7 +499,8 @@ Public Class FEDITBARANGMASUK
     ''' Saves the header, then rewrites the lines. If no header exists for the code, it is inserted
     ''' with the picked date and logged as new. Otherwise it is updated with the current time as
     ''' tanggaledit and logged as an edit. No transaction wraps these steps: an error in one
-    ''' statement is shown and the remaining statements still run.
+    ''' statement is shown and the remaining statements still run, except that a failed header write
+    ''' or line insert stops the save and leaves the form open.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
@@ -523,6 +528,7 @@ Public Class FEDITBARANGMASUK
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -577,6 +583,7 @@ Public Class FEDITBARANGMASUK
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If sqlReader IsNot Nothing Then
                         If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -633,6 +640,7 @@ Public Class FEDITBARANGMASUK
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -685,6 +693,7 @@ Public Class FEDITBARANGMASUK
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If sqlReader IsNot Nothing Then
                         If Not sqlReader.IsClosed Then sqlReader.Close()
