@@ -79,7 +79,7 @@ Public Class FEDITDIVISI
             sqlCommand.Parameters.AddWithValue("@kodepengguna", FORM1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", FORM1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT DIVISI-'" & TextEdit2.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT DIVISI-" & TextEdit2.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", editan)
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
@@ -104,7 +104,8 @@ Public Class FEDITDIVISI
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader
-        ' With no history rows for this code, editan keeps whatever value it held before.
+        ' With no history rows for this code, editan is 0.
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
@@ -136,6 +137,7 @@ Public Class FEDITDIVISI
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             Call tambahtrhistori()
         End If
@@ -153,6 +155,7 @@ Public Class FEDITDIVISI
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             Call edittrhistori()
         End If
