@@ -31,7 +31,7 @@ Public Class FEDITJALURSALESvb
     Public Sub edittrhistori()
         ambiledit()
         ' The logged count is one past the latest history row for this code; for example, a last
-        ' jumlahedit of 2 logs 3. If no row exists, editan keeps its previous value.
+        ' jumlahedit of 2 logs 3. If no row exists, editan is 0 and 1 is logged.
         editan += 1
         If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
         Try
@@ -61,6 +61,7 @@ Public Class FEDITJALURSALESvb
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader()
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read()
                 editan = sqlReader("jumlahedit")
@@ -88,6 +89,8 @@ Public Class FEDITJALURSALESvb
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             tambahtrhistori()
         End If
@@ -105,13 +108,16 @@ Public Class FEDITJALURSALESvb
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+                    Exit Sub
                 End Try
                 edittrhistori()
             Else
-                ' The form still closes below after this clearing.
                 TextEdit1.Text = ""
                 TextEdit2.Text = ""
                 TextEdit1.Focus()
+                If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End If
         End If
         If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -136,6 +142,7 @@ Public Class FEDITJALURSALESvb
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit1
             .Properties.DataSource = Nothing
