@@ -19,12 +19,12 @@ Public Class FEDITJASA
         sqlReader = sqlCommand.ExecuteReader
         sqlReader.Read()
         If sqlReader.HasRows Then
-            While sqlReader.Read
-                ' Each row overwrites the box, so the value left is the highest suffix plus one;
+            Do
+                ' Each row overwrites nomer, so the value left holds the highest suffix;
                 ' Val of "00042" gives 42, plus 1 gives 43.
-                txtkdjasa.Text = Val(Microsoft.VisualBasic.Right(sqlReader("kodejasa").ToString, 5)) + 1
-            End While
-            txtkdjasa.Text = Val(Microsoft.VisualBasic.Right(sqlReader("kodejasa").ToString, 5)) + 1
+                nomer = sqlReader("kodejasa").ToString
+            Loop While sqlReader.Read
+            txtkdjasa.Text = Val(Microsoft.VisualBasic.Right(nomer, 5)) + 1
             ' Pads the counter to five digits after the prefix and dash, e.g. 43 becomes "-00043".
             ' A counter of 100000 or more matches no branch and is left without the prefix.
             If Len(txtkdjasa.Text) = 1 Then
@@ -59,6 +59,7 @@ Public Class FEDITJASA
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With lookupsupplier
             .Properties.DataSource = Nothing
@@ -92,6 +93,7 @@ Public Class FEDITJASA
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         ' One account query fills both the revenue and payable lookups; both save through the
         ' kodeakun column.
@@ -187,6 +189,8 @@ Public Class FEDITJASA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing Then
                 If Not sqlReader.IsClosed Then
@@ -217,6 +221,8 @@ Public Class FEDITJASA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing Then
                 If Not sqlReader.IsClosed Then
