@@ -30,6 +30,7 @@ Public Class FEDITJENISOUTLET
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString, MsgBoxStyle.OkOnly, Nothing)
+                Exit Sub
             End Try
             tambahtrhistori()
         End If
@@ -48,12 +49,15 @@ Public Class FEDITJENISOUTLET
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.OkOnly, Nothing)
+                    Exit Sub
                 End Try
                 edittrhistori()
             Else
                 TextEdit1.Text = ""
                 TextEdit2.Text = ""
                 TextEdit1.Focus()
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End If
         End If
         If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
@@ -93,7 +97,7 @@ Public Class FEDITJENISOUTLET
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT JENIS OUTLET-'" & TextEdit2.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT JENIS OUTLET-" & TextEdit2.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CStr(editan))
             sqlReader = sqlCommand.ExecuteReader()
             sqlReader.Read()
@@ -115,7 +119,8 @@ Public Class FEDITJENISOUTLET
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader()
         ' With limit 1 and order by tanggal desc, only the newest history row is read. If there is
-        ' none, editan keeps whatever value it held before this call.
+        ' none, editan stays 0.
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader("jumlahedit")
