@@ -91,8 +91,8 @@ Public Class FEDITJUDULAKUN
     End Sub
     ''' <summary>
     ''' Logs an edit with a count one higher than the latest logged count for this code. For
-    ''' example, a last count of 2 gives 3. When no history row exists, ambiledit leaves editan
-    ''' unchanged.
+    ''' example, a last count of 2 gives 3. When no history row exists, ambiledit sets editan to
+    ''' 0.
     ''' </summary>
     Public Sub edittrhistori()
         Call ambiledit()
@@ -138,6 +138,7 @@ Public Class FEDITJUDULAKUN
         sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read()
                 editan = sqlReader.Item("jumlahedit")
@@ -177,6 +178,7 @@ Public Class FEDITJUDULAKUN
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
 
             Call tambahtrhistori()
@@ -197,6 +199,7 @@ Public Class FEDITJUDULAKUN
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
 
             Call edittrhistori()
