@@ -298,6 +298,7 @@ Public Class FEDITKATEGORI
                 ' On failure nothing is written, the error is shown, and the form stays open.
                 tx.Rollback()
                 MsgBox("Gagal menyimpan kategori: " & ex.Message, MsgBoxStyle.Critical)
+                TutupDB()
                 Exit Sub
             End Try
         End Using
