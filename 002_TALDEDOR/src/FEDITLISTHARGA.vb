@@ -91,13 +91,14 @@ Public Class FEDITLISTHARGA
         sqlCommand.Connection = sqlConnection
         sqlCommand.CommandType = CommandType.Text
         ' Only the newest log row for this code supplies the last edit count. If no row exists,
-        ' Editan keeps whatever value it already held.
+        ' Editan is 0.
         sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
         ' The shared command still carries parameters from its previous use, so they are cleared
         ' first.
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader()
+        Editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 Editan = sqlReader.Item("jumlahedit")
@@ -157,6 +158,7 @@ Public Class FEDITLISTHARGA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             Call tambahtrhistori()
         End If
@@ -173,6 +175,7 @@ Public Class FEDITLISTHARGA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             Call edittrhistori()
         End If
