@@ -19,11 +19,11 @@ Public Class FEDITLOKASI
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Call TutupDB()
         End Try
-        ' If the query fails, the error is shown and the picker is still bound to whatever the
-        ' table holds.
+        ' If the query fails, the error is shown and the picker is left unbound.
         With LookUpEdit1
             .Properties.DataSource = Nothing
             .Properties.DataSource = tablebantedar11
@@ -94,7 +94,7 @@ Public Class FEDITLOKASI
     End Sub
     ''' <summary>
     ''' Takes jumlahedit from the newest history row for this location code. If no row exists,
-    ''' editan keeps its current value.
+    ''' editan is 0.
     ''' </summary>
     Sub ambiledit()
         Try
@@ -110,7 +110,7 @@ Public Class FEDITLOKASI
             sqlCommand.Parameters.Clear()
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
             sqlReader = sqlCommand.ExecuteReader
-
+            editan = 0
             If sqlReader.HasRows Then
                 While sqlReader.Read
                     editan = sqlReader("jumlahedit")
@@ -168,9 +168,9 @@ Public Class FEDITLOKASI
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
-                ' The history entry is still written if the insert failed, because that error is
-                ' only shown.
+                ' The history entry is written only if the insert succeeded.
                 Call tambahtrhistori()
             Else
                 Try
@@ -184,6 +184,7 @@ Public Class FEDITLOKASI
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 Call edittrhistori()
             End If
