@@ -6,6 +6,7 @@ Imports MySql.Data.MySqlClient
 ''' </summary>
 Public Class FEDITMERK
     Dim aktif As String = "AKTIF"
+    Dim isBaru As Boolean = False
 
 
     ''' <summary>
@@ -115,6 +116,7 @@ Public Class FEDITMERK
     ' ==================== CLEAR ====================
     Public Sub bersihkan()
         EnsureChkAktif()
+        isBaru = True
         Try
             Call bacanote()
             Using connection As New MySqlConnection(konek)
@@ -125,8 +127,8 @@ Public Class FEDITMERK
                 End Using
             End Using
         Catch
-            ' If the database cannot be reached, the form falls back to the first code.
-            TextEdit1.Text = "M00001"
+            ' If the database cannot be reached, the code is left blank so saving assigns one.
+            TextEdit1.Text = ""
         End Try
 
         TextEdit2.Text = ""
@@ -168,6 +170,12 @@ Public Class FEDITMERK
                         ck.Parameters.AddWithValue("@k", kode)
                         exists = (ck.ExecuteScalar() IsNot Nothing)
                     End Using
+
+                    ' A new brand whose shown code is already taken gets a fresh code instead.
+                    If exists AndAlso isBaru Then
+                        kode = NextKodeMerk(connection, tx)
+                        exists = False
+                    End If
 
                     If Not exists Then
                         Using ins As New MySqlCommand(
