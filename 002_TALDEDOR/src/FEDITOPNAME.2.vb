@@ -431,7 +431,8 @@ Partial Public Class FEDITOPNAME
             Using adapter As New MySql.Data.MySqlClient.MySqlDataAdapter(sql, sqlConnection)
                 adapter.Fill(dt)
             End Using
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Gagal memuat data barang: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Try : TutupDB() : Catch : End Try
         End Try
