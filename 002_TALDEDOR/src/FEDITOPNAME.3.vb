@@ -15,8 +15,8 @@ Partial Public Class FEDITOPNAME
             Return dt
         End If
 
-        ' Query errors are swallowed, so callers get an empty or partly filled table rather than
-        ' an exception.
+        ' Query errors are shown to the user, and callers get an empty or partly filled table
+        ' rather than an exception.
         Try
             bukaDB()
             ' Distinct applies to the satuan and konversi pair. Rows are sorted by konversi
@@ -25,7 +25,8 @@ Partial Public Class FEDITOPNAME
                 da.SelectCommand.Parameters.AddWithValue("@kode", kodeBarang)
                 da.Fill(dt)
             End Using
-        Catch
+        Catch ex As Exception
+            DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message, "Satuan", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         Finally
             ' Closing is wrapped on its own so that a close failure cannot escape the Finally
             ' block.
