@@ -190,7 +190,7 @@ Partial Public Class FEDITOPNAME
                 viewDetail.SetRowCellValue(e.RowHandle, "kodebarang", resolvedKode)
                 viewDetail.SetRowCellValue(e.RowHandle, "namabarang", If(String.IsNullOrWhiteSpace(resolvedNama), namaInput, resolvedNama))
                 ' A quantity already entered is kept. Only an empty or zero quantity is set to 1.
-                If CDec(If(viewDetail.GetRowCellValue(e.RowHandle, "qty"), 0D)) = 0D Then
+                If ToDecimalSafe(viewDetail.GetRowCellValue(e.RowHandle, "qty"), 0D) = 0D Then
                     viewDetail.SetRowCellValue(e.RowHandle, "qty", 1D)
                 End If
                 ' This is empty when the msbarang query found nothing or failed.
@@ -257,8 +257,8 @@ Partial Public Class FEDITOPNAME
             ' Recalculates the line total for every column that can change qty or harga. For
             ' example, qty 2 × harga 1500 gives 3000.
             If e.Column.FieldName = "qty" OrElse e.Column.FieldName = "harga" OrElse e.Column.FieldName = "namabarang" OrElse e.Column.FieldName = "satuan" OrElse e.Column.FieldName = "barcode" Then
-                Dim qty As Decimal = CDec(If(viewDetail.GetRowCellValue(e.RowHandle, "qty"), 0D))
-                Dim harga As Decimal = CDec(If(viewDetail.GetRowCellValue(e.RowHandle, "harga"), 0D))
+                Dim qty As Decimal = ToDecimalSafe(viewDetail.GetRowCellValue(e.RowHandle, "qty"), 0D)
+                Dim harga As Decimal = ToDecimalSafe(viewDetail.GetRowCellValue(e.RowHandle, "harga"), 0D)
                 viewDetail.SetRowCellValue(e.RowHandle, "totalharga", qty * harga)
 
                 ' DataRowCount does not include the new-item row, so the label counts only real
@@ -402,6 +402,7 @@ Partial Public Class FEDITOPNAME
         Finally
             Try : TutupDB() : Catch : End Try
         End Try
+        If masterBarang.Columns.Count = 0 Then Return
 
         For Each row As DataRow In dt.Rows
             Dim kodeBarang As String = Convert.ToString(row("kodebarang"))
