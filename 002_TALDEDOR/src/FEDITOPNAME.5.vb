@@ -280,6 +280,7 @@ Partial Public Class FEDITOPNAME
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookUpEdit1
@@ -318,6 +319,7 @@ Partial Public Class FEDITOPNAME
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With lookuplokasi
@@ -441,7 +443,7 @@ Partial Public Class FEDITOPNAME
         Dim pencarian As String
         ' Spaces become wildcards, so "red pen" matches names containing red followed later by
         ' pen.
-        pencarian = txtnmbarang.Text.Replace(" ", "%")
+        pencarian = txtnmbarang.Text.Replace("'", "''").Replace(" ", "%")
         FLISTBARANGINTERNAL.GridView1.ActiveFilterString = "[NamaBarang] like '%" & pencarian & "%' or [Barcode] like '%" & pencarian & "%' "
     End Sub
 
