@@ -50,8 +50,8 @@ Partial Public Class FEDITOPNAME
     End Sub
 
     Private Sub cbosatuan_TextChanged(sender As Object, e As EventArgs) Handles cbosatuan.TextChanged
-        ' Any failure here is skipped, leaving konversi at its previous value.
-        On Error Resume Next
+        ' Any failure here is reported and konversi is cleared, so the previous unit's value is not kept.
+        On Error GoTo GagalKonversi
         ' One connection allows only one open reader, so a reader left open by another handler
         ' is closed first.
         If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
@@ -75,6 +75,17 @@ Partial Public Class FEDITOPNAME
                 konversi = sqlReader.Item("konversi")
             End While
         End If
+        If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
+            sqlReader.Close()
+        End If
+        Exit Sub
+GagalKonversi:
+        konversi = 0
+        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Nothing)
+        Resume TutupReader
+TutupReader:
+        On Error Resume Next
+        sqlCommand.Parameters.Clear()
         If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
             sqlReader.Close()
         End If
