@@ -60,7 +60,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
     End Sub
     Sub edittrhistori()
         ' editan takes the jumlahedit of the newest history row for this code before it is
-        ' incremented. If no row exists, editan keeps whatever value it already had.
+        ' incremented. If no row exists, editan is 0.
         Call ambiledit()
         editan = editan + 1
         Try
@@ -74,7 +74,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT PEMBAYARAN KONSINYASI-'" & lookuppenitipan.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT PEMBAYARAN KONSINYASI-" & lookuppenitipan.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", editan)
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -114,6 +114,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
             sqlCommand.Parameters.Clear()
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
             sqlReader = sqlCommand.ExecuteReader
+            editan = 0
             If sqlReader.HasRows Then
                 Do While sqlReader.Read
                     editan = sqlReader!jumlahedit
@@ -156,9 +157,9 @@ Public Class FEDITPEMBAYARANKONSINYASI
                         sqlReader.Close()
                     End If
                 End If
-                ' Each step has its own Try. A failing step shows its error and the following
-                ' steps still run, so the header, the lines and the LUNAS status can end up partly
-                ' written.
+                ' Each step has its own Try. If the header step fails the save stops there; a
+                ' failing later step shows its error and the following steps still run, so the
+                ' lines and the LUNAS status can end up partly written.
                 Try
                     sqlCommand = New MySqlCommand("insert into trpembayarankonsinyasi (kodepembayarankonsi, tanggalcreated, kodepenitip, kodekonsinyasi, total, kodeakunbayar) values(@kodepembayarankonsi, @tanggalcreated, @kodepenitip, @kodekonsinyasi, @total, @kodeakunbayar)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepembayarankonsi", txtkodepo.Text)
@@ -173,6 +174,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
                     Call sqlReader.Read()
                 Catch ex As Exception
                     Koneksi.MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If sqlReader.IsClosed = False Then
@@ -257,6 +259,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
                     Call sqlReader.Read()
                 Catch ex As Exception
                     Koneksi.MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If sqlReader.IsClosed = False Then
@@ -475,6 +478,8 @@ Public Class FEDITPEMBAYARANKONSINYASI
             End Using
         Catch ex As Exception
             Koneksi.MsgBox(ex.ToString)
+            lookuppenitipan.Properties.DataSource = Nothing
+            Exit Sub
         Finally
             Try
                 Call Koneksi.TutupDB()
@@ -511,6 +516,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
             End Using
         Catch ex As Exception
             Koneksi.MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 Call Koneksi.TutupDB()
@@ -561,6 +567,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
             End Using
         Catch ex As Exception
             Koneksi.MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 Call Koneksi.TutupDB()
@@ -591,7 +598,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
         ' DPP keeps the unrounded sum; only the label text is formatted.
         DPP = total
         ' With comma grouping in the current culture, 1234.5 shows as 1,234.5.
-        lblsubtotal.Text = Format(DPP, "###,###.##")
+        lblsubtotal.Text = Format(DPP, "#,##0.##")
     End Sub
 
     Private Sub FEDITPEMBAYARANKONSINYASI_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
