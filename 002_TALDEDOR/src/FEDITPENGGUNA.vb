@@ -103,6 +103,7 @@ Public Class FEDITPENGGUNA
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             TutupDB()
         End Try
@@ -123,7 +124,7 @@ Public Class FEDITPENGGUNA
 
     Private Sub FEDITPENGGUNA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         isidivisi()
-        ComboBox1.SelectedItem = 0
+        If ComboBox1.Items.Count > 0 Then ComboBox1.SelectedIndex = 0
     End Sub
 
     Private Sub BtnSimpanKeluarFix1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -178,7 +179,7 @@ Public Class FEDITPENGGUNA
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TXTKODEPENGGUNA.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT USER-'" & TXTNAMAPENGGUNA.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT USER-" & TXTNAMAPENGGUNA.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CStr(CDec(editan)))
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -207,7 +208,7 @@ Public Class FEDITPENGGUNA
             sqlCommand.Parameters.Clear()
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TXTKODEPENGGUNA.Text)
             sqlReader = sqlCommand.ExecuteReader
-
+            editan = 0
             If sqlReader.HasRows Then
                 Do While sqlReader.Read
                     editan = sqlReader!jumlahedit
@@ -265,6 +266,7 @@ Public Class FEDITPENGGUNA
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 tambahtrhistori()
             End If
@@ -300,6 +302,7 @@ Public Class FEDITPENGGUNA
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 edittrhistori()
             End If
