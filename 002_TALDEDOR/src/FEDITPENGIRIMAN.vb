@@ -11,6 +11,7 @@ Public Class FEDITPENGIRIMAN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit2
             .Properties.DataSource = Nothing
@@ -91,7 +92,7 @@ Public Class FEDITPENGIRIMAN
         Dim filterplg As String
         Dim namajalur As String = ""
         If CHPELANGGAN.Checked Then
-            filterplg = txtfilterpelanggan.Text
+            filterplg = " and namapelanggan = @namapelanggan"
             plg = ""
         Else
             filterplg = ""
@@ -112,6 +113,7 @@ Public Class FEDITPENGIRIMAN
             sqlCommand.Parameters.AddWithValue("@dari", Format(DateTimePicker1.Value, "yyyy-MM-dd 00:00:01"))
             sqlCommand.Parameters.AddWithValue("@sampai", Format(DateTimePicker2.Value, "yyyy-MM-dd 23:59:59"))
             sqlCommand.Parameters.AddWithValue("@namajalur", namajalur)
+            sqlCommand.Parameters.AddWithValue("@namapelanggan", txtfilterpelanggan.Text)
             sqlReader = sqlCommand.ExecuteReader
             sqlAdapter = New MySql.Data.MySqlClient.MySqlDataAdapter(sqlCommand)
             ds = New DataSet
@@ -155,7 +157,7 @@ Public Class FEDITPENGIRIMAN
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
-        ComboBoxEdit1.SelectedItem = 0
+        ComboBoxEdit1.SelectedIndex = 0
     End Sub
     Sub isinomortruk()
         On Error Resume Next
@@ -290,6 +292,7 @@ Public Class FEDITPENGIRIMAN
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader!jumlahedit
@@ -329,6 +332,7 @@ Public Class FEDITPENGIRIMAN
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -442,6 +446,7 @@ Public Class FEDITPENGIRIMAN
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
 
             If Not sqlReader Is Nothing Then
