@@ -78,7 +78,8 @@ Public Class FEDITPENITIP
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader
 
-        ' With no history row for this code, editan keeps whatever value it held before.
+        ' With no history row for this code, editan is 0.
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader("jumlahedit")
@@ -128,9 +129,11 @@ Public Class FEDITPENITIP
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
             Catch ex As Exception
-                ' A failed statement is only shown in a message, and the history row is still
-                ' written afterwards.
+                ' A failed statement is shown in a message, and the form stays open without a
+                ' history row.
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             tambahtrhistori()
         End If
@@ -146,6 +149,8 @@ Public Class FEDITPENITIP
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             edittrhistori()
         End If
