@@ -20,7 +20,8 @@ Public Class FEDITSALESMAN
     ''' <summary>
     ''' Adds mssales.aktif with default 'AKTIF' when the column is missing. It then fills empty or
     ''' NULL aktif from status: 'AKTIF' stays 'AKTIF', and any other status, NULL included, becomes
-    ''' 'TIDAK'. Only empty rows are touched, so repeat calls change nothing. Errors are swallowed.
+    ''' 'TIDAK'. When the column is new, every row is first filled the same way from status. Later
+    ''' calls touch only empty rows, so repeat calls change nothing. Errors are swallowed.
     ''' </summary>
     Private Sub EnsureAktifColumn()
         Try
@@ -36,6 +37,9 @@ Public Class FEDITSALESMAN
             If Not hasAktif Then
                 Using cmd As New MySqlCommand("ALTER TABLE mssales ADD COLUMN aktif VARCHAR(10) NOT NULL DEFAULT 'AKTIF'", sqlConnection)
                     cmd.ExecuteNonQuery()
+                End Using
+                Using fill As New MySqlCommand("UPDATE mssales SET aktif = CASE WHEN status='AKTIF' THEN 'AKTIF' ELSE 'TIDAK' END", sqlConnection)
+                    fill.ExecuteNonQuery()
                 End Using
             End If
 
