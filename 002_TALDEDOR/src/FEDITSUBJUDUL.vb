@@ -96,7 +96,7 @@ Public Class FEDITSUBJUDUL
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT SUB JUDUL AKUN-'" & TextEdit2.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT SUB JUDUL AKUN-" & TextEdit2.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", editan)
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -122,6 +122,7 @@ Public Class FEDITSUBJUDUL
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
@@ -153,10 +154,11 @@ Public Class FEDITSUBJUDUL
                 sqlCommand.Parameters.AddWithValue("@tanggalcreated", Format(Now, "yyyy-MM-dd"))
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
+                tambahtrhistori()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
-            tambahtrhistori()
         End If
         If sqlReader.HasRows Then
             If Not (sqlReader Is Nothing) Then
@@ -175,6 +177,7 @@ Public Class FEDITSUBJUDUL
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             edittrhistori()
         End If
