@@ -193,7 +193,7 @@ Public Class FEDITSUPPLIER
 
     ''' <summary>
     ''' Writes an edit history row whose jumlahedit is one more than the latest row for this code.
-    ''' If no history row exists, editan keeps whatever value it held before.
+    ''' If no history row exists, editan is 0.
     ''' </summary>
     Sub edittrhistori()
 
@@ -245,6 +245,7 @@ Public Class FEDITSUPPLIER
             sqlCommand.Parameters.Clear()
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodesupplier.Text)
             sqlReader = sqlCommand.ExecuteReader
+            editan = 0
             If sqlReader.HasRows = True Then
                 While sqlReader.Read
                     editan = sqlReader!jumlahedit
@@ -306,10 +307,11 @@ Public Class FEDITSUPPLIER
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Return
                 End Try
 
-                ' This call sits outside the inner Try, so the history row is written even when
-                ' the insert fails and its error has been shown.
+                ' When the insert fails, its error is shown and the save stops here, so no history
+                ' row is written and the form stays open.
                 Call tambahtrhistori()
             Else
                 Try
@@ -335,8 +337,9 @@ Public Class FEDITSUPPLIER
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Return
                 End Try
-                ' Likewise, the edit history is written even when the update fails.
+                ' Likewise, no edit history is written when the update fails.
                 Call edittrhistori()
             End If
 
