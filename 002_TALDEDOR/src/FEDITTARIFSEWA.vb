@@ -84,7 +84,7 @@ Public Class FEDITTARIFSEWA
     Sub edittrhistori()
         ambiledit()
         ' Counts continue from the newest history entry for this code: a last count of 2 is
-        ' written as 3. With no history rows, editan keeps whatever value it already held.
+        ' written as 3. With no history rows, editan is 0 and 1 is written.
         editan = editan + 1
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -94,7 +94,7 @@ Public Class FEDITTARIFSEWA
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextBox1.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT BARANG-'" & TextBox2.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT BARANG-" & TextBox2.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CStr(CDec(editan)))
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -122,6 +122,7 @@ Public Class FEDITTARIFSEWA
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", TextBox1.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             Do While sqlReader.Read()
                 editan = sqlReader!jumlahedit
@@ -157,6 +158,7 @@ Public Class FEDITTARIFSEWA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             tambahtrhistori()
         End If
@@ -166,9 +168,10 @@ Public Class FEDITTARIFSEWA
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
             Try
-                sqlCommand = New MySqlCommand("update msbarangtitip set namabarang = @namabarang, hargasatuan = @hargasatuan, kodeakunpenghasilan = @kodeakunpenghasilan, tanggaledit = @tanggaledit where kodebarang = @kodebarang", sqlConnection)
+                sqlCommand = New MySqlCommand("update msbarangtitip set namabarang = @namabarang, hargasatuan = @hargasatuan, satuan = @satuan, kodeakunpenghasilan = @kodeakunpenghasilan, tanggaledit = @tanggaledit where kodebarang = @kodebarang", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@namabarang", TextBox2.Text)
                 sqlCommand.Parameters.AddWithValue("@hargasatuan", CStr(CDec(TextBox3.Text)))
+                sqlCommand.Parameters.AddWithValue("@satuan", TextBox4.Text)
                 sqlCommand.Parameters.AddWithValue("@kodeakunpenghasilan", LookUpEdit1.GetColumnValue("kodeakun").ToString)
                 sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd"))
                 sqlCommand.Parameters.AddWithValue("@kodebarang", TextBox1.Text)
@@ -176,6 +179,7 @@ Public Class FEDITTARIFSEWA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             edittrhistori()
         End If
@@ -198,6 +202,7 @@ Public Class FEDITTARIFSEWA
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit1
             .Properties.DataSource = Nothing
