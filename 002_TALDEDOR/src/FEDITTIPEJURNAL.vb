@@ -71,22 +71,22 @@ Public Class FEDITTIPEJURNAL
     End Sub
 
     ''' <summary>
-    ''' Returns the account codes whose Post cell is true, in grid order. Null or DBNull cells count
-    ''' as unchecked, and blank codes are skipped. Only rows visible in the view are read, so a find
-    ''' filter limits what gets saved.
+    ''' Returns the account codes whose Post cell is true, in data source order. Null or DBNull cells
+    ''' count as unchecked, and blank codes are skipped. All data source rows are read, so a find
+    ''' filter does not limit what gets saved.
     ''' </summary>
     Private Function GetCheckedKodeAkun(view As GridView) As List(Of String)
         Dim hasil As New List(Of String)()
 
-        For i As Integer = 0 To view.RowCount - 1
+        For i As Integer = 0 To view.DataController.ListSourceRowCount - 1
             Dim isiPost As Boolean = False
-            Dim nilaiPost = view.GetRowCellValue(i, "Post")
+            Dim nilaiPost = view.GetListSourceRowCellValue(i, "Post")
             If nilaiPost IsNot Nothing AndAlso nilaiPost IsNot DBNull.Value Then
                 Boolean.TryParse(nilaiPost.ToString(), isiPost)
             End If
 
             If isiPost Then
-                Dim kodeAkun As String = Convert.ToString(view.GetRowCellValue(i, "kodeakun"))
+                Dim kodeAkun As String = Convert.ToString(view.GetListSourceRowCellValue(i, "kodeakun"))
                 If Not String.IsNullOrWhiteSpace(kodeAkun) Then
                     hasil.Add(kodeAkun)
                 End If
@@ -401,7 +401,7 @@ Public Class FEDITTIPEJURNAL
 
     ''' <summary>
     ''' ambiledit sets editan to the newest jumlahedit for this code, and this method logs that
-    ''' value plus one. If no history row exists, editan keeps whatever value it already held.
+    ''' value plus one. If no history row exists, editan is 0 and 1 is logged.
     ''' </summary>
     Sub edittrhistori()
         ambiledit()
@@ -414,7 +414,7 @@ Public Class FEDITTIPEJURNAL
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodejurnal.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT TIPE JURNAL-'" + txtkodejurnal.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT TIPE JURNAL-" + txtkodejurnal.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CStr(editan))
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -441,6 +441,7 @@ Public Class FEDITTIPEJURNAL
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodejurnal.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
@@ -455,7 +456,8 @@ Public Class FEDITTIPEJURNAL
     ''' <summary>
     ''' Whether the record is inserted or updated depends on whether the code already exists in
     ''' trtipejurnalheader, not on ModeForm. Each statement has its own Try, and nothing runs inside
-    ''' a transaction. A failure shows a message, and the following steps still run.
+    ''' a transaction. A failure shows a message, and the following steps still run, except that a
+    ''' failed header insert or update stops the save and keeps the form open.
     ''' </summary>
     Private Sub BtnSimpanFix1_Click(sender As Object, e As EventArgs) Handles BtnSimpanFix1.Click
         Dim daftarDebet As List(Of String) = GetCheckedKodeAkun(GridView1)
@@ -492,6 +494,11 @@ Public Class FEDITTIPEJURNAL
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
+                    sqlReader.Close()
+                End If
+                TutupDB()
+                Exit Sub
             End Try
 
             If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
@@ -572,6 +579,8 @@ Public Class FEDITTIPEJURNAL
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                TutupDB()
+                Exit Sub
             End Try
 
             If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then

@@ -352,6 +352,24 @@ Namespace DevExpress.XtraGrid.Views.Base
             End Get
         End Property
 
+        ''' <summary>The view's data controller: here only the count of the data source's rows, filter and find text aside.</summary>
+        Public ReadOnly Property DataController As New ViewDataController(Me)
+
+        Public Class ViewDataController
+            Private ReadOnly _view As ColumnView
+
+            Friend Sub New(view As ColumnView)
+                _view = view
+            End Sub
+
+            Public ReadOnly Property ListSourceRowCount As Integer
+                Get
+                    _view.EnsureRows()
+                    Return If(_view._list Is Nothing, 0, _view._list.Count)
+                End Get
+            End Property
+        End Class
+
         Public Function IsValidRowHandle(rowHandle As Integer) As Boolean
             EnsureRows()
             Return rowHandle >= 0 AndAlso rowHandle < _rows.Count
