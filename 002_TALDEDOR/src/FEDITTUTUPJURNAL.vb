@@ -208,9 +208,9 @@ Public Class FEDITTUTUPJURNAL
 
 
     Private Sub FEDITTUTUPJURNAL_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Format "MMM" follows the current culture. If that culture's abbreviation is not one of
-        ' the English JAN–DEC items, bulan() finds no match and the handlers reject the month.
-        ComboBox1.Text = UCase(Format(Now, "MMM"))
+        ' The invariant culture gives the English abbreviated month names, so this matches the
+        ' JAN–DEC items whatever the current culture is.
+        ComboBox1.Text = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.Text = Format(Now, "yyyy")
         InitializeAksiPenyesuaianUi()
 
@@ -922,6 +922,14 @@ Public Class FEDITTUTUPJURNAL
 
         Using tx = sqlConnection.BeginTransaction()
             Try
+                Using cmdCekStatus As New MySqlCommand("SELECT UPPER(TRIM(COALESCE(status_approval,''))) FROM trjurnal_staging_header WHERE draft_no=@draft_no LIMIT 1", sqlConnection, tx)
+                    cmdCekStatus.Parameters.AddWithValue("@draft_no", draftNo)
+                    Dim statusDraft As String = Convert.ToString(cmdCekStatus.ExecuteScalar())
+                    If statusDraft = "POSTED" OrElse statusDraft = "ROLLEDBACK" Then
+                        Throw New Exception("Draft sudah diposting atau di-rollback.")
+                    End If
+                End Using
+
                 Dim dtDetail As New DataTable()
                 Using daDetail As New MySqlDataAdapter("SELECT line_no, kodeakun, D, K FROM trjurnal_staging_detail WHERE draft_no=@draft_no AND COALESCE(dlt,'0')='0' ORDER BY line_no", sqlConnection)
                     daDetail.SelectCommand.Transaction = tx
@@ -1197,12 +1205,12 @@ Public Class FEDITTUTUPJURNAL
             Dim kodeTutup As String = bulanText & "-" & tahunText
             Dim kodePengguna As String = ""
             Dim namaPengguna As String = ""
+            ' Form1 is read on the UI thread; on a worker it would be another default instance.
             Try
-                kodePengguna = Convert.ToString(Form1.KODE.Caption)
-            Catch
-            End Try
-            Try
-                namaPengguna = Convert.ToString(Form1.NAMA.Caption)
+                Me.Invoke(Sub()
+                              kodePengguna = Convert.ToString(Form1.KODE.Caption)
+                              namaPengguna = Convert.ToString(Form1.NAMA.Caption)
+                          End Sub)
             Catch
             End Try
 
@@ -1252,6 +1260,7 @@ Public Class FEDITTUTUPJURNAL
         ' The worker opens its own connection from this string instead of using the shared
         ' sqlConnection that the other handlers open and close.
         Dim connStr As String = konek
+        Dim bulanText As String = ComboBox1.Text
 
         Try
             Await Task.Run(Sub()
@@ -1265,12 +1274,12 @@ Public Class FEDITTUTUPJURNAL
                                    ' place even if a later check throws. A repeat run on a period
                                    ' that is already closed logs PROSES ULANG and continues.
                                    If EnsureTutupBukuPeriode(conn, int_bulan, tahun) Then
-                                       SimpanRiwayatTutupJurnal(conn, ComboBox1.Text, tahun.ToString(), "TAMBAH TUTUP JURNAL")
+                                       SimpanRiwayatTutupJurnal(conn, bulanText, tahun.ToString(), "TAMBAH TUTUP JURNAL")
                                        Me.Invoke(Sub()
                                                      AppendAksiLog("Lock periode dibuat di mstutupbuku.")
                                                  End Sub)
                                    Else
-                                       SimpanRiwayatTutupJurnal(conn, ComboBox1.Text, tahun.ToString(), "PROSES ULANG TUTUP JURNAL")
+                                       SimpanRiwayatTutupJurnal(conn, bulanText, tahun.ToString(), "PROSES ULANG TUTUP JURNAL")
                                        Me.Invoke(Sub()
                                                      AppendAksiLog("Periode sudah tertutup sebelumnya, proses pengecekan tetap dilanjutkan.")
                                                  End Sub)
@@ -1455,8 +1464,8 @@ Public Class FEDITTUTUPJURNAL
 
         sqlReader = sqlCommand.ExecuteReader()
 
-        ' When no history row exists for this period code, editan keeps whatever value it already
-        ' had.
+        ' When no history row exists for this period code, editan is 0.
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
