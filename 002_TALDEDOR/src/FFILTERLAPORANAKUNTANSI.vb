@@ -15,6 +15,7 @@ Public Class FFILTERLAPORANAKUNTANSI
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             ' A failure while closing the connection is swallowed so the lookup below still gets
             ' bound.
@@ -96,6 +97,8 @@ Public Class FFILTERLAPORANAKUNTANSI
 
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     ''' <summary>
     ''' Closing a form that was opened with Show disposes it, so a closed report is recreated from
     ''' its type rather than reused. A report that is not visible keeps its existing instance. Any
@@ -105,6 +108,14 @@ Public Class FFILTERLAPORANAKUNTANSI
         If frm IsNot Nothing Then
             Dim t = frm.GetType()
             Dim target As Form = frm
+            Dim previous As Form = Nothing
+
+            If LastReports.TryGetValue(t, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+                Try
+                    previous.Close()
+                Catch
+                End Try
+            End If
             Try
                 If target.Visible Then target.Close()
             Catch
@@ -118,6 +129,7 @@ Public Class FFILTERLAPORANAKUNTANSI
                 .Show()
                 .Focus()
             End With
+            LastReports(t) = target
         End If
     End Sub
 
