@@ -3,6 +3,8 @@ Imports DevExpress.XtraEditors
 
 Public Class FFILTERLAPORANHARIAN
 
+    Private bukuBesarAkunGagalDimuat As Boolean = False
+
     Public Property TanggalDari As DateTime
         Get
             If DateEditDari.EditValue IsNot Nothing Then
@@ -175,9 +177,9 @@ Public Class FFILTERLAPORANHARIAN
         End If
 
         ' The save runs only after both checks pass. If it fails, the dialog stays open with no
-        ' DialogResult set. It also runs when CheckEdit4 is unchecked, so an empty selection
-        ' empties the table.
-        If Not SimpanPilihanBukuBesarAkun() Then
+        ' DialogResult set. It also runs when CheckEdit4 is unchecked, unless the account list
+        ' failed to load, so an empty selection empties the table.
+        If (CheckEdit4.Checked OrElse Not bukuBesarAkunGagalDimuat) AndAlso Not SimpanPilihanBukuBesarAkun() Then
             Exit Sub
         End If
 
@@ -228,6 +230,7 @@ Public Class FFILTERLAPORANHARIAN
         Catch ex As Exception
             ' After a load error the dialog still opens. The list shows whatever rows were filled
             ' before the error, and no item is checked.
+            bukuBesarAkunGagalDimuat = True
             DevExpress.XtraEditors.XtraMessageBox.Show(Me, "Gagal memuat daftar akun Buku Besar Harian." & Environment.NewLine & ex.Message,
                                                        "Informasi", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
