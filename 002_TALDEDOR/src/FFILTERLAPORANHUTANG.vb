@@ -136,10 +136,10 @@ Public Class FFILTERLAPORANHUTANG
         With LOOKUPSUPPLIER
             .Properties.DataSource = Nothing
             .Properties.DataSource = dt
-            ' Value and display members are taken by column position, so the query must keep
-            ' kodesupplier first and namasupplier second.
-            .Properties.ValueMember = dt.Columns(0).ColumnName
-            .Properties.DisplayMember = dt.Columns(1).ColumnName
+            ' Value and display members are taken by column name, so the query must keep
+            ' the kodesupplier and namasupplier columns.
+            .Properties.ValueMember = "kodesupplier"
+            .Properties.DisplayMember = "namasupplier"
             ConfigureLookupView(LOOKUPSUPPLIER)
             .Properties.PopulateViewColumns()
             .Properties.View.BestFitColumns()
@@ -212,6 +212,8 @@ Public Class FFILTERLAPORANHUTANG
         End If
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     ''' <summary>
     ''' Closing a visible non-modal form disposes it, so a disposed form is swapped for a new
     ''' instance of the same type, which needs a parameterless constructor. A hidden form that is
@@ -223,6 +225,14 @@ Public Class FFILTERLAPORANHUTANG
 
         Dim formType As Type = frm.GetType()
         Dim targetForm As Form = frm
+        Dim previous As Form = Nothing
+
+        If LastReports.TryGetValue(formType, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+            Try
+                previous.Close()
+            Catch
+            End Try
+        End If
 
         Try
             ' If a FormClosing handler cancels the close, the form stays undisposed and is reused
@@ -240,6 +250,7 @@ Public Class FFILTERLAPORANHUTANG
         targetForm.MdiParent = Form1
         targetForm.Show()
         targetForm.Focus()
+        LastReports(formType) = targetForm
     End Sub
 
     Private Sub NavBarItem4_LinkClicked(sender As Object, e As NavBarLinkEventArgs)
