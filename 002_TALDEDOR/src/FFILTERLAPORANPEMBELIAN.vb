@@ -179,7 +179,7 @@ Public Class FFILTERLAPORANPEMBELIAN
     ''' </summary>
     Sub cekparameter()
         'supplier/barang/kategori/merk
-        If CHMERK.Checked = True Then
+        If CHMERK.Checked = True AndAlso CHMERK.Enabled Then
             Dim merkText = SelectedMerkDisplay()
             If merkText <> "" Then
                 merk = " ;Merk = " + merkText
@@ -190,7 +190,7 @@ Public Class FFILTERLAPORANPEMBELIAN
             merk = ""
         End If
 
-        If CHKATEGORI.Checked = True Then
+        If CHKATEGORI.Checked = True AndAlso CHKATEGORI.Enabled Then
             Dim kategoriText = SelectedKategoriDisplay()
             If kategoriText <> "" Then
                 kategori = " ;Kategori = " + kategoriText
@@ -212,7 +212,7 @@ Public Class FFILTERLAPORANPEMBELIAN
             supplier = ""
         End If
 
-        If CHBARANG.Checked = True Then
+        If CHBARANG.Checked = True AndAlso CHBARANG.Enabled Then
             Dim barangText = SelectedBarangDisplay()
             If barangText <> "" Then
                 barang = " ;Barang = " + barangText
@@ -247,6 +247,7 @@ Public Class FFILTERLAPORANPEMBELIAN
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Return
         Finally
             ' Closing runs in its own Try so that an error while closing cannot hide the result of
             ' the load.
@@ -281,6 +282,7 @@ Public Class FFILTERLAPORANPEMBELIAN
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 Call TutupDB()
@@ -313,6 +315,7 @@ Public Class FFILTERLAPORANPEMBELIAN
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 Call TutupDB()
@@ -345,6 +348,7 @@ Public Class FFILTERLAPORANPEMBELIAN
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 Call TutupDB()
@@ -417,6 +421,8 @@ Public Class FFILTERLAPORANPEMBELIAN
         End If
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     ''' <summary>
     ''' Closes a visible report and shows it again as an MDI child of Form1. A disposed form is
     ''' replaced by a new instance of the same type. A form that is hidden but not disposed is shown
@@ -429,6 +435,14 @@ Public Class FFILTERLAPORANPEMBELIAN
 
         Dim frmType As Type = frm.GetType()
         Dim target As Form = frm
+        Dim previous As Form = Nothing
+
+        If LastReports.TryGetValue(frmType, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+            Try
+                previous.Close()
+            Catch
+            End Try
+        End If
 
         Try
             ' An error on close is ignored so that the report still opens.
@@ -445,6 +459,7 @@ Public Class FFILTERLAPORANPEMBELIAN
         target.MdiParent = Form1
         target.Show()
         target.Focus()
+        LastReports(frmType) = target
     End Sub
 
     ''' <summary>
