@@ -27,6 +27,8 @@ Public Class FFILTERLAPORANPENGIRIMAN
         End If
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     Private Sub ShowFreshReport(frm As Form)
         If frm Is Nothing Then
             Return
@@ -34,6 +36,14 @@ Public Class FFILTERLAPORANPENGIRIMAN
 
         Dim frmType As Type = frm.GetType
         Dim dataframe As Form = frm
+        Dim previous As Form = Nothing
+
+        If LastReports.TryGetValue(frmType, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+            Try
+                previous.Close()
+            Catch
+            End Try
+        End If
 
         Try
             If dataframe.Visible Then
@@ -51,6 +61,7 @@ Public Class FFILTERLAPORANPENGIRIMAN
         dataframe.MdiParent = Form1
         dataframe.Show()
         dataframe.Focus()
+        LastReports(frmType) = dataframe
     End Sub
 
     Private Sub NavBarItem2_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles NavBarItem2.LinkClicked
