@@ -251,11 +251,11 @@ Public Class FFILTERLAPORANPENJUALAN
     End Function
 
     ''' <summary>
-    ''' Rebuilds the filter caption from display names, not codes. Only Checked is tested. A box
-    ''' that stays checked after a report link disables it still contributes its part.
+    ''' Rebuilds the filter caption from display names, not codes. A box that a report link has
+    ''' disabled contributes nothing, even when it stays checked.
     ''' </summary>
     Sub cekparameter()
-        If CHMERK.Checked = True Then
+        If CHMERK.Checked = True AndAlso CHMERK.Enabled Then
             Dim selectedMerk As String = GetSelectedValueSummary(LOOKUPMERK, "merk")
             ' A checked box with nothing selected yields "", so it adds nothing to param.
             merk = If(selectedMerk <> "", " ;Merk = " & selectedMerk, "")
@@ -263,7 +263,7 @@ Public Class FFILTERLAPORANPENJUALAN
             merk = ""
         End If
 
-        If CHKATEGORI.Checked = True Then
+        If CHKATEGORI.Checked = True AndAlso CHKATEGORI.Enabled Then
             Dim selectedKategori As String = GetSelectedValueSummary(LOOKUPKATEGORI, "kategori")
             kategori = If(selectedKategori <> "", " ;Kategori = " & selectedKategori, "")
         Else
@@ -271,7 +271,7 @@ Public Class FFILTERLAPORANPENJUALAN
         End If
 
 
-        If CHBARANG.Checked = True Then
+        If CHBARANG.Checked = True AndAlso CHBARANG.Enabled Then
             Dim selectedBarang As String = GetSelectedValueSummary(LOOKUPBARANG, "namabarang")
             barang = If(selectedBarang <> "", " ;Barang = " & selectedBarang, "")
         Else
@@ -279,21 +279,21 @@ Public Class FFILTERLAPORANPENJUALAN
         End If
 
 
-        If CHPELANGGAN.Checked = True Then
+        If CHPELANGGAN.Checked = True AndAlso CHPELANGGAN.Enabled Then
             Dim selectedPelanggan As String = GetSelectedValueSummary(LOOKUPPELANGGAN, "namapelanggan")
             pelanggan = If(selectedPelanggan <> "", " ;Pelanggan = " & selectedPelanggan, "")
         Else
             pelanggan = ""
         End If
 
-        If CHSALESMAN.Checked = True Then
+        If CHSALESMAN.Checked = True AndAlso CHSALESMAN.Enabled Then
             Dim selectedSalesman As String = GetSelectedValueSummary(LOOKUPSALESMAN, "namasales")
             salesman = If(selectedSalesman <> "", " ;Salesman = " & selectedSalesman, "")
         Else
             salesman = ""
         End If
 
-        If chgudang.Checked = True Then
+        If chgudang.Checked = True AndAlso chgudang.Enabled Then
             Dim selectedGudang As String = GetSelectedValueSummary(lookupgudang, "lokasi")
             kodelokasi = If(selectedGudang <> "", " ;Gudang = " & selectedGudang, "")
         Else
@@ -312,7 +312,7 @@ Public Class FFILTERLAPORANPENJUALAN
     ''' </summary>
     Sub isimerk()
         Dim dt3 As New DataTable
-        ' dt3 is created before the Try, so a failed query still leaves a DataTable to bind.
+        ' dt3 is created before the Try so the binding step below can use it.
         Try
             bukaDB()
             ds = New DataSet
@@ -321,9 +321,10 @@ Public Class FFILTERLAPORANPENJUALAN
                 da.Fill(dt3)
             End Using
         Catch ex As Exception
-            ' The full exception text is shown to the user and loading carries on to the binding
+            ' The full exception text is shown to the user and loading stops before the binding
             ' step.
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             ' Errors while closing the connection are swallowed so they do not hide the query
             ' error or stop the binding.
@@ -363,6 +364,7 @@ Public Class FFILTERLAPORANPENJUALAN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -435,6 +437,8 @@ Public Class FFILTERLAPORANPENJUALAN
         End If
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     ''' <summary>
     ''' Shows a report form freshly so it reads the current filters. A visible instance is closed
     ''' first. If closing disposed it, a new instance of the same type is built through its
@@ -446,6 +450,14 @@ Public Class FFILTERLAPORANPENJUALAN
 
         Dim t As Type = frm.GetType()
         Dim target As Form = frm
+        Dim previous As Form = Nothing
+
+        If LastReports.TryGetValue(t, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+            Try
+                previous.Close()
+            Catch
+            End Try
+        End If
 
         ' Exceptions from Close, such as ones raised by the report's own closing handlers, are
         ' ignored so the report can still be shown.
@@ -469,6 +481,7 @@ Public Class FFILTERLAPORANPENJUALAN
 
         target.Show()
         target.Focus()
+        LastReports(t) = target
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -683,6 +696,7 @@ Public Class FFILTERLAPORANPENJUALAN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -790,11 +804,12 @@ Public Class FFILTERLAPORANPENJUALAN
 
     Private Sub NavBarItem6_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles NavBarItem6.LinkClicked
         laporan = "LAPORAN LABA RUGI DETAIL"
-        CHBARANG.Enabled = True
+        CHPELANGGAN.Enabled = False
         CHSALESMAN.Enabled = False
         CHMERK.Enabled = False
         CHKATEGORI.Enabled = False
-        CHBARANG.Enabled = False
+        chgudang.Enabled = False
+        CHBARANG.Enabled = True
         CHSTATUS.Enabled = False
         DRTANGGAL.Enabled = True
         SAMPAITANGGAL.Enabled = True
@@ -825,6 +840,7 @@ Public Class FFILTERLAPORANPENJUALAN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -857,6 +873,7 @@ Public Class FFILTERLAPORANPENJUALAN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -889,6 +906,7 @@ Public Class FFILTERLAPORANPENJUALAN
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
