@@ -244,6 +244,7 @@ Public Class FFILTERLAPORANPIUTANG
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -281,6 +282,7 @@ Public Class FFILTERLAPORANPIUTANG
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -312,6 +314,7 @@ Public Class FFILTERLAPORANPIUTANG
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -395,6 +398,8 @@ Public Class FFILTERLAPORANPIUTANG
         End If
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     Private Sub ShowFreshReport(ByVal frm As Form)
         If frm Is Nothing Then
             Return
@@ -402,6 +407,14 @@ Public Class FFILTERLAPORANPIUTANG
 
         Dim formType As Type = frm.GetType()
         Dim formInstance As Form = frm
+        Dim previous As Form = Nothing
+
+        If LastReports.TryGetValue(formType, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+            Try
+                previous.Close()
+            Catch
+            End Try
+        End If
 
         ' Errors while closing are ignored so the form can still be shown below.
         Try
@@ -421,6 +434,7 @@ Public Class FFILTERLAPORANPIUTANG
         formInstance.MdiParent = Form1
         formInstance.Show()
         formInstance.Focus()
+        LastReports(formType) = formInstance
     End Sub
 
 
@@ -445,6 +459,7 @@ Public Class FFILTERLAPORANPIUTANG
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -561,16 +576,16 @@ Public Class FFILTERLAPORANPIUTANG
             bukaDB()
             ds = New DataSet
 
-            ' Keeps only accounts whose name contains PIUTANG with a space on both sides and whose
-            ' code does not end in a space. A name that starts with PIUTANG, such as "PIUTANG
-            ' USAHA", has no leading space and is left out.
-            tabel = "Select kodeakun, namaakun from msakun where namaakun like '% PIUTANG %' and right(kodeakun,1) <> ' '"
+            ' Keeps only accounts whose name contains the word PIUTANG, at the start, in the middle
+            ' or at the end, such as "PIUTANG USAHA", and whose code does not end in a space.
+            tabel = "Select kodeakun, namaakun from msakun where concat(' ', namaakun, ' ') like '% PIUTANG %' and right(kodeakun,1) <> ' '"
 
             Using da As New MySqlDataAdapter(tabel, sqlConnection)
                 da.Fill(table)
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
