@@ -199,13 +199,12 @@ Public Class FFILTERLAPORANSTOCK
 
     ''' <summary>
     ''' Builds the param caption from the checked filters in a fixed order: merk, kategori,
-    ''' supplier, barang, PPN flag, QTY, aktif. A part is empty when its box is unchecked or nothing
-    ''' is selected. For example, merk A with suppliers B and C gives " ;Merk = A ;Supplier = B, C".
+    ''' supplier, barang, PPN flag, QTY, aktif. A part is empty when its box is unchecked, disabled
+    ''' by the report link, or nothing is selected. For example, merk A with suppliers B and C
+    ''' gives " ;Merk = A ;Supplier = B, C".
     ''' </summary>
     Public Sub cekparameter()
-        ' A filter box that a report link disables keeps its Checked state, so its filter still
-        ' goes into param. Each line below reads only Checked, never Enabled.
-        If CHBARANG.Checked = True Then
+        If CHBARANG.Checked = True AndAlso CHBARANG.Enabled Then
             ' The caption lists item names (namabarang), while SelectedBarangCodes returns codes
             ' (kodebarang) for the same selection.
             Dim barangSummary As String = GetSelectedValueSummary(LOOKUPBARANG, "namabarang")
@@ -217,22 +216,22 @@ Public Class FFILTERLAPORANSTOCK
         Else
             barang = ""
         End If
-        If CHQTY.Checked = True Then
+        If CHQTY.Checked = True AndAlso CHQTY.Enabled Then
             qty = " ;QTY = 0"
         Else
             qty = ""
         End If
-        If CHBARANGPPN.Checked = True Then
+        If CHBARANGPPN.Checked = True AndAlso CHBARANGPPN.Enabled Then
             barangppn = " ;PPN = YA"
         Else
             barangppn = ""
         End If
-        If CHNONAKTIF.Checked = True Then
+        If CHNONAKTIF.Checked = True AndAlso CHNONAKTIF.Enabled Then
             aktif = " ;Aktif= Ya"
         Else
             aktif = ""
         End If
-        If CHSUPPLIER.Checked = True Then
+        If CHSUPPLIER.Checked = True AndAlso CHSUPPLIER.Enabled Then
             Dim supplierSummary As String = GetSelectedValueSummary(LOOKUPSUPPLIER, "namasupplier")
             If supplierSummary <> "" Then
                 supplier = " ;Supplier = " & supplierSummary
@@ -242,7 +241,7 @@ Public Class FFILTERLAPORANSTOCK
         Else
             supplier = ""
         End If
-        If CHKATEGORI.Checked = True Then
+        If CHKATEGORI.Checked = True AndAlso CHKATEGORI.Enabled Then
             Dim kategoriSummary As String = GetSelectedValueSummary(LookUpKategori, "kategori")
             If kategoriSummary <> "" Then
                 kategori = " ;Kategori = " & kategoriSummary
@@ -252,7 +251,7 @@ Public Class FFILTERLAPORANSTOCK
         Else
             kategori = ""
         End If
-        If CHMERK.Checked = True Then
+        If CHMERK.Checked = True AndAlso CHMERK.Enabled Then
             Dim merkSummary As String = GetSelectedValueSummary(LOOKUPMERK, "merk")
             If merkSummary <> "" Then
                 merk = " ;Merk = " & merkSummary
@@ -318,6 +317,7 @@ Public Class FFILTERLAPORANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -504,6 +504,7 @@ Public Class FFILTERLAPORANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -531,6 +532,7 @@ Public Class FFILTERLAPORANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -558,6 +560,7 @@ Public Class FFILTERLAPORANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         Finally
             Try
                 TutupDB()
@@ -639,6 +642,8 @@ Public Class FFILTERLAPORANSTOCK
 
     End Sub
 
+    Private Shared LastReports As New System.Collections.Generic.Dictionary(Of Type, Form)
+
     ''' <summary>
     ''' Forces the report to reload with the current filter. A visible form is closed first. If
     ''' closing disposed it, a new instance of the same runtime type is created. A hidden form that
@@ -651,6 +656,14 @@ Public Class FFILTERLAPORANSTOCK
 
         Dim formType As Type = frm.GetType()
         Dim targetForm As Form = frm
+        Dim previous As Form = Nothing
+
+        If LastReports.TryGetValue(formType, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
+            Try
+                previous.Close()
+            Catch
+            End Try
+        End If
 
         ' Any exception from Close is swallowed so the preview still opens. The IsDisposed check
         ' below then decides whether to reuse the form or create a new one.
@@ -670,6 +683,7 @@ Public Class FFILTERLAPORANSTOCK
         targetForm.MdiParent = Form1
         targetForm.Show()
         targetForm.Focus()
+        LastReports(formType) = targetForm
     End Sub
 
     ''' <summary>
