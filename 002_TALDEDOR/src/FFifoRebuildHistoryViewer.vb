@@ -22,6 +22,11 @@ Public Class FFifoRebuildHistoryViewer
     ''' cancel the preset.
     ''' </summary>
     Private _applyingPreset As Boolean = False
+    ''' <summary>
+    ''' Bold font shared by the row style events, created once and released when the form is
+    ''' disposed.
+    ''' </summary>
+    Private _boldRowFont As Font = Nothing
     Private Function TableHasColumn(tableName As String, columnName As String) As Boolean
         Try
             ' DATABASE() limits the lookup to the schema the shared connection is currently using.
@@ -116,7 +121,7 @@ Public Class FFifoRebuildHistoryViewer
         Dim filterHasBlocker As Boolean = chkHasBlocker IsNot Nothing AndAlso chkHasBlocker.Checked
         Dim addedCount As Integer = 0
 
-        For Each row As DataRow In sourceTable.Rows
+        For Each row As DataRow In If(presetBatchAwal, sourceTable.Rows.Cast(Of DataRow)().Reverse(), sourceTable.Rows.Cast(Of DataRow)())
             Dim executeStatus As String = NormalizeFilterValue(row("execute_status"))
             Dim reviewStatus As String = NormalizeFilterValue(row("review_status"))
             Dim finalStatus As String = NormalizeFilterValue(row("final_status"))
@@ -144,8 +149,8 @@ Public Class FFifoRebuildHistoryViewer
             If presetBatchAwal Then
                 addedCount += 1
                 ' The five-row cap counts only rows that pass every filter, and applies only while
-                ' the preset is on. The source table is ordered by created_at DESC, so these are
-                ' the first five in that order.
+                ' the preset is on. The source table is ordered by created_at DESC and is walked in
+                ' reverse while the preset is on, so these are the five earliest runs.
                 If addedCount >= 5 Then Exit For
             End If
         Next
@@ -291,7 +296,7 @@ Public Class FFifoRebuildHistoryViewer
             If preferredOrder.Contains(fieldName, StringComparer.OrdinalIgnoreCase) Then Continue For
             ' Only columns outside the preferred list are hidden, and only when every row is blank
             ' or near zero. Preferred columns stay visible even when they are empty.
-            If Not HasAnyNonBlankValue(dt, fieldName) Then col.Visible = False
+            col.Visible = HasAnyNonBlankValue(dt, fieldName)
         Next
 
         ' Grouping by item type, then related document, makes the grid read per document.
@@ -704,6 +709,18 @@ Public Class FFifoRebuildHistoryViewer
         ApplyBatchGridSource()
     End Sub
 
+    Private Function GetBoldRowFont(baseFont As Font) As Font
+        If _boldRowFont Is Nothing Then _boldRowFont = New Font(baseFont, FontStyle.Bold)
+        Return _boldRowFont
+    End Function
+
+    Private Sub FFifoRebuildHistoryViewer_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        If _boldRowFont IsNot Nothing Then
+            _boldRowFont.Dispose()
+            _boldRowFont = Nothing
+        End If
+    End Sub
+
     Private Sub ViewBatch_RowStyle(sender As Object, e As RowStyleEventArgs) Handles ViewBatch.RowStyle
         Dim view = TryCast(sender, GridView)
         If view Is Nothing OrElse e.RowHandle < 0 Then Exit Sub
@@ -721,11 +738,11 @@ Public Class FFifoRebuildHistoryViewer
         If blockerCount > 0 OrElse reviewStatus.Contains("BLOCK") OrElse finalStatus.Contains("BLOCK") OrElse executeStatus.Contains("FAILED") Then
             e.Appearance.BackColor = Color.MistyRose
             e.Appearance.ForeColor = Color.DarkRed
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = GetBoldRowFont(e.Appearance.Font)
         ElseIf warningCount > 0 OrElse reviewStatus.Contains("WARNING") OrElse finalStatus.Contains("WARNING") Then
             e.Appearance.BackColor = Color.LemonChiffon
             e.Appearance.ForeColor = Color.SaddleBrown
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = GetBoldRowFont(e.Appearance.Font)
         ElseIf finalStatus.Contains("READY") OrElse reviewStatus.Contains("OK") OrElse executeStatus.Contains("SUCCESS") Then
             e.Appearance.BackColor = Color.Honeydew
             e.Appearance.ForeColor = Color.DarkGreen
@@ -756,7 +773,7 @@ Public Class FFifoRebuildHistoryViewer
         ' Bold is set independently of colour, so a row of any status is emphasised when a qty,
         ' hpp, nilai, harga or status column changed.
         If changedColumns.Contains("QTY") OrElse changedColumns.Contains("HPP") OrElse changedColumns.Contains("NILAI") OrElse changedColumns.Contains("HARGA") OrElse changedColumns.Contains("STATUS") Then
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = GetBoldRowFont(e.Appearance.Font)
         End If
     End Sub
 End Class
