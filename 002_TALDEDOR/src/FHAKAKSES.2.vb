@@ -133,8 +133,8 @@ Partial Public Class FHAKAKSES
     ''' <summary>
     ''' Order matters: confirm first, then refuse an empty grid, then replace the module row in
     ''' modul_akses, then replace every form row in tr_form_akses. Each step opens and closes its
-    ''' own connection with no transaction, so a failing step shows its message and the later steps
-    ''' still run.
+    ''' own connection with no transaction. A failing delete of the module row shows its message and
+    ''' ends the save; any other failing step shows its message and the later steps still run.
     ''' </summary>
     Private Sub SaveModuleAccess(moduleName As String, aksesCheck As CheckEdit, view As GridView)
         If PopupHelper.Show("Yakin simpan hak akses " & moduleName & "?", "Simpan " & moduleName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
@@ -149,13 +149,16 @@ Partial Public Class FHAKAKSES
 
         Try
             bukaDB()
-            Using cmd As New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = @MODUL", sqlConnection)
+            Using cmd As New MySqlCommand
+                cmd.Connection = sqlConnection
                 cmd.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
-                cmd.Parameters.AddWithValue("@MODUL", moduleName)
+                Dim moduleInClause As String = BuildModuleInClause("modul", GetLegacyModuleNames(moduleName), cmd)
+                cmd.CommandText = "delete from modul_akses where kodepengguna = @kodepengguna and upper(trim(MODUL)) in (" & moduleInClause & ")"
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
+            Return
         Finally
             TutupDB()
         End Try
@@ -178,12 +181,13 @@ Partial Public Class FHAKAKSES
 
         Try
             bukaDB()
-            ' Deletes only rows whose MODUL equals moduleName exactly. Rows that the loaders also
-            ' match through GetLegacyModuleNames, or through trimming and upper-casing, are left
-            ' in place.
-            Using cmd As New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = @MODUL", sqlConnection)
+            ' Deletes the same rows that the loaders match through GetLegacyModuleNames, with
+            ' trimming and upper-casing.
+            Using cmd As New MySqlCommand
+                cmd.Connection = sqlConnection
                 cmd.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
-                cmd.Parameters.AddWithValue("@MODUL", moduleName)
+                Dim moduleInClause As String = BuildModuleInClause("modul", GetLegacyModuleNames(moduleName), cmd)
+                cmd.CommandText = "delete from tr_form_akses where kodepengguna = @kodepengguna and upper(trim(MODUL)) in (" & moduleInClause & ")"
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
@@ -192,9 +196,10 @@ Partial Public Class FHAKAKSES
             TutupDB()
         End Try
 
+        Me.Enabled = False
         For i As Integer = 0 To view.DataRowCount - 1
-            ' DoEvents after each row lets the form repaint during a long save. The loop can
-            ' re-enter through UI events while it runs.
+            ' DoEvents after each row lets the form repaint during a long save. The form is
+            ' disabled meanwhile, so no click can re-enter the save or change the user.
             Threading.Thread.Sleep(2)
             Try
                 bukaDB()
@@ -224,6 +229,7 @@ Partial Public Class FHAKAKSES
             End Try
             Application.DoEvents()
         Next
+        Me.Enabled = True
     End Sub
 
     ''' <summary>
