@@ -231,9 +231,10 @@ Partial Public Class FHAKAKSES
             End Try
             Try
                 bukaDB()
-                ' Clears every MASTER form row for this user so the loop below can rewrite the
-                ' full set without duplicates.
-                sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'MASTER'", sqlConnection)
+                ' Clears every MASTER form row for this user, including rows stored under the DATA
+                ' key the grid is loaded with, so the loop below can rewrite the full set without
+                ' duplicates.
+                sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL in ('MASTER', 'DATA')", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
@@ -244,6 +245,7 @@ Partial Public Class FHAKAKSES
             End Try
             ' Each row opens and closes its own connection. A failing row is reported and skipped,
             ' and the remaining rows are still inserted.
+            Me.Enabled = False
             For i As Integer = 0 To GRIDVIEWMASTER.DataRowCount - 1 Step +1
                 Threading.Thread.Sleep(2)
                 Try
@@ -254,7 +256,7 @@ Partial Public Class FHAKAKSES
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                     ' MODUL is taken from the row's own cell, not fixed to 'MASTER'. The delete
                     ' above removes these rows on the next save only when that cell holds
-                    ' 'MASTER'.
+                    ' 'MASTER' or 'DATA'.
                     sqlCommand.Parameters.AddWithValue("@MODUL", GRIDVIEWMASTER.GetRowCellValue(i, "MODUL").ToString)
                     sqlCommand.Parameters.AddWithValue("@FORM", GRIDVIEWMASTER.GetRowCellValue(i, "FORM").ToString)
                     sqlCommand.Parameters.AddWithValue("@TAMBAH", GRIDVIEWMASTER.GetRowCellValue(i, "TAMBAH"))
@@ -273,9 +275,10 @@ Partial Public Class FHAKAKSES
                     PopupHelper.Show(ex.Message)
                     TutupDB()
                 End Try
-                ' Lets the form repaint and handle input between row inserts during a long save.
+                ' Lets the form repaint between row inserts during a long save.
                 Application.DoEvents()
             Next
+            Me.Enabled = True
         End If
     End Sub
 
