@@ -21,17 +21,16 @@ Partial Public Class FHAKAKSES
                 Return
             End If
 
-            ' Every step has its own Try and its own bukaDB/TutupDB pair. A failed step shows its
-            ' message and the following steps still run, so a failed delete can leave old rows
-            ' next to the new ones.
+            ' Every step has its own Try and its own bukaDB/TutupDB pair. A failed delete shows its
+            ' message and ends the save, so old rows are not left next to new ones. Any other
+            ' failed step shows its message and the following steps still run.
             Try
                 bukaDB()
                 ' This removes the old module row first, so the insert below does not add a second
                 ' PENJUALAN row for the same user.
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'PENJUALAN'", sqlConnection)
                 ' If the lookup returns Nothing because no user is chosen, ToString throws
-                ' NullReferenceException. The Catch below shows that message, and the same happens
-                ' at every later step of this save.
+                ' NullReferenceException. The Catch below shows that message and ends the save.
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
@@ -39,6 +38,7 @@ Partial Public Class FHAKAKSES
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Return
             End Try
 
             Try
@@ -69,6 +69,7 @@ Partial Public Class FHAKAKSES
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Return
             End Try
 
             ' Each grid row is inserted in its own Try. A row that throws, such as one with an
@@ -108,10 +109,12 @@ Partial Public Class FHAKAKSES
                     PopupHelper.show(ex.Message)
                     TutupDB()
                 End Try
-                ' This lets the form repaint and handle pending input between rows, so a click can
-                ' run other handlers before the loop ends.
+                ' This lets the form repaint between rows. The form is disabled first, so no click
+                ' can run other handlers before the loop ends.
+                Me.Enabled = False
                 Application.DoEvents()
             Next
+            Me.Enabled = True
         End If
     End Sub
 
