@@ -75,6 +75,7 @@ Public Class FINPUTHUTANGAWAL
         LookUpAkunModal.Enabled = Not isSaving
         Me.ControlBox = Not isSaving
         ButtonCancel.Visible = isSaving
+        ButtonCancel.Enabled = isSaving
         ProgressBarControl1.Visible = isSaving
         ProgressBarControl1.Position = 0
         ProgressBarControl1.EditValue = 0
@@ -157,7 +158,8 @@ Public Class FINPUTHUTANGAWAL
 
     Private Function IsNominalTidakValid(rowHandle As Integer) As Boolean
         If rowHandle < 0 Then Return False
-        Dim nominal As Decimal = Convert.ToDecimal(If(GridView1.GetRowCellValue(rowHandle, colNominal), 0D))
+        Dim nominalObj As Object = GridView1.GetRowCellValue(rowHandle, colNominal)
+        Dim nominal As Decimal = If(nominalObj Is Nothing OrElse IsDBNull(nominalObj), 0D, Convert.ToDecimal(nominalObj))
         Return nominal <= 0
     End Function
 
@@ -455,8 +457,8 @@ Public Class FINPUTHUTANGAWAL
     ''' <summary>
     ''' The next number is one more than the largest six-digit suffix found for this prefix, looking
     ''' both in trpiheader and in rows already in the grid. Several rows generated before saving
-    ''' therefore get 000042, 000043 and so on. If the query fails, maxUrutDb stays 0 and only the
-    ''' grid numbers count.
+    ''' therefore get 000042, 000043 and so on. If the query fails, the error is raised to the
+    ''' caller.
     ''' </summary>
     Private Function GenerateKodePiOtomatis(Optional tanggal As Nullable(Of Date) = Nothing, Optional tx As MySqlTransaction = Nothing) As String
         Dim prefix As String = GetPrefixKodePi(tanggal)
@@ -480,6 +482,7 @@ Public Class FINPUTHUTANGAWAL
                 End If
             End Using
         Catch ex As Exception
+            Throw New Exception("Gagal membaca nomor urut kode hutang: " & ex.Message, ex)
         Finally
             If openedConn Then TutupDB()
         End Try
@@ -621,8 +624,8 @@ Public Class FINPUTHUTANGAWAL
         With LookUpAkunPiutang
             .Properties.DataSource = Nothing
             .Properties.DataSource = dt
-            .Properties.ValueMember = dt.Columns(0).ColumnName
-            .Properties.DisplayMember = dt.Columns(1).ColumnName
+            .Properties.ValueMember = "kodeakun"
+            .Properties.DisplayMember = "namaakun"
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = BestFitMode.BestFitResizePopup
             .Properties.BestFit()
@@ -650,8 +653,8 @@ Public Class FINPUTHUTANGAWAL
         With LookUpAkunModal
             .Properties.DataSource = Nothing
             .Properties.DataSource = dt
-            .Properties.ValueMember = dt.Columns(0).ColumnName
-            .Properties.DisplayMember = dt.Columns(1).ColumnName
+            .Properties.ValueMember = "kodeakun"
+            .Properties.DisplayMember = "namaakun"
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = BestFitMode.BestFitResizePopup
             .Properties.BestFit()
@@ -946,6 +949,14 @@ Public Class FINPUTHUTANGAWAL
                                 ' stored rows instead of adding a second copy. Only codes in the
                                 ' request are touched; rows removed from the grid are not deleted
                                 ' from the database here.
+                                Using cmdCekKode As New MySqlCommand("select count(*) from trpiheader where kodepi=@kodepi and coalesce(keterangan, '')<>@keterangan", conn, tx)
+                                    cmdCekKode.Parameters.AddWithValue("@kodepi", row.KodePi)
+                                    cmdCekKode.Parameters.AddWithValue("@keterangan", KETERANGAN_HUTANG_AWAL)
+                                    If Convert.ToInt64(cmdCekKode.ExecuteScalar()) > 0 Then
+                                        Throw New Exception("Kode hutang " & row.KodePi & " sudah dipakai transaksi pembelian lain.")
+                                    End If
+                                End Using
+
                                 Using cmdDeleteDetail As New MySqlCommand("delete from trpidetail where kodepi=@kodepi", conn, tx)
                                     cmdDeleteDetail.Parameters.AddWithValue("@kodepi", row.KodePi)
                                     cmdDeleteDetail.ExecuteNonQuery()
@@ -1023,6 +1034,12 @@ Public Class FINPUTHUTANGAWAL
 
         If e.Error IsNot Nothing Then
             XtraMessageBox.Show("Gagal simpan: " & e.Error.Message)
+            Return
+        End If
+
+        If e.Cancelled Then
+            XtraMessageBox.Show("Simpan dibatalkan. Data yang sudah ter-commit per chunk tetap tersimpan.")
+            datarecord()
             Return
         End If
 
