@@ -190,7 +190,7 @@ Public Class FINPUTPIUTANGAWAL
         End If
 
         ' A missing amount counts as 0 and is therefore invalid.
-        Return Convert.ToDecimal(If(GridView1.GetRowCellValue(rowHandle, colNominal), 0D)) <= 0D
+        Return ToDecimalSafe(GridView1.GetRowCellValue(rowHandle, colNominal), 0D) <= 0D
     End Function
 
     Private Function IsTanggalJtTidakValid(rowHandle As Integer) As Boolean
@@ -607,7 +607,7 @@ Public Class FINPUTPIUTANGAWAL
 
         ' Opens the shared connection only when it is not already open, and closes it in Finally
         ' only in that case, so a caller's open connection stays open. A failure in the query is
-        ' swallowed, and numbering then continues from the grid alone.
+        ' passed on to the caller, so numbering never continues from the grid alone.
         Try
             If Koneksi.sqlConnection Is Nothing OrElse Koneksi.sqlConnection.State <> ConnectionState.Open Then
                 Koneksi.bukaDB()
@@ -625,6 +625,7 @@ Public Class FINPUTPIUTANGAWAL
                 End If
             End Using
         Catch
+            Throw
         Finally
             If ownConnection Then
                 Koneksi.TutupDB()
@@ -813,8 +814,8 @@ Public Class FINPUTPIUTANGAWAL
 
         With LookUpAkunPiutang
             .Properties.DataSource = dt
-            .Properties.ValueMember = dt.Columns(0).ColumnName
-            .Properties.DisplayMember = dt.Columns(1).ColumnName
+            .Properties.ValueMember = "kodeakun"
+            .Properties.DisplayMember = "namaakun"
 
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = BestFitMode.BestFitResizePopup
@@ -847,8 +848,8 @@ Public Class FINPUTPIUTANGAWAL
 
         With LookUpAkunModal
             .Properties.DataSource = dt
-            .Properties.ValueMember = dt.Columns(0).ColumnName
-            .Properties.DisplayMember = dt.Columns(1).ColumnName
+            .Properties.ValueMember = "kodeakun"
+            .Properties.DisplayMember = "namaakun"
 
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = BestFitMode.BestFitResizePopup
@@ -1208,10 +1209,20 @@ Public Class FINPUTPIUTANGAWAL
                                     Throw New Exception("Tanggal JT tidak boleh lebih kecil dari Tanggal Faktur.")
                                 End If
 
+                                ' A code already used by an invoice that is not an opening
+                                ' balance stops the chunk instead of being replaced.
+                                Using clCek As New MySqlCommand("select count(*) from trsiheader where kodesi=@kodesi and coalesce(keterangan, '') <> @keterangan", con, tx)
+                                    clCek.Parameters.AddWithValue("@kodesi", saveRow.KodeSi)
+                                    clCek.Parameters.AddWithValue("@keterangan", KETERANGAN_PIUTANG_AWAL)
+                                    If Convert.ToInt64(clCek.ExecuteScalar()) > 0 Then
+                                        Throw New Exception("Kode piutang " & saveRow.KodeSi & " sudah dipakai transaksi lain.")
+                                    End If
+                                End Using
+
                                 ' Saving works as delete-then-insert on kodesi, so saving an
-                                ' existing code replaces its header and detail. Detail rows go
-                                ' first so the code ends up with exactly the one detail line
-                                ' inserted below.
+                                ' existing opening-balance code replaces its header and detail.
+                                ' Detail rows go first so the code ends up with exactly the one
+                                ' detail line inserted below.
                                 Using clDetail As New MySqlCommand("delete from trsidetail where kodesi=@kodesi", con, tx)
                                     clDetail.Parameters.AddWithValue("@kodesi", saveRow.KodeSi)
                                     clDetail.ExecuteNonQuery()
@@ -1302,7 +1313,7 @@ Public Class FINPUTPIUTANGAWAL
             Exit Sub
         End If
 
-        Dim outcome As PiutangAwalSaveResult = TryCast(e.Result, PiutangAwalSaveResult)
+        Dim outcome As PiutangAwalSaveResult = If(e.Cancelled, New PiutangAwalSaveResult With {.IsCancelled = True}, TryCast(e.Result, PiutangAwalSaveResult))
 
         If outcome Is Nothing Then
             XtraMessageBox.Show("Gagal simpan: hasil proses tidak dikenali.")
