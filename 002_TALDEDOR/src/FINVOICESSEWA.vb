@@ -244,7 +244,7 @@ Public Class FinvoicesSewa
     End Sub
     ''' <summary>
     ''' Binds locations with column 0 as value and column 1 as display. If the query fails, the
-    ''' table has no columns and the binding lines after the Catch throw.
+    ''' error is shown and the picker is left unbound.
     ''' </summary>
     Public Sub isilokasi()
         Dim data As New DataTable
@@ -257,6 +257,7 @@ Public Class FinvoicesSewa
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With lookuplokasi
             .Properties.DataSource = Nothing
@@ -285,6 +286,7 @@ Public Class FinvoicesSewa
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit2
             .Properties.DataSource = Nothing
@@ -461,8 +463,7 @@ Public Class FinvoicesSewa
     End Sub
     ''' <summary>
     ''' Audit row for an edit. ambiledit fetches the last logged count, and this entry stores that
-    ''' count plus one. The status text has an apostrophe before the code, unlike the add entry,
-    ''' which matters when matching on status.
+    ''' count plus one.
     ''' </summary>
     Public Sub edittrhistori()
         ambiledit()
@@ -488,7 +489,7 @@ Public Class FinvoicesSewa
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT INVOICES SEWA GUDANG" & "-" & "'" & txtkodepo.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT INVOICES SEWA GUDANG" & "-" & txtkodepo.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", editan)
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -501,8 +502,7 @@ Public Class FinvoicesSewa
         End If
     End Sub
     ''' <summary>
-    ''' Takes jumlahedit from the newest history row of this invoice. With no row, editan keeps
-    ''' whatever value it already had.
+    ''' Takes jumlahedit from the newest history row of this invoice. With no row, editan is 0.
     ''' </summary>
     Public Sub ambiledit()
         If Not sqlReader Is Nothing Then
@@ -515,6 +515,7 @@ Public Class FinvoicesSewa
         sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
@@ -597,7 +598,7 @@ Public Class FinvoicesSewa
                                                      "@kodepelanggan, " &
                                                      "@kodeakunppn)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodeinvoices", txtkodepo.Text)
-                sqlCommand.Parameters.AddWithValue("@tanggal", Format(dttanggal.Value, "yyyy-MM-dd hh:mm:ss"))
+                sqlCommand.Parameters.AddWithValue("@tanggal", Format(dttanggal.Value, "yyyy-MM-dd HH:mm:ss"))
                 sqlCommand.Parameters.AddWithValue("@subtotal", CDec(lblsubtotal.Text))
                 ' VAT is a flat 10% of the subtotal. Example: subtotal 4,500 gives ppn 450 and
                 ' total 4,950. The literals are Double, so these values are Double, not Decimal.
@@ -611,6 +612,7 @@ Public Class FinvoicesSewa
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -749,7 +751,7 @@ Public Class FinvoicesSewa
                                           "kodepelanggan = @kodepelanggan, " &
                                           "kodeakunppn = @kodeakunppn where kodeinvoices = @kodeinvoices", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
-                sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd hh:mm:ss"))
+                sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
                 sqlCommand.Parameters.AddWithValue("@subtotal", CDec(lblsubtotal.Text))
                 sqlCommand.Parameters.AddWithValue("@ppn", 0.1 * CDec(lblsubtotal.Text))
                 sqlCommand.Parameters.AddWithValue("@total", 1.1 * CDec(lblsubtotal.Text))
@@ -840,6 +842,7 @@ Public Class FinvoicesSewa
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then sqlReader.Close()
