@@ -46,6 +46,7 @@ Public Class FKARTUSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookUpEdit1
@@ -75,6 +76,7 @@ Public Class FKARTUSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookUpEdit2
@@ -311,6 +313,11 @@ Public Class FKARTUSTOCK
         reloadRequested = False
         pendingFilterByLokasi = filterByLokasi
         ShowKartuStockWait("Mengambil detail kartu stock dan menghitung summary...")
+        If kartuStockWorker.IsBusy Then
+            reloadRequested = True
+            pendingFilterByLokasi = filterByLokasi
+            Exit Sub
+        End If
         ' The request is built here, on the UI thread, so that DoWork never reads controls from
         ' the worker thread.
         kartuStockWorker.RunWorkerAsync(New KartuStockRequest() With {
@@ -350,8 +357,8 @@ Public Class FKARTUSTOCK
                 Call untuksaldo_awal()
                 ' The footer sum includes the opening row, so its QtyIn is subtracted to leave
                 ' in-period inflow only. For example, a sum of 130 minus an opening 100 gives 30.
-                txtsaldodebet.Text = CDec(GridView1.Columns("QtyIn").Summary(0).SummaryValue) - d_awal
-                txtsaldokredit.Text = CDec(GridView1.Columns("QtyOut").Summary(0).SummaryValue) - k_awal
+                txtsaldodebet.Text = FormatNumber(CDec(GridView1.Columns("QtyIn").Summary(0).SummaryValue) - d_awal, 0)
+                txtsaldokredit.Text = FormatNumber(CDec(GridView1.Columns("QtyOut").Summary(0).SummaryValue) - k_awal, 0)
                 ' Must run last, because it reads the three boxes filled above.
                 Call hitungsaldo()
             End If
@@ -402,6 +409,7 @@ Public Class FKARTUSTOCK
     ''' </summary>
     Private Sub RecalculateSaldo()
 
+        GridView1.ClearSorting()
         Dim saldo As Decimal = 0
         Dim totalHPP As Decimal = 0
         Dim hpp As Decimal = 0
@@ -513,6 +521,8 @@ Public Class FKARTUSTOCK
         link.Margins.Bottom = 50
 
         link.ShowPreviewDialog()
+        link.Dispose()
+        printingSystem.Dispose()
     End Sub
 
     Private Sub link_CreateMarginalFooterArea(sender As Object, e As CreateAreaEventArgs)
@@ -534,8 +544,8 @@ Public Class FKARTUSTOCK
         Dim pageInfo As DevExpress.XtraPrinting.PageInfoBrick = e.Graph.DrawPageInfo(DevExpress.XtraPrinting.PageInfo.None, "Laporan Kartu Stock" & vbCrLf &
                                        "Periode : " & Format(DateTimePicker1.DateTime, "dd-MM-yyyy") &
                                        " s/d " & Format(DateTimePicker2.DateTime, "dd-MM-yyyy") & vbCrLf &
-                                       "Barang : " & LookUpEdit1.GetColumnValue("kodebarang").ToString() & " - " &
-                                       LookUpEdit1.GetColumnValue("namabarang").ToString(), System.Drawing.Color.Black, New RectangleF(0, 0, e.Graph.ClientPageSize.Width, 60), DevExpress.XtraPrinting.BorderSide.None)
+                                       "Barang : " & GetSelectedKodeBarang() & " - " &
+                                       Convert.ToString(LookUpEdit1.GetColumnValue("namabarang")), System.Drawing.Color.Black, New RectangleF(0, 0, e.Graph.ClientPageSize.Width, 60), DevExpress.XtraPrinting.BorderSide.None)
 
         pageInfo.Alignment = DevExpress.XtraPrinting.BrickAlignment.Center
         pageInfo.Font = New Font("Arial", 12, FontStyle.Bold)
