@@ -391,6 +391,9 @@ Partial Class FKASIR
 
     Private Sub LoadProdukKasirCards()
         If flowProdukKasir Is Nothing Then Return
+        For i As Integer = flowProdukKasir.Controls.Count - 1 To 0 Step -1
+            flowProdukKasir.Controls(i).Dispose()
+        Next
         flowProdukKasir.Controls.Clear()
 
         Dim dtP As New DataTable()
