@@ -12,6 +12,9 @@ Partial Class FKASIR
         ' The Finally resumes layout on the early Exit Sub for an empty cart too.
         flowKeranjangStruk.SuspendLayout()
         Try
+            For i As Integer = flowKeranjangStruk.Controls.Count - 1 To 0 Step -1
+                flowKeranjangStruk.Controls(i).Dispose()
+            Next
             flowKeranjangStruk.Controls.Clear()
 
             If ListView1.Items.Count = 0 Then
@@ -237,7 +240,7 @@ Partial Class FKASIR
         Dim item As ListViewItem = ListView1.Items(index)
         Dim qtyLama As Decimal = GetNilaiDecimal(item.SubItems(4).Text)
         ' Leaving the box without changing the number skips the recalculation.
-        If qtyBaru = qtyLama Then
+        If qtyBaru = qtyLama OrElse txt.Text = FormatNumber(qtyLama, 0) Then
             Exit Sub
         End If
 
