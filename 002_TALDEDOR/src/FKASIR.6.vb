@@ -254,6 +254,12 @@ Partial Class FKASIR
             FLISTBARANGJUAL.SetReferensiKasir(Me)
             TampilkanCariBarangKasir(False)
         ElseIf e.KeyCode = Keys.F4 Then
+            If ListView1.Items.Count = 0 Then
+                MsgBox("Belum ada item penjualan.", MsgBoxStyle.Information, "Kasir")
+                txtnmbarang.Focus()
+                Exit Sub
+            End If
+            FSIMPANPENDING.SetReferensiKasir(Me, AmbilTotalBayarKasir())
             FSIMPANPENDING.ShowDialog()
         ElseIf e.KeyCode = Keys.F5 Then
             If FLISTPENDING.MdiParent IsNot Nothing Then FLISTPENDING.Dispose()

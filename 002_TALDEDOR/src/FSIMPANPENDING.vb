@@ -18,7 +18,7 @@ Public Class FSIMPANPENDING
 
     ''' <summary>
     ''' The cashier registered through SetReferensiKasir is used first, otherwise the default FKASIR
-    ''' instance (F4 opens this form without a reference).
+    ''' instance.
     ''' </summary>
     Private ReadOnly Property Kasir As FKASIR
         Get
