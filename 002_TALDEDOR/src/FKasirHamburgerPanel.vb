@@ -153,10 +153,11 @@ Public Class FKasirHamburgerPanel
                                   ' so its edges are not clipped.
                                   Dim rc = New RectangleF(0.5F, 0.5F, sec.Width - 1.5F, sec.Height - 1.5F)
                                   Using br = New SolidBrush(Color.White)
-                                      Dim path = RoundRect(rc, 10)
-                                      g.FillPath(br, path)
-                                      Using p = New Pen(Color.FromArgb(220, 220, 225), 1.2F)
-                                          g.DrawPath(p, path)
+                                      Using path = RoundRect(rc, 10)
+                                          g.FillPath(br, path)
+                                          Using p = New Pen(Color.FromArgb(220, 220, 225), 1.2F)
+                                              g.DrawPath(p, path)
+                                          End Using
                                       End Using
                                   End Using
                               End Sub
@@ -302,7 +303,7 @@ Public Class FKasirHamburgerPanel
 
             Dim diskon As Decimal = 0
             If txtDiskon.EditValue IsNot Nothing Then
-                Decimal.TryParse(txtDiskon.EditValue.ToString(), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, diskon)
+                Decimal.TryParse(Convert.ToString(txtDiskon.EditValue, Globalization.CultureInfo.InvariantCulture), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, diskon)
             End If
             My.Settings.KasirDiskonKhusus = diskon.ToString(Globalization.CultureInfo.InvariantCulture)
 
@@ -420,7 +421,7 @@ Public Class FKasirHamburgerPanel
         Get
             If txtDiskon Is Nothing OrElse txtDiskon.EditValue Is Nothing Then Return 0
             Dim d As Decimal = 0
-            Decimal.TryParse(txtDiskon.EditValue.ToString(), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, d)
+            Decimal.TryParse(Convert.ToString(txtDiskon.EditValue, Globalization.CultureInfo.InvariantCulture), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, d)
             Return d
         End Get
     End Property
