@@ -456,6 +456,7 @@ Public Class FLISTAKUN
         form.Controls.Add(audit)
         form.Controls.Add(ringkasan)
         form.ShowDialog(Me)
+        form.Dispose()
     End Sub
 
     Private Function LoadUnbalancedJurnalDataForAudit(Optional maxRows As Integer = 200) As DataTable
@@ -597,6 +598,7 @@ Public Class FLISTAKUN
         form.Controls.Add(audit)
         form.Controls.Add(ringkasan)
         form.ShowDialog(Me)
+        form.Dispose()
     End Sub
 
 
@@ -696,6 +698,7 @@ Public Class FLISTAKUN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
 
                     If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
