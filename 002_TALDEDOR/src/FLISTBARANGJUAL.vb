@@ -10,12 +10,12 @@ Public Class FLISTBARANGJUAL
         _referensiKasir = formKasir
     End Sub
     Sub filter()
-        ' A value of "1" also restricts the list to active items. Both branches restrict it to the
-        ' current division.
+        ' A value of "1" restricts the list to active items. Items carry no division, so there is
+        ' no division filter.
         If Koneksi.cek2 = "1" Then
-            aktif = "where Aktif = 'Aktif' and kodedivisi = '" & Form1.DIVISI.Caption & "'"
+            aktif = "where Aktif = 'Aktif'"
         Else
-            aktif = "where kodedivisi = '" & Form1.DIVISI.Caption & "'"
+            aktif = ""
         End If
     End Sub
     Sub Read_only()
@@ -40,7 +40,7 @@ Public Class FLISTBARANGJUAL
         filter()
         Try
             Call bukaDB()
-            Dim da As New MySqlDataAdapter("select * from vwbarangjual2", konek)
+            Dim da As New MySqlDataAdapter("select * from vwbarangjual2 " & aktif, konek)
             Dim dt As New DataTable
             da.Fill(dt)
 
