@@ -178,7 +178,11 @@ Public Class FLISTDEBITNOTE
             Return
         End If
         If XtraMessageBox.Show(Me, "Batalkan debit note " & code & "?", "Konfirmasi Batal", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
-            CancelPreview(code)
+            Try
+                CancelPreview(code)
+            Catch ex As Exception
+                XtraMessageBox.Show(Me, ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
             data_record()
         End If
     End Sub
@@ -324,6 +328,7 @@ Public Class FLISTDEBITNOTE
         viewHistory.BestFitColumns()
         formHistory.Controls.Add(gridHistory)
         formHistory.ShowDialog(Me)
+        formHistory.Dispose()
     End Sub
 
     Private Shared Sub FormatHistoryValue(sender As Object, e As CustomColumnDisplayTextEventArgs)
