@@ -76,6 +76,7 @@ Public Class FLISTDIVISI
     End Sub
 
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BRHAPUS.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If MsgBox("Apakah Divisi " & GridView1.GetFocusedDataRow().Item("namadivisi") & " Akan dihapus?", MsgBoxStyle.YesNo) = vbYes Then
             If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             Try
@@ -85,6 +86,8 @@ Public Class FLISTDIVISI
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
 
             If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
@@ -97,6 +100,7 @@ Public Class FLISTDIVISI
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BREDIT.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         FEDITDIVISI.TextEdit1.Text = GridView1.GetFocusedDataRow().Item("kodedivisi")
         FEDITDIVISI.TextEdit2.Text = GridView1.GetFocusedDataRow().Item("namadivisi")
         FEDITDIVISI.Show()
