@@ -61,6 +61,7 @@ Public Class FLISTGRUPAKUN
             GridView1.BestFitColumns()
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
         Read_only()
         grouping()
@@ -84,6 +85,7 @@ Public Class FLISTGRUPAKUN
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
+        If Me.GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim tot As New FGROUPAKUNEDIT()
         ' Item(1) is the group name and Item(0) its code, per the select order.
         tot.txtgroup.Text = Me.GridView1.GetFocusedDataRow().Item(1)
@@ -124,6 +126,7 @@ Public Class FLISTGRUPAKUN
         GridControl1.ShowRibbonPrintPreview()
     End Sub
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
+        If Me.GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim del As String = MsgBox("Apakah Grup " & Me.GridView1.GetFocusedDataRow()("grup") & " Akan dihapus?", MsgBoxStyle.YesNo)
         If del = vbYes Then
             Call bukaDB()
@@ -154,6 +157,8 @@ Public Class FLISTGRUPAKUN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    If sqlReader IsNot Nothing AndAlso sqlReader.IsClosed = False Then sqlReader.Close()
+                    Exit Sub
                 End Try
                 If sqlReader IsNot Nothing Then
                     If sqlReader.IsClosed = False Then
