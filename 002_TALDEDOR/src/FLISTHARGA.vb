@@ -60,6 +60,7 @@ Public Class FLISTHARGA
     End Sub
 
     Private Sub bredit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim fm As New FEDITLISTHARGA
         ' Positions 0, 1 and 2 follow the select order in data_record: kodetingkat, tingkatharga,
         ' persen.
@@ -98,6 +99,7 @@ Public Class FLISTHARGA
         If (Not sqlReader Is Nothing) Then
             If (Not sqlReader.IsClosed) Then sqlReader.Close()
         End If
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim msg As String
         msg = MsgBox("Apakah Tingkat Harga " & GridView1.GetFocusedDataRow().Item("tingkatharga") & " Akan dihapus?", vbYesNo)
         If msg = vbYes Then
@@ -106,6 +108,9 @@ Public Class FLISTHARGA
                 sqlCommand.Parameters.AddWithValue("@kodetingkat", GridView1.GetFocusedDataRow().Item("kodetingkat"))
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
+                ' The audit entry reads the focused row, so it must run before data_record rebinds the
+                ' grid and the focus moves.
+                hapustrhistori()
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
@@ -113,9 +118,6 @@ Public Class FLISTHARGA
             If (Not sqlReader Is Nothing) Then
                 If (Not sqlReader.IsClosed) Then sqlReader.Close()
             End If
-            ' The audit entry reads the focused row, so it must run before data_record rebinds the
-            ' grid and the focus moves.
-            hapustrhistori()
             data_record()
         End If
     End Sub
