@@ -334,10 +334,10 @@ Public Class FLISTHITUNGFISIK
         ' check item.
         EnsureBelumFifoButton()
         EnsureFifoHitungFisikButton()
-        ' Format with "MMM" follows the current culture. The result must match an abbreviation in
+        ' The "MMM" abbreviation uses the invariant culture. The result must match an abbreviation in
         ' bulan() for the month to resolve. Assigning month and year raises their EditValueChanged
         ' handlers, which also load data and check the closed period.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         ' The layout is restored after data_record so the saved layout finds the bound columns.
@@ -516,12 +516,13 @@ Public Class FLISTHITUNGFISIK
             ' becomes OPEN. If the sum is 0 or less, status_layer is left unchanged.
             Using cmdRestore As New MySql.Data.MySqlClient.MySqlCommand(
                 "UPDATE trfifo_layer l " &
-                "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                "JOIN (SELECT layer_id, SUM(COALESCE(qty_pakai,0)) AS qty_pakai FROM trfifo_consumption " &
+                "      WHERE out_no = @kodehf AND out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK') " &
+                "      GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                 "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                 "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
                 "    l.updated_at = NOW(), " &
-                "    l.updated_by = @usr " &
-                "WHERE c.out_no = @kodehf   AND c.out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK')",
+                "    l.updated_by = @usr",
                 sqlConnection, tx)
                 cmdRestore.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmdRestore.Parameters.AddWithValue("@kodehf", kodeHf)
@@ -543,7 +544,7 @@ Public Class FLISTHITUNGFISIK
             End Using
 
             Using cmdDelL As New MySql.Data.MySqlClient.MySqlCommand(
-                "DELETE FROM trfifo_layer WHERE source_no=@kodehf AND source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK')",
+                "DELETE FROM trfifo_layer WHERE source_no=@kodehf AND source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT')",
                 sqlConnection, tx)
                 cmdDelL.Parameters.AddWithValue("@kodehf", kodeHf)
                 cmdDelL.ExecuteNonQuery()
@@ -856,7 +857,9 @@ Public Class FLISTHITUNGFISIK
                 Me.Cursor = Cursors.WaitCursor
                 ' The repair runs on a worker thread. The Await returns to the UI thread for the
                 ' popup, data_record and cursor reset.
-                Dim repairMessage As String = Await Task.Run(Function() Form1.RepairRepostHitungFisikWithDependents(kodeHf))
+                ' Form1 is read on the UI thread; on a worker it would be another default instance.
+                Dim mainForm As Form1 = Form1
+                Dim repairMessage As String = Await Task.Run(Function() mainForm.RepairRepostHitungFisikWithDependents(kodeHf))
                 PopupHelper.Show(repairMessage, "FIFO HITUNG FISIK", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 data_record()
             Catch ex As Exception
