@@ -88,6 +88,7 @@ Public Class FLISTJALURSALES
 
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BRHAPUS.ItemClick
         Dim st As String
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         st = MsgBox("Apakah Jalur Sales " & GridView1.GetFocusedDataRow()("namajalur") & " Akan dihapus?", vbYesNo, Nothing)
         If st = vbYes Then
             Call bukaDB()
@@ -117,6 +118,8 @@ Public Class FLISTJALURSALES
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                    Exit Sub
                 End Try
 
                 If Not sqlReader Is Nothing Then
@@ -133,6 +136,7 @@ Public Class FLISTJALURSALES
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BREDIT.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim edit As New FEDITJALURSALESvb
         ' The fields are filled after Show, so they overwrite whatever the edit form sets while it
         ' loads.
