@@ -23,7 +23,7 @@ Friend Class FLISTJASA
     Sub data_record()
         Try
             bukaDB()
-            Dim da = New MySqlDataAdapter("select kodejasa, namajasa, kodesupplier, namasupplier, tarifdasar, tarifpengenaan, tanggaledit, kodeakunpendapatan, kodeakunhutang FROM vwjasa order by kodejasa", konek)
+            Dim da = New MySqlDataAdapter("select kodejasa, namajasa, kodesupplier, namasupplier, tarifdasar, tarifpengenaan, tanggaledit, kodeakunpendapatan, kodeakunhutang, aktif FROM vwjasa order by kodejasa", konek)
             Dim ds = New DataTable
             da.Fill(ds)
             Me.GridControl1.DataSource = ds
@@ -61,6 +61,7 @@ Friend Class FLISTJASA
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTNEDIT.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         FEDITJASA.isilookupkategori()
         FEDITJASA.Show()
         FEDITJASA.Focus()
@@ -104,6 +105,7 @@ Friend Class FLISTJASA
     End Sub
 
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BTNHAPUS.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim a As String
         a = MsgBox("Apakah Jasa " & GridView1.GetFocusedDataRow().Item("namajasa") & " Akan dihapus?", MsgBoxStyle.YesNo, Nothing)
         If a = vbYes Then
