@@ -51,6 +51,7 @@ Public Class FLISTJENISOUTLET
     End Sub
 
     Private Sub bredit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim FRM As New FEDITJENISOUTLET()
         ' Column 0 is kodeoutlet and column 1 is jenisoutlet, in the order of the select in
         ' data_record.
@@ -94,6 +95,7 @@ Public Class FLISTJENISOUTLET
     End Sub
 
     Private Sub brhapus_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim pesan As String = MsgBox("Apakah Jenis Outlet " & GridView1.GetFocusedDataRow().Item("jenisoutlet") & " Akan dihapus?", MsgBoxStyle.YesNo)
         If pesan = vbYes Then
             bukaDB()
@@ -123,6 +125,10 @@ Public Class FLISTJENISOUTLET
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
+                        sqlReader.Close()
+                    End If
+                    Exit Sub
                 End Try
                 If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
                     sqlReader.Close()
