@@ -53,6 +53,7 @@ Public Class FLISTJUDULAKUN
   End Sub
 
   Private Sub BTNEDIT_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+    If GridView1.GetFocusedDataRow Is Nothing Then Exit Sub
     Dim FEDIT As New FEDITJUDULAKUN
     ' Reads by column index, so the select's column order (kodejudul, then namajudul) must stay as
     ' it is.
@@ -89,6 +90,7 @@ Public Class FLISTJUDULAKUN
   End Sub
 
   Private Sub BTNHAPUS_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick 'konfirmasi mana yg mau dihapus
+    If GridView1.GetFocusedDataRow Is Nothing Then Exit Sub
     Dim pesan As String = MsgBox("Apakah Judul " & GridView1.GetFocusedDataRow.Item("namajudul") & " Akan dihapus?", MsgBoxStyle.YesNo)
     If pesan = vbYes Then
       bukaDB()
@@ -106,6 +108,8 @@ Public Class FLISTJUDULAKUN
         sqlReader.Read()
       Catch ex As Exception
         MsgBox(ex.ToString)
+        If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+        Exit Sub
       End Try
       If Not sqlReader Is Nothing Then
         If Not sqlReader.IsClosed Then sqlReader.Close()
