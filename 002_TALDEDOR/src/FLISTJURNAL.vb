@@ -109,9 +109,9 @@ Public Class FLISTJURNAL
     End Sub
 
     Private Sub FLISTJURNAL_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' bulan() knows only JAN to DEC, so the current culture's month abbreviation decides
-        ' whether the opening month is recognised.
-        CBOBULAN.EditValue = UCase(Format(Now(), "MMM"))
+        ' bulan() knows only JAN to DEC, so the opening month uses the invariant culture's
+        ' abbreviation.
+        CBOBULAN.EditValue = UCase(Now().ToString("MMM", CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now(), "yyyy")
 
         data_record()
