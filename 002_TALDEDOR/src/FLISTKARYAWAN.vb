@@ -85,6 +85,7 @@ Public Class FLISTKARYAWAN
         formEdit.txtnamapekerja.Focus()
     End Sub
     Sub EDIT()
+        If GridView1.GetFocusedDataRow() Is Nothing Then Return
         FKARYAWANEDIT.Show() : FKARYAWANEDIT.Focus()
         FKARYAWANEDIT.txtidpekerja.Text = GridView1.GetFocusedDataRow()("idpekerja")
         FKARYAWANEDIT.txtnamapekerja.Text = GridView1.GetFocusedDataRow()("namapekerja")
@@ -97,6 +98,7 @@ Public Class FLISTKARYAWAN
     End Sub
 
     Sub DELETE()
+        If GridView1.GetFocusedDataRow() Is Nothing Then Return
         If MsgBox("Apakah Pekerja " & GridView1.GetFocusedDataRow()("namapekerja") & " Akan dihapus?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             ' Connector/NET allows one open reader per connection, so the shared reader is closed
             ' before each new command.
@@ -112,14 +114,18 @@ Public Class FLISTKARYAWAN
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then
+                    sqlReader.Close()
+                End If
+                Return
             End Try
 
             If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then
                 sqlReader.Close()
             End If
             Try
-                ' The wage delete runs in its own Try, so it still runs when the worker delete has
-                ' failed.
+                ' The wage delete runs in its own Try, and only after the worker delete has
+                ' succeeded.
                 sqlCommand = New MySqlCommand("delete from msupahpekerja where idpekerja = @idpekerja", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@idpekerja", GridView1.GetFocusedDataRow()("idpekerja"))
                 sqlReader = sqlCommand.ExecuteReader
