@@ -13,6 +13,7 @@ Public Class FLISTKATEGORI
     Dim HAKTAMBAH As Integer
     Dim HAKEDIT As Integer
     Dim HAKHAPUS As Integer
+    Private aktifBoldFont As Font
     ' ===== Visibilitas tombol berdasar hak akses =====
     Private Sub SetButtonVisibility(item As DevExpress.XtraBars.BarItem, ByVal visible As Boolean)
         item.Visibility = If(visible, DevExpress.XtraBars.BarItemVisibility.Always,
@@ -276,7 +277,8 @@ Public Class FLISTKATEGORI
         ' disagree with its mark.
         Dim isAktif = (s = "AKTIF" OrElse s = "Y" OrElse s = "1" OrElse s = "✔")
         e.Appearance.ForeColor = If(isAktif, Color.ForestGreen, Color.Firebrick)
-        e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+        If aktifBoldFont Is Nothing Then aktifBoldFont = New Font(e.Appearance.Font, FontStyle.Bold)
+        e.Appearance.Font = aktifBoldFont
     End Sub
 
 End Class
