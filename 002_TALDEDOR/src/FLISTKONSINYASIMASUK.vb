@@ -177,10 +177,10 @@ Public Class FLISTKONSINYASIMASUK
     End Sub
 
     Private Sub FLISTKONSINYASIMASUK_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Defaults to the current month and year. The month matches the combo only when the
-        ' current culture gives English abbreviations.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        ' Defaults to the current month and year. The month is taken in the invariant culture so
+        ' it matches the combo's English abbreviations.
         TXTTAHUN.EditValue = Format(Now, "yyyy")
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         data_record()
         ' Layout is restored after the first bind, so saved column settings apply to columns that
         ' already exist. SetupFooter comes last because a restored layout replaces the summaries.
@@ -248,11 +248,12 @@ Public Class FLISTKONSINYASIMASUK
         End If
     End Sub
     ''' <summary>
-    ''' Soft delete sets dlt = '1' on the header, then on the detail, logs it, and reloads. Each
-    ''' step still runs when an earlier one failed; errors are only shown. A focused row is
-    ''' required.
+    ''' Soft delete sets dlt = '1' on the header, then on the detail, logs it, and reloads. A
+    ''' failed header update stops there; a later step still runs when an earlier one failed,
+    ''' errors are only shown. A focused row is required.
     ''' </summary>
     Private Sub BarButtonItem14_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If (CStr(MsgBox("Apakah Konsinyasi " & GridView1.GetFocusedDataRow().Item("kodekonsinyasi") & " Akan dihapus?", MsgBoxStyle.YesNo)) = vbYes) Then
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then
@@ -266,6 +267,7 @@ Public Class FLISTKONSINYASIMASUK
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then
@@ -297,6 +299,7 @@ Public Class FLISTKONSINYASIMASUK
     End Sub
 
     Private Sub BarButtonItem13_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         FEDITKONSINYASIMASUK.Show()
         FEDITKONSINYASIMASUK.Focus()
         ' The code and supplier are filled in before the edit form's data_record runs.
