@@ -103,6 +103,7 @@ Public Class FLISTLOKASI
                 End Using
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             Finally
                 Call TutupDB()
             End Try
