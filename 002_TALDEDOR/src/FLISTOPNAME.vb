@@ -370,9 +370,9 @@ Public Class FLISTOPNAME
         Me.ContextMenuStrip = ContextMenuStrip1
         EnsureBelumFifoButton()
         EnsureFifoOpnameButton()
-        ' The MMM format follows the current culture. The result matches the combo items only
-        ' where that culture's abbreviations are these English ones.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        ' The MMM format uses the invariant culture, so the result matches the English combo
+        ' items whatever the current culture is.
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
 
@@ -449,6 +449,7 @@ Public Class FLISTOPNAME
     End Sub
 
     Private Sub BarButtonItem14_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If MsgBox("Apakah Opname " & GridView1.GetFocusedDataRow()("kodeopname") & " Akan dihapus?", vbYesNo) = vbYes Then
             Dim kodeOpname As String = Convert.ToString(GridView1.GetFocusedDataRow()("kodeopname"))
             If DeleteOpnameDenganFifo(kodeOpname) Then
@@ -535,7 +536,7 @@ Public Class FLISTOPNAME
             ' Example: a layer with qty_sisa 0, from which this count consumed 4, goes back to
             ' qty_sisa 4 and is marked OPEN. When the result is not above zero, the status is left
             ' as it was.
-            Using cmdRestore As New MySql.Data.MySqlClient.MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai,     l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,     l.updated_at = NOW(),     l.updated_by = @usr WHERE c.out_type='OPNAME' AND c.out_no=@kodeopname", sqlConnection, trx)
+            Using cmdRestore As New MySql.Data.MySqlClient.MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_type='OPNAME' AND out_no=@kodeopname GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai,     l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,     l.updated_at = NOW(),     l.updated_by = @usr", sqlConnection, trx)
                 cmdRestore.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmdRestore.Parameters.AddWithValue("@kodeopname", kodeOpname)
                 cmdRestore.ExecuteNonQuery()
@@ -551,7 +552,7 @@ Public Class FLISTOPNAME
                 cmdDelMove.ExecuteNonQuery()
             End Using
 
-            Using cmdDelLayer As New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM trfifo_layer WHERE source_type='OPNAME' AND source_no=@kodeopname", sqlConnection, trx)
+            Using cmdDelLayer As New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM trfifo_layer WHERE source_type IN ('OPNAME','OPNAME-INIT') AND source_no=@kodeopname", sqlConnection, trx)
                 cmdDelLayer.Parameters.AddWithValue("@kodeopname", kodeOpname)
                 cmdDelLayer.ExecuteNonQuery()
             End Using
@@ -600,6 +601,7 @@ Public Class FLISTOPNAME
     End Sub
 
     Private Sub BarButtonItem13_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If FEDITOPNAME.Visible Then
             FEDITOPNAME.Close()
             If FEDITOPNAME.Visible = True Then Exit Sub
@@ -646,6 +648,7 @@ Public Class FLISTOPNAME
     ''' kodeprint must be set before the print dialog opens.
     ''' </summary>
     Private Sub CETAKOPNAMEToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKOPNAMEToolStripMenuItem.Click
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         kodeprint = GridView1.GetFocusedDataRow()("kodeopname").ToString
 
         FCETAKBUKTIOPNAME.ShowDialog()
@@ -803,7 +806,9 @@ Public Class FLISTOPNAME
             Me.Cursor = Cursors.WaitCursor
             ' The repair runs on a pool thread. Await resumes on the UI thread, so the popup, the
             ' cursor reset and the reload below stay on that thread.
-            Dim result As String = Await Task.Run(Function() Form1.RepairRepostOpnameWithDependents(kodeOpname))
+            ' Form1 is read on the UI thread; on a worker it would be another default instance.
+            Dim mainForm As Form1 = Form1
+            Dim result As String = Await Task.Run(Function() mainForm.RepairRepostOpnameWithDependents(kodeOpname))
             PopupHelper.Show(result, "FIFO OPNAME", MessageBoxButtons.OK, MessageBoxIcon.Information)
             data_record()
         Catch ex As Exception
