@@ -200,7 +200,7 @@ Public Class FLISTORDERPEMBELIAN
 
         ' Setting these values raises their EditValueChanged handlers, which reload the grid and
         ' check the period close before the explicit data_record call below.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
 
         Call data_record()
@@ -251,6 +251,10 @@ Public Class FLISTORDERPEMBELIAN
         End Try
     End Sub
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow Is Nothing Then
+            PopupHelper.Show("Pilih data order pembelian terlebih dahulu.", "Informasi", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Select Case MsgBox("Apakah PO " & GridView1.GetFocusedDataRow("kodepo") & " Akan dihapus?", MsgBoxStyle.YesNo)
             Case vbYes
                 Try
@@ -258,14 +262,16 @@ Public Class FLISTORDERPEMBELIAN
                         If Not sqlReader.IsClosed Then sqlReader.Close()
                     End If
                     Call bukaDB()
-                    ' The header is deleted before the details, and each delete has its own Try,
-                    ' so the detail delete still runs after a header failure.
+                    ' The header is deleted before the details, and each delete has its own Try;
+                    ' a header failure stops the delete before the details are touched.
                     sqlCommand = New MySqlCommand("delete from trpoheader where kodepo = @kodepo", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepo", Convert.ToString(GridView1.GetFocusedDataRow("kodepo")))
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Call TutupDB()
+                    Exit Sub
                 Finally
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -309,6 +315,10 @@ Public Class FLISTORDERPEMBELIAN
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow Is Nothing Then
+            PopupHelper.Show("Pilih data order pembelian terlebih dahulu.", "Informasi", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Dim frm = FOrderPembelianEdit
         frm.statusorderpembelian = "EDIT"
         ' The code is set before data_record so the edit form loads this PO.
@@ -328,6 +338,10 @@ Public Class FLISTORDERPEMBELIAN
     End Sub
 
     Private Sub KEPEMBELIANToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KEPEMBELIANToolStripMenuItem.Click
+        If GridView1.GetFocusedDataRow Is Nothing Then
+            PopupHelper.Show("Pilih data order pembelian terlebih dahulu.", "Informasi", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
 
         FPembelianEdit.Show()
         FPembelianEdit.txtkodepo.Text = GridView1.GetFocusedDataRow("kodepo").ToString()
