@@ -171,10 +171,10 @@ End Sub
 
     Private Sub FLISTORDERPENJUALAN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GridControl1.ContextMenuStrip = ContextMenuStrip1
-        ' Format uses the current culture, so its abbreviation must match the combo items for
-        ' bulan() to set a month. Setting these values raises the EditValueChanged handlers, which
+        ' The abbreviation uses the invariant culture, so it matches the English cases in bulan()
+        ' whatever the regional settings. Setting these values raises the EditValueChanged handlers, which
         ' reload the grid and check the closed period.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         Call data_record()
         Call button()
@@ -241,7 +241,7 @@ End Sub
 
     ''' <summary>
     ''' Header and detail are deleted in separate statements. An error in the header delete is shown
-    ''' and the detail delete still runs. The history entry and the reload follow either way.
+    ''' and stops the rest. After the detail delete, the history entry and the reload follow either way.
     ''' </summary>
     Private Sub BarButtonItem14_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
         If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
@@ -256,6 +256,15 @@ End Sub
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Try
+                    If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Catch
+                End Try
+                Try
+                    TutupDB()
+                Catch
+                End Try
+                Exit Sub
             Finally
                 Try
                     If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
