@@ -22,6 +22,8 @@ Public Class FLISTPELANGGAN
     Private footer As String
     Private phone As String
     Private sec As Integer = 0
+    Private sendBrowser As WebBrowser
+    Private aktifBoldFont As System.Drawing.Font
 
     Public Sub button()
         AccessControlHelper.ApplyButtonAccess("PELANGGAN", New Dictionary(Of String, BarItem) From {
@@ -407,6 +409,7 @@ Public Class FLISTPELANGGAN
     ''' KodePelanggan because of the SELECT order.
     ''' </summary>
     Private Sub BTNHAPUS_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If Koneksi.MsgBox("Apakah Pelanggan " & GridView1.GetFocusedDataRow()("namapelanggan") & " Akan dihapus?", MsgBoxStyle.YesNo, Nothing) = 6 Then
             Try
                 bukaDB()
@@ -430,6 +433,7 @@ Public Class FLISTPELANGGAN
                         sqlReader.Read()
                     Catch ex As Exception
                         Koneksi.MsgBox(ex.ToString, MsgBoxStyle.OkOnly, Nothing)
+                        Return
                     End Try
                     ' The history row reads the focused row, so it must be written before
                     ' data_record replaces the grid's data.
@@ -448,6 +452,7 @@ Public Class FLISTPELANGGAN
     End Sub
 
     Private Sub BTNEDIT_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         ' editan is a shared mode flag: 0 for add and -1 for edit. It is set before FEDITPELANGGAN
         ' reads it.
         editan = -1
@@ -460,8 +465,8 @@ Public Class FLISTPELANGGAN
         fpl.txtnamasupplier.Text = GridView1.GetFocusedDataRow()(1)
 
 
-        fpl.txtalamat.Text = GridView1.GetFocusedDataRow()(2)
-        fpl.txttelp.Text = GridView1.GetFocusedDataRow()(3)
+        fpl.txtalamat.Text = GridView1.GetFocusedDataRow()(2).ToString
+        fpl.txttelp.Text = GridView1.GetFocusedDataRow()(3).ToString
 
 
         fpl.txtlimithari.Text = GridView1.GetFocusedDataRow()("LimitHari").ToString
@@ -504,6 +509,7 @@ Public Class FLISTPELANGGAN
         ' sorting, so only the customers on screen are processed. Each row opens and closes a
         ' connection. The 100 ms sleep alone adds about 50 seconds for 500 rows.
         For i = 0 To GridView1.RowCount - 1
+            averageomset = 0
             '------------------------------------------PROGRES PANEL ON-----------------------------------------------------------------------------------
             Panel1.Show()
             System.Threading.Thread.Sleep(100)
@@ -549,6 +555,7 @@ Public Class FLISTPELANGGAN
         ' Same loop as RUN AVG OMSET, but it fills avgpelunasan from vwavgpelunasan. The same
         ' visible-rows and grid-only rules apply.
         For i = 0 To GridView1.RowCount - 1
+            averageomset = 0
             '------------------------------------------PROGRES PANEL ON-----------------------------------------------------------------------------------
             Panel1.Show()
             System.Threading.Thread.Sleep(100)
@@ -632,11 +639,14 @@ Public Class FLISTPELANGGAN
     Private Sub BarButtonItem1_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem1.ItemClick
 
         isiphone()
+        If String.IsNullOrEmpty(phone) Then Exit Sub
 
         msg = "."
 
         Try
+            If sendBrowser IsNot Nothing Then sendBrowser.Dispose()
             Dim browser As New WebBrowser
+            sendBrowser = browser
             browser.Navigate("whatsapp://send?phone=" & phone & "&text=" & msg.Replace(" ", "+") & "")
             Timer1.Start()
         Catch ex As Exception
@@ -659,6 +669,7 @@ Public Class FLISTPELANGGAN
     End Sub
 
     Public Sub isiphone()
+        phone = Nothing
         Try
             bukaDB()
 
@@ -722,8 +733,9 @@ Public Class FLISTPELANGGAN
                 Dim s = v.ToString().Trim().ToUpperInvariant()
                 Dim isAktif = (s = "AKTIF" OrElse s = "Y" OrElse s = "1" OrElse s = "✔")
                 e.Appearance.ForeColor = If(isAktif, System.Drawing.Color.ForestGreen, System.Drawing.Color.Firebrick)
-                ' A new bold Font is created for every painted aktif cell.
-                e.Appearance.Font = New System.Drawing.Font(e.Appearance.Font, System.Drawing.FontStyle.Bold)
+                ' One bold Font is created once and reused for every painted aktif cell.
+                If aktifBoldFont Is Nothing Then aktifBoldFont = New System.Drawing.Font(e.Appearance.Font, System.Drawing.FontStyle.Bold)
+                e.Appearance.Font = aktifBoldFont
             End If
         End If
     End Sub
