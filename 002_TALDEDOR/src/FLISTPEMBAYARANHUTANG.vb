@@ -186,7 +186,7 @@ Public Class FLISTPEMBAYARANHUTANG
     End Sub
 
     Private Sub FLISTPEMBAYARANHUTANG_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         button()
@@ -198,7 +198,7 @@ Public Class FLISTPEMBAYARANHUTANG
         End If
 
         ' Set after the restore so a saved layout cannot drop the format.
-        GridView1.Columns("Bayar").DisplayFormat.FormatString = "N2"
+        If GridView1.Columns.ColumnByFieldName("Bayar") IsNot Nothing Then GridView1.Columns("Bayar").DisplayFormat.FormatString = "N2"
         SetupFooter()
 
         GridControl1.ContextMenuStrip = ContextMenuStrip1
