@@ -155,7 +155,7 @@ Public Class FLISTPEMBAYARANKONSINYASI
 
     Private Sub FLISTPEMBAYARANKONSINYASI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The uppercased "MMM" text must equal one of the combo items, or bulan() finds no match.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         ' This reloads once both month and year are set.
         Call data_record()
@@ -215,6 +215,7 @@ Public Class FLISTPEMBAYARANKONSINYASI
     Private Sub BarButtonItem14_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
         Dim io As String
         ' Expects a focused row; every step below reads it again.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Return
         io = MsgBox("Apakah Konsinyasi " & GridView1.GetFocusedDataRow()("kodekonsinyasi") & " Akan dihapus?", MsgBoxStyle.YesNo)
         If io = vbYes Then
             Try
