@@ -160,7 +160,7 @@ Public Class FLISTPEMBAYARANPIUTANG
         ' CEKTUTUPBUKU; this is how the book-closing lock gets applied on load. The month is only
         ' recognised by bulan() when the formatted abbreviation matches one of its uppercase
         ' English captions.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         Me.GridControl1.ContextMenuStrip = ContextMenuStrip1
         Call data_record2()
@@ -255,6 +255,7 @@ Public Class FLISTPEMBAYARANPIUTANG
     End Sub
 
     Private Sub CETAKToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKToolStripMenuItem.Click
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         kodeprint = GridView1.GetFocusedDataRow()("kodesh").ToString
         FCETAKPEMBAYARAN.ShowDialog()
     End Sub
@@ -297,12 +298,14 @@ Public Class FLISTPEMBAYARANPIUTANG
     End Sub
 
     Private Sub CETAKPELUNASANGROUPSALESMANToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKPELUNASANGROUPSALESMANToolStripMenuItem.Click
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         kodeprint = GridView1.GetFocusedDataRow()("kodesh").ToString
         FCETAKPEMBAYARANSALES.Show()
         FCETAKPEMBAYARANSALES.Focus()
     End Sub
 
     Private Sub CETAKPELUNASANGROUPNAMAAKUNToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKPELUNASANGROUPNAMAAKUNToolStripMenuItem.Click
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         kodeprint = GridView1.GetFocusedDataRow()("kodesh").ToString
         FCETAKPEMBAYARANNAMAAKUN.Show()
         FCETAKPEMBAYARANNAMAAKUN.Focus()
