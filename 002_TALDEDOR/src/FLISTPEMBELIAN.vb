@@ -194,9 +194,9 @@ Public Class FLISTPEMBELIAN
     End Sub
 
     Private Sub FLISTPEMBELIAN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' This matches the JAN..DEC items only when the current culture's abbreviated month names
-        ' are the English ones. Otherwise bulan() finds no case.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        ' The invariant culture gives the English abbreviated month names, so this matches the
+        ' JAN..DEC items whatever the current culture is.
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
 
         ' Layout restore and footer setup come after this load so the columns they refer to
