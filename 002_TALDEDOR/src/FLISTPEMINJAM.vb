@@ -21,7 +21,7 @@ Public Class FLISTPEMINJAM
     Sub data_record()
         Try
             bukaDB()
-            Dim da As New MySqlDataAdapter("select * from mspeminjam group by namapeminjam", konek)
+            Dim da As New MySqlDataAdapter("select * from mspeminjam", konek)
             Dim DT = New DataTable
             da.Fill(DT)
             GridControl1.DataSource = DT
@@ -57,6 +57,7 @@ Public Class FLISTPEMINJAM
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
         ' A row must be focused: GetFocusedDataRow returns Nothing when the grid is empty or
         ' nothing is selected.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If MsgBox("Apakah Peminjam " & GridView1.GetFocusedDataRow().Item("namapeminjam") & " Akan dihapus?", MsgBoxStyle.YesNo) = vbYes Then
             ' The connection accepts only one open reader at a time, so the shared reader is
             ' closed before it is reused.
@@ -92,20 +93,20 @@ Public Class FLISTPEMINJAM
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim g As New FPEMINJAM
-        ' Indexes 0 to 5 follow the column order of mspeminjam from select *, so reordering the
-        ' table shifts these fields.
-        g.txtkodepelanggan.Text = GridView1.GetFocusedDataRow()(0)
-        g.txtnamasupplier.Text = GridView1.GetFocusedDataRow()(1)
-        g.LookUpanggota.EditValue = GridView1.GetFocusedDataRow()(2)
-        g.txtalamat.Text = GridView1.GetFocusedDataRow()(3)
-        g.txttelp.Text = GridView1.GetFocusedDataRow()(4)
-        g.txtlimitpiutang.Text = GridView1.GetFocusedDataRow()(5)
+        ' Fields are read by name, because select * returns the columns in the table's order.
+        g.txtkodepelanggan.Text = GridView1.GetFocusedDataRow()("kodepeminjam")
+        g.txtnamasupplier.Text = GridView1.GetFocusedDataRow()("namapeminjam")
+        g.LookUpanggota.EditValue = GridView1.GetFocusedDataRow()("kodeanggota")
+        g.txtalamat.Text = GridView1.GetFocusedDataRow()("alamat").ToString
+        g.txttelp.Text = GridView1.GetFocusedDataRow()("telp").ToString
+        g.txtlimitpiutang.Text = GridView1.GetFocusedDataRow()("platform")
 
         g.Show()
         g.Focus()
-        ' An empty column 2 (DBNull gives "") marks the borrower as not linked to a member.
-        If GridView1.GetFocusedDataRow()(2).ToString = "" Then
+        ' An empty kodeanggota (DBNull gives "") marks the borrower as not linked to a member.
+        If GridView1.GetFocusedDataRow()("kodeanggota").ToString = "" Then
             g.ceanggota.Checked = True
         Else
             g.ceanggota.Checked = False
