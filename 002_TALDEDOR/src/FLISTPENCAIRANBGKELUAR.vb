@@ -122,7 +122,7 @@ Public Class FLISTPENCAIRANBGKELUAR
     End Sub
 
     Private Sub FLISTPENCAIRANBGKELUAR_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
 
         data_record()
