@@ -110,10 +110,10 @@ Public Class FLISTPENCAIRANBGMASUKKAN
     End Sub
 
     Private Sub FLISTPENCAIRANBGMASUKKAN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Format "MMM" follows the current culture; a month name that is not in the combo list
-        ' matches no Case in bulan. Each assignment raises EditValueChanged, so opening the form
+        ' The month abbreviation is taken in the invariant culture so it matches a Case in
+        ' bulan. Each assignment raises EditValueChanged, so opening the form
         ' reloads the grid more than once.
-        CBOBULAN.EditValue = UCase(Format(Now(), "MMM"))
+        CBOBULAN.EditValue = UCase(Now().ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now(), "yyyy")
         data_record()
         button()
@@ -141,7 +141,8 @@ Public Class FLISTPENCAIRANBGMASUKKAN
 
     Private Sub BarButtonItem14_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem14.ItemClick
         Dim reply As String
-        ' Needs a focused row; with an empty grid the lookup fails before the question is shown.
+        ' Needs a focused row; with an empty grid nothing is done.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         reply = MsgBox("Apakah Pelunasan BG " & GridView1.GetFocusedDataRow()("kode") & " Akan dihapus?", vbYesNo)
         If reply = vbYes Then
             Try
