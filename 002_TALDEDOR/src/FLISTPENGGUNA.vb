@@ -110,6 +110,8 @@ Public Class FLISTPENGGUNA
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
