@@ -67,7 +67,7 @@ Public Class FLISTPENGIRIMAN
     Private Sub FLISTPENGIRIMAN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The uppercased abbreviation must equal one of the combo items, for example "MAR", or
         ' bulan() will not map it.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         button()
@@ -114,6 +114,7 @@ Public Class FLISTPENGIRIMAN
     End Sub
 
     Private Sub brhapus_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If Me.GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If CStr(MsgBox("Apakah Pengiriman " & Me.GridView1.GetFocusedDataRow().Item("kodekirim") & " Akan dihapus?", MsgBoxStyle.YesNo)) = vbYes Then
 
             'tulis command qery sql nya
@@ -125,13 +126,15 @@ Public Class FLISTPENGIRIMAN
             End If
             Try
                 ' Order is header, detail, invoice release, log, reload. Each step has its own
-                ' Try, so a failing step shows its error and the later steps still run.
+                ' Try; a failing header delete stops here, a later failing step shows its error
+                ' and the steps after it still run.
                 sqlCommand = New MySqlCommand("delete from trkirimheader where kodekirim = @kodekirim", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodekirim", Me.GridView1.GetFocusedDataRow().Item("kodekirim"))
                 sqlReader = sqlCommand.ExecuteReader()
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing Then
                 If sqlReader.IsClosed = False Then
@@ -190,6 +193,7 @@ Public Class FLISTPENGIRIMAN
     End Sub
 
     Private Sub bredit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         FEDITPENGIRIMAN.Show()
         FEDITPENGIRIMAN.Focus()
         FEDITPENGIRIMAN.txtkodepo.Text = GridView1.GetFocusedDataRow()("kodekirim").ToString
