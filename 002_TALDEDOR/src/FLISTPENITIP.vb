@@ -55,6 +55,7 @@ Public Class FLISTPENITIP
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         FEDITPENITIP.Show()
         FEDITPENITIP.Focus()
         ' Fields are read by position, so this depends on the column order of mspenitip returned
@@ -83,21 +84,24 @@ Public Class FLISTPENITIP
     End Sub
 
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
-        ' This assumes a focused row. With none, GetFocusedDataRow returns Nothing.
+        ' With no focused row, GetFocusedDataRow returns Nothing and there is nothing to delete.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         If MsgBox("Apakah Penitip " & GridView1.GetFocusedDataRow()("namapenitip") & " Akan dihapus?", vbYesNo) = vbYes Then
             If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+            Dim dihapus As Boolean = False
             Try
                 sqlCommand = New MySqlCommand("delete from mspenitip where kodepenitip = @kodepenitip", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepenitip", GridView1.GetFocusedDataRow()("kodepenitip"))
                 sqlReader = sqlCommand.ExecuteReader()
                 sqlReader.Read()
+                dihapus = True
             Catch ex As Exception
                 MsgBox(ex.ToString)
             End Try
             If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
             ' The history entry must be written before data_record, because it reads the focused
             ' row, which the reload replaces.
-            hapustrhistori()
+            If dihapus Then hapustrhistori()
             data_record()
         End If
     End Sub
