@@ -109,6 +109,7 @@ Partial Public Class FLISTPENJUALAN
         End If
 
         Dim nomorWa As String = GetPelangganWaNumber(kodePelanggan)
+        If nomorWa Is Nothing Then Return
         If String.IsNullOrWhiteSpace(nomorWa) Then
             PopupHelper.Show("No. WA pelanggan belum diisi.")
             Return
@@ -130,8 +131,8 @@ Partial Public Class FLISTPENJUALAN
     Private Function GetPelangganWaNumber(ByVal kodePelanggan As String) As String
         Dim nomorWa As String = ""
 
-        ' Any query error leaves the number empty, so the caller reports the WA number as not
-        ' filled.
+        ' Any query error is shown to the user and Nothing is returned, so the caller stops
+        ' without opening WhatsApp.
         Try
             Call bukaDB()
             Using cmd As New MySqlCommand("select wa from mspelanggan where kodepelanggan=@kp limit 1", Koneksi.sqlConnection)
@@ -141,8 +142,9 @@ Partial Public Class FLISTPENJUALAN
                     nomorWa = Convert.ToString(hasil).Trim()
                 End If
             End Using
-        Catch
-            ' abaikan, kembalikan string kosong
+        Catch ex As Exception
+            PopupHelper.Show("Gagal mengambil No. WA pelanggan: " & ex.Message)
+            Return Nothing
         Finally
             ' A failure while closing is swallowed so it cannot replace the value already read.
             Try
