@@ -237,7 +237,7 @@ Partial Public Class FLISTPENJUALAN
                 End Using
 
                 Using cmdUpdateLayer As New MySqlCommand("UPDATE trfifo_layer " &
-                                                         "SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @user " &
+                                                         "SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN qty_sisa <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @user " &
                                                          "WHERE layer_id = @layerid", Koneksi.sqlConnection, tx)
                     cmdUpdateLayer.Parameters.AddWithValue("@qtypakai", qtyPakai)
                     cmdUpdateLayer.Parameters.AddWithValue("@user", Form1.KODE.Caption)
@@ -431,13 +431,12 @@ Partial Public Class FLISTPENJUALAN
         If String.IsNullOrWhiteSpace(kodeSi) Then Exit Sub
 
         Using cmdUpdateLayer As New MySqlCommand("UPDATE trfifo_layer l " &
-                                                 "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                                                 "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                                                 "      WHERE out_type = 'PENJUALAN' AND out_no = @kodesi GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                                                  "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                                                  "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE 'CLOSED' END, " &
                                                  "    l.updated_at = NOW(), " &
-                                                 "    l.updated_by = @user " &
-                                                 "WHERE c.out_type = 'PENJUALAN' " &
-                                                 "  AND c.out_no = @kodesi", Koneksi.sqlConnection, tx)
+                                                 "    l.updated_by = @user", Koneksi.sqlConnection, tx)
             cmdUpdateLayer.Parameters.AddWithValue("@kodesi", kodeSi)
             cmdUpdateLayer.Parameters.AddWithValue("@user", Form1.KODE.Caption)
             cmdUpdateLayer.ExecuteNonQuery()
