@@ -142,7 +142,7 @@ Partial Public Class FLISTPENJUALAN
                 End Using
 
                 ' Reduces the layer by exactly the amount just written to trfifo_consumption.
-                Using cmd As New MySqlCommand("UPDATE trfifo_layer SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @user WHERE layer_id = @layerid", Koneksi.sqlConnection, tx)
+                Using cmd As New MySqlCommand("UPDATE trfifo_layer SET status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, qty_sisa = qty_sisa - @qtypakai, updated_at = NOW(), updated_by = @user WHERE layer_id = @layerid", Koneksi.sqlConnection, tx)
                     cmd.Parameters.AddWithValue("@qtypakai", qtyPakai)
                     cmd.Parameters.AddWithValue("@user", Form1.KODE.Caption)
                     cmd.Parameters.AddWithValue("@layerid", layerId)
@@ -226,7 +226,7 @@ Partial Public Class FLISTPENJUALAN
 
         ' Setting month and year can raise their EditValueChanged handlers, which also call
         ' data_record.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         InitKunciColumn()
@@ -414,18 +414,21 @@ y:
     ''' </summary>
     Sub isiperusahaan()
         sr = File.OpenText(Koneksi.myPath + "Perusahaan.ini")
-        Do While sr.Peek <> -1
-            Me._nama = sr.ReadLine().Trim()
-            Me._alamat = sr.ReadLine().Trim()
-            Me._notelp = sr.ReadLine().Trim()
-            Me._email = sr.ReadLine().Trim()
-        Loop
-        sr.Close()
+        Try
+            Do While sr.Peek <> -1
+                Me._nama = If(sr.ReadLine(), "").Trim()
+                Me._alamat = If(sr.ReadLine(), "").Trim()
+                Me._notelp = If(sr.ReadLine(), "").Trim()
+                Me._email = If(sr.ReadLine(), "").Trim()
+            Loop
+        Finally
+            sr.Close()
+        End Try
     End Sub
 
     Private Sub JUMLAHCOLIToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles JUMLAHCOLIToolStripMenuItem.Click
-        FCOLIEDIT.ShowDialog()
         FCOLIEDIT.SpinEdit1.Value = CDec(GridView1.GetFocusedDataRow.Item("Coli").ToString)
+        FCOLIEDIT.ShowDialog()
     End Sub
 
     Private Sub CETAKDUSToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CETAKDUSToolStripMenuItem.Click
