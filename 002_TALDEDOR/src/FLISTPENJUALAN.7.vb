@@ -154,7 +154,9 @@ Partial Public Class FLISTPENJUALAN
             Dim lbl As New DevExpress.XtraEditors.LabelControl() With {
                 .Text = "✔ Semua stok FIFO mencukupi. Tidak ada masalah untuk periode ini."
             }
-            lbl.Appearance.Font = New Font("Segoe UI", 11, FontStyle.Bold)
+            Dim fnt As New Font("Segoe UI", 11, FontStyle.Bold)
+            lbl.Appearance.Font = fnt
+            AddHandler frm.Disposed, Sub(s, e) fnt.Dispose()
             lbl.Appearance.ForeColor = Color.DarkGreen
             lbl.Dock = DockStyle.Top
             lbl.Padding = New Padding(12)
@@ -163,7 +165,12 @@ Partial Public Class FLISTPENJUALAN
 
         gv.BestFitColumns()
         frm.Controls.Add(gc)
-        frm.ShowDialog(Me)
+        gc.BringToFront()
+        Try
+            frm.ShowDialog(Me)
+        Finally
+            frm.Dispose()
+        End Try
     End Sub
     Private Sub RepostFifoPenjualanDeveloperSelected()
         ' The result is Nothing when no row is focused, and the user is told to pick one.
