@@ -40,6 +40,7 @@ Public Class FLISTPERSEDIAANDO
 
         ' Returns the choice through the shared kodebarang and qtydo and through FEDITDO's
         ' controls, then clears kodesi.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         kodebarang = GridView1.GetFocusedDataRow("kodebarang").ToString
         FEDITDO.txtnmbarang.Text = GridView1.GetFocusedDataRow("namabarang").ToString
         FEDITDO.cbosatuan.Text = GridView1.GetFocusedDataRow("satuan").ToString
@@ -53,6 +54,7 @@ Public Class FLISTPERSEDIAANDO
     Private Sub GridControl1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles GridControl1.KeyPress
         If e.KeyChar = Chr(13) Then
             ' Enter repeats the double-click handoff, so the two blocks must be changed together.
+            If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
             kodebarang = GridView1.GetFocusedDataRow("kodebarang").ToString
             FEDITDO.txtnmbarang.Text = GridView1.GetFocusedDataRow("namabarang").ToString
             FEDITDO.cbosatuan.Text = GridView1.GetFocusedDataRow("satuan").ToString
