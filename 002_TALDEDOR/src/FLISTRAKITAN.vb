@@ -155,7 +155,7 @@ Public Class FLISTRAKITAN
 
         ' Setting each value raises its EditValueChanged handler, so loading and the book-closing
         ' check already run here.
-        CBOBULAN.EditValue = UCase(Format(Now(), "MMM"))
+        CBOBULAN.EditValue = UCase(Now().ToString("MMM", System.Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now(), "yyyy")
 
         GridControl1.ContextMenuStrip = ContextMenuStrip1
@@ -243,6 +243,7 @@ Public Class FLISTRAKITAN
         Dim tanya As String
 
         ' Needs a focused row, because GetFocusedDataRow returns Nothing when none is focused.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Return
         tanya = "Apakah Rakitan " & GridView1.GetFocusedDataRow()("koderakitan") & " Akan dihapus?"
         df = MsgBox(tanya, vbYesNo)
 
@@ -252,8 +253,8 @@ Public Class FLISTRAKITAN
                 If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
 
                 bukaDB()
-                ' Header and detail deletes sit in separate Try blocks, so the detail delete still
-                ' runs if the header delete fails.
+                ' Header and detail deletes sit in separate Try blocks; a header failure stops the
+                ' delete before the details are touched.
                 sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete from trrakitanheader where koderakitan = @koderakitan", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@koderakitan", GridView1.GetFocusedDataRow()("koderakitan"))
                 sqlReader = sqlCommand.ExecuteReader
@@ -263,6 +264,8 @@ Public Class FLISTRAKITAN
 
             Catch ex As Exception
                 MsgBox(ex.ToString())
+                TutupDB()
+                Exit Sub
             Finally
                 Try
                     If sqlReader IsNot Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -303,6 +306,7 @@ Public Class FLISTRAKITAN
     End Sub
 
     Private Sub BarButtonItem13_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Return
         FEDITRAKITAN.Show()
         FEDITRAKITAN.Focus()
         ' The form is filled from the focused row before data_record1 and data_record2 are called.
@@ -380,6 +384,7 @@ Public Class FLISTRAKITAN
 
     Private Sub CETAKRAKITANToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKRAKITANToolStripMenuItem.Click
         ' kodeprint is shared state and must be set before the print dialog opens.
+        If GridView1.GetFocusedDataRow() Is Nothing Then Return
         kodeprint = GridView1.GetFocusedDataRow()("koderakitan").ToString()
         FCETAKBUKTIRAKITAN.ShowDialog()
     End Sub
