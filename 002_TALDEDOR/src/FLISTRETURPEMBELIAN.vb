@@ -528,11 +528,11 @@ Public Class FLISTRETURPEMBELIAN
             ' join reads qty_pakai from those rows. Status is only forced to OPEN and otherwise
             ' left as it was.
             Using cmd As New MySqlCommand("UPDATE trfifo_layer l " &
-                                          "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                                          "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                                          "      WHERE out_type = 'RETUR_BELI' AND out_no = @kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                                           "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                                           "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
-                                          "    l.updated_at = NOW(), l.updated_by = @usr " &
-                                          "WHERE c.out_type = 'RETUR_BELI' AND c.out_no = @kodepr", sqlConnection, trx)
+                                          "    l.updated_at = NOW(), l.updated_by = @usr", sqlConnection, trx)
                 cmd.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmd.Parameters.AddWithValue("@kodepr", kodePr)
                 cmd.ExecuteNonQuery()
@@ -599,11 +599,11 @@ Public Class FLISTRETURPEMBELIAN
             ' Repeats the rollback steps inside this transaction, so the undo and the new
             ' consumption are committed as one unit.
             Using cmd As New MySqlCommand("UPDATE trfifo_layer l " &
-                                          "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                                          "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                                          "      WHERE out_type = 'RETUR_BELI' AND out_no = @kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                                           "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                                           "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
-                                          "    l.updated_at = NOW(), l.updated_by = @usr " &
-                                          "WHERE c.out_type = 'RETUR_BELI' AND c.out_no = @kodepr", sqlConnection, trx)
+                                          "    l.updated_at = NOW(), l.updated_by = @usr", sqlConnection, trx)
                 cmd.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmd.Parameters.AddWithValue("@kodepr", kodePr)
                 cmd.ExecuteNonQuery()
@@ -650,7 +650,7 @@ Public Class FLISTRETURPEMBELIAN
                     Using cmdLayer As New MySqlCommand("SELECT layer_id, qty_sisa, hpp_unit " &
                                                        "FROM trfifo_layer " &
                                                        "WHERE kodebarang = @kodebarang " &
-                                                       "  AND kodelokasi = @kodelokasi " &
+                                                       "  AND COALESCE(kodelokasi,'') = @kodelokasi " &
                                                        "  AND qty_sisa > 0 " &
                                                        "ORDER BY tanggal_masuk, layer_id " &
                                                        "LIMIT 1 FOR UPDATE", sqlConnection, trx)
@@ -695,8 +695,8 @@ Public Class FLISTRETURPEMBELIAN
                     End Using
 
                     Using cmdUpdateLayer As New MySqlCommand("UPDATE trfifo_layer " &
-                                                             "SET qty_sisa = qty_sisa - @qtypakai, " &
-                                                             "status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, " &
+                                                             "SET status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, " &
+                                                             "qty_sisa = qty_sisa - @qtypakai, " &
                                                              "updated_at = NOW(), updated_by = @usr " &
                                                              "WHERE layer_id = @layerid", sqlConnection, trx)
                         cmdUpdateLayer.Parameters.AddWithValue("@qtypakai", qtyPakai)
@@ -940,9 +940,10 @@ Public Class FLISTRETURPEMBELIAN
             ' KodePH is blanked for KREDIT returns. The column name spliced in can only be kodeph
             ' or kodepi (see GetKolomReferensiRetur).
             Dim selectReferensiReturSudahDibayar As String = If(adaStatusRetur, "(case when upper(ifnull(h.status,'')) = 'KREDIT' then '' else ifnull(h." & kolomReferensiRetur & ", '') end)", "ifnull(h." & kolomReferensiRetur & ", '')")
-            ' Unlike IsFifoReturPembelianBalanced, these subqueries apply no DLT filter. Each
-            ' returns NULL when there are no rows.
-            Dim subQtyDetailFifo As String = "(SELECT SUM(CASE WHEN COALESCE(d.konversi,0) > 0 THEN COALESCE(d.qty,0) * COALESCE(d.konversi,0) ELSE 0 END) FROM trprdetail d WHERE d.kodepr = h.kodepr)"
+            ' Like IsFifoReturPembelianBalanced, the detail subquery skips deleted lines where a
+            ' DLT column exists. Each returns NULL when there are no rows.
+            Dim fDetFifo As String = If(TableHasColumn("trprdetail", "DLT"), " AND COALESCE(d.DLT,'0')='0'", "")
+            Dim subQtyDetailFifo As String = "(SELECT SUM(CASE WHEN COALESCE(d.konversi,0) > 0 THEN COALESCE(d.qty,0) * COALESCE(d.konversi,0) ELSE 0 END) FROM trprdetail d WHERE d.kodepr = h.kodepr" & fDetFifo & ")"
             Dim subQtyConsumptionFifo As String = "(SELECT SUM(COALESCE(c.qty_pakai,0)) FROM trfifo_consumption c WHERE c.out_type = 'RETUR_BELI' AND c.out_no = h.kodepr)"
             Dim subQtyMovementFifo As String = "(SELECT SUM(COALESCE(m.qty_out,0)) FROM trstock_movement m WHERE m.transaksi_type = 'RETUR_BELI' AND m.transaksi_no = h.kodepr)"
 
@@ -1076,9 +1077,9 @@ Public Class FLISTRETURPEMBELIAN
         ' btnBelumFifo.
         EnsureBelumFifoButton()
         EnsureFifoReturPembelianButton()
-        ' "MMM" follows the current culture. The result must equal one of the combo's
+        ' "MMM" is read in the invariant culture. The result must equal one of the combo's
         ' abbreviations for bulan() to map it.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         button()
