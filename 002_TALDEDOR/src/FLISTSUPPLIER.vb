@@ -13,6 +13,7 @@ Public Class FLISTSUPPLIER
     Private supplierLoadWorker As BackgroundWorker
     Private supplierWaitForm As WaitForm1
     Private pendingAktifFilter As String
+    Private aktifBoldFont As Font
 
     Private Function HasColumn(conn As MySqlConnection, tableName As String, columnName As String) As Boolean
         Try
@@ -358,6 +359,7 @@ Public Class FLISTSUPPLIER
     End Sub
 
     Private Sub BTNHAPUS_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim a As String
         a = MsgBox("Apakah Supplier " & GridView1.GetFocusedDataRow()("namasupplier") & " Akan dihapus?", MsgBoxStyle.YesNo)
         If a = vbYes Then
@@ -391,6 +393,7 @@ Public Class FLISTSUPPLIER
                         sqlReader.Read()
                     Catch ex As Exception
                         Call MsgBox(ex.ToString)
+                        Return
                     End Try
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then
@@ -423,6 +426,7 @@ Public Class FLISTSUPPLIER
         FFILTERBUKUBESARPEMBANTUHUTANG.LookUpEdit1.EditValue = GridView1.GetFocusedDataRow()("kodesupplier")
     End Sub
     Private Sub BTNEDIT_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim f3 As New FEDITSUPPLIER
         ' Ordinals 0 to 3 follow the SELECT order in LoadSupplierData; reordering that query
         ' breaks this mapping.
@@ -460,7 +464,8 @@ Public Class FLISTSUPPLIER
                 Dim strVal = val.ToString().Trim().ToUpperInvariant()
                 Dim isAktif = (strVal = "AKTIF" OrElse strVal = "Y" OrElse strVal = "1" OrElse strVal = "✔")
                 e.Appearance.ForeColor = If(isAktif, Color.ForestGreen, Color.Firebrick)
-                e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+                If aktifBoldFont Is Nothing Then aktifBoldFont = New Font(e.Appearance.Font, FontStyle.Bold)
+                e.Appearance.Font = aktifBoldFont
             End If
         End If
     End Sub
