@@ -10,6 +10,7 @@ Public Class FLISTSALESMAN
     Property CurrentAktifFilter As String = "AKTIF"
     Private menuSalesmanAktif As ToolStripMenuItem
     Private menuSalesmanTidakAktif As ToolStripMenuItem
+    Private aktifBoldFont As Font
 
     ''' <summary>
     ''' SHOW COLUMNS cannot take the table name as a parameter, so only the column name is bound. It
@@ -143,6 +144,7 @@ Public Class FLISTSALESMAN
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow Is Nothing Then Exit Sub
         Dim FEDITSALESMAN As New FEDITSALESMAN
         ' The indexes follow the SELECT order: 0 KodeSales, 1 NamaSales, 2 Alamat, 3 Telp. A
         ' focused data row is required.
@@ -188,6 +190,7 @@ Public Class FLISTSALESMAN
     End Sub
 
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow Is Nothing Then Exit Sub
         If (MsgBox("Apakah Salesman " & GridView1.GetFocusedDataRow.Item("namasales") & " Akan dihapus?", MsgBoxStyle.YesNo) = vbYes) Then
             bukaDB()
             sqlCommand = New MySqlCommand("Select * from trsiheader where kodesales = @kodesales", sqlConnection)
@@ -214,12 +217,13 @@ Public Class FLISTSALESMAN
                 Catch ex As Exception
                     'JIKA TERJADI KESALAHAN PADA PENGISIAN KODE MAKA INI PERINTAH PEMBATALANNYA
                     MsgBox(ex.ToString)
+                    If sqlReader IsNot Nothing Then If sqlReader.IsClosed = False Then sqlReader.Close()
+                    Exit Sub
                 End Try
 
                 If sqlReader IsNot Nothing Then If sqlReader.IsClosed = False Then sqlReader.Close()
                 ' This must run before data_record reloads the grid, because hapustrhistori reads
-                ' the code and name from the still-focused deleted row. It also runs when the
-                ' delete raised an error, since that Catch only shows the message.
+                ' the code and name from the still-focused deleted row.
                 Call hapustrhistori()
                 data_record(CurrentAktifFilter)
             End If
@@ -257,6 +261,7 @@ Public Class FLISTSALESMAN
         Dim isAktif = (s = "AKTIF" OrElse s = "Y" OrElse s = "1" OrElse s = "✔")
         ' aktif = hijau bold, tidak = merah bold
         e.Appearance.ForeColor = If(isAktif, Color.ForestGreen, Color.Firebrick)
-        e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+        If aktifBoldFont Is Nothing Then aktifBoldFont = New Font(e.Appearance.Font, FontStyle.Bold)
+        e.Appearance.Font = aktifBoldFont
     End Sub
 End Class
