@@ -7,6 +7,7 @@ Imports MySql.Data.MySqlClient
 ''' uses cannot be deleted.
 ''' </summary>
 Public Class FLISTMERK
+    Private aktifBoldFont As Font
 
     Private Sub button()
         ' The export button follows the REPORT right, like the other master lists.
@@ -182,7 +183,8 @@ Public Class FLISTMERK
         Dim s = v.ToString().Trim().ToUpperInvariant()
         Dim isAktif = (s = "AKTIF" OrElse s = "Y" OrElse s = "1" OrElse s = "✔")
         e.Appearance.ForeColor = If(isAktif, Color.ForestGreen, Color.Firebrick)
-        e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+        If aktifBoldFont Is Nothing Then aktifBoldFont = New Font(e.Appearance.Font, FontStyle.Bold)
+        e.Appearance.Font = aktifBoldFont
     End Sub
 
 End Class
