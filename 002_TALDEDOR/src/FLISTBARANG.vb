@@ -5,6 +5,7 @@ Imports System.Data.SqlClient
 Public Class FLISTBARANG
     Dim dttable As DataTable
     Dim filename As String = Path.Combine(Application.StartupPath, "listbarang.xml")
+    Private boldFont As Font
     Public Property CurrentAktifFilter As String = "AKTIF"
 
     Private Sub SetAksesBar()
@@ -433,7 +434,8 @@ Public Class FLISTBARANG
                 Else
                     e.Appearance.ForeColor = Color.Firebrick
                 End If
-                e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+                If boldFont Is Nothing Then boldFont = New Font(e.Appearance.Font, FontStyle.Bold)
+                e.Appearance.Font = boldFont
             End If
         End If
     End Sub
