@@ -17,6 +17,8 @@ Public Class FtrackingStockMutasi
     Private trackingWaitForm As WaitForm1
     Private pendingLoadRequest As TrackingLoadRequest
     Private focusedRowSignature As String = String.Empty
+    Private boldCellFont As Font
+    Private boldFieldValueFont As Font
 
     Private Class PeriodDefinition
         Public Property Year As Integer
@@ -1003,7 +1005,8 @@ Public Class FtrackingStockMutasi
         If IsSaldoAkhirPeriodeKey(selectedPeriode) Then
             e.Appearance.BackColor = Color.FromArgb(221, 235, 247)
             e.Appearance.ForeColor = Color.FromArgb(31, 78, 121)
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            If boldCellFont Is Nothing Then boldCellFont = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = boldCellFont
         End If
     End Sub
 
@@ -1014,13 +1017,15 @@ Public Class FtrackingStockMutasi
         If Not String.IsNullOrWhiteSpace(focusedValue) AndAlso String.Equals(Convert.ToString(e.Value), focusedValue, StringComparison.OrdinalIgnoreCase) Then
             e.Appearance.BackColor = Color.FromArgb(255, 251, 230)
             e.Appearance.ForeColor = Color.FromArgb(64, 64, 64)
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            If boldFieldValueFont Is Nothing Then boldFieldValueFont = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = boldFieldValueFont
         End If
 
         If Object.ReferenceEquals(e.Field, fieldPeriode) AndAlso IsSaldoAkhirPeriodeKey(e.Value) Then
             e.Appearance.BackColor = Color.FromArgb(221, 235, 247)
             e.Appearance.ForeColor = Color.FromArgb(31, 78, 121)
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            If boldFieldValueFont Is Nothing Then boldFieldValueFont = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = boldFieldValueFont
         End If
     End Sub
 
