@@ -116,7 +116,9 @@ Public Class FixedActionButtonBase
                 discBounds.Top + discBounds.Height \ 2,
                 discBounds.Width \ 3,
                 discBounds.Height \ 3)
-            g.FillRectangle(New SolidBrush(_glyphColor), labelB)
+            Using labelBrush As New SolidBrush(_glyphColor)
+                g.FillRectangle(labelBrush, labelB)
+            End Using
         End Using
     End Sub
 
