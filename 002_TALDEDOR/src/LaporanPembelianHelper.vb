@@ -126,12 +126,17 @@ Module LaporanPembelianHelper
                 e.Graph.DrawString(kepala, Color.Black, New RectangleF(0, 0, e.Graph.ClientPageSize.Width, 60), DevExpress.XtraPrinting.BorderSide.None)
             End Sub
         link.ShowPreviewDialog()
+        Dim ps As DevExpress.XtraPrinting.PrintingSystem = link.PrintingSystem
+        link.Dispose()
+        ps.Dispose()
     End Sub
 
     ''' <summary>Shows one of the program's report classes in its print preview.</summary>
     Friend Sub CetakReport(report As DevExpress.XtraReports.UI.XtraReport)
         Dim printTool As New DevExpress.XtraReports.UI.ReportPrintTool(report)
         printTool.ShowRibbonPreviewDialog()
+        printTool.Dispose()
+        report.Dispose()
     End Sub
 
     ''' <summary>
