@@ -77,6 +77,25 @@ Public Class UpdaterTests
         Assert.Equal(New String() {Path.Combine(appDir, "APOSUpdater.exe")}, Directory.GetFiles(appDir, "*", SearchOption.AllDirectories))
     End Sub
 
+    ' The app was closed for the update; when the download fails (server unreachable) it is started again.
+    <Fact>
+    Public Sub FailedDownloadStartsTheAppAgain()
+        Dim root As String = NewRoot()
+        Dim appDir As String = Path.Combine(root, "app")
+        Dim appExe As String = Path.Combine(appDir, "TALDEDOR.sh")
+        Dim started As String = Path.Combine(root, "started.txt")
+        File.WriteAllText(appExe, "#!/bin/sh" & vbLf & "echo started > '" & started & "'" & vbLf)
+        Process.Start("chmod", "+x " & appExe).WaitForExit()
+        Dim missing As String = New Uri(Path.Combine(root, "missing.zip")).AbsoluteUri
+        Dim output As String = RunUpdater("--pid", EndedPid(), "--app-dir", appDir, "--app-exe", appExe, "--zip-url", missing)
+        Assert.Contains("Update gagal", output)
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        While Not File.Exists(started) AndAlso sw.Elapsed < TimeSpan.FromSeconds(10)
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.True(File.Exists(started), "the app was not started again: " & output)
+    End Sub
+
     <Fact>
     Public Sub MissingArgumentsAreRefused()
         Dim output As String = RunUpdater("--pid", "123", "--app-dir", "/tmp")
