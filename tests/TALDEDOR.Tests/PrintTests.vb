@@ -87,6 +87,17 @@ Public Class PrintTests
         Assert.Contains("SUPPLIER Z7Q2", text)
     End Sub
 
+    ' A purchase invoice with PPN: its footer shows the taxable base (DPP) beside the PPN and the total.
+    <Fact>
+    Public Sub PurchaseInvoiceFooterShowsTheTaxableBase()
+        Start("Z7D1")
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, metodeppn, tanggalfaktur, tanggaljatuhtempo, tanggalmasuk, tanggalcreated, DLT) VALUES ('PIZ7D1', 'SZ7D1', 'KREDIT', 'EXCLUSIVE', NOW(), NOW(), NOW(), NOW(), '0')")
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, PPN, pajakdetail, urutan) VALUES ('PIZ7D1', 'IZ7D1', 4, 'PCS', 2500, 10000, 1, 'Y', 1100, 1)")
+        Dim text = PrintFromList(Of TALDEDOR.FLISTPEMBELIAN)(Function(m) m.BRPEMBELIAN, "KodePi", "PIZ7D1", Sub(l) l.CETAKPEMBELIANToolStripMenuItem.PerformClick())
+        HasLine(text, "NETTO", "11,100")
+        HasLine(text, "DPP", "10,000")
+    End Sub
+
     <Fact>
     Public Sub PurchaseReturnPrintsFromItsList()
         Start("Z7Q3")
