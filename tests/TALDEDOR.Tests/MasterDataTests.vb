@@ -558,6 +558,31 @@ Public Class MasterDataTests
         End Try
     End Sub
 
+    ' CETAK BARCODE BY PEMBELIAN offers this month's purchases only: one from the same month last year is not listed.
+    <Fact>
+    Public Sub BarcodeLabelsByPurchaseLeaveOutLastYearsMonth()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("BY")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, HJ, aktif, DLT) VALUES (@p0, @p1, @p2, 'PCS', 9000, 'AKTIF', '0')", kode, "B" & kode, "LAMA " & kode)
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, tanggalfaktur, DLT) VALUES (@p0, DATE_SUB(NOW(), INTERVAL 1 YEAR), '0')", "PI" & kode)
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, konversi, DLT) VALUES (@p0, @p1, 3, 1, '0')", "PI" & kode, kode)
+        Ui.Run(Sub() App.Main.BRBARCODE.PerformClick())
+        Dim list = Find(Of TALDEDOR.FPREVIEWDATABARANG)()
+        Dim byPi As TALDEDOR.FBARCODEBYPEMBELIAN = Nothing
+        Try
+            Assert.True(Listed(list.GridView1, "KodeBarang", kode))
+            Ui.Run(Sub() list.CETAKBARCODEBYPEMBELIANToolStripMenuItem.PerformClick())
+            byPi = Find(Of TALDEDOR.FBARCODEBYPEMBELIAN)()
+            Assert.False(Listed(byPi.GridView1, "kodebarang", kode, 2), "last year's purchase listed for printing")
+            Dim pis = Ui.Get(Function() DirectCast(byPi.LookUpEdit1.Properties.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r("kodepi"))).ToList())
+            Assert.DoesNotContain("PI" & kode, pis)
+        Finally
+            CloseForm(byPi)
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' CETAK BARCODE BY PEMBELIAN reads the item focused in the BARCODE list that the ribbon opened.
     <Fact>
     Public Sub BarcodeLabelsByPurchaseReadTheListOnScreen()
