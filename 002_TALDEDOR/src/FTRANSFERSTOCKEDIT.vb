@@ -754,6 +754,7 @@ Public Class FTRANSFERSTOCKEDIT
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try : TutupDB() : Catch : End Try
         End Try
@@ -836,8 +837,7 @@ Public Class FTRANSFERSTOCKEDIT
 
     Public Sub edittrhistori()
         ' editan takes the latest jumlahedit recorded for this code and is raised by one, so a
-        ' last value of 2 writes 3. With no earlier row, editan keeps whatever value it already
-        ' had.
+        ' last value of 2 writes 3. With no earlier row, editan is 0 and 1 is written.
         ambiledit()
         editan = editan + 1
         If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
@@ -848,7 +848,7 @@ Public Class FTRANSFERSTOCKEDIT
             sqlCommand.Parameters.AddWithValue("@kodepengguna", FORM1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", FORM1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT TRANSFER STOCK-'" & txtkodepo.Text)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT TRANSFER STOCK-" & txtkodepo.Text)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", CStr(CDec(editan)))
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
@@ -876,6 +876,7 @@ Public Class FTRANSFERSTOCKEDIT
         sqlCommand.Parameters.AddWithValue("@kode", txtkodepo.Text)
         sqlReader = sqlCommand.ExecuteReader
         sqlCommand.Parameters.Clear()
+        editan = 0
 
         If sqlReader.HasRows Then
             While sqlReader.Read
