@@ -371,7 +371,7 @@ Public Class FLISTTRANSFERSTOCK
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", kodeTransfer)
-            sqlCommand.Parameters.AddWithValue("@status", "HAPUS TRANSFER STOCK-" & "'" & kodeTransfer)
+            sqlCommand.Parameters.AddWithValue("@status", "HAPUS TRANSFER STOCK-" & kodeTransfer)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", 0)
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlCommand.ExecuteNonQuery()
