@@ -189,6 +189,7 @@ Public Class FEDITBARANGKELUAR
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit1
             .Properties.DataSource = Nothing
@@ -228,6 +229,7 @@ Public Class FEDITBARANGKELUAR
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With lookuplokasi
             .Properties.DataSource = Nothing
@@ -255,6 +257,7 @@ Public Class FEDITBARANGKELUAR
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit2
             .Properties.DataSource = Nothing
@@ -308,7 +311,7 @@ Public Class FEDITBARANGKELUAR
         Dim cari As String
         ' Spaces become wildcards, so "gula pasir" filters with '%gula%pasir%': the words in that
         ' order, with anything between them.
-        cari = txtnmbarang.Text.Replace(" ", "%")
+        cari = txtnmbarang.Text.Replace("'", "''").Replace(" ", "%")
         FBarangMasukSewa.GridView1.ActiveFilterString = "[NamaBarang] like '%" & cari & "%'"
     End Sub
     ''' <summary>
@@ -418,7 +421,7 @@ Public Class FEDITBARANGKELUAR
 
     ''' <summary>
     ''' Example: the latest entry has jumlahedit 2, so this edit logs 3. With no history row, editan
-    ''' keeps whatever value it held before.
+    ''' is 0 and 1 is logged.
     ''' </summary>
     Sub edittrhistori()
         ambiledit()
@@ -457,6 +460,7 @@ Public Class FEDITBARANGKELUAR
         sqlCommand.Parameters.Clear()
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             Do While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
@@ -468,7 +472,8 @@ Public Class FEDITBARANGKELUAR
     End Sub
     ''' <summary>
     ''' Saves the header and the lines. Each statement runs and commits on its own. A failed step
-    ''' shows the exception text, and the remaining steps still run.
+    ''' shows the exception text, and the remaining steps still run, except that a failed header
+    ''' write or line insert stops the save and leaves the form open.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
@@ -489,7 +494,7 @@ Public Class FEDITBARANGKELUAR
             Try
                 sqlCommand = New MySqlCommand("insert into trkeluarbarangheader(kodekeluar, tanggaledit, total, keterangan, kodeakun, kodepelanggan) values(@kodekeluar, @tanggaledit, @total, @keterangan, @kodeakun, @kodepelanggan)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodekeluar", txtkodepo.Text)
-                sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(CDate(dttanggal.Value), "yyyy-MM-dd hh:mm:ss"))
+                sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(CDate(dttanggal.Value), "yyyy-MM-dd HH:mm:ss"))
                 ' hitungsub writes "0" rather than an empty string for an empty list, so CDec
                 ' always gets a number here.
                 sqlCommand.Parameters.AddWithValue("@total", CDec(lblsubtotal.Text))
@@ -500,6 +505,7 @@ Public Class FEDITBARANGKELUAR
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
 
             If Not sqlReader Is Nothing Then
@@ -557,6 +563,7 @@ Public Class FEDITBARANGKELUAR
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -606,7 +613,7 @@ Public Class FEDITBARANGKELUAR
                 sqlCommand = New MySqlCommand("update trkeluarbarangheader set keterangan=@keterangan, tanggaledit=@tanggaledit, total = @total, kodeakun=@kodeakun, kodepelanggan = @kodepelanggan where kodekeluar = @kodekeluar", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
                 ' An edit stamps the current time, while a new header takes the picker date.
-                sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd hh:mm:ss"))
+                sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
                 sqlCommand.Parameters.AddWithValue("@total", CDec(lblsubtotal.Text))
                 sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpEdit1.GetColumnValue("kodeakun").ToString)
                 sqlCommand.Parameters.AddWithValue("@kodepelanggan", LookUpEdit2.GetColumnValue("kodepelanggan").ToString)
@@ -615,6 +622,7 @@ Public Class FEDITBARANGKELUAR
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
 
             If Not sqlReader Is Nothing Then
@@ -675,6 +683,7 @@ Public Class FEDITBARANGKELUAR
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then sqlReader.Close()
