@@ -270,8 +270,7 @@ Public Class FEDITKONSINYASIMASUK
     End Sub
 
     ''' <summary>
-    ''' Reads jumlahedit from the newest history row for this code. With no rows, editan keeps
-    ''' whatever value it already had.
+    ''' Reads jumlahedit from the newest history row for this code. With no rows, editan is 0.
     ''' </summary>
     Public Sub ambiledit()
         Try
@@ -287,6 +286,7 @@ Public Class FEDITKONSINYASIMASUK
             sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
             sqlReader = sqlCommand.ExecuteReader
+            editan = 0
             If sqlReader.HasRows Then
                 While sqlReader.Read
                     editan = sqlReader!jumlahedit
@@ -342,6 +342,7 @@ Public Class FEDITKONSINYASIMASUK
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then
@@ -382,6 +383,7 @@ Public Class FEDITKONSINYASIMASUK
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then
@@ -417,6 +419,7 @@ Public Class FEDITKONSINYASIMASUK
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then
@@ -456,6 +459,7 @@ Public Class FEDITKONSINYASIMASUK
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
                         If Not sqlReader.IsClosed Then
@@ -680,6 +684,7 @@ Public Class FEDITKONSINYASIMASUK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LOOKUPLOKASI
             .Properties.DataSource = Nothing
@@ -722,7 +727,7 @@ Public Class FEDITKONSINYASIMASUK
         Dim s As String
         ' Spaces become wildcards, so "kopi susu" matches "%kopi%susu%" in either the name or the
         ' barcode.
-        s = txtnmbarang.Text.Replace(" ", "%")
+        s = txtnmbarang.Text.Replace("'", "''").Replace(" ", "%")
         FLISTBARANGKONSINYASI.GridView1.ActiveFilterString = "[NamaBarang] like '%" & s & "%' or [Barcode] like '%" & s & "%' "
     End Sub
     Private Sub Panel3_Paint(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
