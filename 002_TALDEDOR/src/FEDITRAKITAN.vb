@@ -89,7 +89,7 @@ Public Class FEDITRAKITAN
         Dim sText As String
         ' Spaces become % wildcards, so "baut 10" also matches names with other text between the
         ' two words.
-        sText = txtnmbarang2.Text.Replace(" ", "%")
+        sText = txtnmbarang2.Text.Replace("'", "''").Replace(" ", "%")
         FLISTBARANGINTERNAL.GridView1.ActiveFilterString = "[NamaBarang] like '%" & sText & "%' or [Barcode] like '%" & sText & "%' "
     End Sub
     Sub data_record1()
@@ -166,7 +166,7 @@ Public Class FEDITRAKITAN
     End Sub
     Sub cari_barang1()
         Dim sText As String
-        sText = txtnmbarang1.Text.Replace(" ", "%")
+        sText = txtnmbarang1.Text.Replace("'", "''").Replace(" ", "%")
         FLISTBARANGINTERNAL.GridView1.ActiveFilterString = "[NamaBarang] like '%" & sText & "%' or [Barcode] like '%" & sText & "%' "
     End Sub
     Sub list_view2()
@@ -223,6 +223,7 @@ Public Class FEDITRAKITAN
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
 
         Finally
             Try
@@ -537,10 +538,9 @@ Public Class FEDITRAKITAN
         sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodejurnal.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows Then
             Do While sqlReader.Read
-                ' If no history row exists for this code, editan keeps whatever value it already
-                ' held, because it is not reset here.
                 editan = sqlReader![jumlahedit]
             Loop
         End If
@@ -573,8 +573,8 @@ Public Class FEDITRAKITAN
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
-                ' Each statement runs alone with no transaction. A failing one only shows its
-                ' message, and the following statements still run.
+                ' Each statement runs alone with no transaction. A failing one shows its message;
+                ' a failed header or line write stops the save and leaves the form open.
                 Try
                     sqlCommand = New MySqlCommand("insert into trrakitanheader(koderakitan, tanggal, keterangan, subjek, total, kodedivisi) values(@koderakitan, @tanggal, @keterangan, @subjek, @total, @kodedivisi)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@koderakitan", txtkodejurnal.Text)
@@ -590,6 +590,7 @@ Public Class FEDITRAKITAN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -635,6 +636,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
 
                     If Not sqlReader Is Nothing Then
@@ -664,6 +666,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
 
                     If Not sqlReader Is Nothing Then
@@ -701,6 +704,7 @@ Public Class FEDITRAKITAN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -737,6 +741,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
 
                     If Not sqlReader Is Nothing Then
@@ -766,6 +771,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        Exit Sub
                     End Try
 
                     If Not sqlReader Is Nothing Then
