@@ -207,6 +207,44 @@ Public Class EditorsAndBarsTests
         End Try
     End Sub
 
+    ' Job: chart of accounts — a heading without sub-headings can be picked; an account under it cannot be
+    ' saved, so the form stays open and neither the account nor a history row is written.
+    <Fact>
+    Public Sub AccountUnderAHeadingWithoutSubHeadingsIsNotSavedAndTheFormStays()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim suffix As String = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        Dim judul As String = "9" & suffix, akun As String = "9" & suffix & "01"
+        TestDb.Exec("INSERT INTO msjudulakun (kodejudul, namajudul, dlt) VALUES (@p0, @p1, '0')", judul, "JUDUL " & suffix)
+        Dim f As TALDEDOR.FEDITAKUN = Nothing
+        Try
+            f = Ui.Get(Function()
+                           Dim form As New TALDEDOR.FEDITAKUN()
+                           form.Show()
+                           Return form
+                       End Function)
+            Ui.Run(Sub()
+                       f.lookupeditjudul.ShowPopup()
+                       Dim rows = f.lookupeditjudul.Properties.GetList()
+                       f.lookupeditjudul.PickPopupRow(Enumerable.Range(0, rows.Count).Single(Function(i) CType(rows(i), DataRowView)("kodejudul").ToString() = judul))
+                   End Sub)
+            Assert.Equal(judul, Convert.ToString(Ui.Get(Function() f.lookupeditjudul.EditValue)))
+            Ui.Run(Sub()
+                       f.txtkdakun.Text = akun
+                       f.txtnamaakun.Text = "AKUN " & suffix
+                       ClickOn(f.BtnSimpanFix1)
+                   End Sub)
+            Assert.True(Ui.Get(Function() Not f.IsDisposed AndAlso f.Visible))
+            Assert.Equal(0L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM msakun WHERE kodeakun=@p0", akun)))
+            Assert.Equal(0L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM xyz WHERE kodetransaksi=@p0", akun)))
+        Finally
+            If f IsNot Nothing Then Ui.Run(Sub() f.Dispose())
+            TestDb.Exec("DELETE FROM msakun WHERE kodeakun=@p0", akun)
+            TestDb.Exec("DELETE FROM xyz WHERE kodetransaksi=@p0", akun)
+            TestDb.Exec("DELETE FROM msjudulakun WHERE kodejudul=@p0", judul)
+        End Try
+    End Sub
+
     ' Job: accounting reports — the filter form's nav bar links choose the report, and the choice sets
     ' which filters apply (NERACA: no period start, no account; BUKU BESAR: both).
     <Fact>
