@@ -309,6 +309,34 @@ Public Class MoreFormsTests
         End Try
     End Sub
 
+    ' A tariff item's unit changed in its editor is stored with the rest of the edit.
+    <Fact>
+    Public Sub TariffEditSavesTheChangedUnit()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("BT")
+        TestDb.Exec("INSERT INTO msbarangtitip (kodebarang, namabarang, hargasatuan, satuan, kodeakunpenghasilan) VALUES (@p0, @p0, 15000, 'PALET', '410101')", kode)
+        Dim tarif As Form = Nothing
+        Ui.Run(Sub() tarif = App.Main.ShowMdi(Of TALDEDOR.FLISTTARIF)())
+        Dim lt = DirectCast(tarif, TALDEDOR.FLISTTARIF)
+        Try
+            Assert.True(Listed(lt.GridView1, "kodebarang", kode), "tariff not listed")
+            Ui.Run(Sub() lt.bredit.PerformClick())
+            Dim et = Find(Of TALDEDOR.FEDITTARIFSEWA)()
+            Assert.Equal("PALET", Ui.Get(Function() et.TextBox4.Text))
+            Ui.Run(Sub()
+                       et.TextBox4.Text = "DUS"
+                       et.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(et), String.Join(" | ", Ui.Messages))
+            Assert.Equal("DUS", CStr(TestDb.Scalar("SELECT satuan FROM msbarangtitip WHERE kodebarang=@p0", kode)))
+        Finally
+            CloseForm(tarif)
+            TestDb.Exec("DELETE FROM msbarangtitip WHERE kodebarang=@p0", kode)
+            TestDb.Exec("DELETE FROM xyz WHERE kodetransaksi=@p0", kode)
+        End Try
+    End Sub
+
     ' SETUP AKUN, PEMBELIAN tab: each stored account shows beside its own label (KODE AKUN BAYAR by
     ' LookUpEdit1, KODE AKUN BIAYA by LookUpEdit3) and SIMPAN writes them back as they were.
     <Fact>
