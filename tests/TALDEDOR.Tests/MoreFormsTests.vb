@@ -222,7 +222,7 @@ Public Class MoreFormsTests
             Assert.True(Gone(et), String.Join(" | ", Ui.Messages))
             Assert.Equal(17500D, CDec(TestDb.Scalar("SELECT hargasatuan FROM msbarangtitip WHERE kodebarang=@p0", kode)))
             ' The history holds the save, then the first edit.
-            Assert.Equal("0 SIMPAN BARANG-" & nama & "|1 EDIT BARANG-'" & nama, CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(jumlahedit,' ',status) ORDER BY id SEPARATOR '|') FROM xyz WHERE kodetransaksi=@p0", kode)))
+            Assert.Equal("0 SIMPAN BARANG-" & nama & "|1 EDIT BARANG-" & nama, CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(jumlahedit,' ',status) ORDER BY id SEPARATOR '|') FROM xyz WHERE kodetransaksi=@p0", kode)))
 
             ' Goods in: 10 pallets for the customer, picked through FBarangMasukSewa.
             Ui.Run(Sub() lm.brtambah.PerformClick())
