@@ -530,7 +530,9 @@ Partial Public Class FSTOCKGUDANG
             New String() {"OPNAME-INIT", "tropnameheader", "kodeopname"},
             New String() {"TRANSFER_STOCK", "trtransferstockheader", "kodetransfer"}
         }
-        Dim usr As String = If(String.IsNullOrWhiteSpace(Form1.KODE.Caption), "SYSTEM", Form1.KODE.Caption.Trim())
+        ' Form1 is read on the UI thread; on this worker it would be another default instance.
+        Dim kodeUser As String = Convert.ToString(Me.Invoke(New Func(Of String)(Function() Form1.KODE.Caption)))
+        Dim usr As String = If(String.IsNullOrWhiteSpace(kodeUser), "SYSTEM", kodeUser.Trim())
         Dim consumptionRollback As Integer = 0, consumptionTanpaLayer As Integer = 0
         Dim layerDihapus As Integer = 0, movementDihapus As Integer = 0, layerMasihDipakai As Integer = 0
 
