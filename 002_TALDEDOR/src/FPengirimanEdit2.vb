@@ -484,6 +484,7 @@ Public Class FPengirimanEdit2
             End Using
         Catch ex As Exception
             XtraMessageBox.Show(Me, ex.ToString(), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         Finally
             Call Koneksi.TutupDB()
         End Try
@@ -513,6 +514,7 @@ Public Class FPengirimanEdit2
             End Using
         Catch ex As Exception
             XtraMessageBox.Show(Me, ex.ToString(), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         Finally
             Call Koneksi.TutupDB()
         End Try
@@ -921,8 +923,9 @@ Public Class FPengirimanEdit2
     ''' </summary>
     Private Sub InsertHistori(conn As MySqlConnection, tx As MySqlTransaction, kodeTransaksi As String, statusText As String, jumlahEdit As Integer)
         Using cmd As New MySqlCommand("insert xyz (kodepengguna, namapengguna, kodetransaksi, status, jumlahedit, tanggal) values(@kodepengguna,@namapengguna,@kodetransaksi,@status,@jumlahedit,@tanggal)", conn, tx)
-            cmd.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
-            cmd.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
+            ' Form1 is read on the UI thread; on the save worker it would be another default instance.
+            cmd.Parameters.AddWithValue("@kodepengguna", Me.Invoke(New Func(Of String)(Function() Form1.KODE.Caption)))
+            cmd.Parameters.AddWithValue("@namapengguna", Me.Invoke(New Func(Of String)(Function() Form1.NAMA.Caption)))
             cmd.Parameters.AddWithValue("@kodetransaksi", kodeTransaksi)
             cmd.Parameters.AddWithValue("@status", statusText)
             cmd.Parameters.AddWithValue("@jumlahedit", jumlahEdit)
@@ -1038,7 +1041,7 @@ Public Class FPengirimanEdit2
                         ' example, the insert writes 0, the first edit writes 1 and the second
                         ' writes 2.
                         Dim editCount As Integer = GetEditCount(conn, tx, request.KodeKirim) + 1
-                        InsertHistori(conn, tx, request.KodeKirim, "EDIT PENGIRIMAN-'" + request.KodeKirim, editCount)
+                        InsertHistori(conn, tx, request.KodeKirim, "EDIT PENGIRIMAN-" + request.KodeKirim, editCount)
                     Else
                         InsertHistori(conn, tx, request.KodeKirim, "TAMBAH PENGIRIMAN- " + request.KodeKirim, 0)
                     End If
