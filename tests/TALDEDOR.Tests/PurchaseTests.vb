@@ -619,4 +619,36 @@ Public Class PurchaseTests
         Assert.True(Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible, 60), String.Join(" | ", Ui.Messages))
         Assert.Equal("210101 0 75000;310101 75000 0", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, CAST(SALDOD AS DOUBLE), CAST(SALDOK AS DOUBLE)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
     End Sub
+
+    ' HUTANG AWAL -> SIMPAN with the code of a purchase invoice: the save is refused and the invoice stays.
+    <Fact>
+    Public Sub OpeningPayableDoesNotReplaceAPurchaseInvoiceOfTheSameCode()
+        Start("PF")
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, keterangan, tanggalfaktur, DLT) VALUES ('NBPF01', 'SPF', 'KREDIT', 'NOTA BELI', NOW(), '0')")
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi) VALUES ('NBPF01', 'BPFA', 2, 'PCS', 1000, 2000, 1)")
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault()
+                                     Return f IsNot Nothing AndAlso f.Visible
+                                 End Function, 30), "HUTANG AWAL did not open")
+        Try
+            Ui.Run(Sub()
+                       f.LookUpAkunModal.EditValue = "310101"
+                       f.LookUpAkunPiutang.EditValue = "210101"
+                       f.GridView1.AddNewRow()
+                       Dim h = f.GridView1.FocusedRowHandle
+                       f.GridView1.SetRowCellValue(h, f.colKodeHutang, "NBPF01")
+                       f.GridView1.SetRowCellValue(h, f.colSupplier, "SPF")
+                       f.GridView1.SetRowCellValue(h, f.colNominal, 75000D)
+                       f.GridView1.UpdateCurrentRow()
+                       f.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible OrElse Ui.Messages.Any(Function(m) m.StartsWith("Gagal simpan")), 60), String.Join(" | ", Ui.Messages))
+            Assert.Equal("NOTA BELI", Convert.ToString(TestDb.Scalar("SELECT keterangan FROM trpiheader WHERE kodepi='NBPF01'")))
+            Assert.Equal("BPFA 2000", Convert.ToString(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(kodebarang, ' ', CAST(hargatotal AS SIGNED))) FROM trpidetail WHERE kodepi='NBPF01'")))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
 End Class
