@@ -376,6 +376,31 @@ Public Class MoreFormsTests
         End Try
     End Sub
 
+    ' TUTUP JURNAL -> PROSES: the history row of the closed month names the user who closed it.
+    <Fact>
+    Public Sub ClosingAMonthRecordsTheLoggedInUser()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Ui.Run(Sub() App.Main.BRTUTUPJURNAL.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTTUTUPJURNAL)()
+        Dim f As TALDEDOR.FEDITTUTUPJURNAL = Nothing
+        Try
+            Ui.Run(Sub() list.BRTAMBAH.PerformClick())
+            f = Find(Of TALDEDOR.FEDITTUTUPJURNAL)()
+            Ui.Run(Sub()
+                       f.ComboBox1.Text = "FEB"
+                       f.TXTTAHUN.Text = "2003"
+                       f.SimpleButton1.PerformClick()
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() f.SimpleButton1.Enabled AndAlso Not f.UseWaitCursor, 120), String.Join(" | ", Ui.Messages))
+            Assert.Equal("U00001", Convert.ToString(TestDb.Scalar("SELECT GROUP_CONCAT(kodepengguna) FROM xyz WHERE kodetransaksi='FEB-2003' AND status='TAMBAH TUTUP JURNAL'")))
+        Finally
+            TestDb.Exec("DELETE FROM mstutupbuku WHERE tahun=2003 AND bulan=2")
+            CloseForm(f)
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' An edit through LIST JURNAL keeps the lines it replaces; CEK JURNAL EXPERT counts the edit and sets
     ' today's lines against them. KELUAR closes the list.
     <Fact>
