@@ -18,6 +18,7 @@ Public Class FBarangEdit2
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             Call TutupDB()
         End Try
