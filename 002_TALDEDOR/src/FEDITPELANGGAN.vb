@@ -25,6 +25,7 @@ Public Class FEDITPELANGGAN
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             Call TutupDB()
         End Try
