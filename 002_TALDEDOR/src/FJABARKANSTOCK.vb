@@ -24,6 +24,7 @@ Public Class FJABARKANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookUpBarang
@@ -72,6 +73,7 @@ Public Class FJABARKANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookUpLokasi
@@ -117,6 +119,7 @@ Public Class FJABARKANSTOCK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookupPelanggan
