@@ -224,6 +224,7 @@ Public Class FKARYAWANEDIT
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString())
+            Exit Sub
         End Try
         With Me.lookupakun
             .Properties.DataSource = Nothing
