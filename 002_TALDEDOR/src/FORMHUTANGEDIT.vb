@@ -143,6 +143,7 @@ Public Class FORMHUTANGEDIT
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -150,7 +151,6 @@ Public Class FORMHUTANGEDIT
             End Try
         End Try
 
-        ' If the query failed, dt has no columns and dt.Columns(0) throws here, outside the Try.
         With txtkdakunhutang
             .Properties.DataSource = Nothing
             .Properties.DataSource = dt
@@ -179,6 +179,7 @@ Public Class FORMHUTANGEDIT
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -271,6 +272,7 @@ Public Class FORMHUTANGEDIT
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -304,6 +306,7 @@ Public Class FORMHUTANGEDIT
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
