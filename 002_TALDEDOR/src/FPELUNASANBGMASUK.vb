@@ -70,6 +70,7 @@ Public Class FPELUNASANBGMASUK
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpEdit1
             .Properties.DataSource = Nothing
