@@ -71,6 +71,7 @@ Public Class FPEMINJAM
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
         With LookUpanggota
             .Properties.DataSource = Nothing
