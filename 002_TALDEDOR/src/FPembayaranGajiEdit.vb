@@ -56,6 +56,7 @@ Public Class FPembayaranGajiEdit
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 ' Closing is wrapped on its own, so a failure to close does not hide the result or
@@ -94,6 +95,7 @@ Public Class FPembayaranGajiEdit
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -126,6 +128,7 @@ Public Class FPembayaranGajiEdit
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
@@ -158,6 +161,7 @@ Public Class FPembayaranGajiEdit
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 TutupDB()
