@@ -440,6 +440,7 @@ Public Class FSETTINGHARGA
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         With LookUpEdit1
