@@ -26,6 +26,7 @@ Public Class FSETUPAKUNSIMPANPINJAM
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
 
