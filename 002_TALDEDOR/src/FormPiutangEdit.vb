@@ -143,6 +143,7 @@ Public Class FormPiutangEdit
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 Call TutupDB()
@@ -152,8 +153,6 @@ Public Class FormPiutangEdit
         With txtkdakunpiutang
             .Properties.DataSource = Nothing
             .Properties.DataSource = TABELAKUN
-            ' If the query failed, the table has no columns and Columns(0) throws here, outside
-            ' the Try.
             .Properties.ValueMember = TABELAKUN.Columns(0).ColumnName
             .Properties.DisplayMember = TABELAKUN.Columns(1).ColumnName
             .Properties.AutoSearchColumnIndex = 1
@@ -174,6 +173,7 @@ Public Class FormPiutangEdit
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 Call TutupDB()
@@ -266,6 +266,7 @@ Public Class FormPiutangEdit
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 Call TutupDB()
@@ -298,6 +299,7 @@ Public Class FormPiutangEdit
             End Using
         Catch ex As Exception
             Call MsgBox(ex.ToString)
+            Exit Sub
         Finally
             Try
                 Call TutupDB()
