@@ -488,4 +488,19 @@ Public Class SalesAndStockReportTests
             CloseAll(f)
         End Try
     End Sub
+
+    ' Job: PREVIEW pressed three times for the same delivery report replaces the report window each time, so one stays open.
+    <Fact>
+    Public Sub DeliveryReportPressedThreeTimesLeavesOneWindow()
+        Dim f = OpenFilter(Of TALDEDOR.FFILTERLAPORANPENGIRIMAN)("LAPORAN PENGIRIMAN", "PENGIRIMAN")
+        Dim dari = #8/1/2003#, sampai = #8/31/2003#
+        Try
+            Preview(Of TALDEDOR.FCETAKLAPORANPENGIRIMANBARANG)(f, "LAPORAN DISTRIBUSI BARANG", dari, sampai)
+            Press(Of TALDEDOR.FCETAKLAPORANPENGIRIMANBARANG)(f, dari, sampai)
+            Press(Of TALDEDOR.FCETAKLAPORANPENGIRIMANBARANG)(f, dari, sampai)
+            Assert.Equal(1, Ui.Get(Function() App.Main.MdiChildren.OfType(Of TALDEDOR.FCETAKLAPORANPENGIRIMANBARANG)().Count()))
+        Finally
+            CloseAll(f)
+        End Try
+    End Sub
 End Class
