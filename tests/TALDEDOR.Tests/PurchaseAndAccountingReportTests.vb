@@ -353,4 +353,20 @@ Public Class PurchaseAndAccountingReportTests
             CloseAll(f)
         End Try
     End Sub
+
+    ' Job: LAPORAN PEMBELIAN opens when its brand list cannot be read: the error is shown and the other lists still load.
+    <Fact>
+    Public Sub PurchaseFilterOpensWhenTheBrandListCannotBeRead()
+        App.LoginAsOwner()
+        TestDb.Exec("RENAME TABLE msmerk TO msmerk_hilang")
+        Dim f As TALDEDOR.FFILTERLAPORANPEMBELIAN = Nothing
+        Try
+            f = OpenFilter(Of TALDEDOR.FFILTERLAPORANPEMBELIAN)("LAPORAN PEMBELIAN")
+            Assert.Contains(Ui.Messages, Function(m) m.Contains("msmerk"))
+            Assert.NotNull(Ui.Get(Function() f.LOOKUPSUPPLIER.Properties.DataSource))
+        Finally
+            TestDb.Exec("RENAME TABLE msmerk_hilang TO msmerk")
+            CloseAll(f)
+        End Try
+    End Sub
 End Class
