@@ -420,4 +420,28 @@ Public Class PaymentTests
                End Sub)
         CloseAll()
     End Sub
+
+    ' FHAKAKSES: a user's DATA rights stored under the older module name MASTER; the admin unticks AKSES MASTER
+    ' and saves, and no row under either name still grants the module.
+    <Fact>
+    Public Sub HakAksesSaveRevokesAModuleStoredUnderItsOlderName()
+        Start()
+        Dim kode As String = "H" & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        TestDb.Exec("INSERT INTO mspengguna(kodepengguna, namapengguna, password, hakakses, kodedivisi, DLT) VALUES(@p0, 'ADMIN UJI', '', 'KASIR', '000001', '0')", kode)
+        TestDb.Exec("INSERT INTO modul_akses(kodepengguna, MODUL, LIHAT) VALUES(@p0, 'MASTER', 1)", kode)
+        TestDb.Exec("INSERT INTO tr_form_akses(kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) VALUES " &
+                    "(@p0, 'MASTER', 'MERK', 1, 1, 1, 1, 1, 1, 'BARANG')", kode)
+        Dim f = OpenList(Of TALDEDOR.FHAKAKSES)(Function(m) m.BRHAKAKSES)
+        Ui.Run(Sub()
+                   f.LPPENGGUNA.EditValue = kode
+                   f.SimpleButton3.PerformClick()
+               End Sub)
+        Assert.True(Ui.Get(Function() f.CHAKSESMASTER.Checked))
+        Ui.Run(Sub()
+                   f.CHAKSESMASTER.Checked = False
+                   f.SimpleButton2.PerformClick()
+               End Sub)
+        Assert.Equal(0L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM modul_akses WHERE kodepengguna=@p0 AND LIHAT=1", kode)))
+        CloseAll()
+    End Sub
 End Class
