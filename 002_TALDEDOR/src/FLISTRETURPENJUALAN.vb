@@ -444,7 +444,7 @@ Public Class FLISTRETURPENJUALAN
             ' Layers consumed by this return get their qty_pakai back and are reopened when the
             ' result is above 0. This must run before the consumption rows are deleted, because it
             ' reads them.
-            Using cmd As New MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai,     l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,     l.updated_at = NOW(), l.updated_by = @usr WHERE c.out_type = 'RETUR_JUAL' AND c.out_no = @kodesr", Koneksi.sqlConnection, tx)
+            Using cmd As New MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_type = 'RETUR_JUAL' AND out_no = @kodesr GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai,     l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,     l.updated_at = NOW(), l.updated_by = @usr", Koneksi.sqlConnection, tx)
                 cmd.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmd.Parameters.AddWithValue("@kodesr", kodesr)
                 cmd.ExecuteNonQuery()
@@ -862,9 +862,9 @@ and month(a.tanggalfaktur) = '" & int_bulan & "' and year(a.tanggalfaktur) = @ta
         EnsureBelumFifoButton()
         EnsureFifoReturPenjualanButton()
 
-        ' "MMM" follows the current culture, and only names that bulan() recognises select a
-        ' month.
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        ' "MMM" is taken in the invariant culture, so the name is one that bulan() recognises
+        ' whatever the regional settings.
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         Call data_record()
         button()
@@ -1051,6 +1051,7 @@ and month(a.tanggalfaktur) = '" & int_bulan & "' and year(a.tanggalfaktur) = @ta
     End Sub
 
     Private Sub CETAKBUKTIRETURToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CETAKBUKTIRETURToolStripMenuItem.Click
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Koneksi.kodeprint = GridView1.GetFocusedDataRow()("kodesr").ToString
 
         FCTKRTRPENJUALAN.Show()
