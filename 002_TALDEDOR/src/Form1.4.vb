@@ -49,12 +49,12 @@ Partial Public Class Form1
                 ' only when the restored quantity is above zero; otherwise it is left unchanged.
                 Using cmdDeleteConsumption As New MySql.Data.MySqlClient.MySqlCommand(
                 "UPDATE trfifo_layer l " &
-                "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                "      WHERE out_type = 'RETUR_JUAL' AND out_no = @kodesr GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                 "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                 "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
                 "    l.updated_at = NOW(), " &
-                "    l.updated_by = @usr " &
-                "WHERE c.out_type = 'RETUR_JUAL' AND c.out_no = @kodesr", conn, trx)
+                "    l.updated_by = @usr", conn, trx)
                     cmdDeleteConsumption.Parameters.AddWithValue("@usr", userName)
                     cmdDeleteConsumption.Parameters.AddWithValue("@kodesr", kodeSr)
                     cmdDeleteConsumption.ExecuteNonQuery()
