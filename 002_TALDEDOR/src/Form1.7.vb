@@ -51,7 +51,7 @@ Partial Public Class Form1
             ' This must run before the delete below, because it reads qty_pakai from the
             ' consumption rows that the delete removes. It puts each quantity back on its source
             ' layer and reopens the layer once it holds stock again.
-            Using cmdReverseUsage As New MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @usr WHERE c.out_no = @kodehf AND c.out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK')", conn, tx)
+            Using cmdReverseUsage As New MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_no = @kodehf AND out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK') GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @usr", conn, tx)
                 cmdReverseUsage.Parameters.AddWithValue("@usr", userName)
                 cmdReverseUsage.Parameters.AddWithValue("@kodehf", kodeHf)
                 cmdReverseUsage.ExecuteNonQuery()
@@ -140,7 +140,7 @@ Partial Public Class Form1
 
                         ' Takes the oldest open layer first (tanggal_masuk, then layer_id as a
                         ' tie-break) and locks it for the rest of the transaction.
-                        Using cmdFifo As New MySqlCommand("SELECT layer_id, qty_sisa, hpp_unit FROM trfifo_layer WHERE kodebarang=@kodebarang AND kodelokasi=@kodelokasi AND qty_sisa > 0 AND status_layer='OPEN' ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE", conn, tx)
+                        Using cmdFifo As New MySqlCommand("SELECT layer_id, qty_sisa, hpp_unit FROM trfifo_layer WHERE kodebarang=@kodebarang AND COALESCE(kodelokasi,'')=@kodelokasi AND qty_sisa > 0 AND status_layer='OPEN' ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE", conn, tx)
                             cmdFifo.Parameters.AddWithValue("@kodebarang", kodeBarang)
                             cmdFifo.Parameters.AddWithValue("@kodelokasi", kodeLokasi)
                             Using rFifo As MySqlDataReader = cmdFifo.ExecuteReader()
