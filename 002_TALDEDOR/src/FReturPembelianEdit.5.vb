@@ -166,11 +166,11 @@ Partial Public Class FReturPembelianEdit
             ' Reversal consumption lama (kalau pernah ada)
             Using cmdLayer As New MySqlCommand(
                 "UPDATE trfifo_layer l " &
-                "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                "      WHERE out_type = 'RETUR_BELI' AND out_no = @kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                 "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                 "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
-                "    l.updated_at = NOW(), l.updated_by = @usr " &
-                "WHERE c.out_type = 'RETUR_BELI' AND c.out_no = @kodepr", sqlConnection, tran)
+                "    l.updated_at = NOW(), l.updated_by = @usr", sqlConnection, tran)
                 cmdLayer.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmdLayer.Parameters.AddWithValue("@kodepr", kodePr)
                 ' Must run before the DELETE below, because it reads the old consumption rows to
@@ -228,7 +228,7 @@ Partial Public Class FReturPembelianEdit
                     Using cmdPick As New MySqlCommand(
                         "SELECT layer_id, qty_sisa, hpp_unit FROM trfifo_layer " &
                         "WHERE kodebarang = @kodebarang " &
-                        "  AND kodelokasi = @kodelokasi " &
+                        "  AND COALESCE(kodelokasi,'') = @kodelokasi " &
                         "  AND qty_sisa > 0 " &
                         "ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE", sqlConnection, tran)
                         cmdPick.Parameters.AddWithValue("@kodebarang", kodeBarang)
