@@ -65,11 +65,11 @@ Partial Public Class FReturPenjualanEdit
             ' when its restored remainder is above zero.
             Using cmd As New MySqlCommand(
                 "UPDATE trfifo_layer l " &
-                "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                "      WHERE out_type = 'RETUR_JUAL' AND out_no = @kodesr GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                 "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                 "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
-                "    l.updated_at = NOW(), l.updated_by = @usr " &
-                "WHERE c.out_type = 'RETUR_JUAL' AND c.out_no = @kodesr",
+                "    l.updated_at = NOW(), l.updated_by = @usr",
                 Koneksi.sqlConnection, trans)
                 cmd.Parameters.AddWithValue("@usr", Form1.KODE.Caption)
                 cmd.Parameters.AddWithValue("@kodesr", kodesr)
