@@ -574,7 +574,7 @@ Partial Public Class Form1
         ' Layers must be restored before the consumption rows are deleted, because this update
         ' finds the layers through those rows. Each layer gets back the qty_pakai recorded against
         ' it and reopens when its remainder is above zero.
-        Using cmdRestoreLayer As New MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE 'CLOSED' END, l.updated_at = NOW(), l.updated_by = @user WHERE c.out_type = 'PENJUALAN' AND c.out_no = @kodesi", conn, tx)
+        Using cmdRestoreLayer As New MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_type = 'PENJUALAN' AND out_no = @kodesi GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE 'CLOSED' END, l.updated_at = NOW(), l.updated_by = @user", conn, tx)
             cmdRestoreLayer.Parameters.AddWithValue("@kodesi", kodeSi)
             cmdRestoreLayer.Parameters.AddWithValue("@user", userName)
             cmdRestoreLayer.ExecuteNonQuery()
@@ -610,7 +610,7 @@ Partial Public Class Form1
     ''' consumption and movement rows removed.
     ''' </summary>
     Private Sub RollbackFifoReturBeliLocal(ByVal conn As MySqlConnection, ByVal kodePr As String, ByVal userName As String, ByVal tx As MySqlTransaction)
-        Using cmdRestoreLayer As New MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @user WHERE c.out_type = 'RETUR_BELI' AND c.out_no = @kodepr", conn, tx)
+        Using cmdRestoreLayer As New MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_type = 'RETUR_BELI' AND out_no = @kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @user", conn, tx)
             cmdRestoreLayer.Parameters.AddWithValue("@kodepr", kodePr)
             cmdRestoreLayer.Parameters.AddWithValue("@user", userName)
             cmdRestoreLayer.ExecuteNonQuery()
@@ -656,7 +656,7 @@ Partial Public Class Form1
         Dim layerList As String = String.Join(",", layerTypes.Select(Function(t, i) "@l" & i.ToString()))
 
         Dim statements As String() = {
-            "UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @user WHERE c.out_type IN (" & outList & ") AND c.out_no = @kode",
+            "UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_type IN (" & outList & ") AND out_no = @kode GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @user",
             "DELETE FROM trfifo_consumption WHERE out_type IN (" & outList & ") AND out_no = @kode",
             "DELETE FROM trstock_movement WHERE transaksi_type IN (" & outList & ") AND transaksi_no = @kode",
             "DELETE FROM trfifo_layer WHERE source_type IN (" & layerList & ") AND source_no = @kode"
