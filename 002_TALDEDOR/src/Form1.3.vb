@@ -224,7 +224,7 @@ Partial Public Class Form1
                             cmdCons.ExecuteNonQuery()
                         End Using
 
-                        Using cmdUpdateLayer As New MySqlCommand("UPDATE trfifo_layer SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @user WHERE layer_id = @layerid", conn, trx)
+                        Using cmdUpdateLayer As New MySqlCommand("UPDATE trfifo_layer SET status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, qty_sisa = qty_sisa - @qtypakai, updated_at = NOW(), updated_by = @user WHERE layer_id = @layerid", conn, trx)
                             cmdUpdateLayer.Parameters.AddWithValue("@qtypakai", qtyPakai)
                             cmdUpdateLayer.Parameters.AddWithValue("@user", userName)
                             cmdUpdateLayer.Parameters.AddWithValue("@layerid", layerId)
