@@ -134,7 +134,7 @@ Partial Public Class Form1
             ' Gives back this document's earlier consumption to the layers it drew from, and
             ' reopens a layer when its remainder becomes positive. This must run before the
             ' consumption rows are deleted, since the join to them supplies the quantities.
-            Using cmd As New MySqlCommand("UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @usr WHERE c.out_type = 'OPNAME' AND c.out_no = @kodeopname", conn, tran)
+            Using cmd As New MySqlCommand("UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption WHERE out_type = 'OPNAME' AND out_no = @kodeopname GROUP BY layer_id) c ON c.layer_id = l.layer_id SET l.qty_sisa = l.qty_sisa + c.qty_pakai, l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, l.updated_at = NOW(), l.updated_by = @usr", conn, tran)
                 cmd.Parameters.AddWithValue("@usr", userName)
                 cmd.Parameters.AddWithValue("@kodeopname", kodeOpname)
                 cmd.ExecuteNonQuery()
@@ -233,7 +233,7 @@ Partial Public Class Form1
 
                     ' FOR UPDATE locks the chosen layer until commit, so a concurrent transaction
                     ' cannot take the same remainder. Layers of any source type qualify.
-                    Using cmd As New MySqlCommand("SELECT layer_id, qty_sisa, hpp_unit FROM trfifo_layer WHERE kodebarang=@kodebarang AND kodelokasi=@kodelokasi AND qty_sisa > 0 ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE", conn, tran)
+                    Using cmd As New MySqlCommand("SELECT layer_id, qty_sisa, hpp_unit FROM trfifo_layer WHERE kodebarang=@kodebarang AND COALESCE(kodelokasi,'')=@kodelokasi AND qty_sisa > 0 ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE", conn, tran)
                         cmd.Parameters.AddWithValue("@kodebarang", kodeBarang)
                         cmd.Parameters.AddWithValue("@kodelokasi", kodeLokasi)
                         Using dr As MySqlDataReader = cmd.ExecuteReader()
@@ -305,7 +305,7 @@ Partial Public Class Form1
                     End Using
 
                     ' The layer is closed once its remainder reaches zero or below.
-                    Using cmd As New MySqlCommand("UPDATE trfifo_layer SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @usr WHERE layer_id = @layerid", conn, tran)
+                    Using cmd As New MySqlCommand("UPDATE trfifo_layer SET status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, qty_sisa = qty_sisa - @qtypakai, updated_at = NOW(), updated_by = @usr WHERE layer_id = @layerid", conn, tran)
                         cmd.Parameters.AddWithValue("@qtypakai", takeQtyLocal)
                         cmd.Parameters.AddWithValue("@usr", userName)
                         cmd.Parameters.AddWithValue("@layerid", layerIdLocal)
