@@ -62,11 +62,11 @@ Partial Public Class Form1
                 ' zero keeps its old status.
                 Using cmdRevert As New MySqlCommand(
                     "UPDATE trfifo_layer l " &
-                    "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+                    "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+                    "      WHERE out_type = 'RETUR_BELI' AND out_no = @kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
                     "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
                     "l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END, " &
-                    "l.updated_at = NOW(), l.updated_by = @usr " &
-                    "WHERE c.out_type = 'RETUR_BELI' AND c.out_no = @kodepr",
+                    "l.updated_at = NOW(), l.updated_by = @usr",
                     conn, tx)
                     cmdRevert.Parameters.AddWithValue("@usr", userName)
                     cmdRevert.Parameters.AddWithValue("@kodepr", kodePr)
@@ -117,7 +117,7 @@ Partial Public Class Form1
                         ' FOR UPDATE locks that row until commit or rollback.
                         Using cmdSelectLayer As New MySqlCommand(
                             "SELECT layer_id, qty_sisa, hpp_unit FROM trfifo_layer " &
-                            "WHERE kodebarang=@kodebarang AND kodelokasi=@kodelokasi AND qty_sisa > 0 " &
+                            "WHERE kodebarang=@kodebarang AND COALESCE(kodelokasi,'')=@kodelokasi AND qty_sisa > 0 " &
                             "ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE",
                             conn, tx)
                             cmdSelectLayer.Parameters.AddWithValue("@kodebarang", kodeBarang)
@@ -162,7 +162,7 @@ Partial Public Class Form1
 
                         ' Closes the layer once its remainder reaches zero.
                         Using cmdUpdateLayer As New MySqlCommand(
-                            "UPDATE trfifo_layer SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @usr WHERE layer_id = @layerid",
+                            "UPDATE trfifo_layer SET status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, qty_sisa = qty_sisa - @qtypakai, updated_at = NOW(), updated_by = @usr WHERE layer_id = @layerid",
                             conn, tx)
                             cmdUpdateLayer.Parameters.AddWithValue("@qtypakai", pakai)
                             cmdUpdateLayer.Parameters.AddWithValue("@usr", userName)
