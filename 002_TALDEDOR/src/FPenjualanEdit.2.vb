@@ -296,11 +296,11 @@ Partial Public Class FPenjualanEdit
 
         Using cmd As New MySqlCommand(
             "UPDATE trfifo_layer l " &
-            "JOIN trfifo_consumption c ON c.layer_id = l.layer_id " &
+            "JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption " &
+            "      WHERE out_type = 'PENJUALAN' AND out_no = @kodesi GROUP BY layer_id) c ON c.layer_id = l.layer_id " &
             "SET l.qty_sisa = l.qty_sisa + c.qty_pakai, " &
             "    l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE 'CLOSED' END, " &
-            "    l.updated_at = NOW(), l.updated_by = @user " &
-            "WHERE c.out_type = 'PENJUALAN' AND c.out_no = @kodesi", conn, tx)
+            "    l.updated_at = NOW(), l.updated_by = @user", conn, tx)
             cmd.Parameters.AddWithValue("@kodesi", kodeSi)
             cmd.Parameters.AddWithValue("@user", Form1.KODE.Caption)
             cmd.ExecuteNonQuery()
@@ -421,7 +421,7 @@ Partial Public Class FPenjualanEdit
                     cmdCons.ExecuteNonQuery()
                 End Using
 
-                Using cmdSisa As New MySqlCommand("UPDATE trfifo_layer SET qty_sisa = qty_sisa - @qtypakai, status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, updated_at = NOW(), updated_by = @user WHERE layer_id = @layerid", conn, tx)
+                Using cmdSisa As New MySqlCommand("UPDATE trfifo_layer SET status_layer = CASE WHEN (qty_sisa - @qtypakai) <= 0 THEN 'CLOSED' ELSE 'OPEN' END, qty_sisa = qty_sisa - @qtypakai, updated_at = NOW(), updated_by = @user WHERE layer_id = @layerid", conn, tx)
                     cmdSisa.Parameters.AddWithValue("@qtypakai", qtyPakai)
                     cmdSisa.Parameters.AddWithValue("@user", Form1.KODE.Caption)
                     cmdSisa.Parameters.AddWithValue("@layerid", layerId)
