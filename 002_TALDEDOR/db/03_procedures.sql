@@ -88,11 +88,11 @@ BEGIN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen penjualan tidak ditemukan / sudah dihapus';
   END IF;
 
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'PENJUALAN' AND out_no = p_kodesi GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE 'CLOSED' END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'PENJUALAN' AND c.out_no = p_kodesi;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'PENJUALAN' AND out_no = p_kodesi;
   DELETE FROM trfifo_layer WHERE source_type = 'PENJUALAN-DEV' AND source_no = p_kodesi;
   DELETE FROM trstock_movement WHERE transaksi_type = 'PENJUALAN' AND transaksi_no = p_kodesi;
@@ -162,11 +162,11 @@ BEGIN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen retur pembelian tidak ditemukan / sudah dihapus';
   END IF;
 
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'RETUR_BELI' AND out_no = p_kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'RETUR_BELI' AND c.out_no = p_kodepr;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'RETUR_BELI' AND out_no = p_kodepr;
   DELETE FROM trstock_movement WHERE transaksi_type = 'RETUR_BELI' AND transaksi_no = p_kodepr;
 
@@ -179,7 +179,7 @@ BEGIN
       SET v_layer = NULL;
       SELECT layer_id, qty_sisa, hpp_unit INTO v_layer, v_sisa, v_hpp
       FROM trfifo_layer
-      WHERE kodebarang = v_barang AND kodelokasi = v_lokasi AND qty_sisa > 0
+      WHERE kodebarang = v_barang AND COALESCE(kodelokasi,'') = v_lokasi AND qty_sisa > 0
       ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE;
       SET v_done = 0;
       IF v_layer IS NULL THEN
@@ -232,11 +232,11 @@ BEGIN
   END IF;
   SELECT COALESCE(kodepelanggan,'') INTO v_pelanggan FROM trsrheader WHERE kodesr = p_kodesr LIMIT 1;
 
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'RETUR_JUAL' AND out_no = p_kodesr GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'RETUR_JUAL' AND c.out_no = p_kodesr;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'RETUR_JUAL' AND out_no = p_kodesr;
   DELETE FROM trstock_movement WHERE transaksi_type = 'RETUR_JUAL' AND transaksi_no = p_kodesr;
   DELETE FROM trfifo_layer WHERE source_type = 'RETUR_JUAL' AND source_no = p_kodesr;
@@ -311,11 +311,11 @@ BEGIN
   IF NOT EXISTS (SELECT 1 FROM trsiheader WHERE kodesi = p_kodesi) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen penjualan tidak ditemukan / sudah dihapus';
   END IF;
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'PENJUALAN' AND out_no = p_kodesi GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'PENJUALAN' AND c.out_no = p_kodesi;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'PENJUALAN' AND out_no = p_kodesi;
   DELETE FROM trfifo_layer WHERE source_type = 'PENJUALAN-DEV' AND source_no = p_kodesi;
   CALL sp_fifo_refresh_saldo('PENJUALAN', p_kodesi);
@@ -333,11 +333,11 @@ BEGIN
   IF NOT EXISTS (SELECT 1 FROM trprheader WHERE kodepr = p_kodepr) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen retur pembelian tidak ditemukan / sudah dihapus';
   END IF;
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'RETUR_BELI' AND out_no = p_kodepr GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'RETUR_BELI' AND c.out_no = p_kodepr;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'RETUR_BELI' AND out_no = p_kodepr;
   CALL sp_fifo_refresh_saldo('RETUR_BELI', p_kodepr);
   DELETE FROM trstock_movement WHERE transaksi_type = 'RETUR_BELI' AND transaksi_no = p_kodepr;
@@ -359,11 +359,11 @@ BEGIN
              WHERE l.source_type = 'RETUR_JUAL' AND l.source_no = p_kodesr) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Retur penjualan tidak bisa dihapus karena layer FIFO sudah terpakai transaksi lain';
   END IF;
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'RETUR_JUAL' AND out_no = p_kodesr GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'RETUR_JUAL' AND c.out_no = p_kodesr;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'RETUR_JUAL' AND out_no = p_kodesr;
   DELETE FROM trfifo_layer WHERE source_type = 'RETUR_JUAL' AND source_no = p_kodesr;
   CALL sp_fifo_refresh_saldo('RETUR_JUAL', p_kodesr);
@@ -385,11 +385,11 @@ BEGIN
              WHERE l.source_no = p_kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT')) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Opname tidak bisa dihapus karena layer FIFO hasil opname sudah terpakai transaksi lain';
   END IF;
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'OPNAME' AND out_no = p_kodeopname GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'OPNAME' AND c.out_no = p_kodeopname;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'OPNAME' AND out_no = p_kodeopname;
   DELETE FROM trfifo_layer WHERE source_type = 'OPNAME' AND source_no = p_kodeopname;
   CALL sp_fifo_refresh_saldo('OPNAME', p_kodeopname);
@@ -411,11 +411,11 @@ BEGIN
              WHERE l.source_no = p_kodehf AND l.source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT')) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Hitung fisik tidak bisa dihapus karena layer FIFO hasil hitung fisik sudah terpakai transaksi lain';
   END IF;
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_no = p_kodehf AND out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK') GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_no = p_kodehf AND c.out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_no = p_kodehf AND out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
   DELETE FROM trfifo_layer WHERE source_no = p_kodehf AND source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
   DELETE FROM trstock_movement WHERE transaksi_no = p_kodehf AND transaksi_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
@@ -454,11 +454,11 @@ BEGIN
              WHERE l.source_type = 'TRANSFER_STOCK' AND l.source_no = p_kode) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Stok hasil transfer sudah terpakai transaksi lain';
   END IF;
-  UPDATE trfifo_layer l JOIN trfifo_consumption c ON c.layer_id = l.layer_id
+  UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
+                          WHERE out_type = 'TRANSFER_STOCK' AND out_no = p_kode GROUP BY layer_id) c ON c.layer_id = l.layer_id
   SET l.qty_sisa = l.qty_sisa + c.qty_pakai,
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
-      l.updated_at = NOW(), l.updated_by = p_user
-  WHERE c.out_type = 'TRANSFER_STOCK' AND c.out_no = p_kode;
+      l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'TRANSFER_STOCK' AND out_no = p_kode;
   DELETE FROM trfifo_layer WHERE source_type = 'TRANSFER_STOCK' AND source_no = p_kode;
   CALL sp_fifo_refresh_saldo('TRANSFER_STOCK', p_kode);
@@ -477,7 +477,7 @@ BEGIN
       SET v_layer = NULL;
       SELECT layer_id, qty_sisa, hpp_unit, tanggal_masuk INTO v_layer, v_sisa, v_hpp, v_masuk
       FROM trfifo_layer
-      WHERE kodebarang = v_barang AND kodelokasi = v_lokasi AND qty_sisa > 0
+      WHERE kodebarang = v_barang AND COALESCE(kodelokasi,'') = v_lokasi AND qty_sisa > 0
       ORDER BY tanggal_masuk, layer_id LIMIT 1 FOR UPDATE;
       SET v_done = 0;
       IF v_layer IS NULL THEN
