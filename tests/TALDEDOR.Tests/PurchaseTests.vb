@@ -481,6 +481,67 @@ Public Class PurchaseTests
         Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit.Dispose())
     End Sub
 
+    ' A return of two lines of one item (3 and 4 of the 10 PCS bought) is posted again from the list (FIFO RETUR
+    ' PEMBELIAN): the layer first gets back what both lines took, so after the repost 3 are left in it, not fewer.
+    <Fact>
+    Public Sub PurchaseReturnOfTwoLinesOfOneItemIsRepostedWithoutLosingStock()
+        Start("PG")
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, metodeppn, tanggalfaktur, DLT) VALUES ('PIPG', 'SPG', 'KREDIT', 'TANPA PPN', NOW(), '0')")
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, PPN, kodelokasi, kodeakunpersediaan) VALUES ('PIPG', 'BPGB', 10, 'PCS', 2000, 20000, 1, 'N', 'L0001', '110301')")
+        TestDb.Exec("CALL sp_fifo_post_pembelian('PIPG', 'U00001')")
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit?.Dispose())
+        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPEMBELIAN)(Function(m) m.BRRETURPEMBELIAN)
+        Ui.Run(Sub() lst.BeginInvoke(New Action(Sub() lst.BRTAMBAH.PerformClick())))
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.CLLokasi.ColumnEdit IsNot Nothing, 30), "TAMBAH opened no editor")
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
+                   kode = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SPG"
+                   f.txtnoasli.Text = "PIPG"
+                   Dim gv = f.GridView1
+                   For Each q In {3D, 4D}
+                       gv.AddNewRow()
+                       gv.SetRowCellValue(gv.FocusedRowHandle, f.CLNamaBarang, "BPGB")
+                       gv.SetRowCellValue(gv.FocusedRowHandle, f.CLQty, q)
+                       gv.UpdateCurrentRow()
+                   Next
+                   f.SimpleButton1.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.True(Ui.Messages.Contains("Data retur pembelian tersimpan."), String.Join(" | ", Ui.Messages))
+        Assert.Equal(2D, D(TestDb.Scalar("SELECT COUNT(*) FROM trfifo_consumption WHERE out_type='RETUR_BELI' AND out_no=@p0", kode)))
+        Assert.Equal(3D, D(TestDb.Scalar("SELECT qty_sisa FROM trfifo_layer WHERE source_no='PIPG'")))
+        Assert.True(Listed(lst.GridView1, "KodePr", kode), kode & " not listed")
+        Ui.Run(Sub() Raise(lst, "RepostFifoReturPembelianSelected"))
+        Assert.True(Ui.Messages.Contains("FIFO Retur Pembelian berhasil diposting ulang."), String.Join(" | ", Ui.Messages))
+        Assert.Equal("3.000 OPEN", TestDb.Scalar("SELECT CONCAT_WS(' ', qty_sisa, status_layer) FROM trfifo_layer WHERE source_no='PIPG'"))
+        Assert.Equal(7D, D(TestDb.Scalar("SELECT SUM(qty_pakai) FROM trfifo_consumption WHERE out_type='RETUR_BELI' AND out_no=@p0", kode)))
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit?.Dispose())
+    End Sub
+
+    ' An opname that took 3 and then 4 PCS of one item from the same layer (two lines, as its posting writes them)
+    ' is deleted from the list (HAPUS, answered Yes): the layer gets all 7 back.
+    <Fact>
+    Public Sub DeletedOpnameGivesBackEveryLineItTookFromALayer()
+        Start("PF")
+        TestDb.Exec("INSERT INTO trfifo_layer (tanggal_masuk, kodebarang, kodelokasi, source_type, source_no, source_detail_id, qty_awal, qty_sisa, hpp_unit, status_layer, created_at) VALUES (NOW() - INTERVAL 2 DAY, 'BPFB', 'L0001', 'SALDO AWAL', 'SA-PF', 'SA-PF', 10, 3, 2000, 'OPEN', NOW())")
+        TestDb.Exec("INSERT INTO tropnameheader (kodeopname, stock, tanggal, tanggalcreated, total, DLT) VALUES ('OPPF', 'KURANG STOCK', NOW(), NOW(), 14000, '0')")
+        For Each l In {New Object() {"1", 3}, New Object() {"2", 4}}
+            TestDb.Exec("INSERT INTO tropnamedetail (ID, kodeopname, kodebarang, qty, satuan, konversi, harga, totalharga, kodelokasi, DLT) VALUES (@p0, 'OPPF', 'BPFB', @p1, 'PCS', 1, 2000, @p1 * 2000, 'L0001', '0')", l(0), l(1))
+            TestDb.Exec("INSERT INTO trfifo_consumption (tanggal_keluar, out_type, out_no, out_detail_id, kodebarang, kodelokasi, layer_id, qty_pakai, hpp_unit, nilai_hpp, created_at) SELECT NOW(), 'OPNAME', 'OPPF', @p0, 'BPFB', 'L0001', layer_id, @p1, 2000, @p1 * 2000, NOW() FROM trfifo_layer WHERE source_no='SA-PF'", l(0), l(1))
+            TestDb.Exec("INSERT INTO trstock_movement (tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi, qty_in, qty_out, nilai_in, nilai_out, created_at) VALUES (NOW(), 'OPNAME', 'OPPF', @p0, 'BPFB', 'L0001', 0, @p1, 0, @p1 * 2000, NOW())", l(0), l(1))
+        Next
+        Dim lst = OpenList(Of TALDEDOR.FLISTOPNAME)(Function(m) m.BROPNAME)
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "kodeopname", "OPPF")
+                   lst.brhapus.PerformClick()
+               End Sub)
+        Assert.Equal(0D, D(TestDb.Scalar("SELECT COUNT(*) FROM tropnameheader WHERE kodeopname='OPPF'")))
+        Assert.Equal("10.000 OPEN", TestDb.Scalar("SELECT CONCAT_WS(' ', qty_sisa, status_layer) FROM trfifo_layer WHERE source_no='SA-PF'"))
+        Assert.Equal(0D, D(TestDb.Scalar("SELECT COUNT(*) FROM trfifo_consumption WHERE out_no='OPPF'")))
+    End Sub
+
     ' Two orders saved one after the other (no invoice between them) take two PO numbers of their own.
     <Fact>
     Public Sub PurchaseOrdersAreNumberedFromTheOrders()
