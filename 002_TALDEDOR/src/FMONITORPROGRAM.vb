@@ -72,7 +72,7 @@ Public Class FMONITORPROGRAM
     End Sub
 
     Private Sub FMONITORPROGRAM_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         button()
