@@ -120,9 +120,9 @@ Public Class FLISTBGKELUAR
     End Sub
     Private Sub FLISTBGKELUAR_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Setting these values raises the EditValueChanged handlers, so data_record also runs
-        ' before the call below. "MMM" follows the current culture, and the result has to match a
-        ' combo item exactly.
-        Me.CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        ' before the call below. "MMM" is taken in the invariant culture, so the result matches a
+        ' combo item whatever the regional settings.
+        Me.CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         Me.TXTTAHUN.EditValue = Format(Now, "yyyy")
 
         Call data_record()
