@@ -60,7 +60,7 @@ Public Class LISTPIUTANG
     End Sub
 
     Private Sub LISTPIUTANG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         button()
