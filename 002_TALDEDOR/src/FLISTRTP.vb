@@ -59,7 +59,7 @@ Public Class FLISTRTP
     End Sub
 
     Private Sub FLISTRTP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CBOBULAN.EditValue = UCase(Format(Now, "MMM"))
+        CBOBULAN.EditValue = UCase(Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture))
         TXTTAHUN.EditValue = Format(Now, "yyyy")
         data_record()
         button()
