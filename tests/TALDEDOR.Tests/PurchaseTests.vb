@@ -684,9 +684,9 @@ Public Class PurchaseTests
     ' HUTANG AWAL -> SIMPAN with the code of a purchase invoice: the save is refused and the invoice stays.
     <Fact>
     Public Sub OpeningPayableDoesNotReplaceAPurchaseInvoiceOfTheSameCode()
-        Start("PF")
-        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, keterangan, tanggalfaktur, DLT) VALUES ('NBPF01', 'SPF', 'KREDIT', 'NOTA BELI', NOW(), '0')")
-        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi) VALUES ('NBPF01', 'BPFA', 2, 'PCS', 1000, 2000, 1)")
+        Start("PH")
+        TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, keterangan, tanggalfaktur, DLT) VALUES ('NBPH01', 'SPH', 'KREDIT', 'NOTA BELI', NOW(), '0')")
+        TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi) VALUES ('NBPH01', 'BPHA', 2, 'PCS', 1000, 2000, 1)")
         Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
         Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
         Assert.True(Ui.WaitUntil(Function()
@@ -699,16 +699,35 @@ Public Class PurchaseTests
                        f.LookUpAkunPiutang.EditValue = "210101"
                        f.GridView1.AddNewRow()
                        Dim h = f.GridView1.FocusedRowHandle
-                       f.GridView1.SetRowCellValue(h, f.colKodeHutang, "NBPF01")
-                       f.GridView1.SetRowCellValue(h, f.colSupplier, "SPF")
+                       f.GridView1.SetRowCellValue(h, f.colKodeHutang, "NBPH01")
+                       f.GridView1.SetRowCellValue(h, f.colSupplier, "SPH")
                        f.GridView1.SetRowCellValue(h, f.colNominal, 75000D)
                        f.GridView1.UpdateCurrentRow()
                        f.Button1.PerformClick()
                    End Sub)
             Assert.True(Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible OrElse Ui.Messages.Any(Function(m) m.StartsWith("Gagal simpan")), 60), String.Join(" | ", Ui.Messages))
-            Assert.Equal("NOTA BELI", Convert.ToString(TestDb.Scalar("SELECT keterangan FROM trpiheader WHERE kodepi='NBPF01'")))
-            Assert.Equal("BPFA 2000", Convert.ToString(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(kodebarang, ' ', CAST(hargatotal AS SIGNED))) FROM trpidetail WHERE kodepi='NBPF01'")))
+            Assert.Equal("NOTA BELI", Convert.ToString(TestDb.Scalar("SELECT keterangan FROM trpiheader WHERE kodepi='NBPH01'")))
+            Assert.Equal("BPHA 2000", Convert.ToString(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT(kodebarang, ' ', CAST(hargatotal AS SIGNED))) FROM trpidetail WHERE kodepi='NBPH01'")))
         Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    ' Under regional settings whose short month names are not the English ones (French: "janv.", "oct."), the order list
+    ' still opens on this month and lists today's order.
+    <Fact>
+    Public Sub OrderListOpensOnThisMonthUnderNonEnglishRegionalSettings()
+        Start("PI")
+        TestDb.Exec("INSERT INTO trpoheader (kodepo, kodesupplier, tanggalcreated, status, subtotal, total) VALUES ('POPI1', 'SPI', NOW(), 'OPEN', 1000, 1000)")
+        ' Set here: the culture flows with each call into the UI thread.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+            Dim lst = OpenList(Of TALDEDOR.FLISTORDERPEMBELIAN)(Function(m) m.BRORDERPEMBELIAN)
+            Assert.Equal(Date.Today.ToString("MMM", Globalization.CultureInfo.InvariantCulture).ToUpperInvariant(), Ui.Get(Function() CStr(lst.CBOBULAN.EditValue)))
+            Assert.True(Listed(lst.GridView1, "kodepo", "POPI1"), "today's order not listed")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             CloseAll()
         End Try
     End Sub
