@@ -326,4 +326,26 @@ Public Class StockFormsTests
             CloseForm(list)
         End Try
     End Sub
+
+    ' On a period with no assemblies no row is focused: EDIT, HAPUS and CETAK do nothing (no editor, no question).
+    <Fact>
+    Public Sub AssemblyListOnAnEmptyPeriodIgnoresEditDeleteAndPrint()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Try
+            Ui.Run(Sub() list.TXTTAHUN.EditValue = "1990")
+            Assert.Equal(0, Ui.Get(Function() list.GridView1.DataRowCount))
+            Ui.Run(Sub()
+                       list.bredit.PerformClick()
+                       list.brhapus.PerformClick()
+                       list.CETAKRAKITANToolStripMenuItem.PerformClick()
+                   End Sub)
+            Assert.False(Ui.Get(Function() Application.OpenForms.OfType(Of TALDEDOR.FEDITRAKITAN)().Any(Function(x) x.Visible)), "the editor opened")
+            Assert.DoesNotContain(Ui.Messages, Function(m) m.Contains("Rakitan"))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
 End Class
