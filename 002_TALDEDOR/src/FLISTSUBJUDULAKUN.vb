@@ -72,6 +72,7 @@ Public Class FLISTSUBJUDULAKUN
     End Sub
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bredit.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim frm As New FEDITSUBJUDUL
         ' Columns 0 and 1 are KodeSubJudul and SubJudul because of the column order in the select.
         frm.TextEdit1.Text = GridView1.GetFocusedDataRow()(0)
@@ -105,6 +106,7 @@ Public Class FLISTSUBJUDULAKUN
     End Sub
 
     Private Sub BTNHAPUS_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles brhapus.ItemClick
+        If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         Dim pesan As String
         pesan = MsgBox("Apakah subjudul " & GridView1.GetFocusedDataRow()("SubJudul") & " Akan dihapus?", vbYesNo)
         If pesan = vbYes Then
@@ -131,6 +133,8 @@ Public Class FLISTSUBJUDULAKUN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
