@@ -536,6 +536,23 @@ Public Class MasterDataTests
         Return Find(Of TEdit)()
     End Function
 
+    ' PEMINJAM: two borrowers with the same name are both listed.
+    <Fact>
+    Public Sub BorrowersWithTheSameNameAreBothListed()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("PJ")
+        TestDb.Exec("INSERT INTO mspeminjam (kodepeminjam, namapeminjam, alamat, telp, platform) VALUES (@p0, @p2, 'JL. SATU', '0811', '100000'), (@p1, @p2, 'JL. DUA', '0812', '200000')", kode & "A", kode & "B", "PEMINJAM " & kode)
+        Ui.Run(Sub() App.Main.BRPEMINJAM.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPEMINJAM)()
+        Try
+            Assert.True(Listed(list.GridView1, "kodepeminjam", kode & "A"), "first borrower not listed " & String.Join(" | ", Ui.Messages))
+            Assert.True(Listed(list.GridView1, "kodepeminjam", kode & "B"), "second borrower of the same name not listed " & String.Join(" | ", Ui.Messages))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' PENGGUNA: EDIT of a CASHIER shows the role and saving keeps it.
     <Fact>
     Public Sub UserEditKeepsTheRole()
