@@ -199,6 +199,30 @@ Public Class CashierAndAccountsTests
         End Try
     End Sub
 
+    ' CARI BARANG with the active-only stock setting on lists the active item and not the inactive one.
+    <Fact>
+    Public Sub ItemSearchWithActiveOnlySettingLeavesOutInactiveItems()
+        Start("KB")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, HJ, aktif, DLT) VALUES ('JKBB', 'SABUN KB LAMA', 'PCS', 9000, 'TIDAK', '0')")
+        TestDb.Exec("UPDATE mssettingstock SET status = '1' WHERE id = 2")
+        Ui.Run(Sub() App.Main.bacacek())
+        Dim kasir = ClickToDialog(Of TALDEDOR.FKASIR)(Sub() App.Main.BRKASIR.PerformClick())
+        Dim lst As TALDEDOR.FLISTBARANGJUAL = Nothing
+        Try
+            Ui.Run(Sub() kasir.Button2.PerformClick())
+            lst = Find(Of TALDEDOR.FLISTBARANGJUAL)()
+            Dim kode = Ui.Get(Function() TryCast(lst.GridControl1.DataSource, DataTable))?.Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r("KodeBarang"))).ToList()
+            Assert.True(kode IsNot Nothing, String.Join(" | ", Ui.Messages))
+            Assert.Contains("JKBA", kode)
+            Assert.DoesNotContain("JKBB", kode)
+        Finally
+            TestDb.Exec("UPDATE mssettingstock SET status = '0' WHERE id = 2")
+            Ui.Run(Sub() App.Main.bacacek())
+            CloseForm(lst)
+            CloseKasir(kasir)
+        End Try
+    End Sub
+
     Private Shared Function FocusRow(gv As GridView, col As String, value As String) As Integer
         For i = 0 To gv.DataRowCount - 1
             If String.Equals(Convert.ToString(gv.GetRowCellValue(i, col)), value, StringComparison.OrdinalIgnoreCase) Then gv.FocusedRowHandle = i : Return i
