@@ -553,6 +553,27 @@ Public Class MasterDataTests
         End Try
     End Sub
 
+    ' PEMINJAM: EDIT of a borrower stored without address or phone opens the editor with its name and limit.
+    <Fact>
+    Public Sub BorrowerWithoutAddressOpensInTheEditor()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("PJ")
+        TestDb.Exec("INSERT INTO mspeminjam (kodepeminjam, namapeminjam, platform) VALUES (@p0, @p1, '300000')", kode, "PEMINJAM " & kode)
+        Ui.Run(Sub() App.Main.BRPEMINJAM.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPEMINJAM)()
+        Try
+            Assert.True(Listed(list.GridView1, "kodepeminjam", kode), String.Join(" | ", Ui.Messages))
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FPEMINJAM)()
+            Assert.Equal("PEMINJAM " & kode, Ui.Get(Function() ed.txtnamasupplier.Text))
+            Assert.Equal("", Ui.Get(Function() ed.txtalamat.Text))
+            CloseForm(ed)
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' PENGGUNA: EDIT of a CASHIER shows the role and saving keeps it.
     <Fact>
     Public Sub UserEditKeepsTheRole()
