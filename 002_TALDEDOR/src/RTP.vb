@@ -299,6 +299,7 @@ Public Class RTP
         sqlCommand.CommandText = "select jumlahedit from xyz where kodetransaksi = @kodetransaksi order by tanggal desc limit 1"
         sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodertp.Text)
         sqlReader = sqlCommand.ExecuteReader
+        editan = 0
         If sqlReader.HasRows = True Then
             Do While sqlReader.Read
                 editan = sqlReader.Item("jumlahedit")
