@@ -13,13 +13,13 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ' The description text is what tells this form's three accounts apart, so each insert must
         ' keep its own description.
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN RETUR', '" & TXTKDAKUNRETURRPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN RETUR', '" & TXTKDAKUNRETURRPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN PPN', '" & TXTKDAKUNPPNRPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN PPN', '" & TXTKDAKUNPPNRPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN BIAYA', '" & TXTKDAKUNBIAYARPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN BIAYA', '" & TXTKDAKUNBIAYARPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ' A single-section save closes the window once its rows are written. During save-all the
         ' window stays open.
@@ -33,10 +33,10 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN HUTANG'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN POTONGAN', '" & TXTKODEAKUNPOTPELUNASANHUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN POTONGAN', '" & TXTKODEAKUNPOTPELUNASANHUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN BIAYA', '" & TXTKODEAKUNBIAYAPELUNASANHUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN BIAYA', '" & TXTKODEAKUNBIAYAPELUNASANHUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         If Not _isSaveAll Then
             Me.Close()
@@ -48,10 +48,10 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN PIUTANG'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN POTONGAN', '" & TXTKODEAKUNPOTONGANPIUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN POTONGAN', '" & TXTKODEAKUNPOTONGANPIUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN BIAYA', '" & TXTKODEAKUNBIAYAPIUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN BIAYA', '" & TXTKODEAKUNBIAYAPIUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
@@ -62,10 +62,10 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'KASIR'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('KASIR', 'KODE AKUN TUNAI', '" & LOOKUPAKUNTUNAI.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('KASIR', 'KODE AKUN TUNAI', '" & LOOKUPAKUNTUNAI.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('KASIR', 'KODE AKUN KREDIT', '" & LOOKUPAKUNKREDIT.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('KASIR', 'KODE AKUN KREDIT', '" & LOOKUPAKUNKREDIT.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
@@ -85,7 +85,7 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ExecNonQuery("delete FROM  mssetupakun where form = 'LABA RUGI BERJALAN' and deskripsi = 'NERACA'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('LABA RUGI BERJALAN', 'NERACA', '" & LookUpLabaRugiBerjalan.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                     " VALUES ('LABA RUGI BERJALAN', 'NERACA', '" & LookUpLabaRugiBerjalan.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
@@ -113,9 +113,9 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ExecNonQuery("delete FROM mssetupakun where form = 'HITUNG FISIK'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                         " VALUES ('HITUNG FISIK', 'D', '" & LOOKUPAKUNHITUNGFISIKD.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                         " VALUES ('HITUNG FISIK', 'D', '" & LOOKUPAKUNHITUNGFISIKD.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                         " VALUES ('HITUNG FISIK', 'K', '" & LOOKUPAKUNHITUNGFISIKK.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd hh:mm:ss") & "')")
+                         " VALUES ('HITUNG FISIK', 'K', '" & LOOKUPAKUNHITUNGFISIKK.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
