@@ -144,6 +144,36 @@ Public Class StockFormsTests
         End Try
     End Sub
 
+    ' An assembly with no history, saved after one whose last logged edit is 5: its edit is logged as 1, not 7.
+    <Fact>
+    Public Sub AssemblyEditWithoutHistoryIsLoggedAsFirstEdit()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim a As String = NewItem("RD"), b As String = NewItem("RE")
+        Dim k1 As String = "RK" & a, k2 As String = "RK" & b
+        For Each k In {k1, k2}
+            TestDb.Exec("INSERT INTO trrakitanheader (koderakitan, tanggal, keterangan, subjek, total, kodedivisi, DLT) VALUES (@p0, NOW(), 'UJI', 'UJI', 1000, '000001', '0')", k)
+            TestDb.Exec("INSERT INTO trrakitandetail (ID, koderakitan, kodebarang, qty, satuan, harga, total, konversi, qtyk, kodelokasi) VALUES " &
+                        "(CONCAT(@p0,'-10'), @p0, @p1, -1, 'PCS', 1000, -1000, 1, -1, 'L0001'), (CONCAT(@p0,'-20'), @p0, @p2, 1, 'PCS', 1000, 1000, 1, 1, 'L0001')", k, a, b)
+        Next
+        TestDb.Exec("INSERT INTO xyz (kodepengguna, namapengguna, kodetransaksi, status, jumlahedit, tanggal) VALUES ('U00001', 'OWNER', @p0, 'EDIT RAKITAN', 5, NOW() - INTERVAL 1 DAY)", k1)
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Try
+            For Each k In {k1, k2}
+                Assert.True(Listed(list.GridView1, "KodeRakitan", k), "assembly not listed")
+                Ui.Run(Sub() list.bredit.PerformClick())
+                Dim ed = Find(Of TALDEDOR.FEDITRAKITAN)()
+                Ui.Run(Sub() ed.Button1.PerformClick())
+                Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Next
+            Assert.Equal(6L, CLng(TestDb.Scalar("SELECT MAX(jumlahedit) FROM xyz WHERE kodetransaksi=@p0", k1)))
+            Assert.Equal(1L, CLng(TestDb.Scalar("SELECT MAX(jumlahedit) FROM xyz WHERE kodetransaksi=@p0", k2)))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DoStockLineIsTakenUpToWhatIsLeft()
         App.LoginAsOwner()
