@@ -164,7 +164,7 @@ Partial Class BUKTIRETURANPEMBELIAN
         Me.XrLabel39.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrLabel39.SizeF = New System.Drawing.SizeF(29.34695!, 16.5556!)
         Me.XrLabel39.StylePriority.UseFont = False
-        XrSummary1.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary1.Running = DevExpress.XtraReports.UI.SummaryRunning.Group
         Me.XrLabel39.Summary = XrSummary1
         Me.XrLabel39.TextFormatString = "{0:#,#}"
         '
