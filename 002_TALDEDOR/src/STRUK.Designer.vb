@@ -163,7 +163,7 @@ Partial Class STRUK
         Me.XrLabel39.SizeF = New System.Drawing.SizeF(30.84229!, 18.1389!)
         Me.XrLabel39.StylePriority.UseFont = False
         Me.XrLabel39.StylePriority.UseTextAlignment = False
-        XrSummary1.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary1.Running = DevExpress.XtraReports.UI.SummaryRunning.Group
         Me.XrLabel39.Summary = XrSummary1
         Me.XrLabel39.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopRight
         Me.XrLabel39.TextFormatString = "{0:#,#}"
