@@ -672,6 +672,8 @@ Public Class ALLPENJUALAN
 
         Dim printTool As New DevExpress.XtraReports.UI.ReportPrintTool(report)
         printTool.ShowRibbonPreviewDialog()
+        printTool.Dispose()
+        report.Dispose()
     End Sub
 
 
