@@ -121,6 +121,8 @@ Public NotInheritable Class LaporanBukuBesarHarian
         Dim report As New BukuBesarHarianReport(result.Data, request.TanggalDari, request.TanggalSampai, result.NamaPerusahaan)
         Dim printTool As New ReportPrintTool(report, False)
         printTool.ShowRibbonPreviewDialog()
+        printTool.Dispose()
+        report.Dispose()
     End Sub
 
     Private Shared Function NormalizeKodeAkunList(selectedKodeAkun As IList(Of String)) As List(Of String)
