@@ -96,6 +96,8 @@ Public NotInheritable Class LaporanPembelianBarangHarian
 
         Dim printTool As New ReportPrintTool(report, False)
         printTool.ShowRibbonPreviewDialog()
+        printTool.Dispose()
+        report.Dispose()
     End Sub
 
     Private Shared Sub FillTable(table As DataTable, sql As String, tanggalDari As Date, tanggalSampai As Date)
