@@ -142,6 +142,8 @@ Public NotInheritable Class LaporanPenjualanBarangHarian
 
         Dim tool As New ReportPrintTool(report, False)
         tool.ShowRibbonPreviewDialog()
+        tool.Dispose()
+        report.Dispose()
     End Sub
 
     ''' <summary>
