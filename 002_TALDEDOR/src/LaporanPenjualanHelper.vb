@@ -65,13 +65,13 @@ Module LaporanPenjualanHelper
                                     Optional merk As String = "", Optional kategori As String = "", Optional barang As String = "",
                                     Optional gudang As String = "", Optional status As String = "") As String
         Dim s As String = ""
-        If pelanggan <> "" Then s &= SaringDaftar(cmd, pelanggan, f.SelectedPelangganCodes(), f.CHPELANGGAN.Checked)
-        If sales <> "" Then s &= SaringDaftar(cmd, sales, f.SelectedSalesmanCodes(), f.CHSALESMAN.Checked)
-        If merk <> "" Then s &= SaringDaftar(cmd, merk, f.SelectedMerkValues(), f.CHMERK.Checked)
-        If kategori <> "" Then s &= SaringDaftar(cmd, kategori, f.SelectedKategoriValues(), f.CHKATEGORI.Checked)
-        If barang <> "" Then s &= SaringDaftar(cmd, barang, f.SelectedBarangCodes(), f.CHBARANG.Checked)
-        If gudang <> "" Then s &= SaringDaftar(cmd, gudang, f.SelectedGudangCodes(), f.chgudang.Checked)
-        If status <> "" Then s &= SaringDaftar(cmd, status, New List(Of String) From {f.ComboBox1.Text.Trim()}, f.CHSTATUS.Checked AndAlso f.ComboBox1.Text.Trim() <> "")
+        If pelanggan <> "" Then s &= SaringDaftar(cmd, pelanggan, f.SelectedPelangganCodes(), f.CHPELANGGAN.Checked AndAlso f.CHPELANGGAN.Enabled)
+        If sales <> "" Then s &= SaringDaftar(cmd, sales, f.SelectedSalesmanCodes(), f.CHSALESMAN.Checked AndAlso f.CHSALESMAN.Enabled)
+        If merk <> "" Then s &= SaringDaftar(cmd, merk, f.SelectedMerkValues(), f.CHMERK.Checked AndAlso f.CHMERK.Enabled)
+        If kategori <> "" Then s &= SaringDaftar(cmd, kategori, f.SelectedKategoriValues(), f.CHKATEGORI.Checked AndAlso f.CHKATEGORI.Enabled)
+        If barang <> "" Then s &= SaringDaftar(cmd, barang, f.SelectedBarangCodes(), f.CHBARANG.Checked AndAlso f.CHBARANG.Enabled)
+        If gudang <> "" Then s &= SaringDaftar(cmd, gudang, f.SelectedGudangCodes(), f.chgudang.Checked AndAlso f.chgudang.Enabled)
+        If status <> "" Then s &= SaringDaftar(cmd, status, New List(Of String) From {f.ComboBox1.Text.Trim()}, f.CHSTATUS.Checked AndAlso f.CHSTATUS.Enabled AndAlso f.ComboBox1.Text.Trim() <> "")
         Return s
     End Function
 
@@ -80,12 +80,12 @@ Module LaporanPenjualanHelper
     ''' only, and active items only unless NON AKTIF is checked.
     ''' </summary>
     Friend Function SaringBarang(cmd As MySqlCommand, f As FFILTERLAPORANSTOCK, b As String) As String
-        Dim s As String = SaringDaftar(cmd, b & ".merk", f.SelectedMerkValues(), f.CHMERK.Checked) &
-            SaringDaftar(cmd, b & ".kategori", f.SelectedKategoriValues(), f.CHKATEGORI.Checked) &
-            SaringDaftar(cmd, b & ".namasupplier", f.SelectedSupplierNames(), f.CHSUPPLIER.Checked) &
-            SaringDaftar(cmd, b & ".kodebarang", f.SelectedBarangCodes(), f.CHBARANG.Checked)
-        If f.CHBARANGPPN.Checked Then s &= " AND UPPER(IFNULL(" & b & ".ppn,'')) IN ('Y','YA','1','TRUE')"
-        If Not f.CHNONAKTIF.Checked Then s &= " AND UPPER(IFNULL(" & b & ".aktif,'AKTIF')) NOT IN ('NON AKTIF','NONAKTIF','TIDAK','N','0')"
+        Dim s As String = SaringDaftar(cmd, b & ".merk", f.SelectedMerkValues(), f.CHMERK.Checked AndAlso f.CHMERK.Enabled) &
+            SaringDaftar(cmd, b & ".kategori", f.SelectedKategoriValues(), f.CHKATEGORI.Checked AndAlso f.CHKATEGORI.Enabled) &
+            SaringDaftar(cmd, b & ".namasupplier", f.SelectedSupplierNames(), f.CHSUPPLIER.Checked AndAlso f.CHSUPPLIER.Enabled) &
+            SaringDaftar(cmd, b & ".kodebarang", f.SelectedBarangCodes(), f.CHBARANG.Checked AndAlso f.CHBARANG.Enabled)
+        If f.CHBARANGPPN.Checked AndAlso f.CHBARANGPPN.Enabled Then s &= " AND UPPER(IFNULL(" & b & ".ppn,'')) IN ('Y','YA','1','TRUE')"
+        If Not (f.CHNONAKTIF.Checked AndAlso f.CHNONAKTIF.Enabled) Then s &= " AND UPPER(IFNULL(" & b & ".aktif,'AKTIF')) NOT IN ('NON AKTIF','NONAKTIF','TIDAK','N','0')"
         Return s
     End Function
 
