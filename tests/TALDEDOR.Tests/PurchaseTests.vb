@@ -520,6 +520,38 @@ Public Class PurchaseTests
         Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit?.Dispose())
     End Sub
 
+    ' A return line with no location (as when no default location exists) against stock whose layer has no
+    ' location either (NULL): SIMPAN posts it from that layer instead of failing as a shortage.
+    <Fact>
+    Public Sub PurchaseReturnWithoutLocationTakesTheLayerWithoutLocation()
+        Start("PN")
+        TestDb.Exec("INSERT INTO trfifo_layer (tanggal_masuk, kodebarang, kodelokasi, source_type, source_no, source_detail_id, qty_awal, qty_sisa, hpp_unit, status_layer, created_at) VALUES (NOW() - INTERVAL 1 DAY, 'BPNB', NULL, 'SALDO AWAL', 'SA-PN', 'SA-PN', 10, 10, 2000, 'OPEN', NOW())")
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit?.Dispose())
+        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPEMBELIAN)(Function(m) m.BRRETURPEMBELIAN)
+        Ui.Run(Sub() lst.BeginInvoke(New Action(Sub() lst.BRTAMBAH.PerformClick())))
+        Assert.True(Ui.WaitUntil(Function() TALDEDOR.My.MyProject.Forms.FReturPembelianEdit.CLLokasi.ColumnEdit IsNot Nothing, 30), "TAMBAH opened no editor")
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPembelianEdit
+                   kode = f.txtkodepo.Text
+                   f.lookupsupplier.EditValue = "SPN"
+                   Dim gv = f.GridView1
+                   gv.AddNewRow()
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLNamaBarang, "BPNB")
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLQty, 3D)
+                   gv.SetRowCellValue(gv.FocusedRowHandle, f.CLLokasi, "")
+                   gv.UpdateCurrentRow()
+                   f.SimpleButton1.PerformClick()
+                   f.Close()
+               End Sub)
+        Assert.True(Ui.Messages.Contains("Data retur pembelian tersimpan."), String.Join(" | ", Ui.Messages))
+        Assert.DoesNotContain(Ui.Messages, Function(m) m.Contains("gagal diposting"))
+        Assert.Equal(7D, D(TestDb.Scalar("SELECT qty_sisa FROM trfifo_layer WHERE source_no='SA-PN'")))
+        Assert.Equal(3D, D(TestDb.Scalar("SELECT SUM(qty_pakai) FROM trfifo_consumption WHERE out_type='RETUR_BELI' AND out_no=@p0", kode)))
+        CloseAll()
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.m_FReturPembelianEdit?.Dispose())
+    End Sub
+
     ' An opname that took 3 and then 4 PCS of one item from the same layer (two lines, as its posting writes them)
     ' is deleted from the list (HAPUS, answered Yes): the layer gets all 7 back.
     <Fact>
