@@ -386,9 +386,10 @@ Public Class FLISTRETURPENJUALAN
                     cmd.ExecuteNonQuery()
                 End Using
 
-                ' When the procedure succeeds but the quantities do not match, the manual posting
-                ' is run as well.
+                ' When the procedure succeeds but the quantities do not match, its rows are rolled
+                ' back and the manual posting is run instead.
                 If Not IsFifoReturPenjualanBalanced(kodesr) Then
+                    RollbackFifoReturPenjualanTanpaProc(kodesr)
                     PostFifoReturPenjualanTanpaDlt(kodesr)
                 End If
             Catch ex As MySqlException
@@ -418,15 +419,15 @@ Public Class FLISTRETURPENJUALAN
     End Sub
 
     ''' <summary>
-    ''' Unlike the normalisation step, this overwrites every line, including positive ones. A line
-    ''' with no layer gets ROUND(0 / qty) = 0. Example: layers 24 x 2500 = 60000, qty 2 gives
+    ''' Unlike the normalisation step, this overwrites every line with layers, including positive
+    ''' ones. A line with no layer keeps its value. Example: layers 24 x 2500 = 60000, qty 2 gives
     ''' 30000.00.
     ''' </summary>
     Private Sub SyncHbKonversiReturPenjualanByFifoLocal(kodesr As String)
         If String.IsNullOrWhiteSpace(kodesr) Then Return
 
         Dim fallbackFilterSql As String = If(TableHasColumn("trsrdetail", "DLT"), " AND COALESCE(d.DLT,'0')='0'", "")
-        Using cmd As New MySqlCommand("UPDATE trsrdetail d LEFT JOIN (     SELECT source_detail_id,            SUM(COALESCE(qty_awal,0) * COALESCE(hpp_unit,0)) AS nilai_hpp     FROM trfifo_layer     WHERE source_type = 'RETUR_JUAL'       AND source_no = @kodesr     GROUP BY source_detail_id ) f ON f.source_detail_id = CAST(d.ID AS CHAR) SET d.hbkonversi = CASE     WHEN COALESCE(d.qty,0) <= 0 THEN 0     ELSE ROUND(COALESCE(f.nilai_hpp,0) / d.qty, 2) END WHERE d.kodesr = @kodesr" & fallbackFilterSql, Koneksi.sqlConnection)
+        Using cmd As New MySqlCommand("UPDATE trsrdetail d LEFT JOIN (     SELECT source_detail_id,            SUM(COALESCE(qty_awal,0) * COALESCE(hpp_unit,0)) AS nilai_hpp     FROM trfifo_layer     WHERE source_type = 'RETUR_JUAL'       AND source_no = @kodesr     GROUP BY source_detail_id ) f ON f.source_detail_id = CAST(d.ID AS CHAR) SET d.hbkonversi = CASE     WHEN COALESCE(d.qty,0) <= 0 THEN 0     WHEN COALESCE(f.nilai_hpp,0) > 0 THEN ROUND(COALESCE(f.nilai_hpp,0) / d.qty, 2)     ELSE d.hbkonversi END WHERE d.kodesr = @kodesr" & fallbackFilterSql, Koneksi.sqlConnection)
             cmd.Parameters.AddWithValue("@kodesr", kodesr)
             cmd.ExecuteNonQuery()
         End Using
@@ -440,6 +441,12 @@ Public Class FLISTRETURPENJUALAN
         Dim tx As MySqlTransaction = Nothing
         Try
             tx = Koneksi.sqlConnection.BeginTransaction()
+
+            ' A layer of this return that a later transaction has taken from is not removed.
+            Using cmd As New MySqlCommand("SELECT COUNT(1) FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_type = 'RETUR_JUAL' AND l.source_no = @kodesr", Koneksi.sqlConnection, tx)
+                cmd.Parameters.AddWithValue("@kodesr", kodesr)
+                If Convert.ToInt32(cmd.ExecuteScalar()) > 0 Then Throw New Exception("Layer FIFO retur penjualan sudah terpakai transaksi lain, retur tidak dapat diposting ulang")
+            End Using
 
             ' Layers consumed by this return get their qty_pakai back and are reopened when the
             ' result is above 0. This must run before the consumption rows are deleted, because it
@@ -717,7 +724,7 @@ Public Class FLISTRETURPENJUALAN
         Try
             Koneksi.bukaDB()
             Dim keteranganSql As String = If(HeaderHasKeteranganColumn(), "COALESCE(a.keterangan,'')", "''")
-            Dim qtyDetailFifoSql As String = "(SELECT SUM(CASE WHEN COALESCE(d.konversi,0) > 0 THEN COALESCE(d.qty,0) * COALESCE(d.konversi,0) ELSE 0 END) FROM trsrdetail d WHERE d.kodesr = a.kodesr)"
+            Dim qtyDetailFifoSql As String = "(SELECT SUM(CASE WHEN COALESCE(d.konversi,0) > 0 THEN COALESCE(d.qty,0) * COALESCE(d.konversi,0) ELSE 0 END) FROM trsrdetail d WHERE d.kodesr = a.kodesr" & If(TableHasColumn("trsrdetail", "DLT"), " AND COALESCE(d.DLT,'0')='0'", "") & ")"
             Dim qtyLayerFifoSql As String = "(SELECT SUM(COALESCE(l.qty_awal,0)) FROM trfifo_layer l WHERE l.source_type = 'RETUR_JUAL' AND l.source_no = a.kodesr)"
             Dim qtyMovementFifoSql As String = "(SELECT SUM(COALESCE(m.qty_in,0)) FROM trstock_movement m WHERE m.transaksi_type = 'RETUR_JUAL' AND m.transaksi_no = a.kodesr)"
             ' The month is inlined as an integer from int_bulan, and the year is passed as a
