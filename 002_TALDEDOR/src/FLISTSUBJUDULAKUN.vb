@@ -39,6 +39,7 @@ Public Class FLISTSUBJUDULAKUN
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         Call Read_only()
