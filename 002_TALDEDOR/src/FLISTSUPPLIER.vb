@@ -149,6 +149,7 @@ Public Class FLISTSUPPLIER
         Using con As New MySqlConnection(konek)
             con.Open()
             Dim aktifExpr As String
+            Dim aktifCol As String = "'AKTIF'"
             ' Without an aktif column every supplier counts as AKTIF, so the TIDAK filter returns
             ' no rows.
             If HasColumn(con, "mssupplier", "aktif") Then
@@ -156,6 +157,7 @@ Public Class FLISTSUPPLIER
                 ' value become TIDAK. GridView1_CustomColumnDisplayText and GridView1_RowCellStyle
                 ' use the same set.
                 aktifExpr = "CASE WHEN UPPER(CONVERT(IFNULL(s.aktif,'') USING utf8mb4)) IN ('AKTIF','Y','1') THEN 'AKTIF' ELSE 'TIDAK' END"
+                aktifCol = "s.aktif"
             Else
                 aktifExpr = "'AKTIF'"
             End If
@@ -173,7 +175,7 @@ Public Class FLISTSUPPLIER
             ' later; for example, 600 due yesterday plus 400 due next week gives jt 600, belumjt
             ' 400, hutang 1000. The LEFT JOIN keeps suppliers with no open debt, showing 0 in all
             ' three columns.
-            Dim sql As String = "SELECT s.kodesupplier, s.namasupplier, s.alamat, s.telp, IFNULL(h.jt,0) AS jt, IFNULL(h.belumjt,0) AS belumjt, IFNULL(h.hutang,0) AS hutang, s.aktif FROM mssupplier s " &
+            Dim sql As String = "SELECT s.kodesupplier, s.namasupplier, s.alamat, s.telp, IFNULL(h.jt,0) AS jt, IFNULL(h.belumjt,0) AS belumjt, IFNULL(h.hutang,0) AS hutang, " & aktifCol & " AS aktif FROM mssupplier s " &
                 "LEFT JOIN (" &
                 "   SELECT x.kodesupplier, " &
                 "          IFNULL(SUM(CASE WHEN DATE(x.tanggaljatuhtempo) <= CURDATE() THEN x.sisa ELSE 0 END),0) AS jt, " &
@@ -432,8 +434,8 @@ Public Class FLISTSUPPLIER
         ' breaks this mapping.
         f3.txtkodesupplier.Text = GridView1.GetFocusedDataRow()(0)
         f3.txtnamasupplier.Text = GridView1.GetFocusedDataRow()(1)
-        f3.txtalamat.Text = GridView1.GetFocusedDataRow()(2)
-        f3.txttelp.Text = GridView1.GetFocusedDataRow()(3)
+        f3.txtalamat.Text = GridView1.GetFocusedDataRow()(2).ToString()
+        f3.txttelp.Text = GridView1.GetFocusedDataRow()(3).ToString()
 
         f3.data()
         f3.Show()
