@@ -49,9 +49,10 @@ Public Class FORMHUTANGEDIT
                     sqlCommand.Parameters.AddWithValue("@kodehutang", txtnofak.Text)
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
-                    ' The error is shown but not rethrown, so the form still reaches Me.Close
-                    ' below.
+                    ' The error is shown and the method returns, so the form stays open with
+                    ' the edit.
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
             Else
                 If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
@@ -75,6 +76,7 @@ Public Class FORMHUTANGEDIT
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
             End If
 
@@ -111,7 +113,7 @@ Public Class FORMHUTANGEDIT
                     lookupsupplier.EditValue = sqlReader.Item("kodesupplier")
                     DateTimePicker1.Value = CDate(sqlReader.Item("tanggal"))
                     DateTimePicker2.Value = CDate(sqlReader.Item("tanggalJT"))
-                    txtket.Text = sqlReader.Item("Keterangan")
+                    txtket.Text = Convert.ToString(sqlReader.Item("Keterangan"))
                     txttotal.Text = sqlReader.Item("total")
                     txtkdakunhutang.EditValue = sqlReader.Item("kodeakunhutang")
                     txtkdakunkas.EditValue = sqlReader.Item("kodeakun")
