@@ -272,7 +272,7 @@ Partial Public Class FOrderPembelianEdit
                 "     AND IFNULL(p.dlt,'0')='0' " & _
                 ") x " & _
                 "WHERE x.sisa > 0 " & _
-                "GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur) " & _
+                "GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur), DATE_FORMAT(x.tanggalfaktur, '%m-%Y') " & _
                 "ORDER BY YEAR(x.tanggalfaktur) DESC, MONTH(x.tanggalfaktur) DESC"
 
             Dim dtHutang As New DataTable()
@@ -289,8 +289,9 @@ Partial Public Class FOrderPembelianEdit
             End If
             ViewInfoSupplier.BestFitColumns()
 
-        Catch
+        Catch ex As Exception
             GridInfoSupplier.DataSource = Nothing
+            PopupHelper.Show(ex.Message)
         Finally
             Try
                 TutupDB()
