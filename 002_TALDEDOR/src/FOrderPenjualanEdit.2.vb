@@ -223,7 +223,7 @@ Partial Public Class FOrderPenjualanEdit
             ' 03-2025 before 12-2024.
             Dim sql As String =
 "SELECT " &
-"DATE_FORMAT(x.tanggalfaktur, '%m-%Y') AS Periode, " &
+"DATE_FORMAT(MIN(x.tanggalfaktur), '%m-%Y') AS Periode, " &
 "IFNULL(SUM(x.sisa),0) AS TotalPiutang " &
 "FROM (" &
 "   SELECT p.kodesi, p.tanggalfaktur, " &
@@ -262,10 +262,11 @@ Partial Public Class FOrderPenjualanEdit
 
             ViewInfoSupplier.BestFitColumns()
 
-        Catch
+        Catch ex As Exception
             ' A failed load leaves the grid empty rather than showing the previous customer's
             ' figures.
             GridInfoSupplier.DataSource = Nothing
+            PopupHelper.Show(ex.Message)
         Finally
             Try
                 TutupDB()
