@@ -143,10 +143,12 @@ Public Class FPELUNASANBGMASUK
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If Not sqlReader Is Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
 
             If Not sqlReader Is Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
-            ' This runs even if the insert failed, because each step only shows its own error.
+            ' This runs only after the insert succeeded; a failed insert leaves the form open.
             Try
                 sqlCommand = New MySqlCommand("update trbgmasuk set status = 'LUNAS' where kodebg = @kodebg", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodebg", txtnobg.Text)
@@ -172,6 +174,8 @@ Public Class FPELUNASANBGMASUK
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If Not sqlReader Is Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+                Exit Sub
             End Try
             If Not sqlReader Is Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
             ' The giro is marked LUNAS in both branches, matched only by the giro number.
