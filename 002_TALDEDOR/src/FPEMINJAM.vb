@@ -131,6 +131,7 @@ Public Class FPEMINJAM
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
         End If
         ' After an insert this holds the insert's reader, which has no rows, so the update is
@@ -154,6 +155,7 @@ Public Class FPEMINJAM
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Exit Sub
             End Try
         End If
 
@@ -170,7 +172,7 @@ Public Class FPEMINJAM
         If ceanggota.Checked = True Then
             kodeanggota = ""
         Else
-            kodeanggota = LookUpanggota.GetColumnValue("kodeanggota").ToString()
+            kodeanggota = Convert.ToString(LookUpanggota.GetColumnValue("kodeanggota"))
         End If
     End Sub
 
