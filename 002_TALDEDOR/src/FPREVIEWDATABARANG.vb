@@ -15,7 +15,7 @@ Public Class FPREVIEWDATABARANG
             Dim da As MySqlDataAdapter
             ' Sums Qtyk so each product, price and supplier combination shows as one row, and only
             ' AKTIF items are listed.
-            da = New MySqlDataAdapter("select KodeBarang, Barcode, NamaBarang, Kategori, Merk, sum(Qtyk) as QtyK, Satuan, HJ, NamaSupplier, Aktif, Jenis, PPN FROM vwpersediaanbaranghargajual where aktif = 'AKTIF' group by KodeBarang, Barcode, NamaBarang, Kategori, Merk, Satuan, HJ, NamaSupplier, Aktif, Jenis", konek)
+            da = New MySqlDataAdapter("select KodeBarang, Barcode, NamaBarang, Kategori, Merk, sum(Qtyk) as QtyK, Satuan, HJ, NamaSupplier, Aktif, Jenis, PPN FROM vwpersediaanbaranghargajual where aktif = 'AKTIF' group by KodeBarang, Barcode, NamaBarang, Kategori, Merk, Satuan, HJ, NamaSupplier, Aktif, Jenis, PPN", konek)
             Dim dt As New DataTable
             da.Fill(dt)
             Me.GridControl1.DataSource = dt
