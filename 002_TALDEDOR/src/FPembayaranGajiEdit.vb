@@ -284,6 +284,7 @@ Public Class FPembayaranGajiEdit
     End Sub
     Sub tampilbeban()
         Try
+            bukaDB()
             sqlCommand = New MySqlCommand("Select jenisupah, biaya, kodeakun from msupahpekerja where idpekerja = @idpekerja", sqlConnection)
             sqlCommand.Parameters.AddWithValue("@idpekerja", lookuppekerja.GetColumnValue("idpekerja").ToString)
             sqlReader = sqlCommand.ExecuteReader
@@ -303,6 +304,11 @@ Public Class FPembayaranGajiEdit
             Next 'row
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            Try
+                TutupDB()
+            Catch
+            End Try
         End Try
     End Sub
     Sub simpan()
@@ -323,8 +329,9 @@ Public Class FPembayaranGajiEdit
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
                 Try
-                    ' Each statement has its own Try. A failure is shown in a message box, and the
-                    ' following statements and rows are still written.
+                    ' Each statement has its own Try. A failure is shown in a message box. A failed
+                    ' header insert ends the save; after other failures the following statements
+                    ' and rows are still written.
                     sqlCommand = New MySqlCommand("insert into trgajiheader(id, tanggal, keterangan, kodedivisi, nominal, kodeakun, idpekerja) values (@id, @tanggal, @keterangan, @kodedivisi, @nominal, @kodeakun, @idpekerja)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@id", TextBox1.Text)
                     sqlCommand.Parameters.AddWithValue("@tanggal", Format(DateTimePicker1.Value, "yyyy-MM-dd HH:mm:ss"))
@@ -339,6 +346,7 @@ Public Class FPembayaranGajiEdit
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -510,14 +518,18 @@ Public Class FPembayaranGajiEdit
 
     End Sub
     Sub total()
-        On Error Resume Next
         ' Each biaya string is converted to Integer as it is added. A row that cannot be converted
-        ' is skipped by On Error Resume Next and left out of the total. For example, 1500 plus
-        ' 2000 gives 3500.
+        ' empties the total and shows the error. For example, 1500 plus 2000 gives 3500.
         Dim tot As Integer
-        For baris As Integer = 0 To ListView1.Items.Count - 1
-            tot = tot + ListView1.Items.Item(baris).SubItems(1).Text
-        Next
+        Try
+            For baris As Integer = 0 To ListView1.Items.Count - 1
+                tot = tot + ListView1.Items.Item(baris).SubItems(1).Text
+            Next
+        Catch ex As Exception
+            txttotal.Text = ""
+            MsgBox(ex.ToString)
+            Exit Sub
+        End Try
         txttotal.Text = tot
     End Sub
 
