@@ -395,7 +395,7 @@ Partial Public Class FPembayaranHutangEdit2
             End If
             ' Rows reached after the amount runs out are set to 0, clearing any earlier entry.
             GridView1.SetRowCellValue(rowHandle, colNominalBayar, alokasi)
-            If GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar) Is Nothing OrElse String.IsNullOrWhiteSpace(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar)) Then
+            If GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar) Is Nothing OrElse String.IsNullOrWhiteSpace(Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar))) Then
                 GridView1.SetRowCellValue(rowHandle, colKodeAkunBayar, kode_akun_kas)
             End If
         Next
