@@ -55,7 +55,7 @@ Partial Public Class FPembayaranHutangEdit2
                             tglph = Convert.ToDateTime(sqlReader.Item("tanggal"))
                             DTBayar.EditValue = tglph
                         End If
-                        MemoEdit1.Text = sqlReader.Item("keterangan")
+                        MemoEdit1.Text = Convert.ToString(sqlReader.Item("keterangan"))
                         TextEdit3.Text = sqlReader.Item("potongan").ToString
                         SetLookupAkunValue(LookUpEdit1, Convert.ToString(sqlReader.Item("kodeakun")))
                         SetLookupAkunValue(LookUpEdit2, Convert.ToString(sqlReader.Item("kodeakunpotongan")))
@@ -116,7 +116,7 @@ Partial Public Class FPembayaranHutangEdit2
                     Dim kodePIRow As String = Convert.ToString(rowStatus("Kode")).Trim()
                     ' Return rows are marked RETUR and skip the clamp below, because their
                     ' negative amounts would otherwise be compared with the remaining balance.
-                    If kodePIRow.StartsWith("PR", StringComparison.OrdinalIgnoreCase) Then
+                    If kodePIRow.StartsWith("PR", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(Convert.ToString(rowStatus("Status")).Trim(), "RETUR", StringComparison.OrdinalIgnoreCase) Then
                         rowStatus("Status") = "RETUR"
                         Continue For
                     End If
@@ -186,13 +186,14 @@ Partial Public Class FPembayaranHutangEdit2
 
             If sqlReader.HasRows Then
                 While sqlReader.Read
-                    ' With no matching row, kode_akun_kas keeps its earlier value, and errors are
-                    ' swallowed without a message.
-                    kode_akun_kas = sqlReader.Item("kodeakun")
+                    ' With no matching row, kode_akun_kas keeps its earlier value; an error is
+                    ' shown.
+                    kode_akun_kas = Convert.ToString(sqlReader.Item("kodeakun"))
                 End While
             End If
             TutupDB()
         Catch ex As Exception
+            PopupHelper.Show(ex.Message)
             TutupDB()
         End Try
     End Sub
