@@ -439,7 +439,7 @@ Partial Public Class FPembayaranPiutangEdit
                 End If
                 GridView1.SetRowCellValue(rowHandle, colNominalBayar, nominalDistribusi)
 
-                If GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar) Is Nothing OrElse String.IsNullOrWhiteSpace(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar)) Then
+                If GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar) Is Nothing OrElse String.IsNullOrWhiteSpace(Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar))) Then
                     GridView1.SetRowCellValue(rowHandle, colKodeAkunBayar, kode_akun_kas)
                 End If
             End If
