@@ -59,7 +59,7 @@ Partial Public Class FPembayaranPiutangEdit
                         If IsDBNull(Koneksi.sqlReader.Item("tanggal")) = False Then
                             DTBayar.EditValue = Convert.ToDateTime(Koneksi.sqlReader.Item("tanggal"))
                         End If
-                        MemoEdit1.Text = CStr(Koneksi.sqlReader.Item("keterangan"))
+                        MemoEdit1.Text = Convert.ToString(Koneksi.sqlReader.Item("keterangan"))
                         TextEdit3.Text = Koneksi.sqlReader.Item("biaya").ToString()
                         TextEdit4.Text = Koneksi.sqlReader.Item("potongan").ToString()
                         SetLookupAkunValue(LookUpEdit1, Convert.ToString(Koneksi.sqlReader.Item("kodeakun")))
@@ -165,13 +165,14 @@ Partial Public Class FPembayaranPiutangEdit
             Koneksi.sqlReader = Koneksi.sqlCommand.ExecuteReader
             If Koneksi.sqlReader.HasRows = True Then
                 While Koneksi.sqlReader.Read
-                    ' The last matching row wins. On error the method swallows it, and
+                    ' The last matching row wins. On error the method shows the message, and
                     ' kode_akun_kas keeps its earlier value.
-                    kode_akun_kas = Koneksi.sqlReader.Item("kodeakun")
+                    kode_akun_kas = Convert.ToString(Koneksi.sqlReader.Item("kodeakun"))
                 End While
             End If
             Call Koneksi.TutupDB()
         Catch ex As Exception
+            PopupHelper.Show(ex.Message)
             Call Koneksi.TutupDB()
         End Try
     End Sub
