@@ -153,7 +153,9 @@ Partial Public Class FPembayaranPiutangEdit
                 cmd.Parameters.AddWithValue("@kode", key)
                 resolved = Convert.ToString(cmd.ExecuteScalar()).Trim()
             End Using
-        Catch
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message)
+            Return ""
         Finally
             Call Koneksi.TutupDB()
         End Try
@@ -460,7 +462,7 @@ Partial Public Class FPembayaranPiutangEdit
             GridView1.SetRowCellValue(rowHandle, colKodeAkun, kodeAkun)
             ' The cash account is only filled in when the row has none, so a payment account the
             ' user chose is kept.
-            If GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar) Is Nothing OrElse String.IsNullOrWhiteSpace(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar)) Then
+            If GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar) Is Nothing OrElse String.IsNullOrWhiteSpace(Convert.ToString(GridView1.GetRowCellValue(rowHandle, colKodeAkunBayar))) Then
                 GridView1.SetRowCellValue(rowHandle, colKodeAkunBayar, kode_akun_kas)
             End If
         Finally
