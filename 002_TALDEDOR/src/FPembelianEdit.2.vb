@@ -44,14 +44,15 @@ Partial Public Class FPembelianEdit
             ' the division caption, 8 characters in all, so it is compared with left(kodepi, 8).
             ' The suffixes are zero-padded to 6 digits, so sorting them as text ascending puts the
             ' highest last.
+            txtkodepo.Text = ""
             Using cmd As New MySqlCommand("Select kodepi from trpiheader where left(kodepi, 8)= @pref order by right(kodepi, 6) asc", sqlConnection)
                 cmd.Parameters.AddWithValue("@pref", urutkode)
                 Using reader As MySqlDataReader = cmd.ExecuteReader
                     If reader.HasRows Then
                         Do While reader.Read
                             ' Each row overwrites the box, so it ends holding the highest code.
-                            ' The box is also the accumulator: any text already in it when no rows
-                            ' match is incremented as if it were a stored code.
+                            ' The box is also the accumulator; it is cleared before the query, so
+                            ' it stays empty when no rows match.
                             txtkodepo.Text = reader.Item("kodepi").ToString
                         Loop
                     End If
@@ -188,7 +189,7 @@ Partial Public Class FPembelianEdit
             ' Example: subtotal 1,000,000, pajak 110,000, biaya 10,000 gives 1,100,000; bayar
             ' 600,000 plus returan 100,000 leaves 400,000. Only invoices still open are summed,
             ' one row per year and month, newest first.
-            Dim sql As String = "SELECT DATE_FORMAT(x.tanggalfaktur, '%m-%Y') AS Periode, IFNULL(SUM(x.sisa),0) AS TotalHutang FROM (   SELECT p.kodepi, p.tanggalfaktur,           GREATEST((IFNULL(p.netto, IFNULL(p.subtotal,0) + IFNULL(p.pajak,0) - IFNULL(p.biaya,0))                   - IFNULL(pb.total_bayar,0)), 0) AS sisa    FROM trpiheader p    LEFT JOIN (       SELECT d.kodepi, IFNULL(SUM(IFNULL(d.bayar,0) + IFNULL(d.returan,0)),0) AS total_bayar        FROM trphdetail d        WHERE IFNULL(d.dlt,'0')='0'        GROUP BY d.kodepi   ) pb ON pb.kodepi = p.kodepi    WHERE p.kodesupplier = @kodesupplier      AND IFNULL(p.dlt,'0')='0' ) x WHERE x.sisa > 0 GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur) ORDER BY YEAR(x.tanggalfaktur) DESC, MONTH(x.tanggalfaktur) DESC"
+            Dim sql As String = "SELECT DATE_FORMAT(x.tanggalfaktur, '%m-%Y') AS Periode, IFNULL(SUM(x.sisa),0) AS TotalHutang FROM (   SELECT p.kodepi, p.tanggalfaktur,           GREATEST((IFNULL(p.netto, IFNULL(p.subtotal,0) + IFNULL(p.pajak,0) - IFNULL(p.biaya,0))                   - IFNULL(pb.total_bayar,0)), 0) AS sisa    FROM trpiheader p    LEFT JOIN (       SELECT d.kodepi, IFNULL(SUM(IFNULL(d.bayar,0) + IFNULL(d.returan,0)),0) AS total_bayar        FROM trphdetail d        WHERE IFNULL(d.dlt,'0')='0'        GROUP BY d.kodepi   ) pb ON pb.kodepi = p.kodepi    WHERE p.kodesupplier = @kodesupplier      AND IFNULL(p.dlt,'0')='0' ) x WHERE x.sisa > 0 GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur), DATE_FORMAT(x.tanggalfaktur, '%m-%Y') ORDER BY YEAR(x.tanggalfaktur) DESC, MONTH(x.tanggalfaktur) DESC"
             Dim dt As New DataTable
             Using da As New MySqlDataAdapter(sql, sqlConnection)
                 da.SelectCommand.Parameters.AddWithValue("@kodesupplier", kodeSupplier)
@@ -205,8 +206,8 @@ Partial Public Class FPembelianEdit
             End If
             ViewInfoSupplier.BestFitColumns()
         Catch ex As Exception
-            ' Errors here only clear the grid and show no popup, unlike the other loaders.
             GridInfoSupplier.DataSource = Nothing
+            PopupHelper.Show(ex.Message)
         Finally
             Try
                 Call TutupDB()
