@@ -802,9 +802,9 @@ Public Class FPengirimanEdit2
 
         If request.UseTanggal Then
             sql += " and tanggalfaktur >= @tgl1 and tanggalfaktur <= @tgl2"
-            ' The bounds are sent as text and run from 00:00:01 on TanggalDari to 23:59:59 on
+            ' The bounds are sent as text and run from 00:00:00 on TanggalDari to 23:59:59 on
             ' TanggalSampai.
-            parameters.Add(New MySqlParameter("@tgl1", request.TanggalDari.ToString("yyyy-MM-dd 00:00:01")))
+            parameters.Add(New MySqlParameter("@tgl1", request.TanggalDari.ToString("yyyy-MM-dd 00:00:00")))
             parameters.Add(New MySqlParameter("@tgl2", request.TanggalSampai.ToString("yyyy-MM-dd 23:59:59")))
         End If
 
@@ -891,6 +891,7 @@ Public Class FPengirimanEdit2
 
         Return New SavePengirimanRequest() With {
             .KodeKirim = TextEdit1.Text.Trim(),
+            .IsEdit = Koneksi.jenisedit,
             .Tanggal = Convert.ToDateTime(DateEdit1.EditValue),
             .Sopir = ComboBoxEdit1.Text,
             .NoTruk = ComboBoxEdit2.Text,
@@ -949,12 +950,15 @@ Public Class FPengirimanEdit2
 
                     Dim isEdit As Boolean
                     ' Whether this is an edit depends on whether the header row exists in the
-                    ' database, not on Koneksi.jenisedit. Saving a new code that already exists
-                    ' updates that header.
+                    ' database. Saving a new code that already exists is refused, so another
+                    ' delivery's header is never overwritten.
                     Using cmdCek As New MySqlCommand("select count(*) from trkirimheader where kodekirim = @kode", conn, tx)
                         cmdCek.Parameters.AddWithValue("@kode", request.KodeKirim)
                         isEdit = Convert.ToInt32(cmdCek.ExecuteScalar()) > 0
                     End Using
+                    If isEdit AndAlso Not request.IsEdit Then
+                        Throw New Exception("Kode kirim " & request.KodeKirim & " sudah dipakai. Silakan buka ulang form pengiriman.")
+                    End If
 
                     ReportOperationProgress(bw, "SIMPAN PENGIRIMAN", 40, "Menyimpan header pengiriman...")
 
@@ -975,7 +979,7 @@ Public Class FPengirimanEdit2
                             cmdHeader.ExecuteNonQuery()
                         End Using
                     Else
-                        Using cmdUpdate As New MySqlCommand("update trkirimheader set tanggal=@tanggal, tanggaledit=@tanggaledit, sopir=@sopir, notruk=@notruk, keterangan=@keterangan, salesman='', jalursales=@jalursales, daritanggal=@daritanggal, sampaitanggal=@sampaitanggal where kodekirim=@kodekirim", conn, tx)
+                        Using cmdUpdate As New MySqlCommand("update trkirimheader set tanggal=@tanggal, tanggaledit=@tanggaledit, sopir=@sopir, notruk=@notruk, keterangan=@keterangan, salesman='', jalursales=IF(@jalursales='', jalursales, @jalursales), daritanggal=@daritanggal, sampaitanggal=@sampaitanggal where kodekirim=@kodekirim", conn, tx)
                             cmdUpdate.Parameters.AddWithValue("@kodekirim", request.KodeKirim)
                             cmdUpdate.Parameters.AddWithValue("@tanggal", request.Tanggal.ToString("yyyy-MM-dd HH:mm:ss"))
                             cmdUpdate.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
@@ -1263,6 +1267,7 @@ Public Class FPengirimanEdit2
         Public Property DariTanggal As Date
         Public Property SampaiTanggal As Date
         Public Property Items As List(Of SavePengirimanItem)
+        Public Property IsEdit As Boolean
     End Class
 
     Private Class SavePengirimanResult
