@@ -283,7 +283,7 @@ Partial Public Class FPenjualanEdit
         request.PersenPpn = If(request.MetodePpn = "TANPA PPN", 0D, dasarppn)
         request.KodeAkunBiaya = kodeakunbiaya
         request.KodeAkunTotal = kodeakuntotal
-        request.KodeDivisi = Form1.KODE.Caption
+        request.KodeDivisi = If(String.IsNullOrWhiteSpace(Koneksi.kode_divisi) OrElse Koneksi.kode_divisi.Trim() = "-", If(Form1.DIVISI.Caption, "").Trim(), Koneksi.kode_divisi.Trim())
         ' A blank route is sent as "BEBAS".
         request.KodeRute = If(String.IsNullOrWhiteSpace(currentKodeRute), "BEBAS", currentKodeRute)
         request.KodeAkunPotongan = kodeakunpotongan
