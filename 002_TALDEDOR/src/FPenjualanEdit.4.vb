@@ -334,7 +334,7 @@ Partial Public Class FPenjualanEdit
                 "   WHERE p.kodepelanggan = @kodepelanggan " & _
                 ") x " & _
                 "WHERE x.sisa > 0 " & _
-                "GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur) " & _
+                "GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur), DATE_FORMAT(x.tanggalfaktur, '%m-%Y') " & _
                 "ORDER BY YEAR(x.tanggalfaktur) DESC, MONTH(x.tanggalfaktur) DESC"
             ' Months are grouped and ordered by numeric year and month, newest first, because the
             ' 'MM-YYYY' text would not sort by date.
@@ -355,8 +355,9 @@ Partial Public Class FPenjualanEdit
             End If
 
             ViewInfoSupplier.BestFitColumns()
-        Catch
+        Catch ex As Exception
             GridInfoSupplier.DataSource = Nothing
+            PopupHelper.Show(ex.Message)
         Finally
             Try : TutupDB() : Catch : End Try
         End Try
