@@ -238,7 +238,7 @@ Partial Public Class FPenjualanEdit
                     cmdHeader.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                 End If
                 If hasDivisi Then
-                    cmdHeader.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdHeader.Parameters.AddWithValue("@divisi", Form1.DIVISI.Caption)
                 End If
 
                 cmdHeader.ExecuteNonQuery()
@@ -348,7 +348,7 @@ Partial Public Class FPenjualanEdit
         ' so any positive quantity counts as short.
         If qtyInput <= stokTersedia Then Exit Sub
 
-        Dim kekurangan As Decimal = qtyInput - stokTersedia
+        Dim kekurangan As Decimal = qtyInput - Math.Max(stokTersedia, 0D)
         ' Quantities are shown with no decimals, so fractional stock appears rounded.
         Dim pesan As String = "Stok tidak cukup. Qty tersedia: " & FormatNumber(stokTersedia, 0) & vbCrLf & _
                               "Kekurangan qty: " & FormatNumber(kekurangan, 0) & vbCrLf & _
