@@ -104,7 +104,7 @@ Partial Public Class FReturPenjualanEdit
             ' Example: invoice 1,000,000 with 400,000 paid adds 600,000; an overpaid invoice adds
             ' nothing.
             Dim sqlInfo As String =
-                "SELECT DATE_FORMAT(x.tanggalfaktur, '%m-%Y') AS Periode, IFNULL(SUM(x.sisa),0) AS TotalPiutang " &
+                "SELECT DATE_FORMAT(MIN(x.tanggalfaktur), '%m-%Y') AS Periode, IFNULL(SUM(x.sisa),0) AS TotalPiutang " &
                 "FROM ( " &
                 "  SELECT p.kodesi, p.tanggalfaktur, " &
                 "          GREATEST((IFNULL(p.total,0) - IFNULL(pb.total_bayar,0)), 0) AS sisa " &
@@ -139,9 +139,9 @@ Partial Public Class FReturPenjualanEdit
             End If
 
             ViewInfoPelanggan.BestFitColumns()
-        Catch
-            ' Any query error only empties the receivables grid; no message is shown.
+        Catch ex As Exception
             GridInfoPelanggan.DataSource = Nothing
+            PopupHelper.Show(ex.Message)
         Finally
             Try
                 TutupDB()
