@@ -313,7 +313,8 @@ Partial Public Class FReturPenjualanEdit
                     End Try
                 End Try
             End If
-        Catch
+        Catch ex As Exception
+            PopupHelper.Show(ex.Message)
             TutupDB()
         End Try
     End Sub
