@@ -150,7 +150,7 @@ Partial Public Class FReturPenjualanEdit
                     If hasPersenPpnHeader Then cmdh.Parameters.AddWithValue("@persenppn", persenRetur)
                     cmdh.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                     cmdh.Parameters.AddWithValue("@akunretur", kodeakunretur)
-                    cmdh.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdh.Parameters.AddWithValue("@divisi", Form1.DIVISI.Caption)
                     If hasKeteranganHeader Then cmdh.Parameters.AddWithValue("@keterangan", Convert.ToString(txtketerangan.EditValue))
                     If hasKodeSalesHeader Then
                         ' A blank sales code is stored as NULL rather than an empty string.
@@ -182,7 +182,7 @@ Partial Public Class FReturPenjualanEdit
                     If hasPersenPpnHeader Then cmdh.Parameters.AddWithValue("@persenppn", persenRetur)
                     cmdh.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                     cmdh.Parameters.AddWithValue("@akunretur", kodeakunretur)
-                    cmdh.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdh.Parameters.AddWithValue("@divisi", Form1.DIVISI.Caption)
                     If hasKeteranganHeader Then cmdh.Parameters.AddWithValue("@keterangan", Convert.ToString(txtketerangan.EditValue))
                     If hasKodeSalesHeader Then
                         cmdh.Parameters.AddWithValue("@kodesales", If(String.IsNullOrWhiteSpace(currentKodeSales), DBNull.Value, CType(currentKodeSales, Object)))
@@ -383,7 +383,7 @@ Partial Public Class FReturPenjualanEdit
     ''' <summary>
     ''' Sets each detail line's hbkonversi to its FIFO layer value divided by qty, rounded to 2
     ''' decimals. Example: layers 10 × 1500 and 10 × 1600 give 31000; with qty 2 that is 15500.
-    ''' Lines with no matching layer, or with qty of zero or less, get 0.
+    ''' Lines with qty of zero or less get 0; a line with no matching layer keeps its value.
     ''' </summary>
     Private Sub SyncHbKonversiReturPenjualanByFifo(kodesr As String)
         If String.IsNullOrWhiteSpace(kodesr) Then Exit Sub
@@ -402,14 +402,16 @@ Partial Public Class FReturPenjualanEdit
                 ") f ON f.source_detail_id = CAST(d.ID AS CHAR) " &
                 "SET d.hbkonversi = CASE " &
                 "    WHEN COALESCE(d.qty,0) <= 0 THEN 0 " &
-                "    ELSE ROUND(COALESCE(f.nilai_hpp,0) / d.qty, 2) END " &
+                "    WHEN COALESCE(f.nilai_hpp,0) > 0 THEN ROUND(COALESCE(f.nilai_hpp,0) / d.qty, 2) " &
+                "    ELSE d.hbkonversi END " &
                 "WHERE d.kodesr = @kodesr" & filterDlt
 
             Using cmdSync As New MySqlCommand(sqlSync, sqlConnection)
                 cmdSync.Parameters.AddWithValue("@kodesr", kodesr)
                 cmdSync.ExecuteNonQuery()
             End Using
-        Catch
+        Catch ex As Exception
+            PopupHelper.Show("Sinkronisasi hbkonversi Retur Penjualan gagal: " & ex.Message)
         Finally
             Try
                 TutupDB()
