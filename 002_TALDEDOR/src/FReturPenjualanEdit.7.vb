@@ -92,6 +92,16 @@ Partial Public Class FReturPenjualanEdit
                 cmd.ExecuteNonQuery()
             End Using
 
+            Using cmd As New MySqlCommand(
+                "SELECT COUNT(1) FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id " &
+                "WHERE l.source_type = 'RETUR_JUAL' AND l.source_no = @kodesr",
+                Koneksi.sqlConnection, trans)
+                cmd.Parameters.AddWithValue("@kodesr", kodesr)
+                If Convert.ToInt32(cmd.ExecuteScalar()) > 0 Then
+                    Throw New Exception("Layer FIFO retur penjualan sudah terpakai transaksi lain, retur tidak dapat diposting ulang")
+                End If
+            End Using
+
             ' Layers created by an earlier posting of this return are removed so the loop below
             ' can recreate them without duplicates.
             Using cmd As New MySqlCommand(
