@@ -649,7 +649,7 @@ Public Class FSETTINGHARGA
         If Len(txtpersen.Text) > 0 Then
             ' Reassigning Text raises TextChanged again, and unparseable text is left as typed,
             ' the same as in the amount box.
-            txtpersen.Text = FormatNumber(CDbl(txtpersen.Text), 0)
+            If Not txtpersen.Text.Contains(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) Then txtpersen.Text = FormatNumber(CDbl(txtpersen.Text), 0)
             Dim posisi = txtpersen.SelectionStart
             txtpersen.SelectionStart = If(posisi = 0, Len(txtpersen.Text), posisi)
             txtpersen.SelectionLength = 0
@@ -726,6 +726,11 @@ Public Class FSETTINGHARGA
         End If
 
         If MsgBox("Simpan harga ke paket [" & LookUpEdit1.Text & "]?", MsgBoxStyle.YesNo, "Konfirmasi") <> MsgBoxResult.Yes Then
+            Exit Sub
+        End If
+
+        If (Chpersen.Checked AndAlso Not IsNumeric(txtpersen.Text)) OrElse (chrupiah.Checked AndAlso Not IsNumeric(txtrupiah.Text)) Then
+            MsgBox("Nilai persen / nominal tidak valid.", MsgBoxStyle.Information, "Informasi")
             Exit Sub
         End If
 
