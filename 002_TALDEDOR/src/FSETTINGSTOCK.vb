@@ -37,6 +37,7 @@ Public Class FSETTINGSTOCK
         sqlCommand.Connection = sqlConnection
         sqlCommand.CommandType = CommandType.Text
         sqlCommand.CommandText = "select status from mssettingstock where id = 2"
+        aktif = ""
         sqlReader = sqlCommand.ExecuteReader
         If sqlReader.HasRows Then
             Do While sqlReader.Read
@@ -56,6 +57,7 @@ Public Class FSETTINGSTOCK
         sqlCommand.Connection = sqlConnection
         sqlCommand.CommandType = CommandType.Text
         sqlCommand.CommandText = "select status from mssettingstock where id = 3"
+        aktif = ""
         sqlReader = sqlCommand.ExecuteReader
         If sqlReader.HasRows Then
             Do While sqlReader.Read
