@@ -388,16 +388,20 @@ Public Class FSETUPAKUNSIMPANPINJAM
 
         bukaDB()
 
+        Dim trans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim gagal As Boolean = False
         Try
             ' Saving replaces the whole tab: every row with form PINJAMAN is deleted, then one row
-            ' per editor is inserted below. The delete and the inserts share no transaction, so a
-            ' row whose insert fails stays missing until the next save that succeeds.
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PINJAMAN'", sqlConnection)
+            ' per editor is inserted below. The delete and the inserts share one transaction, so if
+            ' any of them fails the previously saved rows are kept as they were.
+            trans = sqlConnection.BeginTransaction()
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PINJAMAN'", sqlConnection, trans)
             ' ExecuteReader runs a statement that returns no rows, so Read only returns False. The
             ' reader must still be closed below before the first insert can run.
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -406,9 +410,9 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN PLATFORM" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN PLATFORM" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             ' If no account is picked, GetColumnValue returns Nothing and ToString throws. The
-            ' Catch shows the error and this row is not inserted, but the other inserts still run.
+            ' Catch shows the error and the whole save is rolled back at the end.
             sqlCommand.Parameters.AddWithValue("@kodeakun", lookupakunplatform.GetColumnValue("kodeakun").ToString())
             ' tanggaledit is sent as local time in text form: four-digit year, month, day, then
             ' hours, minutes and seconds on a 24-hour clock.
@@ -416,6 +420,7 @@ Public Class FSETUPAKUNSIMPANPINJAM
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -424,12 +429,13 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN BIAYA ADMIN" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN BIAYA ADMIN" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", lookupakunbiayaadm.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -438,12 +444,13 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN ASURANSI" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN ASURANSI" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", lookupakunasuransi.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -452,17 +459,21 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN VOUCHER" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PINJAMAN" & "', '" & "KODE AKUN VOUCHER" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", lookupakunvoucher.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
+        End If
+        If trans IsNot Nothing Then
+            If gagal Then trans.Rollback() Else trans.Commit()
         End If
         ' Only this tab's save closes the form afterwards. The other SIMPAN buttons keep it open.
         Me.Close()
@@ -489,11 +500,15 @@ Public Class FSETUPAKUNSIMPANPINJAM
 
         bukaDB()
 
+        Dim trans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim gagal As Boolean = False
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN ANGSURAN'", sqlConnection)
+            trans = sqlConnection.BeginTransaction()
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN ANGSURAN'", sqlConnection, trans)
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -502,12 +517,13 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PEMBAYARAN ANGSURAN" & "', '" & "KODE AKUN PLATFORM" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PEMBAYARAN ANGSURAN" & "', '" & "KODE AKUN PLATFORM" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpEditpembayaran.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -516,17 +532,21 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PEMBAYARAN ANGSURAN" & "', '" & "KODE AKUN PENDAPATAN BUNGA" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PEMBAYARAN ANGSURAN" & "', '" & "KODE AKUN PENDAPATAN BUNGA" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpAkunPendapatanBunga.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
+        End If
+        If trans IsNot Nothing Then
+            If gagal Then trans.Rollback() Else trans.Commit()
         End If
     End Sub
 
@@ -549,11 +569,15 @@ Public Class FSETUPAKUNSIMPANPINJAM
 
         bukaDB()
 
+        Dim trans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim gagal As Boolean = False
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PERHITUNGAN DENDA'", sqlConnection)
+            trans = sqlConnection.BeginTransaction()
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PERHITUNGAN DENDA'", sqlConnection, trans)
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -565,12 +589,13 @@ Public Class FSETUPAKUNSIMPANPINJAM
             ' The deskripsi 'KODE AKUN PIUTANG' also appears under form 'PEMBAYARAN DENDA'. Only
             ' the form value keeps the two tabs' rows apart, so both the delete and the loaders
             ' filter on it.
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PERHITUNGAN DENDA" & "', '" & "KODE AKUN PIUTANG" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PERHITUNGAN DENDA" & "', '" & "KODE AKUN PIUTANG" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpEditPiutang.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -579,17 +604,21 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PERHITUNGAN DENDA" & "', '" & "KODE AKUN PENGHASILAN" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PERHITUNGAN DENDA" & "', '" & "KODE AKUN PENGHASILAN" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpEditDenda.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
+        End If
+        If trans IsNot Nothing Then
+            If gagal Then trans.Rollback() Else trans.Commit()
         End If
     End Sub
 
@@ -610,11 +639,15 @@ Public Class FSETUPAKUNSIMPANPINJAM
 
         bukaDB()
 
+        Dim trans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim gagal As Boolean = False
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN DENDA'", sqlConnection)
+            trans = sqlConnection.BeginTransaction()
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN DENDA'", sqlConnection, trans)
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -623,17 +656,21 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PEMBAYARAN DENDA" & "', '" & "KODE AKUN PIUTANG" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "PEMBAYARAN DENDA" & "', '" & "KODE AKUN PIUTANG" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", LookUpEdit4.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
+        End If
+        If trans IsNot Nothing Then
+            If gagal Then trans.Rollback() Else trans.Commit()
         End If
 
     End Sub
@@ -689,13 +726,17 @@ Public Class FSETUPAKUNSIMPANPINJAM
 
         bukaDB()
 
+        Dim trans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim gagal As Boolean = False
         Try
             ' This tab is stored under form 'HITUNG BUNGA', not under its caption.
             ' isiakunhitungbunga reads the same name.
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'HITUNG BUNGA'", sqlConnection)
+            trans = sqlConnection.BeginTransaction()
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("delete FROM  mssetupakun WHERE FORM = 'HITUNG BUNGA'", sqlConnection, trans)
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -704,12 +745,13 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "HITUNG BUNGA" & "', '" & "KODE AKUN BEBAN BUNGA" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "HITUNG BUNGA" & "', '" & "KODE AKUN BEBAN BUNGA" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", lookupakunbebanbunga.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
@@ -718,17 +760,21 @@ Public Class FSETUPAKUNSIMPANPINJAM
         End If
 
         Try
-            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "HITUNG BUNGA" & "', '" & "KODE AKUN HUTANG BUNGA" & "', @kodeakun, @tanggaledit)", sqlConnection)
+            sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('" & "HITUNG BUNGA" & "', '" & "KODE AKUN HUTANG BUNGA" & "', @kodeakun, @tanggaledit)", sqlConnection, trans)
             sqlCommand.Parameters.AddWithValue("@kodeakun", LookUphutangbunga.GetColumnValue("kodeakun").ToString())
             sqlCommand.Parameters.AddWithValue("@tanggaledit", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
+            gagal = True
             MsgBox(ex.ToString)
         End Try
 
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
+        End If
+        If trans IsNot Nothing Then
+            If gagal Then trans.Rollback() Else trans.Commit()
         End If
     End Sub
     ''' <summary>
