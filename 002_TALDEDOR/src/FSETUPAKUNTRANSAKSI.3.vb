@@ -216,8 +216,8 @@ Partial Public Class FSETUPAKUNTRANSAKSI
     End Sub
 
     ''' <summary>
-    ''' Loads the cashier cash and credit account codes. The two queries at the end sit outside any
-    ''' Try, so their exceptions reach the caller instead of a message box.
+    ''' Loads the cashier cash and credit account codes. The two queries at the end have no Catch,
+    ''' so their exceptions reach the caller instead of a message box.
     ''' </summary>
     Public Sub ISIAKUNKASIR()
 
@@ -269,6 +269,7 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         End Try
 
 
+        Try
         ' Closes any reader left open by earlier code before the shared command runs again.
         If Not sqlReader Is Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
         bukaDB()
@@ -298,6 +299,11 @@ Partial Public Class FSETUPAKUNTRANSAKSI
 
             End While
         End If
+
+        If Not sqlReader Is Nothing Then If Not sqlReader.IsClosed Then sqlReader.Close()
+        Finally
+            TutupDB()
+        End Try
 
 
     End Sub
