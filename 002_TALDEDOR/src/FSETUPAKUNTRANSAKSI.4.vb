@@ -312,9 +312,13 @@ Partial Public Class FSETUPAKUNTRANSAKSI
     ''' so far.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If LookUpEdit1.GetColumnValue("kodeakun") Is Nothing OrElse LookUpEdit2.GetColumnValue("kodeakun") Is Nothing OrElse TXTKDAKUNPOTONGANPB.GetColumnValue("kodeakun") Is Nothing OrElse LookUpEdit3.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun pembelian harus diisi.")
+            Exit Sub
+        End If
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'PEMBELIAN'")
-        ' Every picker needs a selection. With none, GetColumnValue returns Nothing and ToString
-        ' throws, and by then the delete has already run.
+        ' Every picker needs a selection. With none, GetColumnValue returns Nothing, so the
+        ' selections are checked above before the delete runs.
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('PEMBELIAN', 'KODE AKUN BAYAR', '" & MySqlHelper.EscapeString(LookUpEdit1.GetColumnValue("kodeakun").ToString) & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         ' LookUpEdit2 supplies the purchase tax (PPN) account.
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit) VALUES ('PEMBELIAN', 'KODE AKUN PPN', '" & MySqlHelper.EscapeString(LookUpEdit2.GetColumnValue("kodeakun").ToString) & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
@@ -338,10 +342,14 @@ Partial Public Class FSETUPAKUNTRANSAKSI
 
     ''' <summary>
     ''' Replaces the RETUR PEMBELIAN rows with three rows. Purchase returns have no POTONGAN row.
-    ''' The same rules apply as for purchases: a picker left empty throws after the delete, and a
+    ''' The same rules apply as for purchases: every picker is checked before the delete, and a
     ''' failed insert leaves a partial set.
     ''' </summary>
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        If LookUpEdit6.GetColumnValue("kodeakun") Is Nothing OrElse LookUpEdit5.GetColumnValue("kodeakun") Is Nothing OrElse LookUpEdit4.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun retur pembelian harus diisi.")
+            Exit Sub
+        End If
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'RETUR PEMBELIAN'")
         ' Payment comes from LookUpEdit6, tax from LookUpEdit5 and cost from LookUpEdit4, which is
         ' the reverse of their numbering.
@@ -365,10 +373,14 @@ Partial Public Class FSETUPAKUNTRANSAKSI
     End Sub
 
     ''' <summary>
-    ''' Replaces the PENJUALAN rows with four rows: payment, tax, discount and cost. A picker left
-    ''' empty throws after the delete, and a failed insert leaves only the rows written before it.
+    ''' Replaces the PENJUALAN rows with four rows: payment, tax, discount and cost. Every picker is
+    ''' checked before the delete, and a failed insert leaves only the rows written before it.
     ''' </summary>
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        If TXTKDAKUNBYRPJ.GetColumnValue("kodeakun") Is Nothing OrElse TXTKDAKUNPPNPJ.GetColumnValue("kodeakun") Is Nothing OrElse TXTKDAKUNPOTONGANPJ.GetColumnValue("kodeakun") Is Nothing OrElse TXTKDAKUNBIAYAPJ.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun penjualan harus diisi.")
+            Exit Sub
+        End If
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'PENJUALAN'")
         ' The sales pickers are the TXTKDAKUN...PJ editors; the ...RPJ editors bound in isiakun
         ' are not read here.
