@@ -6,6 +6,14 @@ Partial Public Class FSETUPAKUNTRANSAKSI
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
 
+        If TXTKDAKUNRETURRPJ.GetColumnValue("kodeakun") Is Nothing OrElse TXTKDAKUNPPNRPJ.GetColumnValue("kodeakun") Is Nothing OrElse TXTKDAKUNBIAYARPJ.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun retur penjualan harus diisi.")
+            Exit Sub
+        End If
+        Dim kodeRetur As String = TXTKDAKUNRETURRPJ.GetColumnValue("kodeakun").ToString
+        Dim kodePpn As String = TXTKDAKUNPPNRPJ.GetColumnValue("kodeakun").ToString
+        Dim kodeBiaya As String = TXTKDAKUNBIAYARPJ.GetColumnValue("kodeakun").ToString
+
         ' Each section replaces all of its rows under its form name. Deleting first leaves one row
         ' per description after the inserts below.
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'RETUR PENJUALAN'")
@@ -13,13 +21,13 @@ Partial Public Class FSETUPAKUNTRANSAKSI
         ' The description text is what tells this form's three accounts apart, so each insert must
         ' keep its own description.
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN RETUR', '" & TXTKDAKUNRETURRPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN RETUR', '" & kodeRetur & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN PPN', '" & TXTKDAKUNPPNRPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN PPN', '" & kodePpn & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN BIAYA', '" & TXTKDAKUNBIAYARPJ.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('RETUR PENJUALAN', 'KODE AKUN BIAYA', '" & kodeBiaya & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ' A single-section save closes the window once its rows are written. During save-all the
         ' window stays open.
@@ -30,13 +38,20 @@ Partial Public Class FSETUPAKUNTRANSAKSI
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
 
+        If TXTKODEAKUNPOTPELUNASANHUTANG.GetColumnValue("kodeakun") Is Nothing OrElse TXTKODEAKUNBIAYAPELUNASANHUTANG.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun pembayaran hutang harus diisi.")
+            Exit Sub
+        End If
+        Dim kodePotongan As String = TXTKODEAKUNPOTPELUNASANHUTANG.GetColumnValue("kodeakun").ToString
+        Dim kodeBiaya As String = TXTKODEAKUNBIAYAPELUNASANHUTANG.GetColumnValue("kodeakun").ToString
+
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN HUTANG'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN POTONGAN', '" & TXTKODEAKUNPOTPELUNASANHUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN POTONGAN', '" & kodePotongan & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN BIAYA', '" & TXTKODEAKUNBIAYAPELUNASANHUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN HUTANG', 'KODE AKUN BIAYA', '" & kodeBiaya & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         If Not _isSaveAll Then
             Me.Close()
@@ -45,13 +60,20 @@ Partial Public Class FSETUPAKUNTRANSAKSI
 
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
 
+        If TXTKODEAKUNPOTONGANPIUTANG.GetColumnValue("kodeakun") Is Nothing OrElse TXTKODEAKUNBIAYAPIUTANG.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun pembayaran piutang harus diisi.")
+            Exit Sub
+        End If
+        Dim kodePotongan As String = TXTKODEAKUNPOTONGANPIUTANG.GetColumnValue("kodeakun").ToString
+        Dim kodeBiaya As String = TXTKODEAKUNBIAYAPIUTANG.GetColumnValue("kodeakun").ToString
+
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'PEMBAYARAN PIUTANG'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN POTONGAN', '" & TXTKODEAKUNPOTONGANPIUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN POTONGAN', '" & kodePotongan & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN BIAYA', '" & TXTKODEAKUNBIAYAPIUTANG.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('PEMBAYARAN PIUTANG', 'KODE AKUN BIAYA', '" & kodeBiaya & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
@@ -59,13 +81,20 @@ Partial Public Class FSETUPAKUNTRANSAKSI
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
 
+        If LOOKUPAKUNTUNAI.GetColumnValue("kodeakun") Is Nothing OrElse LOOKUPAKUNKREDIT.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun kasir harus diisi.")
+            Exit Sub
+        End If
+        Dim kodeTunai As String = LOOKUPAKUNTUNAI.GetColumnValue("kodeakun").ToString
+        Dim kodeKredit As String = LOOKUPAKUNKREDIT.GetColumnValue("kodeakun").ToString
+
         ExecNonQuery("delete FROM  mssetupakun WHERE FORM = 'KASIR'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('KASIR', 'KODE AKUN TUNAI', '" & LOOKUPAKUNTUNAI.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('KASIR', 'KODE AKUN TUNAI', '" & kodeTunai & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('KASIR', 'KODE AKUN KREDIT', '" & LOOKUPAKUNKREDIT.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('KASIR', 'KODE AKUN KREDIT', '" & kodeKredit & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
@@ -80,12 +109,17 @@ Partial Public Class FSETUPAKUNTRANSAKSI
     End Sub
 
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
+        If LookUpLabaRugiBerjalan.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Akun laba rugi berjalan harus diisi.")
+            Exit Sub
+        End If
+        Dim kodeNeraca As String = LookUpLabaRugiBerjalan.GetColumnValue("kodeakun").ToString
         ' Only the NERACA row is removed, so any other rows stored under LABA RUGI BERJALAN are
         ' kept.
         ExecNonQuery("delete FROM  mssetupakun where form = 'LABA RUGI BERJALAN' and deskripsi = 'NERACA'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                     " VALUES ('LABA RUGI BERJALAN', 'NERACA', '" & LookUpLabaRugiBerjalan.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                     " VALUES ('LABA RUGI BERJALAN', 'NERACA', '" & kodeNeraca & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
@@ -110,12 +144,18 @@ Partial Public Class FSETUPAKUNTRANSAKSI
     Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
         ' The whole HITUNG FISIK group is replaced. The D row always comes from
         ' LOOKUPAKUNHITUNGFISIKD and the K row from LOOKUPAKUNHITUNGFISIKK.
+        If LOOKUPAKUNHITUNGFISIKD.GetColumnValue("kodeakun") Is Nothing OrElse LOOKUPAKUNHITUNGFISIKK.GetColumnValue("kodeakun") Is Nothing Then
+            MsgBox("Semua akun hitung fisik harus diisi.")
+            Exit Sub
+        End If
+        Dim kodeD As String = LOOKUPAKUNHITUNGFISIKD.GetColumnValue("kodeakun").ToString
+        Dim kodeK As String = LOOKUPAKUNHITUNGFISIKK.GetColumnValue("kodeakun").ToString
         ExecNonQuery("delete FROM mssetupakun where form = 'HITUNG FISIK'")
 
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                         " VALUES ('HITUNG FISIK', 'D', '" & LOOKUPAKUNHITUNGFISIKD.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                         " VALUES ('HITUNG FISIK', 'D', '" & kodeD & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         ExecNonQuery("INSERT INTO mssetupakun(form, deskripsi, kodeakun, tanggaledit)" &
-                         " VALUES ('HITUNG FISIK', 'K', '" & LOOKUPAKUNHITUNGFISIKK.GetColumnValue("kodeakun").ToString & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
+                         " VALUES ('HITUNG FISIK', 'K', '" & kodeK & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')")
         If Not _isSaveAll Then
             Me.Close()
         End If
