@@ -34,15 +34,22 @@ Public Class FSETUPFAKTURELEKTRONIK
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
+        Dim trans As MySqlTransaction = Nothing
         Try
-            ' Saving replaces every row in mssetupwa with one new row. Delete and insert run as
-            ' separate commands, so a failed insert leaves the table empty and the next load shows
-            ' blank boxes.
-            sqlCommand = New MySqlCommand("delete from mssetupwa", sqlConnection)
+            ' Saving replaces every row in mssetupwa with one new row. Delete and insert run in
+            ' one transaction, so a failed step leaves the previous row in place.
+            trans = sqlConnection.BeginTransaction()
+            sqlCommand = New MySqlCommand("delete from mssetupwa", sqlConnection, trans)
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+            Try
+                If Not trans Is Nothing Then trans.Rollback()
+            Catch
+            End Try
+            trans = Nothing
         End Try
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -50,15 +57,24 @@ Public Class FSETUPFAKTURELEKTRONIK
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
-        Try
-            sqlCommand = New MySqlCommand("insert into mssetupwa(headerwa, footerwa) values(@headerwa, @footerwa)", sqlConnection)
-            sqlCommand.Parameters.AddWithValue("@headerwa", TextBox1.Text)
-            sqlCommand.Parameters.AddWithValue("@footerwa", TextBox2.Text)
-            sqlReader = sqlCommand.ExecuteReader
-            sqlReader.Read()
-        Catch ex As Exception
-            MsgBox(ex.ToString)
-        End Try
+        If Not trans Is Nothing Then
+            Try
+                sqlCommand = New MySqlCommand("insert into mssetupwa(headerwa, footerwa) values(@headerwa, @footerwa)", sqlConnection, trans)
+                sqlCommand.Parameters.AddWithValue("@headerwa", TextBox1.Text)
+                sqlCommand.Parameters.AddWithValue("@footerwa", TextBox2.Text)
+                sqlReader = sqlCommand.ExecuteReader
+                sqlReader.Read()
+                sqlReader.Close()
+                trans.Commit()
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+                If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
+                Try
+                    trans.Rollback()
+                Catch
+                End Try
+            End Try
+        End If
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
