@@ -4,6 +4,7 @@ Imports System.IO
 Imports MySql.Data.MySqlClient
 Public Class FSETUPPERUSAHAAN
     Public dt As DataTable
+    Private msPpnLoadFailed As Boolean = False
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim result As DialogResult
@@ -66,9 +67,11 @@ Public Class FSETUPPERUSAHAAN
                     End If
                 End Using
             End Using
-        Catch
+        Catch ex As Exception
+            msPpnLoadFailed = True
             TextBox6.Text = "0"
             ComboBox1.SelectedItem = "TANPA PPN"
+            PopupHelper.Show("Pengaturan PPN gagal dimuat, sehingga PPN tidak akan disimpan." & Environment.NewLine & Environment.NewLine & ex.Message, "Peringatan", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             Try
                 ' Errors while closing are swallowed so loading the form still completes.
@@ -109,12 +112,11 @@ Public Class FSETUPPERUSAHAAN
                 Else
                     Dim ImageData As Byte() = CType(result, Byte())
                     If ImageData IsNot Nothing AndAlso ImageData.Length > 0 Then
-                        Using ms As New MemoryStream(ImageData)
-                            Dim imageSource As Image = Image.FromStream(ms)
+                        Using ms As New MemoryStream(ImageData), imageSource As Image = Image.FromStream(ms)
                             PictureBox1.BackgroundImageLayout = ImageLayout.Stretch
                             ' Image.FromStream needs its stream for the life of the image, so a
-                            ' clone is taken before the Using block disposes the stream.
-                            PictureBox1.BackgroundImage = CType(imageSource.Clone(), Image)
+                            ' pixel copy is taken before the Using block disposes both.
+                            PictureBox1.BackgroundImage = New Bitmap(imageSource)
                         End Using
                     Else
                         PictureBox1.BackgroundImage = Nothing
@@ -140,8 +142,8 @@ Public Class FSETUPPERUSAHAAN
         Dim ppn As Decimal = 0D
         Dim ppnText As String = TextBox6.Text
         ' If both parses fail, TryParse leaves ppn at 0.
-        If Not Decimal.TryParse(ppnText, NumberStyles.Any, CultureInfo.CurrentCulture, ppn) Then
-            Decimal.TryParse(ppnText, NumberStyles.Any, CultureInfo.InvariantCulture, ppn)
+        If Not Decimal.TryParse(ppnText, NumberStyles.Float, CultureInfo.CurrentCulture, ppn) Then
+            Decimal.TryParse(ppnText, NumberStyles.Float, CultureInfo.InvariantCulture, ppn)
         End If
 
         Dim metodeppnText As String = "TANPA PPN"
@@ -156,7 +158,7 @@ Public Class FSETUPPERUSAHAAN
             TextBox6.Text = "0"
         End If
 
-        If saveMsppn(ppn, metodeppnText) = True Then
+        If Not msPpnLoadFailed AndAlso saveMsppn(ppn, metodeppnText) = True Then
             Try
                 ' The main form's tax captions are refreshed. Errors are ignored so a successful
                 ' save is not undone or reported as failed.
@@ -219,7 +221,9 @@ Public Class FSETUPPERUSAHAAN
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             With Me.PictureBox1
                 ' The chosen file stays locked while this image is held.
+                Dim oldImage As System.Drawing.Image = .Image
                 .Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 .SizeMode = PictureBoxSizeMode.StretchImage
             End With
         End If
