@@ -469,7 +469,7 @@ Partial Public Class FSTOCKGUDANG
             End If
             ApplyMasterGridStyle()
         Catch ex As Exception
-            If sql.IndexOf("tanggalfaktur", StringComparison.OrdinalIgnoreCase) >= 0 Then
+            If sql.IndexOf("m.tanggal <=", StringComparison.OrdinalIgnoreCase) >= 0 Then
                 Try
                     Dim fallbackSql = BuildMasterStockSql(False)
                     Dim da2 As New MySqlDataAdapter(fallbackSql, konek)
