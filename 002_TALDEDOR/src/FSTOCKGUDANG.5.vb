@@ -201,14 +201,14 @@ Partial Public Class FSTOCKGUDANG
 #End Region
 
     Private Sub PINDAHKANTRANSAKSIBARANGKEBARANGToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PINDAHKANTRANSAKSIBARANGKEBARANGToolStripMenuItem.Click
+        Dim focusedRow As DataRow = GridView1.GetFocusedDataRow()
+        If focusedRow Is Nothing Then Exit Sub
         With FMUTASITRANSAKSIBARANG
             .Show()
             .Focus()
-            ' This requires a focused data row, because GetFocusedDataRow returns Nothing
-            ' otherwise.
-            .TextEdit1.Text = GridView1.GetFocusedDataRow().Item("KodeBarang").ToString
-            .TextEdit2.Text = GridView1.GetFocusedDataRow().Item("NamaBarang").ToString
-            .ComboBoxEdit1.EditValue = GridView1.GetFocusedDataRow().Item("Satuan").ToString
+            .TextEdit1.Text = focusedRow.Item("KodeBarang").ToString
+            .TextEdit2.Text = focusedRow.Item("NamaBarang").ToString
+            .ComboBoxEdit1.EditValue = focusedRow.Item("Satuan").ToString
         End With
     End Sub
 
