@@ -165,6 +165,11 @@ Public Class FTrackingOmset
             Return False
         End If
 
+        If tahunAwal < 1 OrElse tahunAkhir > 9999 Then
+            XtraMessageBox.Show(Me, "Tahun harus antara 1 dan 9999.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End If
+
         If modeBulanan Then
             Dim bulanAwal As Integer
             If Not Integer.TryParse(Convert.ToString(Me.ComboBoxEdit1.EditValue), bulanAwal) Then
