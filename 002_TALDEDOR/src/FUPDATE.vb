@@ -10,9 +10,12 @@ Public Class FUPDATE
     Sub cekforupdates()
         Try
             Dim wenreq As System.Net.HttpWebRequest = System.Net.WebRequest.Create("https://updates.example/aposneo/version.txt")
-            Dim wenres As System.Net.HttpWebResponse = wenreq.GetResponse()
-            Dim sr As New System.IO.StreamReader(wenres.GetResponseStream)
-            Dim newestversion As String = sr.ReadToEnd.Trim
+            Dim newestversion As String
+            Using wenres As System.Net.HttpWebResponse = wenreq.GetResponse()
+                Using sr As New System.IO.StreamReader(wenres.GetResponseStream)
+                    newestversion = sr.ReadToEnd.Trim
+                End Using
+            End Using
             Dim currentversion As String = Application.ProductVersion
             ' The comparison below reads these labels, so they must be filled before it runs.
             lblversion.Text = currentversion.ToString
@@ -34,7 +37,7 @@ Public Class FUPDATE
                 PopupHelper.Show("No Update Needed!, For More Information WA 0812-0000-0000", "No Update")
             End If
         Catch ex As Exception
-
+            PopupHelper.Show("Unable to check for updates: " & ex.Message, "Update")
         End Try
 
     End Sub
