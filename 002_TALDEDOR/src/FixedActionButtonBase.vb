@@ -341,8 +341,7 @@ Public Class FixedActionButtonBase
                         e.Graphics.DrawRectangle(p, rectIconBox.Left + 8, rectIconBox.Top + 8, Math.Max(8, rectIconBox.Width - 16), Math.Max(8, rectIconBox.Height - 16))
                     End Using
                 Else
-                    Using f As New Font("Segoe UI Symbol", 18, FontStyle.Bold), b As New SolidBrush(_glyphColor)
-                        Dim sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+                    Using f As New Font("Segoe UI Symbol", 18, FontStyle.Bold), b As New SolidBrush(_glyphColor), sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
                         e.Graphics.DrawString(_glyph, f, b, rectIconBox, sf)
                     End Using
                 End If
@@ -352,8 +351,7 @@ Public Class FixedActionButtonBase
         ' The caption area starts 8 pixels right of the icon box and stops 6 pixels short of the
         ' right edge.
         captionRect = New Rectangle(rectIconBox.Right + 8, 0, Me.Width - (rectIconBox.Right + 14), Me.Height)
-        Using b = New SolidBrush(_textColor)
-            Dim sf As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center}
+        Using b = New SolidBrush(_textColor), sf As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center}
             e.Graphics.DrawString(runtimeCaption, Font, b, captionRect, sf)
         End Using
     End Sub
