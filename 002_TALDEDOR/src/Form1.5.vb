@@ -294,7 +294,7 @@ Partial Public Class Form1
             conn.Open()
 
             Dim tglStart As DateTime = DateTime.MinValue
-            Using cmdGetTgl As New MySqlCommand("SELECT tanggal FROM trhitungfisikheader WHERE kodehf=@kodehf LIMIT 1", conn)
+            Using cmdGetTgl As New MySqlCommand("SELECT tanggal FROM trhitungfisikheader WHERE kodehf=@kodehf AND COALESCE(DLT,'0')='0' LIMIT 1", conn)
                 cmdGetTgl.Parameters.AddWithValue("@kodehf", kodeHf)
                 Dim objTgl = cmdGetTgl.ExecuteScalar()
                 If objTgl Is Nothing OrElse IsDBNull(objTgl) Then
