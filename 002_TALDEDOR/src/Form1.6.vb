@@ -121,10 +121,10 @@ Partial Public Class Form1
                 End Using
             End Using
 
-            ' Refuses to repost once any consumption refers to a layer this count created, because
+            ' Refuses to repost once another document's consumption refers to a layer this count created, because
             ' those layers are deleted below and the consumption would be left pointing at
             ' nothing.
-            Using cmd As New MySqlCommand("SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT') LIMIT 1", conn, tran)
+            Using cmd As New MySqlCommand("SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT') AND NOT (c.out_type='OPNAME' AND c.out_no=@kodeopname) LIMIT 1", conn, tran)
                 cmd.Parameters.AddWithValue("@kodeopname", kodeOpname)
                 If cmd.ExecuteScalar() IsNot Nothing Then
                     Throw New Exception("Dokumen opname tidak bisa diposting ulang karena layer FIFO hasil opname sudah terpakai transaksi lain")
