@@ -37,10 +37,10 @@ Partial Public Class Form1
                 End Using
             End Using
 
-            ' Refuses the re-post when any consumption row draws from a layer this document
-            ' created. Deleting those layers below would otherwise leave another transaction's
+            ' Refuses the re-post when another transaction's consumption row draws from a layer this
+            ' document created. Deleting those layers below would otherwise leave another transaction's
             ' consumption pointing at nothing.
-            Using cmdCheckDownstream As New MySqlCommand("SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kodehf AND l.source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT') LIMIT 1", conn, tx)
+            Using cmdCheckDownstream As New MySqlCommand("SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kodehf AND l.source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT') AND NOT (c.out_no = @kodehf AND c.out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK')) LIMIT 1", conn, tx)
                 cmdCheckDownstream.Parameters.AddWithValue("@kodehf", kodeHf)
                 Dim used = cmdCheckDownstream.ExecuteScalar()
                 If used IsNot Nothing Then
