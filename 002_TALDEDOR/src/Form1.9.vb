@@ -52,7 +52,7 @@ Partial Public Class Form1
                 cmdForm.Parameters.AddWithValue("@u", userKey)
                 Using rd As MySqlDataReader = cmdForm.ExecuteReader()
                     Do While rd.Read()
-                        Dim formName As String = CStr(rd("FORM")).Trim()
+                        Dim formName As String = Convert.ToString(rd("FORM")).Trim()
                         Dim allow As Integer = If(IsDBNull(rd("LIHAT")), 0, CInt(rd("LIHAT")))
                         hak(formName) = allow
                     Loop
@@ -65,7 +65,7 @@ Partial Public Class Form1
                 cmdModul.Parameters.AddWithValue("@u", userKey)
                 Using rd As MySqlDataReader = cmdModul.ExecuteReader()
                     Do While rd.Read()
-                        Dim moduleName As String = NormalizeModuleAccessName(CStr(rd("MODUL")))
+                        Dim moduleName As String = NormalizeModuleAccessName(Convert.ToString(rd("MODUL")))
                         Dim allow As Integer = If(IsDBNull(rd("LIHAT")), 0, CInt(rd("LIHAT")))
                         ' Aliases merged by NormalizeModuleAccessName combine with Math.Max, so a
                         ' grant under any alias wins: MASTER=0 and DATA=1 give DATA=1. Within one
@@ -78,7 +78,8 @@ Partial Public Class Form1
                     Loop
                 End Using
             End Using
-        Catch
+        Catch ex As Exception
+            MsgBox("Gagal memuat hak akses pengguna: " & ex.Message, MsgBoxStyle.Exclamation)
         Finally
             TutupDB()
         End Try
