@@ -56,6 +56,7 @@ Public Class FormPiutangEdit
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
             Else
                 If Not sqlReader Is Nothing Then
@@ -81,6 +82,7 @@ Public Class FormPiutangEdit
                     sqlCommand.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
                 End Try
             End If
             Koneksi.angka = Terbilang(txttotal.Text)
@@ -116,7 +118,7 @@ Public Class FormPiutangEdit
                     ' The stored date reaches the pickers as a date (no text parsing).
                     DateTimePicker1.Value = CDate(sqlReader.Item("tanggal"))
                     DateTimePicker2.Value = CDate(sqlReader.Item("tanggaljt"))
-                    txtket.Text = sqlReader.Item("keterangan")
+                    txtket.Text = Convert.ToString(sqlReader.Item("keterangan"))
                     txttotal.Text = sqlReader.Item("total")
                     txtkdakunpiutang.EditValue = sqlReader.Item("kodeakunpiutang")
                     txtkdakunkas.EditValue = sqlReader.Item("kodeakun")
