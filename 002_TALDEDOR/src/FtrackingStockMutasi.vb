@@ -1070,4 +1070,12 @@ Public Class FtrackingStockMutasi
         End If
     End Sub
 
+    Private Sub FtrackingStockMutasi_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        For Each boldFont In {boldCellFont, boldFieldValueFont}
+            If boldFont IsNot Nothing Then boldFont.Dispose()
+        Next
+        boldCellFont = Nothing
+        boldFieldValueFont = Nothing
+    End Sub
+
 End Class
