@@ -1018,7 +1018,7 @@ Module Koneksi
             Exit Sub
         End If
 
-        Dim frm As New XtraForm()
+        Using frm As New XtraForm()
         frm.Text = "Jurnal Transaksi - " & kode
         frm.StartPosition = FormStartPosition.CenterParent
         frm.Size = New Size(980, 560)
@@ -1049,6 +1049,7 @@ Module Koneksi
         view.BestFitColumns()
         frm.Controls.Add(grid)
         frm.ShowDialog(owner)
+        End Using
     End Sub
 
     Private Function IsGlobalMetodePpnInclusive() As Boolean
@@ -2245,6 +2246,7 @@ Module Koneksi
                     cmdSave.ExecuteNonQuery()
                 End Using
             Catch
+                Return False
             Finally
                 Try : TutupDB() : Catch : End Try
             End Try
@@ -2287,6 +2289,7 @@ Module Koneksi
                     cmdSave.ExecuteNonQuery()
                 End Using
             Catch
+                Return False
             Finally
                 Try : TutupDB() : Catch : End Try
             End Try
