@@ -649,6 +649,7 @@ Partial Class LAPORANPELUNASANPERSUPPLIER
         'GroupHeader3
         '
         Me.GroupHeader3.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {Me.XrLine5, Me.XrLabel3, Me.XrLabel2})
+        Me.GroupHeader3.GroupFields.AddRange(New DevExpress.XtraReports.UI.GroupField() {New DevExpress.XtraReports.UI.GroupField("kodesh", DevExpress.XtraReports.UI.XRColumnSortOrder.Ascending)})
         Me.GroupHeader3.HeightF = 25.0!
         Me.GroupHeader3.Level = 1
         Me.GroupHeader3.Name = "GroupHeader3"
@@ -785,7 +786,7 @@ Partial Class LAPORANPELUNASANPERSUPPLIER
         Me.XrLabel25.SizeF = New System.Drawing.SizeF(117.5!, 21.33331!)
         Me.XrLabel25.StylePriority.UseFont = False
         Me.XrLabel25.StylePriority.UseTextAlignment = False
-        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrLabel25.Summary = XrSummary3
         Me.XrLabel25.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopRight
         Me.XrLabel25.TextFormatString = "{0:#,#}"
