@@ -739,7 +739,7 @@ Public Class LAPORANPEMBELIANPERBARANG
         Me.XrLabel20.SizeF = New System.Drawing.SizeF(161.1014!, 18.0!)
         Me.XrLabel20.StylePriority.UseTextAlignment = False
         XrSummary3.FormatString = "{0:#,#}"
-        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrLabel20.Summary = XrSummary3
         Me.XrLabel20.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopRight
         '
