@@ -378,7 +378,7 @@ Public NotInheritable Class LaporanBukuBesarHarian
             Dim groupHeader As New GroupHeaderBand() With {
                 .HeightF = 60,
                 .RepeatEveryPage = True,
-                .PageBreak = PageBreak.AfterBand
+                .PageBreak = PageBreak.BeforeBandExceptFirstEntry
             }
             ' Grouping on UrutAkun gives one header, column titles and total row per account.
             ' Ascending order keeps the selection order.
