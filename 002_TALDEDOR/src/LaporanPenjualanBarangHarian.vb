@@ -173,9 +173,9 @@ Public NotInheritable Class LaporanPenjualanBarangHarian
         For Each row As DataRow In data.Rows
             Dim values(fields.Length - 1) As String
             For i As Integer = 0 To fields.Length - 1
-                ' A value that is null or not convertible to a date throws here.
+                ' A date value or a text date in a known layout is formatted; anything else is shown as is.
                 If fields(i) = "tanggalfaktur" Then
-                    values(i) = Convert.ToDateTime(row(fields(i))).ToString("dd-MMM-yyyy")
+                    values(i) = FormatTanggal(row(fields(i)))
                 ElseIf i = fields.Length - 1 Then
                     Dim nilai As Decimal = Convert.ToDecimal(row(fields(i)))
                     values(i) = nilai.ToString("#,##0")
@@ -215,6 +215,16 @@ Public NotInheritable Class LaporanPenjualanBarangHarian
     Private Shared Function Cell(ByVal value As String, ByVal width As Single, ByVal alignment As TextAlignment, ByVal bold As Boolean) As XRTableCell
         ' A padding dpi of 100 matches the report's hundredths-of-an-inch units.
         Return New XRTableCell() With {.Text = value, .WidthF = width, .Borders = BorderSide.All, .TextAlignment = alignment, .Font = New DXFont("Arial", 9, If(bold, DXFontStyle.Bold, DXFontStyle.Regular)), .Padding = New PaddingInfo(4, 4, 0, 0, 100)}
+    End Function
+
+    Private Shared Function FormatTanggal(ByVal value As Object) As String
+        If TypeOf value Is Date Then Return CDate(value).ToString("dd-MMM-yyyy")
+        Dim teks As String = Convert.ToString(value).Trim()
+        Dim d As Date
+        If Date.TryParseExact(teks, New String() {"d/M/yyyy", "dd/MM/yyyy", "d-M-yyyy", "dd-MM-yyyy", "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, d) Then
+            Return d.ToString("dd-MMM-yyyy")
+        End If
+        Return teks
     End Function
 
     Private Shared Sub AddLabel(ByVal band As Band, ByVal text As String, ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal height As Single, ByVal size As Single, ByVal alignment As TextAlignment, ByVal bold As Boolean)
