@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Runtime.CompilerServices
 Imports DevExpress.XtraBars
 
 Public Module ListRefreshButtonHelper
@@ -56,9 +57,9 @@ Public Module ListRefreshButtonHelper
             Return
         End If
 
-        ' The key combines the form type with the button name, so each screen type gets one
-        ' handler no matter how many instances open later.
-        Dim key = targetForm.GetType().FullName & "|" & refreshButton.Name
+        ' The key combines the form type, the form instance and the button name, so each open
+        ' instance gets one handler; the key is dropped when that instance is disposed.
+        Dim key = targetForm.GetType().FullName & "|" & RuntimeHelpers.GetHashCode(targetForm).ToString() & "|" & refreshButton.Name
         If WiredRefreshButtons.Contains(key) Then
             Return
         End If
@@ -67,6 +68,7 @@ Public Module ListRefreshButtonHelper
         ' instance.
         AddHandler refreshButton.ItemClick, Sub(sender As Object, e As ItemClickEventArgs) RefreshDataList(targetForm)
         WiredRefreshButtons.Add(key)
+        AddHandler targetForm.Disposed, Sub(sender As Object, e As EventArgs) WiredRefreshButtons.Remove(key)
     End Sub
 
     Private Function FindRefreshButton(manager As BarManager, targetBar As Bar) As BarButtonItem
@@ -195,9 +197,9 @@ Public Module ListRefreshButtonHelper
 
             Dim pendingTask = TryCast(method.Invoke(targetForm, args), Task)
             If pendingTask IsNot Nothing Then
-                ' GetResult blocks until an async reload finishes and rethrows its original
-                ' exception, so RefreshDataList shows the real message.
-                pendingTask.GetAwaiter().GetResult()
+                ' An async reload is not waited on, since blocking the UI thread would hang it; if it
+                ' fails, its original message is shown on the UI thread once it completes.
+                pendingTask.ContinueWith(Sub(t) PopupHelper.Show(t.Exception.GetBaseException().Message), System.Threading.CancellationToken.None, TaskContinuationOptions.OnlyOnFaulted, TaskScheduler.FromCurrentSynchronizationContext())
             End If
             Return True
         Next
