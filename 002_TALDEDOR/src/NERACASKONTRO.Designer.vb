@@ -156,7 +156,8 @@ Public Class NERACASKONTRO
             .TextAlignment = alignment
         }
         cell.ExpressionBindings.Add(New ExpressionBinding("BeforePrint", "Text", expression))
-        cell.ExpressionBindings.Add(New ExpressionBinding("BeforePrint", "Font.Bold", "Iif([LeftType] == 'JUDUL' Or [LeftType] == 'SUBJUDUL' Or [RightType] == 'JUDUL' Or [RightType] == 'SUBJUDUL', True, False)"))
+        Dim side = If(expression.Contains("[Right"), "Right", "Left")
+        cell.ExpressionBindings.Add(New ExpressionBinding("BeforePrint", "Font.Bold", "Iif([" & side & "Type] == 'JUDUL' Or [" & side & "Type] == 'SUBJUDUL', True, False)"))
         If Not String.IsNullOrWhiteSpace(formatString) Then
             cell.TextFormatString = formatString
         End If
@@ -172,7 +173,7 @@ Public Class NERACASKONTRO
         }
         summaryCell.ExpressionBindings.Add(New ExpressionBinding("BeforePrint", "Text", expression))
         summaryCell.Summary = New XRSummary With {
-            .Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+            .Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         }
         Return summaryCell
     End Function
