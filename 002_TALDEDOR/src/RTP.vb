@@ -35,8 +35,8 @@ Public Class RTP
     Sub carinota()
         Dim filter As String
         If CheckBox1.Checked = True Then
-            filter = txtfilterpelanggan.Text
-            plg = ""
+            filter = " and kodepelanggan = @kodepelanggan"
+            plg = txtfilterpelanggan.Text
         Else
             filter = ""
             plg = ""
@@ -61,6 +61,7 @@ Public Class RTP
         Try
             Call bukaDB()
             sqlCommand = New MySqlCommand("select kodesi, tanggalfaktur, namapelanggan, format(total,0), format(returan,0), format(bayar,0), format((total-returan-bayar),0) as sisa, kodeakuntotal, 'TUNAI' as status from vwlistpiutang where tanggalfaktur <= '" & Format(sdtanggal.Value, "yyyy-MM-dd 23:59:59") & "' and tanggalfaktur >= '" & Format(dttanggal.Value, "yyyy-MM-dd 00:00:00") & "' " & filter & " " + fSales + " " + fJalur & "", sqlConnection)
+            If CheckBox1.Checked = True Then sqlCommand.Parameters.AddWithValue("@kodepelanggan", plg)
             If CheckBox2.Checked = True Then sqlCommand.Parameters.AddWithValue("@kodesales", sls)
             If CheckBox3.Checked = True Then sqlCommand.Parameters.AddWithValue("@jalursales", jlr)
             sqlReader = sqlCommand.ExecuteReader
@@ -88,13 +89,18 @@ Public Class RTP
         Call hitungsub()
     End Sub
     Sub hitungsub()
-        On Error Resume Next
         Dim tot, t, d As Decimal
         tot = 0
 
-        For x As Integer = 0 To ListView1.CheckedItems.Count - 1
-            tot = tot + CDec(ListView1.CheckedItems(x).SubItems(6).Text)
-        Next
+        Try
+            For x As Integer = 0 To ListView1.CheckedItems.Count - 1
+                tot = tot + CDec(ListView1.CheckedItems(x).SubItems(6).Text)
+            Next
+        Catch ex As Exception
+            lbltotal.Text = ""
+            MsgBox(ex.ToString)
+            Exit Sub
+        End Try
         lbltotal.Text = Format(tot, "###,###.##")
         If lbltotal.Text = "" Then
             lbltotal.Text = 0
@@ -281,7 +287,7 @@ Public Class RTP
         End If
     End Sub
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Call carinota()
+        Me.Invoke(New MethodInvoker(AddressOf carinota))
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
@@ -342,6 +348,10 @@ Public Class RTP
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                If Not sqlReader Is Nothing Then
+                    If Not sqlReader.IsClosed Then sqlReader.Close()
+                End If
+                Exit Sub
             End Try
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
