@@ -461,9 +461,9 @@ Public Class STRUK
         XrLabel15.SizeF = New Drawing.SizeF(hargaW, XrLabel15.SizeF.Height)
         XrLabel15.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopRight
         ' Baris separator antara PPN dan Nominal Bayar
-        Dim rYSepTengah As Single = (rYBase + XrLabel12.SizeF.Height + rYBayar) / 2
-        ' Placed halfway between the bottom of the PPN row and the Bayar row. Example 58 MM: (11 +
-        ' 9 + 25) / 2 = 22.5.
+        Dim rYSepTengah As Single = If(deltaY < 0, (f + XrLabel6.SizeF.Height + rYBayar) / 2, (rYBase + XrLabel12.SizeF.Height + rYBayar) / 2)
+        ' Placed halfway between the bottom of the PPN row (the Total row when PPN is hidden) and
+        ' the Bayar row. Example 58 MM: (11 + 9 + 25) / 2 = 22.5.
         XrLine4.LocationFloat = New DevExpress.Utils.PointFloat(contentLeft, rYSepTengah)
         XrLine4.SizeF = New Drawing.SizeF(wState, XrLine4.SizeF.Height)
 
@@ -568,9 +568,11 @@ Public Class STRUK
                     If bytes Is Nothing OrElse bytes.Length = 0 Then Return Nothing
 
                     Using ms As New IO.MemoryStream(bytes)
-                        ' Image.FromStream needs its stream for the image's lifetime. The clone is
+                        ' Image.FromStream needs its stream for the image's lifetime. A pixel copy is
                         ' returned so the image can outlive the disposed MemoryStream.
-                        Return CType(Image.FromStream(ms).Clone(), Image)
+                        Using decoded As Image = Image.FromStream(ms)
+                            Return New Bitmap(decoded)
+                        End Using
                     End Using
                 End Using
             Finally
