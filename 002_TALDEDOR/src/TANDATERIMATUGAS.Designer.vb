@@ -433,7 +433,7 @@ Class TANDATERIMATUGAS
         '
         'XrLabel8
         '
-        Me.XrLabel8.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[kodeperjalanan]")})
+        Me.XrLabel8.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[rute]")})
         Me.XrLabel8.LocationFloat = New DevExpress.Utils.PointFloat(553.6666!, 0.0!)
         Me.XrLabel8.Multiline = True
         Me.XrLabel8.Name = "XrLabel8"
