@@ -34,7 +34,7 @@ Public Class FLISTMERK
 
     ''' <summary>
     ''' Reloads the grid. The load runs on the calling thread, so the returned task is already
-    ''' complete when ListRefreshButtonHelper waits on it.
+    ''' complete when ListRefreshButtonHelper gets it.
     ''' </summary>
     Public Function LoadMerkAsync() As Task
         Try
