@@ -107,6 +107,25 @@ Public Class MasterDataTests
         End Try
     End Sub
 
+    ' MERK closed and opened again: each time its REFRESH button reloads the list.
+    <Fact>
+    Public Sub BrandListOpenedAgainRefreshes()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        For i As Integer = 1 To 2
+            Ui.Run(Sub() App.Main.BRMERK.PerformClick())
+            Dim list = Find(Of TALDEDOR.FLISTMERK)()
+            Try
+                Dim kode As String = Unique("M")
+                TestDb.Exec("INSERT INTO msmerk (kodemerk, merk, aktif) VALUES (@p0, @p1, 'AKTIF')", kode, "MERK " & kode)
+                Ui.Run(Sub() list.brrefresh.PerformClick())
+                Assert.True(Listed(list.GridView1, "kodemerk", kode, 2), "REFRESH did not reload the list, opening " & i)
+            Finally
+                CloseForm(list)
+            End Try
+        Next
+    End Sub
+
     <Fact>
     Public Sub JournalTypeIsAddedListedEditedAndDeleted()
         App.LoginAsOwner()
@@ -548,6 +567,29 @@ Public Class MasterDataTests
         Try
             Assert.True(Listed(list.GridView1, "kodepeminjam", kode & "A"), "first borrower not listed " & String.Join(" | ", Ui.Messages))
             Assert.True(Listed(list.GridView1, "kodepeminjam", kode & "B"), "second borrower of the same name not listed " & String.Join(" | ", Ui.Messages))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
+    ' PEMINJAM: TAMBAH with no member on file and Non Anggota left unticked saves the borrower without a member.
+    <Fact>
+    Public Sub NewBorrowerIsSavedWhileNoMemberExists()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("PJ")
+        Ui.Run(Sub() App.Main.BRPEMINJAM.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPEMINJAM)()
+        Try
+            Ui.Run(Sub() list.brpeminjam.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FPEMINJAM)()
+            Ui.Run(Sub()
+                       ed.txtkodepelanggan.Text = kode
+                       ed.txtnamasupplier.Text = "PEMINJAM " & kode
+                       ed.btnsimpan.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM mspeminjam WHERE kodepeminjam=@p0 AND kodeanggota=''", kode))
         Finally
             CloseForm(list)
         End Try
