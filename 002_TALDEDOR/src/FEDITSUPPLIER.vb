@@ -86,18 +86,18 @@ Public Class FEDITSUPPLIER
             sqlReader = sqlCommand.ExecuteReader 'eksekusi perintah
             If sqlReader.HasRows = True Then 'jika ditemukan hasil
                 While sqlReader.Read
-                    txtnamawajibpajak.Text = sqlReader!namawajibpajak
-                    txtnpwp.Text = sqlReader!NPWP
-                    txtjalan.Text = sqlReader!jalan
-                    txtblock.Text = sqlReader!block
-                    txtnomor.Text = sqlReader!nomor
-                    txtrt.Text = sqlReader!rt
-                    txtrw.Text = sqlReader!rw
-                    txtkecamatan.Text = sqlReader!kecamatan
-                    txtkelurahan.Text = sqlReader!kelurahan
-                    txtkabupaten.Text = sqlReader!kabupaten
-                    txtpropinsi.Text = sqlReader!propinsi
-                    txtkodepos.Text = sqlReader!kodepos
+                    txtnamawajibpajak.Text = sqlReader!namawajibpajak.ToString
+                    txtnpwp.Text = sqlReader!NPWP.ToString
+                    txtjalan.Text = sqlReader!jalan.ToString
+                    txtblock.Text = sqlReader!block.ToString
+                    txtnomor.Text = sqlReader!nomor.ToString
+                    txtrt.Text = sqlReader!rt.ToString
+                    txtrw.Text = sqlReader!rw.ToString
+                    txtkecamatan.Text = sqlReader!kecamatan.ToString
+                    txtkelurahan.Text = sqlReader!kelurahan.ToString
+                    txtkabupaten.Text = sqlReader!kabupaten.ToString
+                    txtpropinsi.Text = sqlReader!propinsi.ToString
+                    txtkodepos.Text = sqlReader!kodepos.ToString
                     ' NULL or blank is read as AKTIF, matching the backfill in EnsureAktifColumn.
                     aktif = If(IsDBNull(sqlReader!aktif), "", sqlReader!aktif.ToString)
                     If String.IsNullOrWhiteSpace(aktif) Then
