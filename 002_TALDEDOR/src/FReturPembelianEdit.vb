@@ -382,7 +382,7 @@ Partial Public Class FReturPembelianEdit
                 "  WHERE p.kodesupplier = @kodesupplier " &
                 "    AND IFNULL(p.dlt,'0')='0' " &
                 ") x WHERE x.sisa > 0 " &
-                "GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur) " &
+                "GROUP BY YEAR(x.tanggalfaktur), MONTH(x.tanggalfaktur), DATE_FORMAT(x.tanggalfaktur, '%m-%Y') " &
                 "ORDER BY YEAR(x.tanggalfaktur) DESC, MONTH(x.tanggalfaktur) DESC"
 
             Dim dt As New DataTable()
@@ -406,9 +406,9 @@ Partial Public Class FReturPembelianEdit
                 AddHandler gv.CustomColumnDisplayText, AddressOf ViewInfoSupplier_CustomColumnDisplayText_Dynamic
                 gv.BestFitColumns()
             End If
-        Catch
-            ' Any query failure just empties the grid, without a message.
+        Catch ex As Exception
             gc.DataSource = Nothing
+            PopupHelper.Show(ex.Message)
         Finally
             Try
                 TutupDB()
