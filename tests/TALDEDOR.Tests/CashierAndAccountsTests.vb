@@ -421,6 +421,30 @@ Public Class CashierAndAccountsTests
         CloseAll()
     End Sub
 
+    ' HUTANG INTERNAL: SIMPAN with the cash account left empty shows the error and keeps the editor open with
+    ' what was typed; with the account chosen, SIMPAN stores it.
+    <Fact>
+    Public Sub InternalPayableThatFailsToSaveStaysOpen()
+        Start()
+        TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, alamat, DLT) VALUES ('SK7', 'SUPP K7', 'JL. TUJUH', '0')")
+        Dim hutang = OpenList(Of TALDEDOR.LISTHUTANG)(Function(m) m.BarButtonItem27)
+        Ui.Run(Sub()
+                   hutang.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FORMHUTANGEDIT
+                   f.lookupsupplier.EditValue = "SK7"
+                   f.txtkdakunhutang.EditValue = "210102"
+                   f.txtkdakunkas.EditValue = Nothing
+                   f.txttotal.Text = "90000"
+                   f.txtket.Text = "PINJAMAN K7"
+                   f.SimpleButton1.PerformClick()
+                   Assert.True(f.Visible AndAlso f.txtket.Text = "PINJAMAN K7", "editor closed after a failed save")
+                   f.txtkdakunkas.EditValue = "110101"
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.Equal(90000D, D(TestDb.Scalar("SELECT total FROM trhutangpihakketiga WHERE kodesupplier='SK7'")))
+        CloseAll()
+    End Sub
+
     ' PIUTANG AWAL (a dialog on the ribbon): one row of the nominal for customer C<k> and salesman S<k>, dated the
     ' given day, saved on 110201 / 310101; returns its kode.
     Private Shared Function SaveOpeningReceivable(k As String, nominal As Decimal, hari As Date) As String
