@@ -110,7 +110,7 @@ Public Class FEDITPENGIRIMAN
         End If
         Try
             sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("select kodesi, tanggalfaktur, namapelanggan, alamat, namasales, namajalur, format(subtotal,0) from vwdatafakturbelumkirim where tanggalfaktur >= @dari and tanggalfaktur <= @sampai" + filterplg + filterarea + "", sqlConnection)
-            sqlCommand.Parameters.AddWithValue("@dari", Format(DateTimePicker1.Value, "yyyy-MM-dd 00:00:01"))
+            sqlCommand.Parameters.AddWithValue("@dari", Format(DateTimePicker1.Value, "yyyy-MM-dd 00:00:00"))
             sqlCommand.Parameters.AddWithValue("@sampai", Format(DateTimePicker2.Value, "yyyy-MM-dd 23:59:59"))
             sqlCommand.Parameters.AddWithValue("@namajalur", namajalur)
             sqlCommand.Parameters.AddWithValue("@namapelanggan", txtfilterpelanggan.Text)
