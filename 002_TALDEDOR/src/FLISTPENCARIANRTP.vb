@@ -4,8 +4,8 @@ Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' Customer search for RTP's customer filter (RTP Button4, showcustomer = "RTP"). RTP.carinota
-''' appends txtfilterpelanggan as it stands to its where clause, so the choice is written there as
-''' a condition on vwlistpiutang.kodepelanggan.
+''' passes txtfilterpelanggan as the value of vwlistpiutang.kodepelanggan, so the chosen code is
+''' written there.
 ''' </summary>
 Public Class FLISTPENCARIANRTP
 
@@ -40,9 +40,9 @@ Public Class FLISTPENCARIANRTP
     Sub pilihan()
         Dim row As DataRow = GridView1.GetFocusedDataRow()
         If row Is Nothing Then Exit Sub
-        Dim kode As String = Convert.ToString(row("KodePelanggan")).Replace("'", "''")
+        Dim kode As String = Convert.ToString(row("KodePelanggan"))
         If showcustomer = "RTP" Then
-            RTP.txtfilterpelanggan.Text = " and kodepelanggan = '" & kode & "'"
+            RTP.txtfilterpelanggan.Text = kode
         End If
         Close()
     End Sub
