@@ -445,6 +445,25 @@ Public Class CashierAndAccountsTests
         CloseAll()
     End Sub
 
+    ' TAMBAH of the payroll list, a worker picked and his wages fetched (the editor's lookups closed the
+    ' connection): the worker's wage lines are listed and summed into the total.
+    <Fact>
+    Public Sub PayrollEditorFetchesTheWagesOfThePickedWorker()
+        Start()
+        TestDb.Exec("INSERT INTO mspekerja (idpekerja, namapekerja, aktif) VALUES ('PK7', 'ANDI K7', 'AKTIF')")
+        TestDb.Exec("INSERT INTO msupahpekerja (idpekerja, jenisupah, biaya, kodeakun) VALUES ('PK7', 'GAJI POKOK', 2000000, '610103'), ('PK7', 'UANG MAKAN', 300000, '610103')")
+        Dim gaji = OpenList(Of TALDEDOR.FListPembayaranGaji)(Function(m) m.BarButtonItem29)
+        Ui.Run(Sub()
+                   gaji.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FPembayaranGajiEdit
+                   f.lookuppekerja.EditValue = "PK7"
+                   f.SimpleButton1.PerformClick()
+                   Assert.Equal("GAJI POKOK|UANG MAKAN", String.Join("|", f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(t) t)))
+                   Assert.Equal("2300000", f.txttotal.Text)
+               End Sub)
+        CloseAll()
+    End Sub
+
     ' PIUTANG AWAL (a dialog on the ribbon): one row of the nominal for customer C<k> and salesman S<k>, dated the
     ' given day, saved on 110201 / 310101; returns its kode.
     Private Shared Function SaveOpeningReceivable(k As String, nominal As Decimal, hari As Date) As String
