@@ -772,7 +772,7 @@ Partial Public Class FOrderPenjualanEdit
                 cmd.Parameters.AddWithValue("@tanggaljatuhtempo", dtjatuhtempo.Value.Date)
                 cmd.Parameters.AddWithValue("@metodeppn", metode)
                 cmd.Parameters.AddWithValue("@persenppn", persen)
-                cmd.Parameters.AddWithValue("@kodedivisi", Form1.KODE.Caption)
+                cmd.Parameters.AddWithValue("@kodedivisi", Form1.DIVISI.Caption)
                 cmd.Parameters.AddWithValue("@keterangan", If(keteranganSimpan, ""))
                 cmd.Parameters.AddWithValue("@subtotal", ToDec(txtsubtotal.EditValue))
                 cmd.Parameters.AddWithValue("@pajak", ToDec(txtpajak.EditValue))
