@@ -418,7 +418,7 @@ Partial Public Class FReturPembelianEdit
                     cmdInsert.Parameters.AddWithValue("@akunpajak", kodeakunppn)
                     cmdInsert.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                     cmdInsert.Parameters.AddWithValue("@akunretur", kodeakuntotal)
-                    cmdInsert.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdInsert.Parameters.AddWithValue("@divisi", Form1.DIVISI.Caption)
                     cmdInsert.Parameters.AddWithValue("@potongan", potonganHeader)
                     If hasKeteranganHeader Then
                         cmdInsert.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
@@ -445,7 +445,7 @@ Partial Public Class FReturPembelianEdit
                     cmdUpdate.Parameters.AddWithValue("@akunpajak", kodeakunppn)
                     cmdUpdate.Parameters.AddWithValue("@akuntotal", kodeakuntotal)
                     cmdUpdate.Parameters.AddWithValue("@akunretur", kodeakuntotal)
-                    cmdUpdate.Parameters.AddWithValue("@divisi", Form1.KODE.Caption)
+                    cmdUpdate.Parameters.AddWithValue("@divisi", Form1.DIVISI.Caption)
                     cmdUpdate.Parameters.AddWithValue("@potongan", potonganHeader)
                     If hasKeteranganHeader Then
                         cmdUpdate.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
