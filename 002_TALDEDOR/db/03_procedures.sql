@@ -230,6 +230,10 @@ BEGIN
   IF NOT EXISTS (SELECT 1 FROM trsrheader WHERE kodesr = p_kodesr AND IFNULL(DLT,'0') = '0') THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen retur penjualan tidak ditemukan / sudah dihapus';
   END IF;
+  IF EXISTS (SELECT 1 FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id
+             WHERE l.source_type = 'RETUR_JUAL' AND l.source_no = p_kodesr) THEN
+    SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Layer FIFO retur penjualan sudah terpakai transaksi lain, retur tidak dapat diposting ulang';
+  END IF;
   SELECT COALESCE(kodepelanggan,'') INTO v_pelanggan FROM trsrheader WHERE kodesr = p_kodesr LIMIT 1;
 
   UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
@@ -382,7 +386,8 @@ BEGIN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen opname tidak ditemukan / sudah dihapus';
   END IF;
   IF EXISTS (SELECT 1 FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id
-             WHERE l.source_no = p_kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT')) THEN
+             WHERE l.source_no = p_kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT')
+               AND NOT (c.out_type = 'OPNAME' AND c.out_no = p_kodeopname)) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Opname tidak bisa dihapus karena layer FIFO hasil opname sudah terpakai transaksi lain';
   END IF;
   UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
@@ -391,7 +396,7 @@ BEGIN
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
       l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_type = 'OPNAME' AND out_no = p_kodeopname;
-  DELETE FROM trfifo_layer WHERE source_type = 'OPNAME' AND source_no = p_kodeopname;
+  DELETE FROM trfifo_layer WHERE source_type IN ('OPNAME','OPNAME-INIT') AND source_no = p_kodeopname;
   CALL sp_fifo_refresh_saldo('OPNAME', p_kodeopname);
   DELETE FROM trstock_movement WHERE transaksi_type = 'OPNAME' AND transaksi_no = p_kodeopname;
   DELETE FROM tropnamedetail WHERE kodeopname = p_kodeopname;
@@ -408,7 +413,8 @@ BEGIN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Dokumen hitung fisik tidak ditemukan / sudah dihapus';
   END IF;
   IF EXISTS (SELECT 1 FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id
-             WHERE l.source_no = p_kodehf AND l.source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT')) THEN
+             WHERE l.source_no = p_kodehf AND l.source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT')
+               AND NOT (c.out_no = p_kodehf AND c.out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK'))) THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Hitung fisik tidak bisa dihapus karena layer FIFO hasil hitung fisik sudah terpakai transaksi lain';
   END IF;
   UPDATE trfifo_layer l JOIN (SELECT layer_id, SUM(qty_pakai) AS qty_pakai FROM trfifo_consumption
@@ -417,7 +423,7 @@ BEGIN
       l.status_layer = CASE WHEN (l.qty_sisa + c.qty_pakai) > 0 THEN 'OPEN' ELSE l.status_layer END,
       l.updated_at = NOW(), l.updated_by = p_user;
   DELETE FROM trfifo_consumption WHERE out_no = p_kodehf AND out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
-  DELETE FROM trfifo_layer WHERE source_no = p_kodehf AND source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
+  DELETE FROM trfifo_layer WHERE source_no = p_kodehf AND source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT');
   DELETE FROM trstock_movement WHERE transaksi_no = p_kodehf AND transaksi_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK');
   DELETE FROM trhitungfisikdetail WHERE kodehf = p_kodehf;
   DELETE FROM trhitungfisikheader WHERE kodehf = p_kodehf;
