@@ -380,6 +380,54 @@ Public Class PaymentTests
         CloseAll()
     End Sub
 
+    ' RETUR PENJUALAN: once a later sale took part of the returned stock, SIMPAN of the return again (EDIT from its
+    ' list) and the list's FIFO repost are refused; the layer keeps what the sale left, so the sold item is not counted back in stock.
+    <Fact>
+    Public Sub SalesReturnWhoseStockWasSoldAgainKeepsItsLayerOnResave()
+        Start()
+        Customer("R8", "SIR8", 50000D, 0)
+        TestDb.Exec("UPDATE trsidetail SET kodebarang='JR8', qty=5, satuan='PCS', konversi=1, hargasatuan=10000, hbkonversi=6000, kodelokasi='L0001' WHERE kodesi='SIR8'")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, ppn, aktif, DLT, kodeakunpersediaan, kodeakunhpp, kodeakunpenjualan) VALUES ('JR8', 'SABUN R8', 'PCS', 'N', 'AKTIF', '0', '110301', '510101', '410101')")
+        TestDb.Exec("INSERT INTO msbarangkonversi (kodebarang, satuan, konversi, hbkonversi, hjkonversi) VALUES ('JR8', 'PCS', 1, 6000, 10000)")
+        Dim lst = OpenList(Of TALDEDOR.FLISTRETURPENJUALAN)(Function(m) m.BRRETURPENJUALAN)
+        Dim kode As String = Nothing
+        Ui.Run(Sub()
+                   lst.BRTAMBAH.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPenjualanEdit
+                   kode = f.txtkodepo.Text
+                   f.lookuppelanggan.EditValue = "CR8"
+                   f.GridView1.AddNewRow()
+                   f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLNamaBarang, "JR8")
+                   f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.CLQty, 2)
+                   f.GridView1.UpdateCurrentRow()
+                   f.SimpleButton1.PerformClick()
+                   f.Close()
+               End Sub)
+        ' A later sale takes 1 of the 2 returned from the return's layer.
+        TestDb.Exec("INSERT INTO trfifo_consumption (tanggal_keluar, out_type, out_no, out_detail_id, kodebarang, kodelokasi, layer_id, qty_pakai, hpp_unit, nilai_hpp) SELECT NOW(), 'PENJUALAN', 'SIR8B', 'SIR8B', kodebarang, kodelokasi, layer_id, 1, hpp_unit, hpp_unit FROM trfifo_layer WHERE source_type='RETUR_JUAL' AND source_no=@p0", kode)
+        TestDb.Exec("UPDATE trfifo_layer SET qty_sisa = 1 WHERE source_type='RETUR_JUAL' AND source_no=@p0", kode)
+        Ui.ClearMessages()
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodeSR", kode)
+                   lst.bredit.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FReturPenjualanEdit
+                   Assert.Equal(1, f.GridView1.DataRowCount)
+                   f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.Contains(Ui.Messages, Function(m) m.Contains("sudah terpakai"))
+        Assert.Equal("1.000", TestDb.Scalar("SELECT GROUP_CONCAT(l.qty_sisa) FROM trfifo_consumption c JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE c.out_no='SIR8B'"))
+        Assert.Equal(1D, D(TestDb.Scalar("SELECT SUM(qty_sisa) FROM trfifo_layer WHERE kodebarang='JR8'")))
+        ' The list's FIFO RETUR PENJUALAN repost is refused the same way.
+        Ui.ClearMessages()
+        Ui.Run(Sub()
+                   FocusRow(lst.GridView1, "KodeSR", kode)
+                   lst.Bar3.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().First(Function(l) l.Item.Caption = "FIFO RETUR PENJUALAN").Item.PerformClick()
+               End Sub)
+        Assert.Contains(Ui.Messages, Function(m) m.Contains("sudah terpakai"))
+        Assert.Equal(1D, D(TestDb.Scalar("SELECT SUM(qty_sisa) FROM trfifo_layer WHERE kodebarang='JR8'")))
+        CloseAll()
+    End Sub
+
     ' RTP: SIMPAN keeps each invoice's own date on the task list's lines (the list shows it as text).
     <Fact>
     Public Sub CollectionTaskListKeepsTheInvoiceDates()

@@ -334,6 +334,32 @@ Public Class SalesTests
         End Try
     End Sub
 
+    ' With cek1 on, an item whose stock went below zero (-5): the 3 typed are all short, so YES orders 3 (in the
+    ' user's division), and the line is capped to 0.
+    <Fact>
+    Public Sub ShortageOfAnItemBelowZeroIsOrderedAsTyped()
+        Start("S7")
+        TestDb.Exec("UPDATE trfifo_layer SET qty_sisa = 0, status_layer = 'CLOSED' WHERE kodebarang = 'JS7B'")
+        TestDb.Exec("INSERT INTO trstock_movement (tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi, qty_in, qty_out, nilai_in, nilai_out, created_at) VALUES (NOW(), 'PENJUALAN', 'SIS7X', 'SIS7X', 'JS7B', 'L0001', 0, 25, 0, 0, NOW())")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPENJUALAN)(Function(m) m.BRPENJUALAN)
+        Try
+            SettingStock("1", "0")
+            Ui.Run(Sub()
+                       lst.BRTAMBAH.PerformClick()
+                       Dim f = TALDEDOR.My.MyProject.Forms.FPenjualanEdit
+                       f.lookupsupplier.EditValue = "CS7"
+                       Ui.AnswerNext(DialogResult.Yes)
+                       AddLine(f.GridView1, f.CLNamaBarang, "JS7B", 3D)
+                       Assert.Equal(0D, D(f.GridView1.GetRowCellValue(0, "Qty")))
+                   End Sub)
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Stok tidak cukup. Qty tersedia: -5"))
+            Assert.Equal("3|000001", TestDb.Scalar("SELECT CONCAT_WS('|', ROUND(d.qty), h.kodedivisi) FROM trsoheader h JOIN trsodetail d ON d.kodeso = h.kodeso WHERE h.kodepelanggan = 'CS7'"))
+        Finally
+            SettingStock("0", "0")
+            CloseAll()
+        End Try
+    End Sub
+
     ' Each save of an existing invoice keeps the lines it replaces (trsidetail_history, one run of keys per
     ' edit); LAPORAN KINERJA counts the edits and sets the final lines against the last edit.
     <Fact>
