@@ -339,6 +339,7 @@ Partial Public Class FPembayaranHutangEdit2
         view.OptionsView.ShowFooter = True
         frm.Controls.Add(gridJurnal)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
     ''' <summary>
     ''' The code is "PH" + yy + MM + the last 2 characters of the division caption + a 6-digit
