@@ -355,6 +355,24 @@ Public Class MoreFormsTests
         End Try
     End Sub
 
+    ' SETUP AKUN, PEMBELIAN tab: SIMPAN with the PPN picker left empty keeps the stored accounts.
+    <Fact>
+    Public Sub PurchaseSetupSavedWithAnEmptyPickerKeepsTheStoredAccounts()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Ui.Run(Sub() App.Main.BRSETUPAKUN.PerformClick())
+        Dim f = Find(Of TALDEDOR.FSETUPAKUNTRANSAKSI)()
+        Try
+            Ui.Run(Sub()
+                       f.LookUpEdit2.EditValue = Nothing
+                       f.Button1.PerformClick()
+                   End Sub)
+            Assert.Equal("110401", CStr(TestDb.Scalar("SELECT kodeakun FROM mssetupakun WHERE form='PEMBELIAN' AND deskripsi='KODE AKUN PPN'")))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
     ' TUTUP JURNAL -> HAPUS reopens the month and keeps its history row.
     <Fact>
     Public Sub ReopeningAClosedMonthRemovesTheLockAndKeepsItsHistory()
