@@ -373,6 +373,24 @@ Public Class MoreFormsTests
         End Try
     End Sub
 
+    ' SETUP AKUN SIMPAN PINJAM, PINJAMAN tab: SIMPAN with the platform picker left empty keeps the stored account.
+    <Fact>
+    Public Sub LoanSetupSavedWithAnEmptyPickerKeepsTheStoredAccount()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Ui.Run(Sub() App.Main.BRSETUPAKUNSIMPANPINJAM.PerformClick())
+        Dim f = Find(Of TALDEDOR.FSETUPAKUNSIMPANPINJAM)()
+        Try
+            Ui.Run(Sub()
+                       f.lookupakunplatform.EditValue = Nothing
+                       f.Button4.PerformClick()
+                   End Sub)
+            Assert.Equal("110102", CStr(TestDb.Scalar("SELECT kodeakun FROM mssetupakun WHERE form='PINJAMAN' AND deskripsi='KODE AKUN PLATFORM'")))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
     ' TUTUP JURNAL -> HAPUS reopens the month and keeps its history row.
     <Fact>
     Public Sub ReopeningAClosedMonthRemovesTheLockAndKeepsItsHistory()
