@@ -117,7 +117,7 @@ Partial Public Class FEDITOPNAME
             conn.Open()
             Using tx As MySqlTransaction = conn.BeginTransaction()
                 Try
-                    Using cmd As New MySqlCommand("SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kode AND l.source_type IN ('OPNAME','OPNAME-INIT') LIMIT 1", conn, tx)
+                    Using cmd As New MySqlCommand("SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kode AND l.source_type IN ('OPNAME','OPNAME-INIT') AND NOT (c.out_type='OPNAME' AND c.out_no=@kode) LIMIT 1", conn, tx)
                         cmd.Parameters.AddWithValue("@kode", request.KodeOpname)
                         If cmd.ExecuteScalar() IsNot Nothing Then
                             Throw New Exception("Dokumen opname tidak bisa diubah karena layer FIFO hasil opname sudah terpakai transaksi lain")
