@@ -525,7 +525,7 @@ Public Class FLISTOPNAME
             ' Refuses the delete if another transaction has consumed a layer this count created,
             ' whether the layer is 'OPNAME' or 'OPNAME-INIT'.
             Using cekConsume As New MySql.Data.MySqlClient.MySqlCommand(
-                "SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT') LIMIT 1",
+                "SELECT 1 FROM trfifo_consumption c INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id WHERE l.source_no=@kodeopname AND l.source_type IN ('OPNAME','OPNAME-INIT') AND NOT (c.out_type='OPNAME' AND c.out_no=@kodeopname) LIMIT 1",
                 sqlConnection, trx)
                 cekConsume.Parameters.AddWithValue("@kodeopname", kodeOpname)
                 If cekConsume.ExecuteScalar() IsNot Nothing Then
