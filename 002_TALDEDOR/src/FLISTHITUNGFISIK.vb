@@ -496,12 +496,13 @@ Public Class FLISTHITUNGFISIK
             End Using
 
             ' The check covers four source types, including 'HITUNG_FISIK-INIT'. A single
-            ' consumption row on any of these layers blocks the whole delete.
+            ' consumption row of another document on any of these layers blocks the whole delete.
             Using cmdCheck As New MySql.Data.MySqlClient.MySqlCommand(
                 "SELECT 1 " &
                 "FROM trfifo_consumption c " &
                 "INNER JOIN trfifo_layer l ON l.layer_id = c.layer_id " &
                 "WHERE l.source_no=@kodehf   AND l.source_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK','HITUNG_FISIK-INIT') " &
+                "AND NOT (c.out_no = @kodehf AND c.out_type IN ('HITUNG_FISIK','HITUNGFISIK','HITUNG FISIK')) " &
                 "LIMIT 1",
                 sqlConnection, tx)
                 cmdCheck.Parameters.AddWithValue("@kodehf", kodeHf)
