@@ -281,6 +281,39 @@ Public Class PurchaseTests
         Ui.Run(Sub() FocusRow(lst.GridView1, "kodeopname", kode))
     End Sub
 
+    ' A count taking 2 PCS of an item without stock makes and uses its own OPNAME-INIT layer; EDIT and save again
+    ' posts it anew, and HAPUS deletes it, instead of calling that layer used by another transaction.
+    <Fact>
+    Public Sub OpnameThatUsedItsOwnInitLayerCanBeSavedAgain()
+        Start("PJ")
+        Dim lst = OpenList(Of TALDEDOR.FLISTOPNAME)(Function(m) m.BROPNAME)
+        Dim kode As String = Nothing
+        Ui.Run(Sub() lst.brtambah.PerformClick())
+        Ui.Run(Sub()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FEDITOPNAME
+                   kode = f.txtkodepo.Text
+                   f.ComboBox1.EditValue = "KURANG STOCK"
+                   f.GridView1.SetRowCellValue(0, "barcode", "PJB1")
+                   f.GridView1.SetRowCellValue(0, "qty", 2D)
+                   f.Button1.PerformClick()
+               End Sub)
+        Dim layer = "SELECT CONCAT_WS(' ', layer_id, CAST(qty_sisa AS DOUBLE)) FROM trfifo_layer WHERE source_type='OPNAME-INIT' AND source_no=@p0"
+        Assert.True(Ui.WaitUntil(Function() TestDb.Scalar(layer, kode) IsNot Nothing AndAlso Not TALDEDOR.My.MyProject.Forms.FEDITOPNAME.BackgroundWorker1.IsBusy, 60), String.Join(" | ", Ui.Messages))
+        Dim first = CStr(TestDb.Scalar(layer, kode))
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.FEDITOPNAME.Close())
+        Assert.True(Listed(lst.GridView1, "kodeopname", kode), kode & " not listed")
+        Ui.Run(Sub() lst.bredit.PerformClick())
+        Assert.True(Ui.WaitUntil(Function() Convert.ToString(TALDEDOR.My.MyProject.Forms.FEDITOPNAME.GridView1.GetRowCellValue(0, "kodebarang")) = "BPJB"), String.Join(" | ", Ui.Messages))
+        Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.FEDITOPNAME.Button1.PerformClick())
+        Assert.True(Ui.WaitUntil(Function() CStr(TestDb.Scalar(layer, kode)) <> first AndAlso Not TALDEDOR.My.MyProject.Forms.FEDITOPNAME.BackgroundWorker1.IsBusy, 60), String.Join(" | ", Ui.Messages))
+        Assert.EndsWith(" 0", CStr(TestDb.Scalar(layer, kode)))
+        Assert.Equal(2D, D(TestDb.Scalar("SELECT SUM(qty_pakai) FROM trfifo_consumption WHERE out_type='OPNAME' AND out_no=@p0", kode)))
+        ' HAPUS (answered Yes) removes it with its layer.
+        Assert.True(Listed(lst.GridView1, "kodeopname", kode), kode & " not listed")
+        Ui.Run(Sub() lst.brhapus.PerformClick())
+        Assert.Equal(0D, D(TestDb.Scalar("SELECT COUNT(*) FROM trfifo_layer WHERE source_no=@p0", kode)) + D(TestDb.Scalar("SELECT COUNT(*) FROM tropnameheader WHERE kodeopname=@p0", kode)))
+    End Sub
+
     <Fact>
     Public Sub StockScreenMenusDoTheirWork()
         Start("P6")
