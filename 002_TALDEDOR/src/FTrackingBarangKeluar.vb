@@ -209,6 +209,11 @@ Public Class FTrackingBarangKeluar
             Return False
         End If
 
+        If tahunAwal < 1 OrElse tahunAkhir > 9999 Then
+            XtraMessageBox.Show(Me, "Tahun harus antara 1 dan 9999.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End If
+
         If modeBulanan Then
             Dim bulanAwal As Integer
             Dim bulanAkhir As Integer
