@@ -322,6 +322,31 @@ Public Class SalesAndStockReportTests
         End Try
     End Sub
 
+    ' Job: two payments of one invoice in the month: the payments-per-supplier print heads each payment with its
+    ' own code.
+    <Fact>
+    Public Sub PaymentsPerSupplierPrintHeadsEveryPayment()
+        App.LoginAsOwner()
+        Dim k = "Y" & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
+        Master(k)
+        Jual("I1" & k, "C1" & k, "S1" & k, #9/2/2004#, #10/2/2004#, "L0001", False, "A" & k, 10, 1000)
+        For Each h In {"H1" & k, "H2" & k}
+            TestDb.Exec("INSERT INTO trshheader (kodesh, tanggal, bayar, DLT) VALUES (@p0, '2004-09-20', 4000, '0')", h)
+            TestDb.Exec("INSERT INTO trshdetail (ID, kodesh, kodesi, namapelanggan, totalfaktur, bayar, potongan, status, DLT) VALUES (@p0, @p0, @p1, @p2, 10000, 4000, 0, 'BELUM LUNAS', '0')",
+                        h, "I1" & k, "TOKO1 " & k)
+        Next
+
+        Dim f = OpenFilter(Of TALDEDOR.FFILTERLAPORANPIUTANG)("LAPORAN PIUTANG")
+        Try
+            Dim r = Preview(Of TALDEDOR.FCETAKPEMBAYARANPERSUPPLIER)(f, "PEMBAYARAN PIUTANG / SUPPLIER", #9/1/2004#, #9/30/2004#)
+            Dim text = Cetak(r.BTNCETAK)
+            Assert.Contains("H1" & k, text)
+            Assert.Contains("H2" & k, text)
+        Finally
+            CloseAll(f)
+        End Try
+    End Sub
+
     ' Job: stock reports per item and warehouse: 10 @ 1,000 bought into G1 and 10 @ 1,200 into G2, 4 sold
     ' from G1, an opname adding 2 @ 1,100 in G2, 3 moved from G1 to G2 (posted as the transfer editor posts
     ' it); the count, request, DO, DO pickup (as FEDITDO saves it), assembly lists of the month.
