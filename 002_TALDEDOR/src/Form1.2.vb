@@ -760,7 +760,7 @@ Partial Public Class Form1
             " WHERE source_type = 'RETUR_JUAL' AND source_no = @kodesr" &
             " GROUP BY source_detail_id" &
             " ) f ON f.source_detail_id = CAST(d.ID AS CHAR) " &
-            "SET d.hbkonversi = CASE WHEN COALESCE(d.qty,0) <= 0 THEN 0 ELSE ROUND(COALESCE(f.nilai_hpp,0) / d.qty, 2) END " &
+            "SET d.hbkonversi = CASE WHEN COALESCE(d.qty,0) <= 0 THEN 0 WHEN COALESCE(f.nilai_hpp,0) > 0 THEN ROUND(COALESCE(f.nilai_hpp,0) / d.qty, 2) ELSE d.hbkonversi END " &
             "WHERE d.kodesr = @kodesr" & whereDlt, conn, tx)
             cmd.Parameters.AddWithValue("@kodesr", kodeSr)
             cmd.ExecuteNonQuery()
