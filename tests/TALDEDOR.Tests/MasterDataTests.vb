@@ -116,7 +116,7 @@ Public Class MasterDataTests
             Ui.Run(Sub() App.Main.BRMERK.PerformClick())
             Dim list = Find(Of TALDEDOR.FLISTMERK)()
             Try
-                Dim kode As String = Unique("M")
+                Dim kode As String = Unique("MR")
                 TestDb.Exec("INSERT INTO msmerk (kodemerk, merk, aktif) VALUES (@p0, @p1, 'AKTIF')", kode, "MERK " & kode)
                 Ui.Run(Sub() list.brrefresh.PerformClick())
                 Assert.True(Listed(list.GridView1, "kodemerk", kode, 2), "REFRESH did not reload the list, opening " & i)
