@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Jobs of issue 15, reached from the ribbon: the cashier (FKASIR) paid through FPEMBAYARANKASIR and its
+' Jobs reached from the ribbon: the cashier (FKASIR) paid through FPEMBAYARANKASIR and its
 ' receipt, a sale parked and recalled, giro listed and cleared, payments deleted after confirmation, and the
 ' internal payable/receivable and payroll lists.
 Public Class CashierAndAccountsTests

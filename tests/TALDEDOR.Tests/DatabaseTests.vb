@@ -1,4 +1,4 @@
-' Job: the database that ships in 002_TALDEDOR/db (issue 7): it loads, the program's start-up migrations run
+' Job: the database that ships in 002_TALDEDOR/db: it loads, the program's start-up migrations run
 ' on it, the seeded OWNER password checks, the views compute from their tables, and the FIFO procedures that
 ' the program calls post and undo stock.
 Public Class DatabaseTests

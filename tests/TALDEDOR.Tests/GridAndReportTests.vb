@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports ClosedXML.Excel
 Imports DevExpress.XtraPrinting
 
-' Jobs: lists and transaction editors on the grid (issue 4); receipts, previews and reports (issue 6).
+' Jobs: lists and transaction editors on the grid; receipts, previews and reports.
 Public Class GridAndReportTests
 
     Private Shared Function MdiChild(Of T As Form)() As T

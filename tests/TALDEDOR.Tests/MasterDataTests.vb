@@ -56,7 +56,7 @@ Friend Module Steps
     End Function
 End Module
 
-' Jobs of issue 14: the master-data lists and editors reached from the ribbon.
+' Jobs: the master-data lists and editors reached from the ribbon.
 Public Class MasterDataTests
 
     Private Shared Function Unique(prefix As String) As String

@@ -1,8 +1,8 @@
 Imports System.Reflection
 
-' Jobs of issues 14 and 16 beyond the main lists: the opname journal check, the activity history, the daily
+' Jobs beyond the main lists: the opname journal check, the activity history, the daily
 ' closing, the customer menus, the consignment item picker and the warehouse-rental lists with their picker;
-' of issue 27: the purchase setup accounts, reopening a month, the journal edit history.
+' the purchase setup accounts, reopening a month, the journal edit history.
 Public Class MoreFormsTests
 
     Private Shared Function Unique(prefix As String) As String

@@ -1,6 +1,6 @@
 Imports DevExpress.XtraGrid.Views.Grid
 
-' Jobs of issue 13, reached from the ribbon: paying suppliers (FLISTPEMBAYARANHUTANG -> FPembayaranHutangEdit2)
+' Jobs reached from the ribbon: paying suppliers (FLISTPEMBAYARANHUTANG -> FPembayaranHutangEdit2)
 ' and receiving from customers (FLISTPEMBAYARANPIUTANG -> FPembayaranPiutangEdit); the rules they rest on
 ' (distribution, returns, the cap at what is open); and FHAKAKSES's PENGIRIMAN tab. The invoices are seeded.
 Public Class PaymentTests

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Issue 17: each document printed from its list's print action (the list opened from the ribbon, the
+' Jobs: each document printed from its list's print action (the list opened from the ribbon, the
 ' document focused in its grid, its CETAK item clicked), read from the rendered preview: number, a line
 ' (item, qty, price, line total) and the total. Documents are seeded straight into MariaDB.
 Public Class PrintTests

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Jobs: the purchasing, payables and accounting reports (issue 18). Each filter opens from the ribbon's
+' Jobs: the purchasing, payables and accounting reports. Each filter opens from the ribbon's
 ' LAPORAN page; the user picks the report in the nav bar, sets the period and presses PREVIEW; the report
 ' form shows the rows of the period. Each test seeds its own period, far from the dates other tests use.
 Public Class PurchaseAndAccountingReportTests

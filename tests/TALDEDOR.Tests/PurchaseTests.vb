@@ -1,7 +1,7 @@
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Jobs of issue 11, reached from the ribbon: purchase invoices and orders (list -> TAMBAH/EDIT -> editor),
+' Jobs reached from the ribbon: purchase invoices and orders (list -> TAMBAH/EDIT -> editor),
 ' the stock opname and the stock screen's menus; and the line and total rules the purchase editor rests on.
 Public Class PurchaseTests
     Implements IDisposable

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Jobs: the sales, receivables, stock and delivery reports (issue 19). Each filter opens from the ribbon's
+' Jobs: the sales, receivables, stock and delivery reports. Each filter opens from the ribbon's
 ' LAPORAN page; the user picks the report in the nav bar, sets the period and presses PREVIEW; the report
 ' form shows the figures of the test's own data, seeded in a period of its own.
 Public Class SalesAndStockReportTests

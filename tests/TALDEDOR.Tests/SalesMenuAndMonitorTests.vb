@@ -1,7 +1,7 @@
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Issue 15, the rest: the collection task lists (RTP) with their customer picker, the sales list's menus
+' Jobs: the collection task lists (RTP) with their customer picker, the sales list's menus
 ' (shipping, cartons, batch lock by date, edit history) and the four monitors on the ribbon.
 Public Class SalesMenuAndMonitorTests
 

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPrinting
 
-' Jobs of issue 12, reached from the ribbon: sales orders and sales invoices (list -> TAMBAH/EDIT -> editor),
+' Jobs reached from the ribbon: sales orders and sales invoices (list -> TAMBAH/EDIT -> editor),
 ' the order turned into an invoice, and the rules the invoice editor checks before it saves.
 Public Class SalesTests
 

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Jobs of issue 16: physical count, the internal item picker, DO stock, moving an item's transactions and
+' Jobs: physical count, the internal item picker, DO stock, moving an item's transactions and
 ' stock transfers.
 Public Class StockFormsTests
 
