@@ -164,7 +164,7 @@ Partial Public Class Form1
     Private Const RebuildFifoJualProcessName As String = "rebuild FIFO jual"
     Private Const AppCloseWorkerProcessName As String = "penutupan aplikasi"
     ' The update address defaults (DefaultUpdateVersionUrl, DefaultUpdateZipUrl,
-    ' DefaultUpdateZipSha256Url) are declared once, in Form1.10.vb next to their readers.
+    ' DefaultUpdateZipSha256Url) are declared once, in Form1.MenuClicksAndUpdates.vb next to their readers.
     ''' <summary>
     ''' This is a bare file name with no folder part, so the directory it is looked up in is decided
     ''' wherever the name is combined with a path.
