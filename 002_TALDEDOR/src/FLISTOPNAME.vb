@@ -186,10 +186,10 @@ Public Class FLISTOPNAME
             Dim qtyMovementOut As Decimal = GetDecimalValue(row, "QtyMovementOutFifo")
 
             Dim isNotMatched As Boolean =
-                    Math.Abs(qtyTambahDetail - qtyLayer) > 0.01D OrElse
-                    Math.Abs(qtyTambahDetail - qtyMovementIn) > 0.01D OrElse
-                    Math.Abs(qtyKurangDetail - qtyConsumption) > 0.01D OrElse
-                    Math.Abs(qtyKurangDetail - qtyMovementOut) > 0.01D
+                    Math.Abs(qtyTambahDetail - qtyLayer) > FIFO_TOLERANSI OrElse
+                    Math.Abs(qtyTambahDetail - qtyMovementIn) > FIFO_TOLERANSI OrElse
+                    Math.Abs(qtyKurangDetail - qtyConsumption) > FIFO_TOLERANSI OrElse
+                    Math.Abs(qtyKurangDetail - qtyMovementOut) > FIFO_TOLERANSI
 
             ' These exact strings are matched by ApplyBelumFifoFilter and GridView1_RowCellStyle.
             row("StatusFIFO") = If(isNotMatched, "BELUM FIFO", "OK")

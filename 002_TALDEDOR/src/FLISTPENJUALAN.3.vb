@@ -476,7 +476,7 @@ Partial Public Class FLISTPENJUALAN
                     Dim qtyConsumption As Decimal = Convert.ToDecimal(sqlRead("qty_consumption"))
                     Dim qtyMovement As Decimal = Convert.ToDecimal(sqlRead("qty_movement"))
 
-                    Return Math.Abs(qtyDetail - qtyConsumption) <= 0.01D AndAlso Math.Abs(qtyDetail - qtyMovement) <= 0.01D
+                    Return Math.Abs(qtyDetail - qtyConsumption) <= FIFO_TOLERANSI AndAlso Math.Abs(qtyDetail - qtyMovement) <= FIFO_TOLERANSI
                 End If
             End Using
         End Using

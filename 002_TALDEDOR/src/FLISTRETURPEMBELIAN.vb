@@ -10,7 +10,7 @@ Public Class FLISTRETURPEMBELIAN
     Dim dttable As DataTable
     Dim int_bulan As Integer
     ''' <summary>
-    ''' Used by both balance checks. The shortage diagnosis uses its own 0.01 literal.
+    ''' Used by both balance checks and the shortage diagnosis.
     ''' </summary>
     Private Const FIFO_TOLERANSI As Decimal = 0.01D
 
@@ -235,7 +235,7 @@ Public Class FLISTRETURPEMBELIAN
                 ' A line is short when either the FIFO remainder or the movement balance misses
                 ' the need by more than 0.01. With a need of 10, a remainder of 9.995 passes
                 ' (9.995 + 0.01 ≥ 10) and 9.98 fails.
-                If sisaFifo + 0.01D < qtyDasar OrElse sisaMovement + 0.01D < qtyDasar Then
+                If sisaFifo + FIFO_TOLERANSI < qtyDasar OrElse sisaMovement + FIFO_TOLERANSI < qtyDasar Then
                     kurangCount += 1
 
                     If sbDetail.Length = 0 Then

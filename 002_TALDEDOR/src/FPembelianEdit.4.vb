@@ -292,8 +292,8 @@ Partial Public Class FPembelianEdit
                     Dim qtyLayer As Decimal = Convert.ToDecimal(rd("qty_layer"))
                     Dim qtyMovement As Decimal = Convert.ToDecimal(rd("qty_movement"))
 
-                    Return Math.Abs(qtyDetail - qtyLayer) <= 0.01D AndAlso
-                           Math.Abs(qtyDetail - qtyMovement) <= 0.01D
+                    Return Math.Abs(qtyDetail - qtyLayer) <= FIFO_TOLERANSI AndAlso
+                           Math.Abs(qtyDetail - qtyMovement) <= FIFO_TOLERANSI
                 End If
             End Using
         End Using

@@ -329,7 +329,7 @@ Partial Public Class FReturPenjualanEdit
                     Dim qtyDetail As Decimal = Convert.ToDecimal(dr("qty_detail"))
                     Dim qtyLayer As Decimal = Convert.ToDecimal(dr("qty_layer"))
                     Dim qtyMovement As Decimal = Convert.ToDecimal(dr("qty_movement"))
-                    Return Math.Abs(qtyDetail - qtyLayer) <= 0.01D AndAlso Math.Abs(qtyDetail - qtyMovement) <= 0.01D
+                    Return Math.Abs(qtyDetail - qtyLayer) <= FIFO_TOLERANSI AndAlso Math.Abs(qtyDetail - qtyMovement) <= FIFO_TOLERANSI
                 End If
             End Using
         End Using
