@@ -67,7 +67,7 @@ Public Class FKasirHamburgerPanel
         MakeSectionLabel(sec1, "Printer Default Kasir", "Printer khusus untuk cetak struk")
         cboPrinter = New DevExpress.XtraEditors.ComboBoxEdit()
         ' Width 276 - 24 = 252 leaves 12 px on each side inside the section.
-        cboPrinter.SetBounds(SEC_MARGIN, 60, sec1.Width - 24, 28)
+        cboPrinter.SetBounds(SEC_MARGIN, 60, sec1.Width - 2 * SEC_MARGIN, 28)
         cboPrinter.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         ' Only listed entries can be chosen, so Text always equals one of the items or is empty.
         cboPrinter.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
@@ -79,7 +79,7 @@ Public Class FKasirHamburgerPanel
         MakeSectionBadge(sec2, "2", Color.FromArgb(2, 119, 189))
         MakeSectionLabel(sec2, "Ukuran Struk", "Lebar kertas struk printer (58 MM / 80 MM)")
         cboUkuranStruk = New DevExpress.XtraEditors.ComboBoxEdit()
-        cboUkuranStruk.SetBounds(SEC_MARGIN, 60, sec2.Width - 24, 28)
+        cboUkuranStruk.SetBounds(SEC_MARGIN, 60, sec2.Width - 2 * SEC_MARGIN, 28)
         cboUkuranStruk.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         cboUkuranStruk.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         cboUkuranStruk.Properties.Items.AddRange(New Object() {"58 MM", "80 MM"})
@@ -106,7 +106,7 @@ Public Class FKasirHamburgerPanel
         MakeSectionBadge(sec4, "4", Color.FromArgb(46, 125, 50))
         MakeSectionLabel(sec4, "Footer Struk", "Teks penutup di bagian bawah struk")
         txtFooter = New DevExpress.XtraEditors.MemoEdit()
-        txtFooter.SetBounds(SEC_MARGIN, 60, sec4.Width - 24, 58)
+        txtFooter.SetBounds(SEC_MARGIN, 60, sec4.Width - 2 * SEC_MARGIN, 58)
         txtFooter.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         txtFooter.Properties.WordWrap = True
         txtFooter.Properties.ScrollBars = ScrollBars.None
@@ -117,7 +117,7 @@ Public Class FKasirHamburgerPanel
         MakeSectionBadge(sec5, "5", Color.FromArgb(106, 27, 154))
         MakeSectionLabel(sec5, "Gudang Default", "Lokasi gudang saat memotong stok kasir")
         cboGudang = New DevExpress.XtraEditors.ComboBoxEdit()
-        cboGudang.SetBounds(SEC_MARGIN, 60, sec5.Width - 24, 28)
+        cboGudang.SetBounds(SEC_MARGIN, 60, sec5.Width - 2 * SEC_MARGIN, 28)
         cboGudang.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         cboGudang.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         LoadGudang()
@@ -127,7 +127,7 @@ Public Class FKasirHamburgerPanel
                                       .FlatStyle = FlatStyle.Flat,
                                       .BackColor = Color.FromArgb(46, 125, 50), .ForeColor = Color.White}
         btnSimpan.FlatAppearance.BorderSize = 0
-        btnSimpan.SetBounds(SEC_MARGIN, yPos, 276, 40)
+        btnSimpan.SetBounds(SEC_MARGIN, yPos, W - 2 * SEC_MARGIN, 40)
         btnSimpan.Cursor = Cursors.Hand
         btnSimpan.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         ' The region is built from the button's current 276 x 40 size, so the bounds must be set
@@ -142,9 +142,8 @@ Public Class FKasirHamburgerPanel
 
     Private Function MakeSection(parent As Panel, top As Integer, height As Integer) As Panel
         Dim sec As New Panel With {.BackColor = Color.White}
-        ' 276 = W (300) minus a 12 px margin on each side. It is hard-coded here and at btnSimpan,
-        ' so it must change with W.
-        sec.SetBounds(SEC_MARGIN, top, 276, height)
+        ' 276 = W (300) minus SEC_MARGIN (12 px) on each side, the same width as btnSimpan.
+        sec.SetBounds(SEC_MARGIN, top, W - 2 * SEC_MARGIN, height)
         sec.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         AddHandler sec.Paint, Sub(s, ev)
                                   Dim g = ev.Graphics
