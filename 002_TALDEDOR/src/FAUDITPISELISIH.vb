@@ -118,7 +118,7 @@ Public Class FAUDITPISELISIH
     Private Function GetCurrentUserCode() As String
         Try
             If Form1 IsNot Nothing AndAlso Form1.KODE IsNot Nothing Then
-                Dim userCode As String = Convert.ToString(Form1.KODE.Caption).Trim()
+                Dim userCode As String = Form1.KODE.Caption.Trim()
                 If userCode <> "" Then
                     Return userCode
                 End If

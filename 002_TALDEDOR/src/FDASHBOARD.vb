@@ -595,30 +595,26 @@ Public Class FDASHBOARD
     Private Sub datapembelian()
         Dim sql = "SELECT IFNULL(SUM(total),0) FROM vwpiheader WHERE DATE(tanggalfaktur) = @tgl"
 
-        Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
-        lblsimpanan.Text = Rp(val)
+        lblsimpanan.Text = Rp(GetSumDecimal(sql, New MySqlParameter("@tgl", today)))
     End Sub
     Private Sub datapelunasanpi()
         ' Rows with a dlt other than '0' are excluded; null counts as '0'.
         Dim sql As String = "SELECT IFNULL(SUM(bayar),0) FROM trphheader WHERE DATE(tanggal) = @tgl AND IFNULL(dlt,'0')='0'"
 
-        Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
-        lbltarikkan.Text = Rp(val)
+        lbltarikkan.Text = Rp(GetSumDecimal(sql, New MySqlParameter("@tgl", today)))
     End Sub
     Private Sub datapelunasansi()
         Dim sql = "SELECT IFNULL(SUM(bayar),0) FROM trshheader " &
               "WHERE DATE(tanggal) = @tgl AND IFNULL(dlt,'0')='0'"
 
-        Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
-        lblpelunasansi.Text = Rp(val)
+        lblpelunasansi.Text = Rp(GetSumDecimal(sql, New MySqlParameter("@tgl", today)))
     End Sub
 
     Private Sub datapinjaman()
 
         Dim sql As String = "SELECT IFNULL(SUM(total),0) FROM vwsiheader WHERE DATE(tanggalfaktur) = @tgl"
 
-        Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
-        lblpinjaman.Text = Rp(val)
+        lblpinjaman.Text = Rp(GetSumDecimal(sql, New MySqlParameter("@tgl", today)))
     End Sub
 
     Private Sub datasimpananatuhtempo()
@@ -629,8 +625,7 @@ Public Class FDASHBOARD
                     "FROM vwpiheader " &
                     "WHERE tanggaljatuhtempo <= @tgl " &
                     "AND IFNULL(UPPER(status),'KREDIT') <> 'LUNAS'"
-        Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
-        lblsimpananjthtempo.Text = Rp(val)
+        lblsimpananjthtempo.Text = Rp(GetSumDecimal(sql, New MySqlParameter("@tgl", today)))
     End Sub
 
     Private Sub datapinjamanjatuhtempo()
@@ -640,8 +635,7 @@ Public Class FDASHBOARD
                    "FROM vwsiheader " &
                    "WHERE tanggaljatuhtempo <= @tgl " &
                    "AND status = 'KREDIT'"
-        Dim val As Decimal = GetSumDecimal(sql, New MySqlParameter("@tgl", today))
-        lblpinjamanjatuhtempo.Text = Rp(val)
+        lblpinjamanjatuhtempo.Text = Rp(GetSumDecimal(sql, New MySqlParameter("@tgl", today)))
     End Sub
 
     ''' <summary>

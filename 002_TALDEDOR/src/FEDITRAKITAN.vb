@@ -237,8 +237,8 @@ Public Class FEDITRAKITAN
         With Me.LookUpEdit1
             .Properties.DataSource = Nothing
             .Properties.DataSource = dt
-            .Properties.ValueMember = CStr(dt.Columns(0).ColumnName)
-            .Properties.DisplayMember = CStr(dt.Columns(1).ColumnName)
+            .Properties.ValueMember = dt.Columns(0).ColumnName
+            .Properties.DisplayMember = dt.Columns(1).ColumnName
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = DevExpress.XtraEditors.Controls.BestFitMode.BestFitResizePopup
             .Properties.BestFit()
@@ -247,8 +247,8 @@ Public Class FEDITRAKITAN
         With Me.LookUpEdit2
             .Properties.DataSource = Nothing
             .Properties.DataSource = dt
-            .Properties.ValueMember = CStr(dt.Columns(0).ColumnName)
-            .Properties.DisplayMember = CStr(dt.Columns(1).ColumnName)
+            .Properties.ValueMember = dt.Columns(0).ColumnName
+            .Properties.DisplayMember = dt.Columns(1).ColumnName
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = DevExpress.XtraEditors.Controls.BestFitMode.BestFitResizePopup
             .Properties.BestFit()

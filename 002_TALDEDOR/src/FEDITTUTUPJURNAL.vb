@@ -369,8 +369,7 @@ Public Class FEDITTUTUPJURNAL
 
             Using cmd2 As New MySqlCommand("SELECT COUNT(*) FROM tr_form_akses WHERE kodepengguna=@kp AND UPPER(TRIM(FORM))='TUTUP JURNAL' AND EDIT=1", sqlConnection)
                 cmd2.Parameters.AddWithValue("@kp", GetUserCode())
-                Dim n As Integer = Convert.ToInt32(cmd2.ExecuteScalar())
-                Return n > 0
+                Return Convert.ToInt32(cmd2.ExecuteScalar()) > 0
             End Using
         Catch
             Return False
@@ -756,7 +755,7 @@ Public Class FEDITTUTUPJURNAL
     Private Function GetDivisiCode() As String
         Dim divisi As String = ""
         Try
-            divisi = Convert.ToString(Form1.DIVISI.Caption)
+            divisi = Form1.DIVISI.Caption
         Catch
         End Try
         If String.IsNullOrWhiteSpace(divisi) Then divisi = "00"
@@ -774,7 +773,7 @@ Public Class FEDITTUTUPJURNAL
         Try
             ' The code is trimmed here but not in SimpanRiwayatTutupJurnal, which reads the same
             ' caption raw.
-            Return Convert.ToString(Form1.KODE.Caption).Trim()
+            Return Form1.KODE.Caption.Trim()
         Catch
             Return ""
         End Try
@@ -1208,8 +1207,8 @@ Public Class FEDITTUTUPJURNAL
             ' Form1 is read on the UI thread; on a worker it would be another default instance.
             Try
                 Me.Invoke(Sub()
-                              kodePengguna = Convert.ToString(Form1.KODE.Caption)
-                              namaPengguna = Convert.ToString(Form1.NAMA.Caption)
+                              kodePengguna = Form1.KODE.Caption
+                              namaPengguna = Form1.NAMA.Caption
                           End Sub)
             Catch
             End Try

@@ -289,7 +289,7 @@ Public Class FFifoRebuildHistoryViewer
         Next
 
         For Each col As DevExpress.XtraGrid.Columns.GridColumn In ViewChange.Columns
-            Dim fieldName As String = Convert.ToString(col.FieldName)
+            Dim fieldName As String = col.FieldName
             If fieldName = "" Then Continue For
             ' This match ignores case, while the Columns(fieldName) lookups above use the exact
             ' field name.

@@ -38,7 +38,7 @@ Public Class FJurnalEdit
     Private Function GetDivisiCode() As String
         Dim divisi As String = ""
         Try
-            divisi = Convert.ToString(Form1.DIVISI.Caption)
+            divisi = Form1.DIVISI.Caption
         Catch
         End Try
         If String.IsNullOrWhiteSpace(divisi) Then divisi = "00"
@@ -324,7 +324,7 @@ Public Class FJurnalEdit
                             cmd.Parameters.AddWithValue("@keterangan", txtketerangan.Text)
                             cmd.Parameters.AddWithValue("@D", totalD)
                             cmd.Parameters.AddWithValue("@K", totalK)
-                            cmd.Parameters.AddWithValue("@kodepengguna", Convert.ToString(Form1.KODE.Caption).Trim())
+                            cmd.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption.Trim())
                             cmd.Parameters.AddWithValue("@subjek", txtsubjek.Text)
                             cmd.Parameters.AddWithValue("@jurnal", Convert.ToString(cbojurnal.EditValue))
                             cmd.Parameters.AddWithValue("@tipe", tipe)

@@ -545,7 +545,7 @@ Partial Class FKASIR
 
     Private Sub SimpanItemKurangStokKeOrder()
         Dim qty As Decimal = 0D
-        Decimal.TryParse(CStr(txtqty.Text), qty)
+        Decimal.TryParse(txtqty.Text, qty)
 
         If qty <= 0D Then
             MsgBox("Qty order harus lebih dari 0.", MsgBoxStyle.Information, Nothing)
@@ -558,7 +558,7 @@ Partial Class FKASIR
         End If
 
         Dim hargaTotal As Decimal = 0D
-        Decimal.TryParse(CStr(txttotal.Text), hargaTotal)
+        Decimal.TryParse(txttotal.Text, hargaTotal)
 
         Dim pajakDetail As Decimal = 0D
         ' pajak_detail is not recalculated here. It holds whatever HitungPajakDetailInput last

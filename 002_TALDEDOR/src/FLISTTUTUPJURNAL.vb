@@ -48,7 +48,7 @@ Public Class FLISTTUTUPJURNAL
         ' Stays an empty string if the user code cannot be read, and the rollback still runs.
         Dim approver As String = ""
         Try
-            approver = Convert.ToString(Form1.KODE.Caption)
+            approver = Form1.KODE.Caption
         Catch
         End Try
 

@@ -90,8 +90,7 @@ Public Class FSETUPPERUSAHAAN
             Dim imgbyte As Byte() = Convert.FromBase64String(base64string)
             Dim ms As New MemoryStream(imgbyte, 0, imgbyte.Length)
             ms.Write(imgbyte, 0, imgbyte.Length)
-            Dim i As Image = Image.FromStream(ms, True)
-            Return i
+            Return Image.FromStream(ms, True)
         Catch ex As Exception
             Return Nothing
         End Try

@@ -223,8 +223,7 @@ Partial Public Class FSTOCKGUDANG
             ' The connection is prepared before the text is built, because every query in
             ' BuildCrossCheckFifoVsSumberText runs on sqlConnection.
             bukaDB()
-            Dim result = BuildCrossCheckFifoVsSumberText()
-            PopupHelper.Show(result, "Cross Check HPP FIFO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            PopupHelper.Show(BuildCrossCheckFifoVsSumberText(), "Cross Check HPP FIFO", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             PopupHelper.Show(ex.Message, "Cross Check HPP FIFO Gagal", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
