@@ -142,7 +142,6 @@ Public Class FKasirHamburgerPanel
 
     Private Function MakeSection(parent As Panel, top As Integer, height As Integer) As Panel
         Dim sec As New Panel With {.BackColor = Color.White}
-        ' 276 = W (300) minus SEC_MARGIN (12 px) on each side, the same width as btnSimpan.
         sec.SetBounds(SEC_MARGIN, top, W - 2 * SEC_MARGIN, height)
         sec.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         AddHandler sec.Paint, Sub(s, ev)
