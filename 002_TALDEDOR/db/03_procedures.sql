@@ -1,6 +1,6 @@
 -- FIFO stored procedures and fx_qtyterjual, written from their callers and the program's own VB
--- fallbacks (FPembelianEdit.4 PostFifoPembelianTanpaDlt, FPenjualanEdit.FifoPosting PostFifoPenjualanFlexible /
--- RollbackFifoPenjualan, FReturPembelianEdit.5, FReturPenjualanEdit.FifoRepostAndReset, FLISTOPNAME / FLISTHITUNGFISIK
+-- fallbacks (FPembelianEdit.SaveFifoAndDebitNote PostFifoPembelianTanpaDlt, FPenjualanEdit.FifoPosting PostFifoPenjualanFlexible /
+-- RollbackFifoPenjualan, FReturPembelianEdit.FifoPostingAndReset, FReturPenjualanEdit.FifoRepostAndReset, FLISTOPNAME / FLISTHITUNGFISIK
 -- delete fallbacks). Quantities in the FIFO tables are base units (qty * konversi).
 -- The post procedures run inside the caller's transaction when it has one, so they start none;
 -- the delete procedures are called on their own and run in one transaction.
