@@ -80,26 +80,26 @@ Partial Public Class FReturPembelianEdit
                     GridView1.AddNewRow()
                     ' AddNewRow focuses the row it adds, so the focused handle is the row being
                     ' filled.
-                    Dim irrr = GridView1.FocusedRowHandle
-                    GridView1.SetRowCellValue(irrr, "KodeBarang", row("kodebarang"))
+                    Dim rowHandle = GridView1.FocusedRowHandle
+                    GridView1.SetRowCellValue(rowHandle, "KodeBarang", row("kodebarang"))
                     ' The name column gets the item code, the same as in the barcode path.
-                    GridView1.SetRowCellValue(irrr, CLNamaBarang, row("kodebarang"))
-                    GridView1.SetRowCellValue(irrr, CLQty, row("qty"))
-                    GridView1.SetRowCellValue(irrr, CLSatuan, row("satuan"))
-                    GridView1.SetRowCellValue(irrr, CLHargaSatuan, row("hargasatuan"))
-                    GridView1.SetRowCellValue(irrr, CLDisk1, row("diskon1"))
-                    GridView1.SetRowCellValue(irrr, CLDisk2, row("diskon2"))
-                    GridView1.SetRowCellValue(irrr, CLDisk3, row("diskon3"))
-                    GridView1.SetRowCellValue(irrr, CLPotongan, row("potongan"))
-                    GridView1.SetRowCellValue(irrr, CLHargaTotal, row("hargatotal"))
-                    GridView1.SetRowCellValue(irrr, CLPPN, row("ppn"))
-                    GridView1.SetRowCellValue(irrr, CLPajakDetail, row("pajakdetail"))
+                    GridView1.SetRowCellValue(rowHandle, CLNamaBarang, row("kodebarang"))
+                    GridView1.SetRowCellValue(rowHandle, CLQty, row("qty"))
+                    GridView1.SetRowCellValue(rowHandle, CLSatuan, row("satuan"))
+                    GridView1.SetRowCellValue(rowHandle, CLHargaSatuan, row("hargasatuan"))
+                    GridView1.SetRowCellValue(rowHandle, CLDisk1, row("diskon1"))
+                    GridView1.SetRowCellValue(rowHandle, CLDisk2, row("diskon2"))
+                    GridView1.SetRowCellValue(rowHandle, CLDisk3, row("diskon3"))
+                    GridView1.SetRowCellValue(rowHandle, CLPotongan, row("potongan"))
+                    GridView1.SetRowCellValue(rowHandle, CLHargaTotal, row("hargatotal"))
+                    GridView1.SetRowCellValue(rowHandle, CLPPN, row("ppn"))
+                    GridView1.SetRowCellValue(rowHandle, CLPajakDetail, row("pajakdetail"))
                     ' data akun
-                    GridView1.SetRowCellValue(irrr, CLKodeAkunPenjualan, row("kodeakunpenjualan"))
-                    GridView1.SetRowCellValue(irrr, CLKodeAkunHPP, row("kodeakunhpp"))
-                    GridView1.SetRowCellValue(irrr, CLKodeAkunPersediaan, row("kodeakunpersediaan"))
-                    GridView1.SetRowCellValue(irrr, CLKonversi, row("konversi"))
-                    GridView1.SetRowCellValue(irrr, CLLokasi, row("kodelokasi"))
+                    GridView1.SetRowCellValue(rowHandle, CLKodeAkunPenjualan, row("kodeakunpenjualan"))
+                    GridView1.SetRowCellValue(rowHandle, CLKodeAkunHPP, row("kodeakunhpp"))
+                    GridView1.SetRowCellValue(rowHandle, CLKodeAkunPersediaan, row("kodeakunpersediaan"))
+                    GridView1.SetRowCellValue(rowHandle, CLKonversi, row("konversi"))
+                    GridView1.SetRowCellValue(rowHandle, CLLokasi, row("kodelokasi"))
                     ' This commits the new row before the next AddNewRow starts another one.
                     GridView1.UpdateCurrentRow()
                 Next
