@@ -293,15 +293,15 @@ Partial Class FKASIR
         If cek1 <> "1" Then
             Exit Sub
         End If
-        Dim jumlay As Decimal
+        Dim stokTersedia As Decimal
         Try
             bukaDB()
             Using cmd As New MySqlCommand("select IFNULL(sum(qtyk),0) as qtyk from vwpersediaanbaranghargabeli where kodebarang=@kodebarang", sqlConnection)
                 cmd.Parameters.AddWithValue("@kodebarang", kodebarang)
-                jumlay = ToDecimalSafe(cmd.ExecuteScalar(), 0D)
+                stokTersedia = ToDecimalSafe(cmd.ExecuteScalar(), 0D)
             End Using
         Catch
-            jumlay = 0D
+            stokTersedia = 0D
         Finally
             Try
                 TutupDB()
@@ -311,7 +311,7 @@ Partial Class FKASIR
 
         ' An empty or non-numeric quantity fails this comparison. Stock is treated as 0 when the
         ' query fails, so any positive quantity counts as short.
-        If jumlay < txtqty.Text Then
+        If stokTersedia < txtqty.Text Then
             If MsgBox("Stock Tidak Mencukupi. Simpan ke orderan?", vbYesNo + vbQuestion, "Konfirmasi") = vbYes Then
                 IsiAkunBarang()
                 HitungPajakDetailInput()
