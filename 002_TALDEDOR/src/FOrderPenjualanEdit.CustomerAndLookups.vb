@@ -493,55 +493,55 @@ Partial Public Class FOrderPenjualanEdit
         End Try
     End Function
     Private Sub PilihBarang()
-        Dim pilUpch As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
-        pilUpch.DataSource = GetProduct()
-        pilUpch.ValueMember = "kodebarang"
-        pilUpch.DisplayMember = "namabarang"
-        pilUpch.PopupWidth = 800     '(popup ukuran kote)
-        pilUpch.PopulateColumns()
+        Dim lookupBarang As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+        lookupBarang.DataSource = GetProduct()
+        lookupBarang.ValueMember = "kodebarang"
+        lookupBarang.DisplayMember = "namabarang"
+        lookupBarang.PopupWidth = 800     '(popup ukuran kote)
+        lookupBarang.PopulateColumns()
         ' Both casings of the code and name columns are checked, and the lower-case pair is the
         ' one captioned and kept visible.
-        If pilUpch.Columns("kodelokasi") IsNot Nothing Then pilUpch.Columns("kodelokasi").Visible = False
-        If pilUpch.Columns("hb") IsNot Nothing Then pilUpch.Columns("hb").Visible = False
-        If pilUpch.Columns("KodeBarang") IsNot Nothing Then pilUpch.Columns("KodeBarang").Visible = False
-        If pilUpch.Columns("NamaBarang") IsNot Nothing Then pilUpch.Columns("NamaBarang").Visible = False
-        If pilUpch.Columns("kodebarang") IsNot Nothing Then
-            pilUpch.Columns("kodebarang").Caption = "Kode Barang"
-            pilUpch.Columns("kodebarang").Width = 130
+        If lookupBarang.Columns("kodelokasi") IsNot Nothing Then lookupBarang.Columns("kodelokasi").Visible = False
+        If lookupBarang.Columns("hb") IsNot Nothing Then lookupBarang.Columns("hb").Visible = False
+        If lookupBarang.Columns("KodeBarang") IsNot Nothing Then lookupBarang.Columns("KodeBarang").Visible = False
+        If lookupBarang.Columns("NamaBarang") IsNot Nothing Then lookupBarang.Columns("NamaBarang").Visible = False
+        If lookupBarang.Columns("kodebarang") IsNot Nothing Then
+            lookupBarang.Columns("kodebarang").Caption = "Kode Barang"
+            lookupBarang.Columns("kodebarang").Width = 130
         End If
-        If pilUpch.Columns("namabarang") IsNot Nothing Then
-            pilUpch.Columns("namabarang").Caption = "Nama Barang"
-            pilUpch.Columns("namabarang").Width = 320
+        If lookupBarang.Columns("namabarang") IsNot Nothing Then
+            lookupBarang.Columns("namabarang").Caption = "Nama Barang"
+            lookupBarang.Columns("namabarang").Width = 320
         End If
-        If pilUpch.Columns("sisastock") IsNot Nothing Then
-            pilUpch.Columns("sisastock").Caption = "Qty"
-            pilUpch.Columns("sisastock").Width = 80
-            pilUpch.Columns("sisastock").FormatType = DevExpress.Utils.FormatType.Numeric
-            pilUpch.Columns("sisastock").FormatString = "N0"
+        If lookupBarang.Columns("sisastock") IsNot Nothing Then
+            lookupBarang.Columns("sisastock").Caption = "Qty"
+            lookupBarang.Columns("sisastock").Width = 80
+            lookupBarang.Columns("sisastock").FormatType = DevExpress.Utils.FormatType.Numeric
+            lookupBarang.Columns("sisastock").FormatString = "N0"
         End If
-        If pilUpch.Columns("satuan") IsNot Nothing Then
-            pilUpch.Columns("satuan").Caption = "Satuan"
-            pilUpch.Columns("satuan").Width = 70
+        If lookupBarang.Columns("satuan") IsNot Nothing Then
+            lookupBarang.Columns("satuan").Caption = "Satuan"
+            lookupBarang.Columns("satuan").Width = 70
         End If
-        If pilUpch.Columns("hj") IsNot Nothing Then
-            pilUpch.Columns("hj").Caption = "Harga"
-            pilUpch.Columns("hj").Width = 100
-            pilUpch.Columns("hj").FormatType = DevExpress.Utils.FormatType.Numeric
-            pilUpch.Columns("hj").FormatString = "N0"
+        If lookupBarang.Columns("hj") IsNot Nothing Then
+            lookupBarang.Columns("hj").Caption = "Harga"
+            lookupBarang.Columns("hj").Width = 100
+            lookupBarang.Columns("hj").FormatType = DevExpress.Utils.FormatType.Numeric
+            lookupBarang.Columns("hj").FormatString = "N0"
         End If
-        If pilUpch.Columns("ppn") IsNot Nothing Then
-            pilUpch.Columns("ppn").Caption = "PPN"
-            pilUpch.Columns("ppn").Width = 50
+        If lookupBarang.Columns("ppn") IsNot Nothing Then
+            lookupBarang.Columns("ppn").Caption = "PPN"
+            lookupBarang.Columns("ppn").Width = 50
         End If
-        pilUpch.AppearanceDropDown.Options.UseTextOptions = True
-        pilUpch.AppearanceDropDown.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
-        pilUpch.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
-        pilUpch.DisplayFormat.FormatString = "N2"
-        pilUpch.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch ' bagian search mode kalo search berulang disini urut
-        pilUpch.NullText = ""
+        lookupBarang.AppearanceDropDown.Options.UseTextOptions = True
+        lookupBarang.AppearanceDropDown.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
+        lookupBarang.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+        lookupBarang.DisplayFormat.FormatString = "N2"
+        lookupBarang.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch ' bagian search mode kalo search berulang disini urut
+        lookupBarang.NullText = ""
         ' The editor is registered with the grid before being assigned to the item-name column.
-        GridControl1.RepositoryItems.Add(pilUpch)
-        CLNamaBarang.ColumnEdit = pilUpch
+        GridControl1.RepositoryItems.Add(lookupBarang)
+        CLNamaBarang.ColumnEdit = lookupBarang
 
     End Sub
     Private Sub PilihanSatuan()
