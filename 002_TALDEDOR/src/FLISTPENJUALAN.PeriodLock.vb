@@ -5,7 +5,7 @@ Partial Public Class FLISTPENJUALAN
     Inherits DevExpress.XtraEditors.XtraForm
 
     Public Sub SENDWA()
-        Dim Qty As String
+        Dim daftarBarang As String
         isiphone()
         ' RowCount - 1 as the upper bound gives an array of exactly RowCount items; with no rows
         ' it is empty and the item block is blank.
@@ -17,12 +17,12 @@ Partial Public Class FLISTPENJUALAN
 
         Next
 
-        Qty = String.Join(vbCrLf, GABUNG)
+        daftarBarang = String.Join(vbCrLf, GABUNG)
         System.Threading.Thread.Sleep(100)
         isiperusahaan()
         ' header and footer keep their previous values if mssetupwa has no row.
         isiheader()
-        Dim waqty As String = "*" + _nama + "*" + vbNewLine & header & vbNewLine & _
+        Dim pesanWa As String = "*" + _nama + "*" + vbNewLine & header & vbNewLine & _
                             "NOTA PENITIPAN BARANG" & vbNewLine & _
                             "NO. : " & GridView1.GetFocusedDataRow().Item("kodesi").ToString & vbNewLine & _
                             "TANGGAL : " & GridView1.GetFocusedDataRow().Item("tanggalfaktur").ToString & vbNewLine & _
@@ -30,10 +30,10 @@ Partial Public Class FLISTPENJUALAN
                             "-----------------------------------------" & vbNewLine & _
                             "No - Nama Barang - Qty - Satuan - Harga Total" & vbNewLine & _
                             "-----------------------------------------" & vbNewLine & _
-                            Qty & vbNewLine & _
+                            daftarBarang & vbNewLine & _
                             "TOTAL : " & GridView1.GetFocusedDataRow().Item("total") & vbNewLine & _
                             footer
-        FKONFIRMASIWAINVOICES.TextBox1.Text = waqty
+        FKONFIRMASIWAINVOICES.TextBox1.Text = pesanWa
         My.Application.DoEvents()
     End Sub
     Sub isiheader()
