@@ -200,7 +200,7 @@ Partial Public Class FPembayaranPiutangEdit
     End Function
 
     Sub isipelanggan()
-        Dim RecPatient As New DataTable
+        Dim dtPelanggan As New DataTable
         Try
             Call Koneksi.bukaDB()
             Koneksi.ds = New DataSet
@@ -208,18 +208,18 @@ Partial Public Class FPembayaranPiutangEdit
             ' as active.
             Koneksi.tabel = "select kodepelanggan as KodePelanggan, namapelanggan as NamaPelanggan, alamat as Alamat from mspelanggan where IFNULL(DLT,'0')='0' and UPPER(TRIM(IFNULL(aktif,'AKTIF')))='AKTIF' order by namapelanggan Asc"
             Using adapter As New MySqlDataAdapter(Koneksi.tabel, Koneksi.sqlConnection)
-                adapter.Fill(RecPatient)
+                adapter.Fill(dtPelanggan)
             End Using
             With SearchLookUpEdit1
                 .Properties.DataSource = Nothing
-                .Properties.DataSource = RecPatient
-                .Properties.ValueMember = RecPatient.Columns(0).ColumnName
-                .Properties.DisplayMember = RecPatient.Columns(1).ColumnName
+                .Properties.DataSource = dtPelanggan
+                .Properties.ValueMember = dtPelanggan.Columns(0).ColumnName
+                .Properties.DisplayMember = dtPelanggan.Columns(1).ColumnName
                 .Properties.TextEditStyle = TextEditStyles.Standard
                 .Properties.ImmediatePopup = True
             End With
             ' The first customer by name is preselected when the list is not empty.
-            If RecPatient.Rows.Count > 0 Then SearchLookUpEdit1.EditValue = RecPatient.Rows(0).Item(0)
+            If dtPelanggan.Rows.Count > 0 Then SearchLookUpEdit1.EditValue = dtPelanggan.Rows(0).Item(0)
             Call Koneksi.TutupDB()
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
@@ -233,19 +233,19 @@ Partial Public Class FPembayaranPiutangEdit
     End Sub
 
     Sub isiakun()
-        Dim RecPatient As New DataTable
+        Dim dtAkun As New DataTable
         Try
             Call Koneksi.bukaDB()
             Koneksi.ds = New DataSet
             Koneksi.tabel = "select kodeakun as KodeAkun, namaakun as NamaAkun from msakun order by kodeakun asc"
             Using adapter As New MySqlDataAdapter(Koneksi.tabel, Koneksi.sqlConnection)
-                adapter.Fill(RecPatient)
+                adapter.Fill(dtAkun)
             End Using
             With LookUpEdit1
                 .Properties.DataSource = Nothing
-                .Properties.DataSource = RecPatient
-                .Properties.ValueMember = RecPatient.Columns(0).ColumnName
-                .Properties.DisplayMember = RecPatient.Columns(1).ColumnName
+                .Properties.DataSource = dtAkun
+                .Properties.ValueMember = dtAkun.Columns(0).ColumnName
+                .Properties.DisplayMember = dtAkun.Columns(1).ColumnName
                 ' Typing searches the account name column, not the code.
                 .Properties.AutoSearchColumnIndex = 1
                 .Properties.BestFitMode = BestFitMode.BestFitResizePopup
@@ -254,9 +254,9 @@ Partial Public Class FPembayaranPiutangEdit
             With LookUpEdit2
                 .Properties.DataSource = Nothing
                 ' Both account lookups are bound to the same DataTable.
-                .Properties.DataSource = RecPatient
-                .Properties.ValueMember = RecPatient.Columns(0).ColumnName
-                .Properties.DisplayMember = RecPatient.Columns(1).ColumnName
+                .Properties.DataSource = dtAkun
+                .Properties.ValueMember = dtAkun.Columns(0).ColumnName
+                .Properties.DisplayMember = dtAkun.Columns(1).ColumnName
                 .Properties.AutoSearchColumnIndex = 1
                 .Properties.BestFitMode = BestFitMode.BestFitResizePopup
                 .Properties.BestFit()
@@ -327,7 +327,7 @@ Partial Public Class FPembayaranPiutangEdit
     Function getPiutang()
         Try
             Call Koneksi.bukaDB()
-            Dim RecPatient As New DataTable
+            Dim dtPiutang As New DataTable
             ' The first part lists invoices. Bayar is the sum of non-deleted payment lines for
             ' each invoice. The second part lists returns that can be deducted (potongfaktur Y,
             ' where null counts as Y). For a return, Total is the unused remainder as a negative
@@ -339,9 +339,9 @@ Partial Public Class FPembayaranPiutangEdit
             cmd.Parameters.AddWithValue("@kodeakunpiutang", If(kode_akun_piutang_default, "").Trim())
             Dim reader As MySqlDataReader
             reader = cmd.ExecuteReader
-            RecPatient.Load(reader)
+            dtPiutang.Load(reader)
             Call Koneksi.TutupDB()
-            Return RecPatient
+            Return dtPiutang
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
             Call Koneksi.TutupDB()
