@@ -51,9 +51,9 @@ Public Class FLISTPENGIRIMAN
             bukaDB()
             ' Only rows with dlt = '0' are listed, newest first. A year that CInt cannot convert
             ' throws here and the message box shows the error.
-            Dim Adapter_obat As New MySql.Data.MySqlClient.MySqlDataAdapter("select Kodekirim, tanggal, tanggaledit, sopir, notruk, keterangan FROM trkirimheader WHERE MONTH(tanggal) = '" & int_bulan & "' AND YEAR(tanggal) = '" & CInt(TXTTAHUN.EditValue) & "' and dlt = '0' order by tanggal desc", konek)
+            Dim adapter As New MySql.Data.MySqlClient.MySqlDataAdapter("select Kodekirim, tanggal, tanggaledit, sopir, notruk, keterangan FROM trkirimheader WHERE MONTH(tanggal) = '" & int_bulan & "' AND YEAR(tanggal) = '" & CInt(TXTTAHUN.EditValue) & "' and dlt = '0' order by tanggal desc", konek)
             Dim dtable As New DataTable
-            Adapter_obat.Fill(dtable)
+            adapter.Fill(dtable)
             GridControl1.DataSource = dtable
             GridView1.BestFitColumns()
         Catch ex As Exception
