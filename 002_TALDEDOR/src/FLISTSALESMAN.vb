@@ -104,11 +104,11 @@ Public Class FLISTSALESMAN
             ' empty, counts as TIDAK. Without either column every row is AKTIF, so the TIDAK
             ' filter shows an empty grid.
             semua &= " from mssales where " & statusExpr & " = @aktif order by NamaSales asc"
-            Dim RCabang As New MySqlDataAdapter(semua, konek)
-            RCabang.SelectCommand.Parameters.AddWithValue("@aktif", CurrentAktifFilter)
-            Dim tbCabang As New DataTable
-            RCabang.Fill(tbCabang)
-            GridControl1.DataSource = tbCabang
+            Dim daSalesman As New MySqlDataAdapter(semua, konek)
+            daSalesman.SelectCommand.Parameters.AddWithValue("@aktif", CurrentAktifFilter)
+            Dim tbSalesman As New DataTable
+            daSalesman.Fill(tbSalesman)
+            GridControl1.DataSource = tbSalesman
             ApplyGridHeaderCaps(GridView1)
             GridView1.BestFitColumns()
         Catch ex As Exception
