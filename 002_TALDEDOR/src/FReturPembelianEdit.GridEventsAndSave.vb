@@ -370,7 +370,7 @@ Partial Public Class FReturPembelianEdit
         biaya = potonganHeader - biaya
         totalBayar = totalRetur + totalPajakRetur - biaya
         Dim koderef As String = txtnoasli.Text.Trim()
-        Dim tranOutlet As MySqlTransaction = Nothing
+        Dim tran As MySqlTransaction = Nothing
 
         Try
             Koneksi.bukaDB()
@@ -379,12 +379,12 @@ Partial Public Class FReturPembelianEdit
             Dim kolomReferensi As String = GetKolomReferensiRetur()
             ' Keterangan is written only when trprheader actually has that column.
             Dim hasKeteranganHeader As Boolean = TableHasColumn("trprheader", "keterangan")
-            tranOutlet = Koneksi.sqlConnection.BeginTransaction()
+            tran = Koneksi.sqlConnection.BeginTransaction()
 
             Dim retExists As Boolean
             ' The check runs inside the transaction, so kodepr alone decides between insert and
             ' update.
-            Using cmdCheck As New MySqlCommand("Select 1 from trprheader where kodepr = @kode", Koneksi.sqlConnection, tranOutlet)
+            Using cmdCheck As New MySqlCommand("Select 1 from trprheader where kodepr = @kode", Koneksi.sqlConnection, tran)
                 cmdCheck.Parameters.AddWithValue("@kode", txtkodepo.Text)
                 retExists = (cmdCheck.ExecuteScalar() IsNot Nothing)
             End Using
@@ -401,7 +401,7 @@ Partial Public Class FReturPembelianEdit
                     sqlInsert &= ", @keterangan"
                 End If
                 sqlInsert &= ")"
-                Using cmdInsert As New MySqlCommand(sqlInsert, Koneksi.sqlConnection, tranOutlet)
+                Using cmdInsert As New MySqlCommand(sqlInsert, Koneksi.sqlConnection, tran)
                     cmdInsert.Parameters.AddWithValue("@kodepr", txtkodepo.Text)
                     ' tanggalcreated is set only on insert, so later updates keep the first save
                     ' time.
@@ -431,7 +431,7 @@ Partial Public Class FReturPembelianEdit
                     sqlUpdate &= ", keterangan=@keterangan"
                 End If
                 sqlUpdate &= " where kodepr=@kodepr"
-                Using cmdUpdate As New MySqlCommand(sqlUpdate, Koneksi.sqlConnection, tranOutlet)
+                Using cmdUpdate As New MySqlCommand(sqlUpdate, Koneksi.sqlConnection, tran)
                     cmdUpdate.Parameters.AddWithValue("@kodepr", txtkodepo.Text)
                     cmdUpdate.Parameters.AddWithValue("@kdsupp", lookupsupplier.GetColumnValue("KodeSupplier").ToString)
                     cmdUpdate.Parameters.AddWithValue("@koderef", koderef)
@@ -455,7 +455,7 @@ Partial Public Class FReturPembelianEdit
             End If
             ' All stored lines for this return are deleted and rewritten from the grid. Rows
             ' removed in the grid are gone after the save.
-            Using cmdHapus As New MySqlCommand("delete from trprdetail where kodepr=@kodepr", Koneksi.sqlConnection, tranOutlet)
+            Using cmdHapus As New MySqlCommand("delete from trprdetail where kodepr=@kodepr", Koneksi.sqlConnection, tran)
                 cmdHapus.Parameters.AddWithValue("@kodepr", txtkodepo.Text)
                 cmdHapus.ExecuteNonQuery()
             End Using
@@ -486,7 +486,7 @@ Partial Public Class FReturPembelianEdit
                 ' For example, item A1 in return R9 at grid index 2 gets ID "A1R9-2" and urutan 3.
                 Dim idDetail As String = kodeBarang & txtkodepo.Text & "-" & x.ToString
 
-                Using cmdDetail As New MySqlCommand("insert into trprdetail(kodepr, kodebarang, qty, satuan, hargasatuan, diskon1, diskon2, diskon3, potongan, hargatotal, PPN, pajakdetail, kodeakunpenjualan, kodeakunhpp, kodeakunpersediaan, konversi, kodelokasi, ID, urutan) values(@kodepr, @kodebarang, @qty, @satuan, @hargasatuan, @disk1, @disk2, @disk3, @potongan, @hargatotal, @ppn, @pajakdetail, @akunjual, @akunhpp, @akunpers, @konversi, @kodelokasi, @id, @urutan)", Koneksi.sqlConnection, tranOutlet)
+                Using cmdDetail As New MySqlCommand("insert into trprdetail(kodepr, kodebarang, qty, satuan, hargasatuan, diskon1, diskon2, diskon3, potongan, hargatotal, PPN, pajakdetail, kodeakunpenjualan, kodeakunhpp, kodeakunpersediaan, konversi, kodelokasi, ID, urutan) values(@kodepr, @kodebarang, @qty, @satuan, @hargasatuan, @disk1, @disk2, @disk3, @potongan, @hargatotal, @ppn, @pajakdetail, @akunjual, @akunhpp, @akunpers, @konversi, @kodelokasi, @id, @urutan)", Koneksi.sqlConnection, tran)
                     cmdDetail.Parameters.AddWithValue("@kodepr", txtkodepo.Text)
                     cmdDetail.Parameters.AddWithValue("@kodebarang", kodeBarang)
                     cmdDetail.Parameters.AddWithValue("@qty", qty)
@@ -512,7 +512,7 @@ Partial Public Class FReturPembelianEdit
 
             ' FIFO posting runs after commit, outside the transaction. If it throws, the header
             ' and lines are already saved and only the error message is shown.
-            tranOutlet.Commit()
+            tran.Commit()
             PostFifoReturPembelian(txtkodepo.Text)
             PopupHelper.Show("Data retur pembelian tersimpan.")
             ' The form is reset only after a successful save, so on error the user's entries stay
@@ -521,13 +521,13 @@ Partial Public Class FReturPembelianEdit
         Catch ex As Exception
             ' Rollback errors are swallowed so the original exception's message is the one shown.
             Try
-                If Not tranOutlet Is Nothing Then tranOutlet.Rollback()
+                If Not tran Is Nothing Then tran.Rollback()
             Catch
             End Try
             PopupHelper.Show(ex.Message)
         Finally
             Try
-                If Not tranOutlet Is Nothing Then tranOutlet.Dispose()
+                If Not tran Is Nothing Then tran.Dispose()
             Catch
             End Try
             Try
