@@ -128,9 +128,9 @@ Public Class FEDITPENGGUNA
     End Sub
 
     Private Sub BtnSimpanKeluarFix1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim yZ As String
-        yZ = MsgBox("Yakin Ingin Keluar Dari Edit Pengguna?", vbYesNo, "Exit")
-        If yZ = vbYes Then Me.Close()
+        Dim jawab As String
+        jawab = MsgBox("Yakin Ingin Keluar Dari Edit Pengguna?", vbYesNo, "Exit")
+        If jawab = vbYes Then Me.Close()
     End Sub
 
     ''' <summary>
