@@ -57,7 +57,7 @@ Public Class FEDITBARANGKELUAR
     ''' compares.
     ''' </summary>
     Sub kodeotomatis()
-        Dim mount As String = Format(Now, "MM")
+        Dim month As String = Format(Now, "MM")
         Dim year As String = Format(Now, "yy")
 
         bukaDB()
@@ -65,7 +65,7 @@ Public Class FEDITBARANGKELUAR
         sqlCommand.CommandType = CommandType.Text
         sqlCommand.CommandText = "Select * from trkeluarbarangheader where left(kodekeluar, 8)= @awalan order by right(kodekeluar, 6) asc"
         sqlCommand.Parameters.Clear()
-        sqlCommand.Parameters.AddWithValue("@awalan", "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2))
+        sqlCommand.Parameters.AddWithValue("@awalan", "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2))
         sqlReader = sqlCommand.ExecuteReader
         If sqlReader.HasRows Then
             ' Rows are sorted by the sequence part ascending, so after the loop the text holds the
@@ -77,21 +77,21 @@ Public Class FEDITBARANGKELUAR
             ' 000042.
             txtkodepo.Text = Val(Microsoft.VisualBasic.Right(txtkodepo.Text, 6)) + 1
             If Len(txtkodepo.Text) = 1 Then
-                txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00000" & txtkodepo.Text & ""
+                txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00000" & txtkodepo.Text & ""
             ElseIf Len(txtkodepo.Text) = 2 Then
-                txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0000" & txtkodepo.Text & ""
+                txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0000" & txtkodepo.Text & ""
             ElseIf Len(txtkodepo.Text) = 3 Then
-                txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000" & txtkodepo.Text & ""
+                txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000" & txtkodepo.Text & ""
             ElseIf Len(txtkodepo.Text) = 4 Then
-                txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00" & txtkodepo.Text & ""
+                txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "00" & txtkodepo.Text & ""
             ElseIf Len(txtkodepo.Text) = 5 Then
-                txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0" & txtkodepo.Text & ""
+                txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "0" & txtkodepo.Text & ""
             ElseIf Len(txtkodepo.Text) = 6 Then
-                txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "" & txtkodepo.Text & ""
+                txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "" & txtkodepo.Text & ""
             End If
         Else
             ' The first code of a prefix starts at 000001.
-            txtkodepo.Text = "KL" & year & mount & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000001"
+            txtkodepo.Text = "KL" & year & month & "" & Microsoft.VisualBasic.Right(Form1.DIVISI.Caption, 2) & "000001"
         End If
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
