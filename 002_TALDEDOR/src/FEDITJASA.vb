@@ -5,17 +5,17 @@ Public Class FEDITJASA
 
     Sub kodeotomatis()
         Dim nomer As String
-        Dim tahun As String
         Dim bulan As String
-        tahun = Format(Now, "MM")
-        bulan = Format(Now, "yy")
+        Dim tahun As String
+        bulan = Format(Now, "MM")
+        tahun = Format(Now, "yy")
         Call bukaDB()
         ' Rows come back in ascending order of the 5-digit suffix, so the last row read holds the
         ' highest counter for this prefix.
         sqlCommand = New MySqlCommand("Select kodejasa from msjasa where left(kodejasa,4) = @prefix order by right(kodejasa, 5) asc", sqlConnection)
-        ' bulan holds the two-digit year and tahun the two-digit month, so the prefix is year then
-        ' month, four characters that match left(kodejasa,4).
-        sqlCommand.Parameters.AddWithValue("@prefix", bulan & tahun)
+        ' The prefix is the two-digit year then the two-digit month, four characters that match
+        ' left(kodejasa,4).
+        sqlCommand.Parameters.AddWithValue("@prefix", tahun & bulan)
         sqlReader = sqlCommand.ExecuteReader
         sqlReader.Read()
         If sqlReader.HasRows Then
@@ -28,19 +28,19 @@ Public Class FEDITJASA
             ' Pads the counter to five digits after the prefix and dash, e.g. 43 becomes "-00043".
             ' A counter of 100000 or more matches no branch and is left without the prefix.
             If Len(txtkdjasa.Text) = 1 Then
-                txtkdjasa.Text = bulan & tahun & "-0000" & txtkdjasa.Text & ""
+                txtkdjasa.Text = tahun & bulan & "-0000" & txtkdjasa.Text & ""
             ElseIf Len(txtkdjasa.Text) = 2 Then
-                txtkdjasa.Text = bulan & tahun & "-000" & txtkdjasa.Text & ""
+                txtkdjasa.Text = tahun & bulan & "-000" & txtkdjasa.Text & ""
             ElseIf Len(txtkdjasa.Text) = 3 Then
-                txtkdjasa.Text = bulan & tahun & "-00" & txtkdjasa.Text & ""
+                txtkdjasa.Text = tahun & bulan & "-00" & txtkdjasa.Text & ""
             ElseIf Len(txtkdjasa.Text) = 4 Then
-                txtkdjasa.Text = bulan & tahun & "-0" & txtkdjasa.Text & ""
+                txtkdjasa.Text = tahun & bulan & "-0" & txtkdjasa.Text & ""
             ElseIf Len(txtkdjasa.Text) = 5 Then
-                txtkdjasa.Text = bulan & tahun & "-" & txtkdjasa.Text & ""
+                txtkdjasa.Text = tahun & bulan & "-" & txtkdjasa.Text & ""
             End If
         ElseIf (Not sqlReader.HasRows) Then
             ' No code exists yet for this prefix, so numbering starts at 00001.
-            txtkdjasa.Text = bulan & tahun & "-" & "00001"
+            txtkdjasa.Text = tahun & bulan & "-" & "00001"
         End If
         If sqlReader IsNot Nothing Then
             If Not sqlReader.IsClosed Then
