@@ -403,10 +403,10 @@ Public Class FEDITPEMBAYARANKONSINYASI
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
     End Sub
     Sub kodeotomatis()
-        Dim str0 As String
-        Dim str1 As String
-        str0 = Format(Now, "MM")
-        str1 = Format(Now, "yy")
+        Dim bln As String
+        Dim thn As String
+        bln = Format(Now, "MM")
+        thn = Format(Now, "yy")
         Try
             Call Koneksi.bukaDB()
             sqlCommand.Connection = sqlConnection
@@ -416,7 +416,7 @@ Public Class FEDITPEMBAYARANKONSINYASI
             ' The prefix is "PK", the two-digit year, the two-digit month and the last two
             ' characters of the user code: 8 characters, which is why the query compares
             ' left(kodepembayarankonsi, 8).
-            sqlCommand.Parameters.AddWithValue("@prefix", "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2))
+            sqlCommand.Parameters.AddWithValue("@prefix", "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2))
             sqlReader = sqlCommand.ExecuteReader
             If sqlReader.HasRows Then
                 ' Rows come back in ascending suffix order, so after the loop txtkodepo holds the
@@ -430,20 +430,20 @@ Public Class FEDITPEMBAYARANKONSINYASI
                 ' and stays as the bare number.
                 txtkodepo.Text = Val(Microsoft.VisualBasic.Right(txtkodepo.Text, 6)) + 1
                 If Len(txtkodepo.Text) = 1 Then
-                    txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "00000" & (txtkodepo.Text) & ""
+                    txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "00000" & (txtkodepo.Text) & ""
                 ElseIf Len(txtkodepo.Text) = 2 Then
-                    txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "0000" & (txtkodepo.Text) & ""
+                    txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "0000" & (txtkodepo.Text) & ""
                 ElseIf Len(txtkodepo.Text) = 3 Then
-                    txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "000" & (txtkodepo.Text) & ""
+                    txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "000" & (txtkodepo.Text) & ""
                 ElseIf Len(txtkodepo.Text) = 4 Then
-                    txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "00" & (txtkodepo.Text) & ""
+                    txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "00" & (txtkodepo.Text) & ""
                 ElseIf Len(txtkodepo.Text) = 5 Then
-                    txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "0" & (txtkodepo.Text) & ""
+                    txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "0" & (txtkodepo.Text) & ""
                 ElseIf Len(txtkodepo.Text) = 6 Then
-                    txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & (txtkodepo.Text)
+                    txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & (txtkodepo.Text)
                 End If
             Else
-                txtkodepo.Text = "PK" & str1 & str0 & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "000001"
+                txtkodepo.Text = "PK" & thn & bln & Microsoft.VisualBasic.Right(Form1.KODE.Caption, 2) & "000001"
             End If
         Catch ex As Exception
             Koneksi.MsgBox(ex.Message)
