@@ -139,10 +139,10 @@ Public Class FKARYAWANEDIT
             sqlAdapter.Fill(ds, "msupahpekerja")
             ListView1.Items.Clear()
             Dim baris As ListViewItem
-            For kolom = 0 To ds.Tables(0).Rows.Count - 1
-                For data As Integer = 0 To ds.Tables(0).Columns.Count - 1
+            For idxBaris = 0 To ds.Tables(0).Rows.Count - 1
+                For idxKolom As Integer = 0 To ds.Tables(0).Columns.Count - 1
                     ' The buffer is reused across rows, and the query fills only slots 0 to 2.
-                    itemcool(data) = ds.Tables(0).Rows(kolom)(data).ToString()
+                    itemcool(idxKolom) = ds.Tables(0).Rows(idxBaris)(idxKolom).ToString()
                 Next
                 baris = New ListViewItem(itemcool)
                 ListView1.Items.Add(baris)
