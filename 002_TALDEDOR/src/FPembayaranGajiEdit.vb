@@ -490,12 +490,12 @@ Public Class FPembayaranGajiEdit
             txttotal.Text = FormatNumber(txttotal.Text, 0, vbFalse, vbFalse, vbFalse)
             ' If the caret was at 0 after reformatting, it is moved to the end so typing continues
             ' after the last digit.
-            Dim carakuno As Integer = txttotal.SelectionStart.ToString
-            If carakuno = 0 Then
+            Dim curpos As Integer = txttotal.SelectionStart.ToString
+            If curpos = 0 Then
                 txttotal.SelectionStart = Len(txttotal.Text)
                 txttotal.SelectionLength = 0
             Else
-                txttotal.SelectionStart = carakuno
+                txttotal.SelectionStart = curpos
                 txttotal.SelectionLength = 0
             End If
         End If
@@ -538,12 +538,12 @@ Public Class FPembayaranGajiEdit
         If TextBox5.Text = "" Or TextBox5.Text = "0" Then Exit Sub
         If Len(TextBox5.Text) > 0 Then
             TextBox5.Text = FormatNumber(TextBox5.Text, 0, vbFalse, vbFalse, vbFalse)
-            Dim carakuno As Integer = TextBox5.SelectionStart.ToString
-            If carakuno = 0 Then
+            Dim curpos As Integer = TextBox5.SelectionStart.ToString
+            If curpos = 0 Then
                 TextBox5.SelectionStart = Len(TextBox5.Text)
                 TextBox5.SelectionLength = 0
             Else
-                TextBox5.SelectionStart = carakuno
+                TextBox5.SelectionStart = curpos
                 TextBox5.SelectionLength = 0
             End If
         End If
