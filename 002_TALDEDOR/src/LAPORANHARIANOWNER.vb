@@ -75,7 +75,7 @@ Public Class LAPORANHARIANOWNER
         reportHeader.Controls.AddRange({judulLabel, subJudulLabel, periodeLabel, judulline})
 
         ' ========== PAGE NUMBER ==========
-        Dim pagi = New XRPageInfo With {
+        Dim nomorHalaman = New XRPageInfo With {
             .PageInfo = PageInfo.NumberOfTotal,
             .TextFormatString = "Hal {0} / {1}",
             .Font = New DXFont("Arial", 8),
@@ -84,7 +84,7 @@ Public Class LAPORANHARIANOWNER
         }
         ' The page number sits in the bottom margin, so it repeats on every page. "Hal {0} / {1}"
         ' prints, for example, "Hal 2 / 5".
-        bottomMargin.Controls.Add(pagi)
+        bottomMargin.Controls.Add(nomorHalaman)
 
         Bands.AddRange({topMargin, bottomMargin, detail, reportHeader, reportFooter })
 
