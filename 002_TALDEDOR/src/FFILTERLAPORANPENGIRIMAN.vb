@@ -35,7 +35,7 @@ Public Class FFILTERLAPORANPENGIRIMAN
         End If
 
         Dim frmType As Type = frm.GetType
-        Dim dataframe As Form = frm
+        Dim targetForm As Form = frm
         Dim previous As Form = Nothing
 
         If LastReports.TryGetValue(frmType, previous) AndAlso previous IsNot frm AndAlso Not previous.IsDisposed Then
@@ -46,22 +46,22 @@ Public Class FFILTERLAPORANPENGIRIMAN
         End If
 
         Try
-            If dataframe.Visible Then
-                dataframe.Close()
+            If targetForm.Visible Then
+                targetForm.Close()
             End If
         Catch
         End Try
 
         ' A form closed after Show is disposed and cannot be shown again, so a new one of the same
         ' runtime type is built here. That type needs a parameterless constructor.
-        If dataframe.IsDisposed Then
-            dataframe = CType(Activator.CreateInstance(frmType), Form)
+        If targetForm.IsDisposed Then
+            targetForm = CType(Activator.CreateInstance(frmType), Form)
         End If
 
-        dataframe.MdiParent = Form1
-        dataframe.Show()
-        dataframe.Focus()
-        LastReports(frmType) = dataframe
+        targetForm.MdiParent = Form1
+        targetForm.Show()
+        targetForm.Focus()
+        LastReports(frmType) = targetForm
     End Sub
 
     Private Sub NavBarItem2_LinkClicked(sender As Object, e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles NavBarItem2.LinkClicked
