@@ -65,10 +65,10 @@ Public Class FBUKUBESAR
             TutupDB()
         End Try
 
-        Dim ifoto As DevExpress.XtraEditors.LookUpEdit = LookUpEdit1
-        ifoto.Properties.DataSource = Nothing
+        Dim lookupAkun As DevExpress.XtraEditors.LookUpEdit = LookUpEdit1
+        lookupAkun.Properties.DataSource = Nothing
 
-        With ifoto
+        With lookupAkun
             .Properties.DataSource = dt
             ' Column 0 (kodeakun) is the value and column 1 (namaakun) the shown text. Typing
             ' searches by namaakun.
