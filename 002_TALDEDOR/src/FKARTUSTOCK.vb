@@ -35,14 +35,14 @@ Public Class FKARTUSTOCK
     Sub isibarang()
         ' The shared connection cannot run the adapter while a reader on it is still open.
         If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
-        Dim GetLookUpEdit As New DataTable
+        Dim dtBarang As New DataTable
         Try
             bukaDB()
             ds = New DataSet
-            Dim LookUpdr = "select kodebarang, namabarang, merk, kategori from vwbarang"
-            Tabel = LookUpdr
+            Dim sqlBarang = "select kodebarang, namabarang, merk, kategori from vwbarang"
+            Tabel = sqlBarang
             Using da As New MySqlDataAdapter(Tabel, sqlConnection)
-                da.Fill(GetLookUpEdit)
+                da.Fill(dtBarang)
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -51,9 +51,9 @@ Public Class FKARTUSTOCK
 
         With LookUpEdit1
             .Properties.DataSource = Nothing
-            .Properties.DataSource = GetLookUpEdit
-            .Properties.ValueMember = GetLookUpEdit.Columns(0).ColumnName
-            .Properties.DisplayMember = GetLookUpEdit.Columns(1).ColumnName
+            .Properties.DataSource = dtBarang
+            .Properties.ValueMember = dtBarang.Columns(0).ColumnName
+            .Properties.DisplayMember = dtBarang.Columns(1).ColumnName
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = DevExpress.XtraEditors.Controls.BestFitMode.BestFitResizePopup
             .Properties.BestFit()
@@ -65,14 +65,14 @@ Public Class FKARTUSTOCK
 
     Sub isilokasi()
         If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
-        Dim GetLookUpEdit As New DataTable
+        Dim dtLokasi As New DataTable
         Try
             bukaDB()
             ds = New DataSet
-            Dim LookUpdr = "select kodelokasi, lokasi from mslokasi"
-            Tabel = LookUpdr
+            Dim sqlLokasi = "select kodelokasi, lokasi from mslokasi"
+            Tabel = sqlLokasi
             Using da As New MySqlDataAdapter(Tabel, sqlConnection)
-                da.Fill(GetLookUpEdit)
+                da.Fill(dtLokasi)
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -81,9 +81,9 @@ Public Class FKARTUSTOCK
 
         With LookUpEdit2
             .Properties.DataSource = Nothing
-            .Properties.DataSource = GetLookUpEdit
-            .Properties.ValueMember = GetLookUpEdit.Columns(0).ColumnName
-            .Properties.DisplayMember = GetLookUpEdit.Columns(1).ColumnName
+            .Properties.DataSource = dtLokasi
+            .Properties.ValueMember = dtLokasi.Columns(0).ColumnName
+            .Properties.DisplayMember = dtLokasi.Columns(1).ColumnName
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = DevExpress.XtraEditors.Controls.BestFitMode.BestFitResizePopup
             .Properties.BestFit()
