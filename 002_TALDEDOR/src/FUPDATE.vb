@@ -9,10 +9,10 @@ Public Class FUPDATE
 
     Sub cekforupdates()
         Try
-            Dim wenreq As System.Net.HttpWebRequest = System.Net.WebRequest.Create("https://updates.example/aposneo/version.txt")
+            Dim webReq As System.Net.HttpWebRequest = System.Net.WebRequest.Create("https://updates.example/aposneo/version.txt")
             Dim newestversion As String
-            Using wenres As System.Net.HttpWebResponse = wenreq.GetResponse()
-                Using sr As New System.IO.StreamReader(wenres.GetResponseStream)
+            Using webRes As System.Net.HttpWebResponse = webReq.GetResponse()
+                Using sr As New System.IO.StreamReader(webRes.GetResponseStream)
                     newestversion = sr.ReadToEnd.Trim
                 End Using
             End Using
