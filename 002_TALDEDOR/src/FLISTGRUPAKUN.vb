@@ -86,12 +86,12 @@ Public Class FLISTGRUPAKUN
 
     Private Sub BTNEDIT_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bredit.ItemClick
         If Me.GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
-        Dim tot As New FGROUPAKUNEDIT()
+        Dim formEdit As New FGROUPAKUNEDIT()
         ' Item(1) is the group name and Item(0) its code, per the select order.
-        tot.txtgroup.Text = Me.GridView1.GetFocusedDataRow().Item(1)
-        tot.txtkodegroup.Text = Me.GridView1.GetFocusedDataRow().Item(0)
-        tot.Show()
-        tot.Focus()
+        formEdit.txtgroup.Text = Me.GridView1.GetFocusedDataRow().Item(1)
+        formEdit.txtkodegroup.Text = Me.GridView1.GetFocusedDataRow().Item(0)
+        formEdit.Show()
+        formEdit.Focus()
     End Sub
 
     Sub hapustrhistori()
