@@ -9,13 +9,13 @@ Public Class FEDITLOKASI
     ''' the value and the second is the display text.
     ''' </summary>
     Sub isidivisi()
-        Dim tablebantedar11 As New DataTable
+        Dim dtDivisi As New DataTable
         Try
             Call bukaDB()
             ds = New DataSet
             tabel = "select kodedivisi, namadivisi from msdivisi where dlt = '0'"
             Using da11 As New MySql.Data.MySqlClient.MySqlDataAdapter(tabel, sqlConnection)
-                da11.Fill(tablebantedar11)
+                da11.Fill(dtDivisi)
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -26,9 +26,9 @@ Public Class FEDITLOKASI
         ' If the query fails, the error is shown and the picker is left unbound.
         With LookUpEdit1
             .Properties.DataSource = Nothing
-            .Properties.DataSource = tablebantedar11
-            .Properties.ValueMember = tablebantedar11.Columns(0).ColumnName
-            .Properties.DisplayMember = tablebantedar11.Columns(1).ColumnName
+            .Properties.DataSource = dtDivisi
+            .Properties.ValueMember = dtDivisi.Columns(0).ColumnName
+            .Properties.DisplayMember = dtDivisi.Columns(1).ColumnName
             .Properties.AutoSearchColumnIndex = 1
             .Properties.BestFitMode = DevExpress.XtraEditors.Controls.BestFitMode.BestFitResizePopup
             .Properties.BestFit()
@@ -143,22 +143,22 @@ Public Class FEDITLOKASI
     ''' </summary>
     Private Sub BtnSimpanFix1_Click(sender As Object, e As EventArgs) Handles BtnSimpanFix1.Click
         Try
-            Dim dt2 As Boolean
+            Dim sudahAda As Boolean
             bukaDB()
             sqlCommand = New MySqlCommand("Select * from mslokasi where kodelokasi = @kodelokasi", sqlConnection)
             sqlCommand.Parameters.AddWithValue("@kodelokasi", TextEdit1.Text)
             sqlReader = sqlCommand.ExecuteReader
             If sqlReader.HasRows Then
-                dt2 = True
+                sudahAda = True
             Else
-                dt2 = False
+                sudahAda = False
             End If
             ' The existence-check reader must be closed before the insert or update runs on the
             ' same connection.
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
-            If dt2 = False Then
+            If sudahAda = False Then
                 Try
                     sqlCommand = New MySqlCommand("insert into mslokasi(kodelokasi, lokasi, kodedivisi, tanggalcreated) values(@kodelokasi, @lokasi, @kodedivisi, @tanggalcreated)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodelokasi", TextEdit1.Text)
