@@ -147,13 +147,13 @@ Public Class FLISTJURNAL
             If String.IsNullOrWhiteSpace(kodetransaksi) Then Exit Sub
 
             bukaDB()
-            Using ha1 As New MySqlCommand("insert into xyz (kodepengguna, namapengguna, kodetransaksi, status, jumlahedit, tanggal) values (@kodepengguna, @namapengguna, @kodetransaksi, @status, 0, @tanggal)", sqlConnection)
-                ha1.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
-                ha1.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
-                ha1.Parameters.AddWithValue("@kodetransaksi", kodetransaksi)
-                ha1.Parameters.AddWithValue("@status", "HAPUS JURNAL-" & kodetransaksi)
-                ha1.Parameters.AddWithValue("@tanggal", Format(Now(), "yyyy-MM-dd HH:mm:ss"))
-                ha1.ExecuteNonQuery()
+            Using cmd As New MySqlCommand("insert into xyz (kodepengguna, namapengguna, kodetransaksi, status, jumlahedit, tanggal) values (@kodepengguna, @namapengguna, @kodetransaksi, @status, 0, @tanggal)", sqlConnection)
+                cmd.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
+                cmd.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
+                cmd.Parameters.AddWithValue("@kodetransaksi", kodetransaksi)
+                cmd.Parameters.AddWithValue("@status", "HAPUS JURNAL-" & kodetransaksi)
+                cmd.Parameters.AddWithValue("@tanggal", Format(Now(), "yyyy-MM-dd HH:mm:ss"))
+                cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
