@@ -244,7 +244,7 @@ Partial Public Class FHAKAKSES
     ''' <summary>
     ''' CheckedChanged of CHAKSESPENGIRIMAN, which is created and wired in code (FHAKAKSES.vb).
     ''' </summary>
-    Private Sub er()
+    Private Sub CHPENGIRIMAN_CheckedChanged()
         If Not GRIDPENGIRIMAN Is Nothing Then
             GRIDPENGIRIMAN.Enabled = CHAKSESPENGIRIMAN.Checked
         End If

@@ -136,7 +136,7 @@ Partial Public Class FHAKAKSES
             ' The Fill grid is added before the Top check box so the check box is docked first and
             ' the grid fills only the space left below it.
             XtraTabPagePengiriman.Controls.Add(CHAKSESPENGIRIMAN)
-            AddHandler CHAKSESPENGIRIMAN.CheckedChanged, Sub() er()
+            AddHandler CHAKSESPENGIRIMAN.CheckedChanged, Sub() CHPENGIRIMAN_CheckedChanged()
         End If
 
         XtraTabControl1.TabPages.Clear()
