@@ -21,7 +21,7 @@ Public Class FLISTPELANGGAN
     Private Detail As String
     Private footer As String
     Private phone As String
-    Private sec As Integer = 0
+    Private tickCount As Integer = 0
     Private sendBrowser As WebBrowser
     Private aktifBoldFont As System.Drawing.Font
 
@@ -659,12 +659,12 @@ Public Class FLISTPELANGGAN
     ''' second. Enter is then sent to whichever window has focus at that moment.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        sec += 1
-        If sec = 10 Then
+        tickCount += 1
+        If tickCount = 10 Then
             SendKeys.Send("{ENTER}")
             Timer1.Stop()
             ' Reset so the next send again waits the full 10 ticks.
-            sec = 0
+            tickCount = 0
         End If
     End Sub
 
