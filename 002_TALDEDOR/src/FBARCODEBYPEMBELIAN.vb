@@ -119,7 +119,7 @@ Public Class FBARCODEBYPEMBELIAN
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs)
-        Dim data As Boolean = False
+        Dim berhasil As Boolean = False
         Try
             jumlahbarcode = CDec(GridView1.Columns(4).Summary(0).SummaryValue) + SpinEdit1.Value
             kodebarang = Microsoft.VisualBasic.Left(FPREVIEWDATABARANG.GridView1.GetFocusedDataRow()("barcode"), 7)
@@ -144,8 +144,8 @@ Public Class FBARCODEBYPEMBELIAN
                 Dim b As Double
                 a += GridView1.GetRowCellValue(i, "qty") 'baris ke-1
                 b += GridView1.GetRowCellValue(i - 1, "qty") 'baris ke-0
-                Dim kali As Double = (b + 1) + SpinEdit1.Value
-                For j As Double = kali To a + SpinEdit1.Value Step 1
+                Dim kodeAwal As Double = (b + 1) + SpinEdit1.Value
+                For j As Double = kodeAwal To a + SpinEdit1.Value Step 1
                     Using cmdj As New MySql.Data.MySqlClient.MySqlCommand("insert into mscetakbarcode(kode, barcode, namabarang, hargajual, dlt) values(@kode, @barcode, @namabarang, @hargajual, 0)", sqlConnection)
                         With cmdj
                             .Parameters.AddWithValue("@kode", CStr(j))
@@ -157,7 +157,7 @@ Public Class FBARCODEBYPEMBELIAN
                     End Using
                 Next
             Next
-            data = True
+            berhasil = True
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -166,7 +166,7 @@ Public Class FBARCODEBYPEMBELIAN
             Catch
             End Try
         End Try
-        If data = True Then
+        If berhasil = True Then
             FPREVIEWCETAKBARCODE2.ShowDialog()
             Me.Close()
         End If
@@ -205,7 +205,7 @@ Public Class FBARCODEBYPEMBELIAN
     End Sub
 
     Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles SimpleButton2.Click
-        Dim data As Boolean = False
+        Dim berhasil As Boolean = False
         Try
             ' Summary(0) is the qty sum added in the Load handler, and it counts only rows that
             ' pass the grid filter.
@@ -244,10 +244,10 @@ Public Class FBARCODEBYPEMBELIAN
                 a += GridView1.GetRowCellValue(i, "qty") 'baris ke-1
                 b += GridView1.GetRowCellValue(i - 1, "qty") 'baris ke-0
                 ' For example, with SpinEdit1 = 2 and qty 3 then 2, the placeholders take kode
-                ' 1-2. Row 0 then gets kode 3-5 (kali 3, end 5), and row 1 gets kode 6-7 (b = 3, a
+                ' 1-2. Row 0 then gets kode 3-5 (kodeAwal 3, end 5), and row 1 gets kode 6-7 (b = 3, a
                 ' = 5).
-                Dim kali As Double = (b + 1) + SpinEdit1.Value
-                For j As Double = kali To a + SpinEdit1.Value Step 1
+                Dim kodeAwal As Double = (b + 1) + SpinEdit1.Value
+                For j As Double = kodeAwal To a + SpinEdit1.Value Step 1
                     Using cmdj As New MySql.Data.MySqlClient.MySqlCommand("insert into mscetakbarcode(kode, barcode, namabarang, hargajual, dlt) values(@kode, @barcode, @namabarang, @hargajual, 0)", sqlConnection)
                         With cmdj
                             .Parameters.AddWithValue("@kode", CStr(j))
@@ -259,7 +259,7 @@ Public Class FBARCODEBYPEMBELIAN
                     End Using
                 Next
             Next
-            data = True
+            berhasil = True
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -270,7 +270,7 @@ Public Class FBARCODEBYPEMBELIAN
         End Try
         ' The preview opens only if the delete and every insert succeeded. This form closes once
         ' the preview dialog returns.
-        If data = True Then
+        If berhasil = True Then
             FPREVIEWCETAKBARCODE2.ShowDialog()
             Me.Close()
         End If
