@@ -239,8 +239,8 @@ Partial Public Class FSTOCKGUDANG
                 Thread.Sleep(2)
                 Try
                     bukaDB()
-                    Dim hitung_hpp As String = "update msbarang set hpp = @hpp where kodebarang = @kodebarang"
-                    Dim cmd As MySqlCommand = New MySqlCommand(hitung_hpp, sqlConnection)
+                    Dim sqlUpdateHpp As String = "update msbarang set hpp = @hpp where kodebarang = @kodebarang"
+                    Dim cmd As MySqlCommand = New MySqlCommand(sqlUpdateHpp, sqlConnection)
                     ' A null or non-numeric HPP makes CDbl throw, which is handled by the per-row
                     ' catch.
                     cmd.Parameters.AddWithValue("@hpp", CDbl(GridView1.GetRowCellValue(i, "HPP")))
