@@ -471,7 +471,7 @@ Partial Class FKASIR
             LBLALAMAT.Text = sr.ReadLine.Trim
             LBLTELP.Text = sr.ReadLine.Trim
             ' The fourth line is read only to move on to the next group.
-            Dim nouploadServer As String = sr.ReadLine.Trim
+            Dim emailPerusahaan As String = sr.ReadLine.Trim
         Loop
         sr.Close()
     End Sub
