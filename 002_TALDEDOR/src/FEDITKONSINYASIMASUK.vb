@@ -37,7 +37,7 @@ Public Class FEDITKONSINYASIMASUK
             bukaDB()
             ' MySQL FORMAT(x,0) rounds prices to whole numbers with comma grouping, so the grid
             ' and any later save carry no decimals.
-            sqlCommand = New MySqlCommand("select kodebarang, namabarang, qty, satuan, format(hargasatuan,0), format(hargatotal,0), konversi from vwkonsinyasidetail where kodekonsinyasi = @kodekonsinyasi order by namabarang", sqlConnection)
+            sqlCommand = New MySqlCommand("select kodebarang, namabarang, qty, satuan, format(hargasatuan,0), format(hargatotal,0), konversi, kodelokasi from vwkonsinyasidetail where kodekonsinyasi = @kodekonsinyasi order by namabarang", sqlConnection)
             sqlCommand.Parameters.AddWithValue("@kodekonsinyasi", txtkodepo.Text)
             sqlReader = sqlCommand.ExecuteReader
             sqlAdapter = New MySqlDataAdapter(sqlCommand)
@@ -813,7 +813,7 @@ Public Class FEDITKONSINYASIMASUK
         ListView1.SelectedItems(0).Remove()
         lblitem.Text = ListView1.Items.Count
         hitungsub()
-        lblsubtotal.Text = Format(totalbayar, "###,###.##")
+        lblsubtotal.Text = Format(DPP, "###,###.##")
     End Sub
     ''' <summary>
     ''' Enter moves on to the price only when both name and qty are filled in.

@@ -165,6 +165,41 @@ Public Class MoreFormsTests
         End Try
     End Sub
 
+    ' Reopened from the list, each line keeps its location; a line taken back into the editor
+    ' leaves the total of the others, and the save keeps both lines where they were.
+    <Fact>
+    Public Sub ConsignmentReopenedKeepsLineLocationsAndTotal()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("KN"), pen As String = Unique("PN"), a As String = Unique("KA"), b As String = Unique("KB")
+        TestDb.Exec("INSERT INTO mspenitip (kodepenitip, namapenitip, alamat, dlt) VALUES (@p0, @p1, '-', '0')", pen, "PENITIP " & pen)
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, aktif, DLT) VALUES (@p0, @p0, @p1, 'PCS', 'AKTIF', '0'), (@p2, @p2, @p3, 'PCS', 'AKTIF', '0')", a, "TITIPAN A " & a, b, "TITIPAN B " & b)
+        TestDb.Exec("INSERT INTO trkonsinyasiheader (kodekonsinyasi, tanggalcreated, kodepenitip, status, total, dlt) VALUES (@p0, NOW(), @p1, 'TITIP', 5000, '0')", kode, pen)
+        TestDb.Exec("INSERT INTO trkonsinyasidetail (kodekonsinyasi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, kodelokasi) VALUES (@p0, @p1, 2, 'PCS', 1000, 2000, 1, 'L0001'), (@p0, @p2, 1, 'PCS', 3000, 3000, 1, 'L0001')", kode, a, b)
+        Ui.Run(Sub() App.Main.BRKONSINYASI.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTKONSINYASIMASUK)()
+        Try
+            Assert.True(Listed(list.GridView1, "kodekonsinyasi", kode), "consignment not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITKONSINYASIMASUK)()
+            Assert.Equal("L0001|L0001", Ui.Get(Function() String.Join("|", ed.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(7).Text))))
+            Ui.Run(Sub()
+                       ed.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = b).Selected = True
+                       GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ed.ListView1, {EventArgs.Empty})
+                   End Sub)
+            Assert.Equal(2000D, Ui.Get(Function() CDec(ed.lblsubtotal.Text)))
+            Ui.Run(Sub()
+                       PressEnter(ed.txtharga)
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(5000D, CDec(TestDb.Scalar("SELECT total FROM trkonsinyasiheader WHERE kodekonsinyasi=@p0", kode)))
+            Assert.Equal(2L, Count("SELECT COUNT(*) FROM trkonsinyasidetail WHERE kodekonsinyasi=@p0 AND kodelokasi='L0001'", kode))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' Types part of the goods' name into the rental editor's item box and picks it in FBarangMasukSewa.
     Private Shared Sub PickRentalGoods(box As Control, typed As String, kode As String)
         Ui.Run(Sub()
