@@ -407,7 +407,7 @@ Public Class FEDITRAKITAN
         lvi.SubItems.Add(konversi)
         ' qtyk is qty in the base unit, for example konversi 12 times qty 3 gives 36. konversi is
         ' whatever the last unit lookup on either side stored. It is not reset by bersihdetail1,
-        ' and a unit with no row in msbarangkonversi leaves the previous value.
+        ' and a unit with no row in msbarangkonversi counts as 1.
         lvi.SubItems.Add(konversi * CDec(txtqty1.Text))
         lvi.SubItems.Add(LookUpEdit1.EditValue)
         ' The last column holds the record code, not a row id. Button1_Click builds new ids when
@@ -802,6 +802,7 @@ Public Class FEDITRAKITAN
 
     Private Sub CBOSATUAN2_TextChanged(sender As System.Object, e As System.EventArgs) Handles CBOSATUAN2.TextChanged
         On Error Resume Next
+        konversi = 1
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
@@ -831,6 +832,7 @@ Public Class FEDITRAKITAN
 
     Private Sub CBOSATUAN1_TextChanged(sender As System.Object, e As System.EventArgs) Handles CBOSATUAN1.TextChanged
         On Error Resume Next
+        konversi = 1
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
@@ -910,7 +912,7 @@ Public Class FEDITRAKITAN
         ' and unit.
         CBOSATUAN1.Text = ListView1.SelectedItems(0).SubItems(3).Text
         TXTHARGA1.Text = CDec(ListView1.SelectedItems(0).SubItems(4).Text)
-        LookUpEdit1.Text = ListView1.SelectedItems(0).SubItems(8).Text
+        LookUpEdit1.EditValue = ListView1.SelectedItems(0).SubItems(8).Text
         ListView1.SelectedItems(0).Remove()
         hitungsub1()
     End Sub
@@ -922,7 +924,7 @@ Public Class FEDITRAKITAN
         txtqty2.Text = CDec(ListView2.SelectedItems(0).SubItems(2).Text)
         CBOSATUAN2.Text = ListView2.SelectedItems(0).SubItems(3).Text
         TXTHARGA2.Text = CDec(ListView2.SelectedItems(0).SubItems(4).Text)
-        LookUpEdit2.Text = ListView2.SelectedItems(0).SubItems(8).Text
+        LookUpEdit2.EditValue = ListView2.SelectedItems(0).SubItems(8).Text
         ListView2.SelectedItems(0).Remove()
         hitungsub2()
     End Sub

@@ -144,6 +144,47 @@ Public Class StockFormsTests
         End Try
     End Sub
 
+    ' A component taken back into the editor (double-click, Enter) keeps its own location, and the
+    ' next line, in a unit with no conversion row, counts its qty as base units.
+    <Fact>
+    Public Sub AssemblyLineEditedAgainKeepsItsLocationAndBaseQty()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim a As String = NewItem("RF"), c As String = NewItem("RG")
+        Dim b As String = "RH" & a, gudang As String = "ZG" & a, kode As String = "RK" & a
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, barcode, namabarang, satuan, HB, aktif, DLT) VALUES (@p0, @p0, @p1, 'PCS', 1000, 'AKTIF', '0')", b, "ITEM " & b)
+        TestDb.Exec("INSERT INTO mslokasi (kodelokasi, lokasi, dlt) VALUES (@p0, @p1, '0')", gudang, "GUDANG " & gudang)
+        TestDb.Exec("INSERT INTO trrakitanheader (koderakitan, tanggal, keterangan, subjek, total, kodedivisi, DLT) VALUES (@p0, NOW(), 'UJI', 'UJI', 18000, '000001', '0')", kode)
+        TestDb.Exec("INSERT INTO trrakitandetail (ID, koderakitan, kodebarang, qty, satuan, harga, total, konversi, qtyk, kodelokasi) VALUES " &
+                    "(CONCAT(@p0,'-10'), @p0, @p1, -1, 'DUS', 18000, -18000, 12, -12, @p3), (CONCAT(@p0,'-20'), @p0, @p2, 1, 'PCS', 18000, 18000, 1, 1, 'L0001')", kode, a, c, gudang)
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Dim ed As TALDEDOR.FEDITRAKITAN = Nothing
+        Try
+            Assert.True(Listed(list.GridView1, "KodeRakitan", kode), "assembly not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITRAKITAN)()
+            Ui.Run(Sub()
+                       ed.ListView1.Items(0).Selected = True
+                       GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ed.ListView1, {EventArgs.Empty})
+                   End Sub)
+            Assert.Equal(gudang, Ui.Get(Function() CStr(ed.LookUpEdit1.EditValue)))
+            Ui.Run(Sub() PressEnter(ed.txtqty1))
+            PickInternal(ed.txtnmbarang1, b)
+            Ui.Run(Sub()
+                       ed.txtqty1.Text = "5"
+                       PressEnter(ed.txtqty1)
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(a & " -12.000 " & gudang & ";" & b & " -5.000 " & gudang,
+                         CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, qtyk, kodelokasi) ORDER BY kodebarang SEPARATOR ';') FROM trrakitandetail WHERE koderakitan=@p0 AND qty < 0", kode)))
+        Finally
+            CloseForm(ed)
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' An assembly with no history, saved after one whose last logged edit is 5: its edit is logged as 1, not 7.
     <Fact>
     Public Sub AssemblyEditWithoutHistoryIsLoggedAsFirstEdit()
