@@ -172,7 +172,7 @@ Public Class FJABARKANSTOCK
             ' The first branch yields a single opening-balance row dated at midnight of the start
             ' date: everything before @dari. Movement rows are those from @dari on, so the ORDER BY
             ' keeps the opening row first.
-            Dim da As New MySqlDataAdapter("select 'SALDO AWAL' as kodesi, @awal as tanggalfaktur, ifnull(sum(qtyin),0) as qtyin, ifnull(sum(qtyout),0) as qtyout, ifnull(sum(saldo),0) as saldo FROM vwjabarkando where tanggalfaktur < @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan union all select kodesi, tanggalfaktur, qtyin, qtyout, saldo FROM vwjabarkando where tanggalfaktur <= @sampai and tanggalfaktur >= @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan order by tanggalfaktur", konek)
+            Dim da As New MySqlDataAdapter("select 'SALDO AWAL' as kodesi, @awal as tanggalfaktur, ifnull(sum(qtyin),0) as qtyin, ifnull(sum(qtyout),0) as qtyout, ifnull(sum(saldo),0) as saldo FROM vwjabarkando where tanggalfaktur < @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan union all select kodesi, tanggalfaktur, qtyin, qtyout, saldo FROM vwjabarkando where tanggalfaktur < @sampai and tanggalfaktur >= @dari and kodebarang = @kodebarang and kodelokasi = @kodelokasi and kodepelanggan = @kodepelanggan order by tanggalfaktur", konek)
             Dim dt As New DataTable
             ' The timeout is in seconds.
             da.SelectCommand.CommandTimeout = 1000
@@ -185,7 +185,7 @@ Public Class FJABARKANSTOCK
             da.SelectCommand.Parameters.AddWithValue("@kodebarang", LookUpBarang.GetColumnValue("kodebarang").ToString)
             da.SelectCommand.Parameters.AddWithValue("@kodelokasi", LookUpLokasi.GetColumnValue("kodelokasi").ToString)
             da.SelectCommand.Parameters.AddWithValue("@kodepelanggan", LookupPelanggan.GetColumnValue("kodepelanggan").ToString)
-            ' The end date plus one day, compared with <=, takes in every time of day on the end
+            ' The end date plus one day, compared with <, takes in every time of day on the end
             ' date. An end date of day D gives a bound of D+1 at 00:00.
             da.SelectCommand.Parameters.AddWithValue("@sampai", Format(sampaitanggal.Value.AddDays(1), "yyyy-MM-dd"))
             da.Fill(dt)

@@ -258,9 +258,10 @@ Public Class StockFormsTests
             CloseForm(ed)
         End Try
 
-        ' STOCK SISA DO from today to today: a month-old DO sale of 3 is the opening row, today's sale and pickup follow.
-        TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan, tanggalfaktur, kb, DLT) VALUES (@p0, @p1, NOW() - INTERVAL 1 MONTH, 'Y', '0')", "SJ" & kode, pel)
-        TestDb.Exec("INSERT INTO trsidetail (ID, kodesi, kodebarang, kodelokasi, qty, satuan, DLT) VALUES (@p0, @p0, @p1, 'L0001', 3, 'PCS', '0')", "SJ" & kode, kode)
+        ' STOCK SISA DO from today to today: a month-old DO sale of 3 is the opening row, today's sale and pickup follow;
+        ' a sale at midnight tomorrow is left out.
+        TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan, tanggalfaktur, kb, DLT) VALUES (@p0, @p1, NOW() - INTERVAL 1 MONTH, 'Y', '0'), (@p2, @p1, CURDATE() + INTERVAL 1 DAY, 'Y', '0')", "SJ" & kode, pel, "SK" & kode)
+        TestDb.Exec("INSERT INTO trsidetail (ID, kodesi, kodebarang, kodelokasi, qty, satuan, DLT) VALUES (@p0, @p0, @p1, 'L0001', 3, 'PCS', '0'), (@p2, @p2, @p1, 'L0001', 5, 'PCS', '0')", "SJ" & kode, kode, "SK" & kode)
         Ui.Run(Sub() App.Main.BarButtonItem25.PerformClick())
         Dim sisa = Find(Of TALDEDOR.FJABARKANSTOCK)()
         Try
