@@ -216,6 +216,11 @@ Public Class FLISTBARANG
         If row Is Nothing Then Exit Sub
 
         statusedit = "YA"
+        ' --- TUTUP FORM LAMA, so the code below goes to the instance that opens next
+        If FBarangEdit2.Visible Then
+            FBarangEdit2.Close()
+            If FBarangEdit2.Visible Then Return
+        End If
         ' KIRIM NILAI LAMA
         If row.Table.Columns.Contains("kodebarang") Then
             FBarangEdit2.KodeBarangDipilih = row("kodebarang").ToString()
@@ -224,11 +229,7 @@ Public Class FLISTBARANG
             FBarangEdit2.KodeBarangDipilih = "" ' fallback kalau kolomnya beda nama
         End If
 
-        ' --- BUKA FORM EDIT & TUTUP FORM LAMA
-        If FBarangEdit2.Visible Then
-            FBarangEdit2.Close()
-            If FBarangEdit2.Visible Then Return
-        End If
+        ' --- BUKA FORM EDIT
         With FBarangEdit2
             .MdiParent = Form1
             .WindowState = FormWindowState.Maximized

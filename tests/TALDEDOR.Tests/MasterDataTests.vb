@@ -272,6 +272,30 @@ Public Class MasterDataTests
         End Try
     End Sub
 
+    ' EDIT on a second item while the editor is still open shows the second item.
+    <Fact>
+    Public Sub EditWhileTheItemEditorIsOpenShowsTheNewItem()
+        App.LoginAsOwner()
+        Dim kode = {Unique("E"), Unique("E")}
+        For Each k In kode
+            TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan) VALUES (@p0, @p1, 'PCS')", k, "NAMA " & k)
+        Next
+        Ui.Run(Sub() App.Main.BRBARANG.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTBARANG)()
+        Dim ed As TALDEDOR.FBarangEdit2 = Nothing
+        Try
+            For Each k In kode
+                Assert.True(Listed(list.GridView1, "kodebarang", k))
+                Ui.Run(Sub() list.bredit.PerformClick())
+                ed = Find(Of TALDEDOR.FBarangEdit2)()
+                Assert.Equal("NAMA " & k, Ui.Get(Function() ed.txtnamabarang.Text))
+            Next
+        Finally
+            CloseForm(ed)
+            CloseForm(list)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CustomerIsAddedListedEditedAndDeletedUnlessSold()
         App.LoginAsOwner()
