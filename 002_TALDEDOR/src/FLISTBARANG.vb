@@ -23,9 +23,9 @@ Public Class FLISTBARANG
             ' A blank value falls back to "AKTIF". Any other value goes to the query as is, and
             ' the menu state treats it as the inactive list.
             CurrentAktifFilter = If(String.IsNullOrWhiteSpace(aktif), "AKTIF", aktif)
-            ' hpp1 is a zero placeholder column. It gives AUTO HPP a cell to write into and SIMPAN
-            ' HPP a value to read.
-            Dim SQL As String = "SELECT *, 0 AS hpp1 FROM vwbarang WHERE aktif=@aktif ORDER BY namabarang;"
+            ' hpp1 starts as the stored hpp (0 when empty). It gives AUTO HPP a cell to write into and
+            ' SIMPAN HPP a value to read.
+            Dim SQL As String = "SELECT *, IFNULL(hpp, 0) AS hpp1 FROM vwbarang WHERE aktif=@aktif ORDER BY namabarang;"
 
             Using da As New MySqlDataAdapter(SQL, Koneksi.konek)
                 da.SelectCommand.Parameters.AddWithValue("@aktif", CurrentAktifFilter)
@@ -371,8 +371,8 @@ Public Class FLISTBARANG
                 lblcount.Text = $"{i + 1} dari {GridView1.RowCount}"
                 Application.DoEvents()
                 Dim kodebarang As String = GridView1.GetRowCellValue(i, "kodebarang").ToString()
-                ' Rows never run through AUTO HPP still hold the 0 placed by the SELECT, and that
-                ' 0 is what gets saved as hpp.
+                ' Rows never run through AUTO HPP still hold the stored hpp placed by the SELECT,
+                ' so saving them leaves hpp as it was.
                 Dim newHPP As Decimal = If(GridView1.GetRowCellValue(i, "hpp1") Is Nothing, 0D, Convert.ToDecimal(GridView1.GetRowCellValue(i, "hpp1")))
                 Using cmd As New MySqlCommand("UPDATE msbarang SET hpp=@hpp WHERE kodebarang=@kb;", sqlConnection, tran)
                     cmd.Parameters.AddWithValue("@hpp", newHPP)

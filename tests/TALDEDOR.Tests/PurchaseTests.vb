@@ -695,6 +695,7 @@ Public Class PurchaseTests
     End Sub
 
     ' AUTO HPP averages the unit cost the purchase save writes (3 PCS at 2,000 less 10% = 1,800); SIMPAN HPP keeps it.
+    ' SIMPAN HPP before AUTO HPP keeps the stored cost.
     <Fact>
     Public Sub AutoHppTakesTheSavedPurchaseCost()
         Start("PA")
@@ -710,7 +711,10 @@ Public Class PurchaseTests
                    f.SimpleButton1.PerformClick()
                End Sub)
         CloseAll()
+        TestDb.Exec("UPDATE msbarang SET hpp=1700 WHERE kodebarang='BPAB'")
         Dim lst = OpenList(Of TALDEDOR.FLISTBARANG)(Function(m) m.BRBARANG)
+        Ui.Run(Sub() lst.SIMPANHPPToolStripMenuItem.PerformClick())
+        Assert.Equal(1700D, D(TestDb.Scalar("SELECT hpp FROM msbarang WHERE kodebarang='BPAB'")))
         Ui.Run(Sub()
                    lst.AUTOHPPToolStripMenuItem.PerformClick()
                    FocusRow(lst.GridView1, "kodebarang", "BPAB")
