@@ -240,7 +240,11 @@ Partial Class FKASIR
             End If
 
         Catch ex As Exception
-
+            ' A failed lookup leaves no item to add, so IsiBonus and IsiTabel stop as for an empty
+            ' entry instead of taking a half-read item or the one before it.
+            kodebarang = ""
+            LBLNAMBARANG.Text = ""
+            MsgBox("Gagal baca barang: " & ex.Message, MsgBoxStyle.Exclamation, "Kasir")
         Finally
             Try
                 TutupDB()

@@ -136,6 +136,26 @@ Public Class CashierAndAccountsTests
         End Try
     End Sub
 
+    ' A scan whose item cannot be read (msbarang has lost its HB column) adds nothing, rather than the item
+    ' with the conversion and cost left from the box scanned before it.
+    <Fact>
+    Public Sub ScanThatFailsToReadTheItemAddsNothing()
+        Start("KC")
+        TestDb.Exec("INSERT INTO msbarangkonversi (ID, kodebarang, satuan, konversi, hbkonversi, hjkonversi, barcode, DLT) VALUES ('JKCA-BOX', 'JKCA', 'BOX', 12, 60000, 110000, 'KCA2', '0')")
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, HB, HJ, ppn, aktif, DLT, barcode) VALUES ('JKCB', 'SAMPO KC', 'PCS', 3000, 4000, 'N', 'AKTIF', '0', 'KCB1')")
+        Dim kasir = ClickToDialog(Of TALDEDOR.FKASIR)(Sub() App.Main.BRKASIR.PerformClick())
+        Try
+            Ui.Run(Sub() Scan(kasir, "KCA2", 1))
+            TestDb.Exec("ALTER TABLE msbarang RENAME COLUMN HB TO HB_HILANG")
+            Ui.Run(Sub() Scan(kasir, "KCB1", 1))
+            Assert.Equal("JKCA", Ui.Get(Function() String.Join(",", kasir.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))))
+            Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Gagal baca barang: "))
+        Finally
+            TestDb.Exec("ALTER TABLE msbarang RENAME COLUMN IF EXISTS HB_HILANG TO HB")
+            CloseKasir(kasir)
+        End Try
+    End Sub
+
     ' PENDING parks the cart as a PENDING order and empties it; LIST PENDING lists it and PILIH brings the lines
     ' back; paid, the order is closed with the invoice's code. A payment short of the bill is refused.
     <Fact>
