@@ -86,6 +86,7 @@ Public Class FINPUTPIUTANGAWAL
         Public Property TanggalCreated() As Date
         Public Property KodeAkunBiaya As String
         Public Property KodeAkunTotal As String
+        Public Property KodeSiDihapus As List(Of String)
     End Class
 
     ''' <summary>
@@ -1009,6 +1010,9 @@ Public Class FINPUTPIUTANGAWAL
                 newRow("total") = Convert.ToDecimal(If(IsDBNull(row("total")), 0D, row("total")))
                 dtPiutangAwal.Rows.Add(newRow)
             Next
+            ' Loaded rows count as unchanged, so a deleted row or a changed code keeps its saved
+            ' code for the save to remove.
+            dtPiutangAwal.AcceptChanges()
         Catch ex As Exception
             XtraMessageBox.Show(ex.ToString)
         Finally
@@ -1139,6 +1143,16 @@ Public Class FINPUTPIUTANGAWAL
             })
         Next
 
+        ' Loaded invoices whose row was deleted or whose code was changed, and that no saved row
+        ' writes again.
+        Dim kodeSiDihapus As New List(Of String)
+        For Each row As DataRow In dtPiutangAwal.Rows
+            If row.RowState = DataRowState.Deleted OrElse row.RowState = DataRowState.Modified Then
+                Dim kodeLama As String = Convert.ToString(row("kodesi", DataRowVersion.Original)).Trim()
+                If Not saveRows.Exists(Function(r) String.Equals(r.KodeSi, kodeLama, StringComparison.OrdinalIgnoreCase)) Then kodeSiDihapus.Add(kodeLama)
+            End If
+        Next
+
         ' Disables editing and closing before the worker starts, so the grid cannot change while
         ' rows are being saved.
         SetSavingUiState(True, "Menyimpan 0 / " & saveRows.Count.ToString() & " ...")
@@ -1147,7 +1161,8 @@ Public Class FINPUTPIUTANGAWAL
             .Rows = saveRows,
             .TanggalCreated = DateTimePicker1.Value,
             .KodeAkunBiaya = Convert.ToString(LookUpAkunModal.EditValue),
-            .KodeAkunTotal = Convert.ToString(LookUpAkunPiutang.EditValue)
+            .KodeAkunTotal = Convert.ToString(LookUpAkunPiutang.EditValue),
+            .KodeSiDihapus = kodeSiDihapus
         })
     End Sub
 
@@ -1183,6 +1198,18 @@ Public Class FINPUTPIUTANGAWAL
 
                     Using tx As MySqlTransaction = con.BeginTransaction()
                         Try
+                            ' The first chunk also removes the opening-balance invoices the user
+                            ' deleted or gave another code, so they go only if it commits.
+                            If startIndex = 0 Then
+                                For Each kodeLama As String In request.KodeSiDihapus
+                                    Using clHapus As New MySqlCommand("delete h, d from trsiheader h left join trsidetail d on d.kodesi = h.kodesi where h.kodesi=@kodesi and coalesce(h.keterangan, '') = @keterangan", con, tx)
+                                        clHapus.Parameters.AddWithValue("@kodesi", kodeLama)
+                                        clHapus.Parameters.AddWithValue("@keterangan", KETERANGAN_PIUTANG_AWAL)
+                                        clHapus.ExecuteNonQuery()
+                                    End Using
+                                Next
+                            End If
+
                             For rowIndex As Integer = startIndex To endIndex - 1
                                 Dim saveRow As PiutangAwalSaveRow = request.Rows(rowIndex)
 

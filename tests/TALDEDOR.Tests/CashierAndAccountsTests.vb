@@ -515,6 +515,28 @@ Public Class CashierAndAccountsTests
         Assert.Equal("110201 1500000.00 0.00;310101 0.00 1500000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodeakun, ROUND(SALDOD,2), ROUND(SALDOK,2)) ORDER BY kodeakun SEPARATOR ';') FROM vwakunjurnalbfexport WHERE kodeph=@p0 AND (SALDOD<>0 OR SALDOK<>0)", kode))
     End Sub
 
+    ' Reopened, one loaded row deleted and another given a new code: the save leaves neither old invoice behind.
+    <Fact>
+    Public Sub OpeningReceivableDeletedOrRecodedIsGoneAfterSave()
+        Start()
+        Dim kodeA = SaveOpeningReceivable("K11", 100000D, Date.Today)
+        Dim kodeB = SaveOpeningReceivable("K12", 200000D, Date.Today)
+        Dim f = ClickToDialog(Of TALDEDOR.FINPUTPIUTANGAWAL)(Sub() App.Main.BRPIUTANGAWAL.PerformClick())
+        Ui.Run(Sub()
+                   Dim v = f.GridView1
+                   v.FocusedRowHandle = v.LocateByValue("kodesi", kodeA)
+                   GetType(TALDEDOR.FINPUTPIUTANGAWAL).GetMethod("RepositoryItemButtonEditDelete_ButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing})
+                   v.SetRowCellValue(v.LocateByValue("kodesi", kodeB), f.colKodePiutang, kodeB & "B")
+                   f.LookUpAkunPiutang.EditValue = "110201"
+                   f.LookUpAkunModal.EditValue = "310101"
+                   f.Button1.PerformClick()
+               End Sub)
+        WaitClosed(f)
+        For Each t In {"trsiheader", "trsidetail"}
+            Assert.Equal(kodeB & "B", TestDb.Scalar("SELECT GROUP_CONCAT(kodesi) FROM " & t & " WHERE kodesi IN (@p0, @p1, @p2)", kodeA, kodeB, kodeB & "B"))
+        Next
+    End Sub
+
     ' TUTUP BUKU HARIAN on the day of an opening receivable (its one line has no item) locks it: no stock moves.
     <Fact>
     Public Sub DailyCloseLocksAnOpeningReceivable()
