@@ -2357,7 +2357,7 @@ Module Koneksi
         builder.UserID = userid
         builder.Password = password
         builder.Database = database
-        builder.SslMode = MySqlSslMode.None
+        builder.SslMode = MySqlSslMode.Preferred
         builder.AllowZeroDateTime = True
         builder.ConvertZeroDateTime = True
         builder.CharacterSet = "utf8mb4"
