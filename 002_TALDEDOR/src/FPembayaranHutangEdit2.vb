@@ -319,6 +319,7 @@ Partial Public Class FPembayaranHutangEdit2
         gridJurnal.MainView = view
         gridJurnal.ViewCollection.Add(view)
         gridJurnal.DataSource = dt
+        view.PopulateColumns()
 
         view.OptionsView.ShowGroupPanel = False
         view.OptionsBehavior.Editable = False
