@@ -3,6 +3,9 @@ Public Class FKARYAWANEDIT
 
     Sub SIMPAN()
         bukaDB()
+        ' The worker row and its cost lines are written in one transaction. The first failing
+        ' step rolls it all back and leaves the form open.
+        Dim tx As MySql.Data.MySqlClient.MySqlTransaction = sqlConnection.BeginTransaction()
         sqlCommand = New MySql.Data.MySqlClient.MySqlCommand("Select * from mspekerja where idpekerja = @idpekerja", sqlConnection)
         sqlCommand.Parameters.AddWithValue("@idpekerja", txtidpekerja.Text)
         ' MySQL Connector/NET allows one open reader per connection, so each reader is closed
@@ -25,6 +28,8 @@ Public Class FKARYAWANEDIT
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString())
+                tx.Rollback()
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
 
@@ -37,11 +42,13 @@ Public Class FKARYAWANEDIT
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString())
+                tx.Rollback()
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
 
-            ' Each line runs in its own Try, so a failed insert is reported and the earlier lines
-            ' stay saved.
+            ' Each line runs in its own Try, so a failed insert is reported and rolls back the
+            ' whole save, the deleted lines included.
             For baris = 0 To ListView1.Items.Count - 1
                 If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
                 Try
@@ -49,14 +56,15 @@ Public Class FKARYAWANEDIT
                     sqlCommand.Parameters.AddWithValue("@idpekerja", txtidpekerja.Text)
                     sqlCommand.Parameters.AddWithValue("@jenisupah", ListView1.Items(baris).SubItems(0).Text)
                     ' The amount column holds grouped text such as 1,500,000. CDec parses it under
-                    ' the current culture, and a row it rejects is reported and skipped while the
-                    ' loop goes on.
+                    ' the current culture, and a row it rejects is reported and ends the save.
                     sqlCommand.Parameters.AddWithValue("@biaya", CDec(ListView1.Items(baris).SubItems(1).Text))
                     sqlCommand.Parameters.AddWithValue("@kodeakun", ListView1.Items(baris).SubItems(2).Text)
                     sqlReader = sqlCommand.ExecuteReader()
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString())
+                    tx.Rollback()
+                    Exit Sub
                 End Try
                 If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
             Next
@@ -79,6 +87,8 @@ Public Class FKARYAWANEDIT
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString())
+                tx.Rollback()
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
 
@@ -89,6 +99,8 @@ Public Class FKARYAWANEDIT
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString())
+                tx.Rollback()
+                Exit Sub
             End Try
             If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
 
@@ -104,6 +116,8 @@ Public Class FKARYAWANEDIT
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString())
+                    tx.Rollback()
+                    Exit Sub
                 End Try
                 If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
             Next
@@ -112,6 +126,7 @@ Public Class FKARYAWANEDIT
         End If
 
         If sqlReader IsNot Nothing AndAlso Not (sqlReader.IsClosed) Then sqlReader.Close()
+        tx.Commit()
         Me.Close()
         AccessControlHelper.RefreshOpenFormDataRecord(GetType(TALDEDOR.FLISTKARYAWAN))
     End Sub
@@ -309,7 +324,8 @@ Public Class FKARYAWANEDIT
     Private Sub ListView1_DoubleClick(sender As Object, e As EventArgs) Handles ListView1.DoubleClick
         txtbiaya.Text = ListView1.SelectedItems.Item(0).SubItems(0).Text()
         txtnominalbiaya.Text = ListView1.SelectedItems.Item(0).SubItems(1).Text()
-        lookupakun.Text = ListView1.SelectedItems.Item(0).SubItems(2).Text()
+        ' The third column holds the account code, the lookup's value (its text is the name).
+        lookupakun.EditValue = ListView1.SelectedItems.Item(0).SubItems(2).Text()
         ' The row is moved back into the editors and removed, so pressing Enter again puts the
         ' edited line at the end.
         ListView1.SelectedItems(0).Remove()

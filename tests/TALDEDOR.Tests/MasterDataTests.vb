@@ -548,6 +548,45 @@ Public Class MasterDataTests
         End Try
     End Sub
 
+    ' KARYAWAN EDIT: a double-clicked cost line comes back on Enter with its own account; a line whose amount is
+    ' mistyped stops SIMPAN with the stored lines kept and the form open; once corrected, SIMPAN saves them all.
+    <Fact>
+    Public Sub EmployeeCostLinesKeepTheirAccountAndSurviveAFailedSave()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim id As String = Unique("PK")
+        TestDb.Exec("INSERT INTO mspekerja (idpekerja, namapekerja, alamatpekerja, telppekerja, tanggalbekerja, aktif) VALUES (@p0, 'PEKERJA UPAH', '', '', NOW(), 'AKTIF')", id)
+        TestDb.Exec("INSERT INTO msupahpekerja (idpekerja, jenisupah, biaya, kodeakun) VALUES (@p0, 'GAJI', 1500000, '110102'), (@p0, 'MAKAN', 200000, '110102')", id)
+        Ui.Run(Sub() App.Main.BRKARYAWAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTKARYAWAN)()
+        Try
+            Assert.True(Listed(list.GridView1, "idpekerja", id))
+            Ui.Run(Sub() list.BarButtonItem8.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FKARYAWANEDIT)()
+            Dim reAdd = Sub(line As String, amount As String)
+                            Ui.Run(Sub()
+                                       Dim item = ed.ListView1.Items.Cast(Of ListViewItem)().First(Function(x) x.Text = line)
+                                       item.Selected = True
+                                       GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ed.ListView1, {EventArgs.Empty})
+                                       If amount IsNot Nothing Then ed.txtnominalbiaya.Text = amount
+                                       GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ed.lookupakun, {New KeyPressEventArgs(ChrW(13))})
+                                   End Sub)
+                        End Sub
+            reAdd("GAJI", Nothing)
+            Assert.Equal("110102", Ui.Get(Function() ed.ListView1.Items(ed.ListView1.Items.Count - 1).SubItems(2).Text))
+            reAdd("MAKAN", "dua ratus")
+            Ui.Run(Sub() ed.BtnSimpanFix1.PerformClick())
+            Assert.Equal(2L, Count("SELECT COUNT(*) FROM msupahpekerja WHERE idpekerja=@p0 AND kodeakun='110102' AND biaya IN (1500000, 200000)", id))
+            Assert.False(Ui.Get(Function() ed.IsDisposed OrElse Not ed.Visible))
+            reAdd("MAKAN", "250000")
+            Ui.Run(Sub() ed.BtnSimpanFix1.PerformClick())
+            Assert.True(Gone(ed))
+            Assert.Equal(2L, Count("SELECT COUNT(*) FROM msupahpekerja WHERE idpekerja=@p0 AND kodeakun='110102' AND biaya IN (1500000, 250000)", id))
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' RAKITAN, PENGIRIMAN and HUTANG INTERNAL: EDIT opens the editor with the stored date in its picker.
     <Fact>
     Public Sub TransactionEditorsShowTheStoredDate()
