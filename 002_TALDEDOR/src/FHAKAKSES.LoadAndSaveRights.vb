@@ -184,9 +184,9 @@ Partial Public Class FHAKAKSES
     End Sub
     ''' <summary>
     ''' Saves MASTER rights in four steps: delete the module row, insert the module row, delete the
-    ''' form rows, then insert one form row per grid row. Each step has its own Try, so a failure is
-    ''' shown and the later steps still run. If a delete succeeds and the insert after it fails, the
-    ''' user is left without those rows.
+    ''' form rows, then insert one form row per grid row. All steps run in one transaction. A
+    ''' failing step is shown and ends the save, and closing the connection rolls the earlier steps
+    ''' back, so the stored rights stay as they were.
     ''' </summary>
     Public Sub SIMPAN_HAK_AKSES_MASTER()
         If PopupHelper.Show("Yakin simpan hak akses Master?", "Simpan Master", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
@@ -198,22 +198,24 @@ Partial Public Class FHAKAKSES
                 Exit Sub
             End If
 
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'MASTER'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 ' The reader is opened only to execute the statement. A DELETE or INSERT returns
                 ' no row, so Read finds nothing.
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -224,13 +226,13 @@ Partial Public Class FHAKAKSES
 
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
             Try
-                bukaDB()
                 ' Clears every MASTER form row for this user, including rows stored under the DATA
                 ' key the grid is loaded with, so the loop below can rewrite the full set without
                 ' duplicates.
@@ -238,19 +240,19 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
-            ' Each row opens and closes its own connection. A failing row is reported and skipped,
-            ' and the remaining rows are still inserted.
+            ' The rows share the transaction's connection. A failing row is reported and ends the
+            ' save with nothing written.
             Me.Enabled = False
             For i As Integer = 0 To GRIDVIEWMASTER.DataRowCount - 1 Step +1
                 Threading.Thread.Sleep(2)
                 Try
 
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -270,14 +272,18 @@ Partial Public Class FHAKAKSES
                     sqlCommand.Parameters.AddWithValue("@SUBMODUL", GRIDVIEWMASTER.GetRowCellValue(i, "SUBMODUL").ToString)
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.Show(ex.Message)
                     TutupDB()
+                    Me.Enabled = True
+                    Exit Sub
                 End Try
                 ' Lets the form repaint between row inserts during a long save.
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
             Me.Enabled = True
         End If
     End Sub
@@ -295,20 +301,22 @@ Partial Public Class FHAKAKSES
                 Exit Sub
             End If
 
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'PEMBELIAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -316,28 +324,28 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESPEMBELIAN.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
             Try
-                bukaDB()
                 ' Clears the user's PEMBELIAN form rows before they are reinserted from the grid.
                 sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'PEMBELIAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
             For i As Integer = 0 To GRIDVIEWPEMBELIAN.DataRowCount - 1 Step +1
                 Threading.Thread.Sleep(2)
                 Try
 
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -354,13 +362,16 @@ Partial Public Class FHAKAKSES
                     sqlCommand.Parameters.AddWithValue("@SUBMODUL", GRIDVIEWPEMBELIAN.GetRowCellValue(i, "SUBMODUL").ToString)
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.Show(ex.Message)
                     TutupDB()
+                    Exit Sub
                 End Try
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
         End If
     End Sub
 

@@ -21,10 +21,13 @@ Partial Public Class FHAKAKSES
                 Exit Sub
             End If
 
-            ' Each step has its own Try and its own connection. A failure is shown and the next
-            ' steps still run, and no earlier step is undone.
+            ' Each step has its own Try, and all run in one transaction on one connection. A
+            ' failure is shown and ends the save, and closing the connection undoes the earlier
+            ' steps.
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 ' This user's old rows for the module are deleted first, so saving again replaces
                 ' them instead of adding a second copy.
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'SETUP'", sqlConnection)
@@ -33,15 +36,15 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             Finally
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
@@ -50,38 +53,38 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESSETUP.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             Finally
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'SETUP'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             Finally
             End Try
 
-            ' One insert per grid row, each on its own connection. A row that fails is shown and
-            ' the loop moves on, so tr_form_akses can end up holding only some of the rows.
+            ' One insert per grid row. A row that fails is shown and ends the save, so
+            ' tr_form_akses keeps the rows it held before.
             For a = 0 To GRIDVIEWSETUP.DataRowCount - 1
                 ' Pauses 2 ms before each row, so 100 rows add at least 200 ms to the save.
                 Thread.Sleep(2)
                 Try
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
-                    ' A Nothing cell in MODUL, FORM or SUBMODUL makes ToString throw, and that row
-                    ' is skipped with a message. The flag columns and URUT are passed without
+                    ' A Nothing cell in MODUL, FORM or SUBMODUL makes ToString throw, and the save
+                    ' ends with a message. The flag columns and URUT are passed without
                     ' conversion.
                     sqlCommand.Parameters.AddWithValue("@MODUL", GRIDVIEWSETUP.GetRowCellValue(a, "MODUL").ToString())
                     sqlCommand.Parameters.AddWithValue("@FORM", GRIDVIEWSETUP.GetRowCellValue(a, "FORM").ToString())
@@ -94,16 +97,19 @@ Partial Public Class FHAKAKSES
                     sqlCommand.Parameters.AddWithValue("@SUBMODUL", GRIDVIEWSETUP.GetRowCellValue(a, "SUBMODUL").ToString())
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.Show(ex.Message)
                     TutupDB()
+                    Exit Sub
                 Finally
                 End Try
                 ' Lets the form handle pending messages between rows, so it keeps repainting
                 ' during a long save.
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
         End If
     End Sub
 
@@ -112,22 +118,24 @@ Partial Public Class FHAKAKSES
 
         If msgResult = DialogResult.Yes Then
             ' This module has no form grid and no empty check. Only its modul_akses row is
-            ' replaced.
+            ' replaced, with the delete and the insert in one transaction.
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'TUTUPBUKU'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             Finally
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
@@ -135,12 +143,15 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESTUTUPBUKU.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
                 TutupDB()
+                Exit Sub
             Finally
             End Try
+            tx.Commit()
+            TutupDB()
         End If
     End Sub
 
