@@ -132,9 +132,9 @@ Partial Public Class FHAKAKSES
 
     ''' <summary>
     ''' Order matters: confirm first, then refuse an empty grid, then replace the module row in
-    ''' modul_akses, then replace every form row in tr_form_akses. Each step opens and closes its
-    ''' own connection with no transaction. A failing delete of the module row shows its message and
-    ''' ends the save; any other failing step shows its message and the later steps still run.
+    ''' modul_akses, then replace every form row in tr_form_akses. All steps run in one transaction
+    ''' on one connection. A failing step shows its message and ends the save, and TutupDB closes
+    ''' the connection, which rolls the earlier steps back, so the stored rights stay as they were.
     ''' </summary>
     Private Sub SaveModuleAccess(moduleName As String, aksesCheck As CheckEdit, view As GridView)
         If PopupHelper.Show("Yakin simpan hak akses " & moduleName & "?", "Simpan " & moduleName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
@@ -147,8 +147,10 @@ Partial Public Class FHAKAKSES
             Return
         End If
 
+        Dim tx As MySqlTransaction = Nothing
         Try
             bukaDB()
+            tx = sqlConnection.BeginTransaction()
             Using cmd As New MySqlCommand
                 cmd.Connection = sqlConnection
                 cmd.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
@@ -158,13 +160,11 @@ Partial Public Class FHAKAKSES
             End Using
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
-            Return
-        Finally
             TutupDB()
+            Return
         End Try
 
         Try
-            bukaDB()
             Using cmd As New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 cmd.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
                 cmd.Parameters.AddWithValue("@MODUL", moduleName)
@@ -175,12 +175,11 @@ Partial Public Class FHAKAKSES
             End Using
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
-        Finally
             TutupDB()
+            Return
         End Try
 
         Try
-            bukaDB()
             ' Deletes the same rows that the loaders match through GetLegacyModuleNames, with
             ' trimming and upper-casing.
             Using cmd As New MySqlCommand
@@ -192,8 +191,8 @@ Partial Public Class FHAKAKSES
             End Using
         Catch ex As Exception
             PopupHelper.Show(ex.Message)
-        Finally
             TutupDB()
+            Return
         End Try
 
         Me.Enabled = False
@@ -202,11 +201,9 @@ Partial Public Class FHAKAKSES
             ' disabled meanwhile, so no click can re-enter the save or change the user.
             Threading.Thread.Sleep(2)
             Try
-                bukaDB()
                 Using cmd As New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     ' A row whose FORM or SUBMODUL cell is Nothing throws on ToString. The catch
-                    ' below shows the message and the loop moves on, so only that row is missing
-                    ' from the saved set.
+                    ' below shows the message and ends the save, so nothing of it is stored.
                     Dim formName As String = NormalizeFormNameForSave(moduleName, view.GetRowCellValue(i, "FORM").ToString)
                     cmd.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString())
                     cmd.Parameters.AddWithValue("@MODUL", moduleName)
@@ -224,11 +221,14 @@ Partial Public Class FHAKAKSES
                 End Using
             Catch ex As Exception
                 PopupHelper.Show(ex.Message)
-            Finally
                 TutupDB()
+                Me.Enabled = True
+                Return
             End Try
             Application.DoEvents()
         Next
+        tx.Commit()
+        TutupDB()
         Me.Enabled = True
     End Sub
 

@@ -21,11 +21,13 @@ Partial Public Class FHAKAKSES
                 Return
             End If
 
-            ' Every step has its own Try and its own bukaDB/TutupDB pair. A failed delete shows its
-            ' message and ends the save, so old rows are not left next to new ones. Any other
-            ' failed step shows its message and the following steps still run.
+            ' Every step has its own Try, and all run in one transaction on one connection. A failed
+            ' step shows its message and ends the save, and TutupDB closes the connection, which
+            ' rolls the earlier steps back, so the stored rights stay as they were.
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 ' This removes the old module row first, so the insert below does not add a second
                 ' PENJUALAN row for the same user.
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'PENJUALAN'", sqlConnection)
@@ -34,7 +36,7 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
@@ -42,7 +44,6 @@ Partial Public Class FHAKAKSES
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -51,21 +52,21 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESPENJUALAN.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 ' Old form rows are cleared only for this user and module, so other modules' form
                 ' rights stay as they are.
                 sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'PENJUALAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
@@ -73,14 +74,12 @@ Partial Public Class FHAKAKSES
             End Try
 
             ' Each grid row is inserted in its own Try. A row that throws, such as one with an
-            ' empty MODUL, FORM or SUBMODUL cell, is skipped after its message, and the remaining
-            ' rows are still saved.
+            ' empty MODUL, FORM or SUBMODUL cell, shows its message and ends the save.
             For i As Integer = 0 To GRIDVIEWPENJUALAN.DataRowCount - 1
                 ' This pauses 2 ms per row. For example, a 50-row grid adds at least 100 ms to the
                 ' save.
                 System.Threading.Thread.Sleep(2)
                 Try
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -99,21 +98,25 @@ Partial Public Class FHAKAKSES
                     sqlCommand.Parameters.AddWithValue("@LIHAT", GRIDVIEWPENJUALAN.GetRowCellValue(i, "LIHAT"))
                     sqlCommand.Parameters.AddWithValue("@URUT", GRIDVIEWPENJUALAN.GetRowCellValue(i, "URUT"))
                     ' SUBMODUL, like MODUL and FORM, is converted with ToString, so an empty cell
-                    ' in any of these three columns throws and skips the row.
+                    ' in any of these three columns throws and ends the save.
                     sqlCommand.Parameters.AddWithValue("@SUBMODUL", GRIDVIEWPENJUALAN.GetRowCellValue(i, "SUBMODUL").ToString)
 
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.show(ex.Message)
                     TutupDB()
+                    Me.Enabled = True
+                    Exit Sub
                 End Try
                 ' This lets the form repaint between rows. The form is disabled first, so no click
                 ' can run other handlers before the loop ends.
                 Me.Enabled = False
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
             Me.Enabled = True
         End If
     End Sub
@@ -130,20 +133,22 @@ Partial Public Class FHAKAKSES
                 Return
             End If
 
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'MANAJEMEN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -151,28 +156,28 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESMANAJEMEN.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'MANAJEMEN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             For i As Integer = 0 To GRIDVIEWMANAJEMEN.DataRowCount - 1
                 System.Threading.Thread.Sleep(2)
                 Try
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -188,13 +193,16 @@ Partial Public Class FHAKAKSES
 
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.show(ex.Message)
                     TutupDB()
+                    Exit Sub
                 End Try
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
         End If
     End Sub
 
@@ -210,20 +218,22 @@ Partial Public Class FHAKAKSES
                 Return
             End If
 
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'KEUANGAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -231,28 +241,28 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESKEUANGAN.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'KEUANGAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             For i As Integer = 0 To GRIDVIEWKEUANGAN.DataRowCount - 1
                 System.Threading.Thread.Sleep(2)
                 Try
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -268,13 +278,16 @@ Partial Public Class FHAKAKSES
 
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.show(ex.Message)
                     TutupDB()
+                    Exit Sub
                 End Try
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
         End If
     End Sub
 
@@ -290,20 +303,22 @@ Partial Public Class FHAKAKSES
                 Return
             End If
 
+            Dim tx As MySqlTransaction = Nothing
             Try
                 bukaDB()
+                tx = sqlConnection.BeginTransaction()
                 sqlCommand = New MySqlCommand("delete from modul_akses where kodepengguna = @kodepengguna and MODUL = 'LAPORAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("insert into modul_akses (kodepengguna, MODUL, LIHAT) values 
                                  (@kodepengguna, @MODUL, @LIHAT)", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -311,28 +326,28 @@ Partial Public Class FHAKAKSES
                 sqlCommand.Parameters.AddWithValue("@LIHAT", CHAKSESLAPORAN.EditValue)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             Try
-                bukaDB()
                 sqlCommand = New MySqlCommand("delete from tr_form_akses where kodepengguna = @kodepengguna and MODUL = 'LAPORAN'", sqlConnection)
                 sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
-                TutupDB()
+                sqlReader.Close()
             Catch ex As Exception
                 PopupHelper.show(ex.Message)
                 TutupDB()
+                Exit Sub
             End Try
 
             For i As Integer = 0 To GRIDVIEWLAPORAN.DataRowCount - 1
                 System.Threading.Thread.Sleep(2)
                 Try
-                    bukaDB()
                     sqlCommand = New MySqlCommand("insert into tr_form_akses (kodepengguna, MODUL, FORM, TAMBAH, EDIT, HAPUS, REPORT, LIHAT, URUT, SUBMODUL) values 
                                     (@kodepengguna, @MODUL, @FORM, @TAMBAH, @EDIT, @HAPUS, @REPORT, @LIHAT, @URUT, @SUBMODUL)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@kodepengguna", LPPENGGUNA.GetColumnValue("KodePengguna").ToString)
@@ -348,13 +363,16 @@ Partial Public Class FHAKAKSES
 
                     sqlReader = sqlCommand.ExecuteReader
                     sqlReader.Read()
-                    TutupDB()
+                    sqlReader.Close()
                 Catch ex As Exception
                     PopupHelper.show(ex.Message)
                     TutupDB()
+                    Exit Sub
                 End Try
                 Application.DoEvents()
             Next
+            tx.Commit()
+            TutupDB()
         End If
     End Sub
 
