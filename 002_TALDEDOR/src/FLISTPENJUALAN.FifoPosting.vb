@@ -360,15 +360,16 @@ Partial Public Class FLISTPENJUALAN
         ' Per location, the gap is net movement minus the summed layer remainders. The preferred
         ' location wins when it has a gap; otherwise the largest gap wins. Example: movement 50
         ' and layers 30 give a gap of 20. Cost comes from the stored hpp_rata for that item and
-        ' location, and is 0 when no balance row exists.
+        ' location, and is 0 when no balance row exists. Movements and layers without a location
+        ' count at the first location code, where their gap's layer is put, so that gap closes.
         Using cmdSaldo As New MySqlCommand("SELECT x.kodelokasi, x.qty_movement, x.qty_layer, x.hpp_rata, " &
                                            "(x.qty_movement - x.qty_layer) AS qty_tambahan " &
                                            "FROM (" &
                                            "    SELECT COALESCE(m.kodelokasi,'') AS kodelokasi, " &
                                            "           COALESCE(SUM(COALESCE(m.qty_in,0)-COALESCE(m.qty_out,0)),0) AS qty_movement, " &
-                                           "           COALESCE((SELECT SUM(l.qty_sisa) FROM trfifo_layer l WHERE l.kodebarang = @kodebarang AND COALESCE(l.kodelokasi,'') = COALESCE(m.kodelokasi,'')),0) AS qty_layer, " &
+                                           "           COALESCE((SELECT SUM(l.qty_sisa) FROM trfifo_layer l WHERE l.kodebarang = @kodebarang AND COALESCE(NULLIF(l.kodelokasi,''),(SELECT MIN(kodelokasi) FROM mslokasi),'') = COALESCE(m.kodelokasi,'')),0) AS qty_layer, " &
                                            "           COALESCE((SELECT hpp_rata FROM msstok_saldo_fifo s WHERE s.kodebarang = @kodebarang AND COALESCE(s.kodelokasi,'') = COALESCE(m.kodelokasi,'') LIMIT 1),0) AS hpp_rata " &
-                                           "    FROM trstock_movement m " &
+                                           "    FROM (SELECT kodebarang, qty_in, qty_out, COALESCE(NULLIF(kodelokasi,''),(SELECT MIN(kodelokasi) FROM mslokasi)) AS kodelokasi FROM trstock_movement) m " &
                                            "    WHERE m.kodebarang = @kodebarang " &
                                            "    GROUP BY COALESCE(m.kodelokasi,'')" &
                                            ") x " &

@@ -227,7 +227,8 @@ Partial Public Class FPenjualanEdit
     ''' location than its layers still hold. One ADJUSTMENT layer is inserted for that gap at the
     ''' location's hpp_rata, or 0 if it has no balance row. The preferred location is chosen when it
     ''' has a gap, otherwise the largest gap. Example: in 50, out 30, layers 15 left gives a 5-unit
-    ''' layer. Returns False when no location has a positive gap.
+    ''' layer. Returns False when no location has a positive gap. Movements and layers without a
+    ''' location count at the first mslokasi location, where their gap's layer is put.
     ''' </summary>
     Private Function TryCreateFifoLayerFromSaldo(conn As MySqlConnection, tx As MySqlTransaction, kodeBarang As String, preferLokasi As String) As Boolean
         Dim dtLayer As New DataTable()
@@ -237,9 +238,9 @@ Partial Public Class FPenjualanEdit
             "FROM (" &
             "    SELECT COALESCE(m.kodelokasi,'') AS kodelokasi, " &
             "           COALESCE(SUM(COALESCE(m.qty_in,0)-COALESCE(m.qty_out,0)),0) AS qty_movement, " &
-            "           COALESCE((SELECT SUM(l.qty_sisa) FROM trfifo_layer l WHERE l.kodebarang = @kodebarang AND COALESCE(l.kodelokasi,'') = COALESCE(m.kodelokasi,'')),0) AS qty_layer, " &
+            "           COALESCE((SELECT SUM(l.qty_sisa) FROM trfifo_layer l WHERE l.kodebarang = @kodebarang AND COALESCE(NULLIF(l.kodelokasi,''),(SELECT MIN(kodelokasi) FROM mslokasi),'') = COALESCE(m.kodelokasi,'')),0) AS qty_layer, " &
             "           COALESCE((SELECT hpp_rata FROM msstok_saldo_fifo s WHERE s.kodebarang = @kodebarang AND COALESCE(s.kodelokasi,'') = COALESCE(m.kodelokasi,'') LIMIT 1),0) AS hpp_rata " &
-            "    FROM trstock_movement m WHERE m.kodebarang = @kodebarang GROUP BY COALESCE(m.kodelokasi,'')" &
+            "    FROM (SELECT kodebarang, qty_in, qty_out, COALESCE(NULLIF(kodelokasi,''),(SELECT MIN(kodelokasi) FROM mslokasi)) AS kodelokasi FROM trstock_movement) m WHERE m.kodebarang = @kodebarang GROUP BY COALESCE(m.kodelokasi,'')" &
             ") x " &
             "WHERE (x.qty_movement - x.qty_layer) > 0 " &
             "ORDER BY CASE WHEN @preferlokasi <> '' AND x.kodelokasi = @preferlokasi THEN 0 ELSE 1 END, (x.qty_movement - x.qty_layer) DESC LIMIT 1", conn, tx)
@@ -258,8 +259,8 @@ Partial Public Class FPenjualanEdit
         Dim hppUnit As Decimal = Convert.ToDecimal(dtLayer.Rows(0)("hpp_rata"))
 
         If qtyTambahan <= 0D Then Return False
-        ' Movements with NULL or empty location are grouped as ''. The layer is then put at the
-        ' alphabetically first mslokasi location.
+        ' Movements with NULL or empty location are grouped at the alphabetically first mslokasi
+        ' location, so a '' group is left only when mslokasi is empty and then no layer is made.
         If String.IsNullOrWhiteSpace(kodeLokasi) Then
             Using cmd As New MySqlCommand("SELECT kodelokasi FROM mslokasi ORDER BY kodelokasi LIMIT 1", conn, tx)
                 Dim result = cmd.ExecuteScalar()

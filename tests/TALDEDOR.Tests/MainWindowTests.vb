@@ -167,11 +167,15 @@ Public Class MainWindowTests
         Dim s As String = Stamp()
         Dim brg As String = "BRF" & s
         App.LoginAsOwner()
-        ' Two purchases: 10 at 1,000 then 5 at 1,300; one sale of 12.
+        ' Two purchases: 10 at 1,000 then 5 at 1,300; one sale of 12. A second item has only 4 booked in
+        ' without a location and two sales of 4.
         TestDb.Exec("INSERT INTO trpiheader(kodepi, tanggalfaktur, metodeppn, DLT) VALUES(@p0, '2001-01-01', 'TANPA PPN', '0'), (@p1, '2001-01-02', 'TANPA PPN', '0')", "PIA" & s, "PIB" & s)
         TestDb.Exec("INSERT INTO trpidetail(kodepi, kodebarang, kodelokasi, qty, konversi, hargatotal, PPN, DLT) VALUES(@p0, @p2, 'GDU', 10, 1, 10000, 'N', '0'), (@p1, @p2, 'GDU', 5, 1, 6500, 'N', '0')", "PIA" & s, "PIB" & s, brg)
         TestDb.Exec("INSERT INTO trsiheader(kodesi, tanggalfaktur, DLT) VALUES(@p0, '2001-01-03', '0')", "SIF" & s)
         TestDb.Exec("INSERT INTO trsidetail(ID, kodesi, kodebarang, kodelokasi, qty, konversi, hbkonversi, DLT) VALUES(@p0, @p0, @p1, 'GDU', 12, 1, 0, '0')", "SIF" & s, brg)
+        TestDb.Exec("INSERT INTO trstock_movement(tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi, qty_in, qty_out) VALUES('2001-01-01', 'SALDO AWAL', @p0, @p0, @p0, '', 4, 0)", "BRN" & s)
+        TestDb.Exec("INSERT INTO trsiheader(kodesi, tanggalfaktur, DLT) VALUES(@p0, '2001-01-04', '0'), (@p1, '2001-01-05', '0')", "SIN" & s, "SIM" & s)
+        TestDb.Exec("INSERT INTO trsidetail(ID, kodesi, kodebarang, qty, konversi, hbkonversi, DLT) VALUES(@p0, @p0, @p2, 4, 1, 0, '0'), (@p1, @p1, @p2, 4, 1, 0, '0')", "SIN" & s, "SIM" & s, "BRN" & s)
 
         RunRebuildButton("REBUILD FIFO BELI")
         Assert.Equal("10.000/10.000/1000.000000 5.000/5.000/1300.000000", Layers(brg))
@@ -180,6 +184,8 @@ Public Class MainWindowTests
         Assert.Equal("10.000/0.000/1000.000000 5.000/3.000/1300.000000", Layers(brg))
         Assert.Equal(12600D, CDec(TestDb.Scalar("SELECT SUM(nilai_hpp) FROM trfifo_consumption WHERE out_type='PENJUALAN' AND out_no=@p0", "SIF" & s)))
         Assert.Equal(1050D, CDec(TestDb.Scalar("SELECT hbkonversi FROM trsidetail WHERE kodesi=@p0", "SIF" & s)))
+        ' The 4 booked in without a location are sold once; the second sale gets no stock made up again.
+        Assert.Equal(4D, CDec(TestDb.Scalar("SELECT SUM(qty_pakai) FROM trfifo_consumption WHERE kodebarang=@p0", "BRN" & s)))
     End Sub
 
     ' Presses the OWNER's runtime rebuild button, answers its question Yes and waits for its summary.

@@ -244,6 +244,34 @@ Public Class SalesMenuAndMonitorTests
         CloseAll()
     End Sub
 
+    ' TUTUP HPP of two invoices of 4 each for an item whose only stock is 4 booked in without a location and
+    ' never layered: the first takes those 4, the second is refused rather than given stock made up again.
+    <Fact>
+    Public Sub TutupHppMakesUpUnlayeredStockWithoutLocationOnlyOnce()
+        Start()
+        TestDb.Exec("INSERT INTO msbarang (kodebarang, namabarang, satuan, HB, HJ, ppn, aktif, DLT) VALUES ('JT3', 'BARANG T3', 'PCS', 10000, 25000, 'N', 'AKTIF', '0')")
+        TestDb.Exec("INSERT INTO trstock_movement (tanggal, transaksi_type, transaksi_no, ref_detail_id, kodebarang, kodelokasi, qty_in, qty_out, nilai_in, nilai_out, created_at) VALUES ('2019-04-01', 'SALDO AWAL', 'SA-T3', 'SA-T3', 'JT3', '', 4, 0, 40000, 0, NOW())")
+        SeedInvoice("T3", 4, "2019-04-10 10:00:00")
+        TestDb.Exec("INSERT INTO trsiheader (kodesi, kodepelanggan, status, metodeppn, biaya, tanggalfaktur, DLT) VALUES ('SIT4', 'CT3', 'KREDIT', 'TANPA PPN', 0, '2019-04-10 11:00:00', '0')")
+        TestDb.Exec("INSERT INTO trsidetail (ID, kodesi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi, PPN, urutan, DLT) VALUES ('SIT4', 'SIT4', 'JT3', 4, 'PCS', 25000, 100000, 1, 'N', 1, '0')")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPENJUALAN)(Function(m) m.BRPENJUALAN)
+        Dim f = ClickToDialog(Of TALDEDOR.FTUTUPBUKUPERTANGGAL)(Sub() lst.BarButtonItem14.PerformClick())
+        Try
+            Ui.Run(Sub()
+                       f.DateTimePicker1.Value = New Date(2019, 4, 10)
+                       f.DateTimePicker2.Value = New Date(2019, 4, 10)
+                       f.Button1.PerformClick()
+                   End Sub)
+            Assert.Equal(4D, D(TestDb.Scalar("SELECT SUM(qty_pakai) FROM trfifo_consumption WHERE kodebarang='JT3'")))
+            Assert.Equal(1L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM trsiheader WHERE kodesi IN ('SIT3','SIT4') AND tutup='1'")))
+        Finally
+            Ui.Run(Sub() f.Button2.PerformClick())
+        End Try
+        WaitClosed(f)
+        Ui.Run(Sub() f.Dispose())
+        CloseAll()
+    End Sub
+
     ' The four monitors over one customer CM1 on route JM1 (salesman SM1): an invoice of 100000 this month on
     ' trip RM1, due five days ago, 30000 of it received this month.
     <Fact>

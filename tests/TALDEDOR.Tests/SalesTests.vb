@@ -360,6 +360,28 @@ Public Class SalesTests
         End Try
     End Sub
 
+    ' B's 20 booked in without a location and never layered: a sale of 20 takes them, a further sale of 1 is
+    ' refused rather than given stock made up again.
+    <Fact>
+    Public Sub UnlayeredStockWithoutLocationIsSoldOnlyOnce()
+        Start("S8")
+        TestDb.Exec("DELETE FROM trfifo_layer WHERE kodebarang = 'JS8B'")
+        TestDb.Exec("UPDATE trstock_movement SET kodelokasi = '' WHERE kodebarang = 'JS8B'")
+        Dim lst = OpenList(Of TALDEDOR.FLISTPENJUALAN)(Function(m) m.BRPENJUALAN)
+        For Each qty In {20D, 1D}
+            Ui.Run(Sub()
+                       If qty = 20D Then lst.BRTAMBAH.PerformClick()
+                       Dim f = TALDEDOR.My.MyProject.Forms.FPenjualanEdit
+                       f.lookupsupplier.EditValue = "CS8"
+                       AddLine(f.GridView1, f.CLNamaBarang, "JS8B", qty)
+                   End Sub)
+            SimpanPenjualan()
+        Next
+        Assert.Equal(20D, D(TestDb.Scalar("SELECT SUM(qty_pakai) FROM trfifo_consumption WHERE kodebarang = 'JS8B'")))
+        Assert.Equal(1L, CLng(TestDb.Scalar("SELECT COUNT(*) FROM trsiheader WHERE kodepelanggan = 'CS8'")))
+        CloseAll()
+    End Sub
+
     ' Each save of an existing invoice keeps the lines it replaces (trsidetail_history, one run of keys per
     ' edit); LAPORAN KINERJA counts the edits and sets the final lines against the last edit.
     <Fact>
