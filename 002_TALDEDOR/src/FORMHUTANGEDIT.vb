@@ -4,8 +4,9 @@ Public Class FORMHUTANGEDIT
     Dim kodeakunpembayaran As String
 
     ''' <summary>
-    ''' Whether the number already exists decides between update and insert, so a reused number
-    ''' overwrites the existing payable.
+    ''' An existing number is updated only when editing (nambahdata False). A new payable is always
+    ''' inserted, so a number another save took meanwhile fails with a message instead of being
+    ''' overwritten, and the next SIMPAN takes a fresh number.
     ''' </summary>
     Sub simpan()
         Try
@@ -26,7 +27,7 @@ Public Class FORMHUTANGEDIT
             ' connector allows only one open reader per connection.
             sqlReader = sqlCommand.ExecuteReader
 
-            If sqlReader.HasRows = True Then
+            If sqlReader.HasRows = True AndAlso Not nambahdata Then
                 If Not sqlReader Is Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
                 Try
                     sqlCommand.Connection = sqlConnection

@@ -465,6 +465,30 @@ Public Class CashierAndAccountsTests
         CloseAll()
     End Sub
 
+    ' HUTANG INTERNAL: a payable another user saved under the number this editor has just taken is kept; the
+    ' new payable is not written over it, and SIMPAN again stores it under the next number.
+    <Fact>
+    Public Sub NewInternalPayableKeepsOneSavedMeanwhileUnderItsNumber()
+        Start()
+        TestDb.Exec("INSERT INTO mssupplier (kodesupplier, namasupplier, alamat, DLT) VALUES ('SK8', 'SUPP K8', 'JL. DELAPAN', '0')")
+        Dim hutang = OpenList(Of TALDEDOR.LISTHUTANG)(Function(m) m.BarButtonItem27)
+        Ui.Run(Sub()
+                   hutang.brtambah.PerformClick()
+                   Dim f = TALDEDOR.My.MyProject.Forms.FORMHUTANGEDIT
+                   f.lookupsupplier.EditValue = "SK8"
+                   f.txtkdakunhutang.EditValue = "210102"
+                   f.txtkdakunkas.EditValue = "110101"
+                   f.txttotal.Text = "80000"
+                   f.txtket.Text = "PINJAMAN K8"
+                   f.kodenambahdata()
+                   TestDb.Exec("INSERT INTO trhutangpihakketiga (kodehutang, keterangan, total) VALUES (@p0, 'LAIN K8', 50000)", f.txtnofak.Text)
+                   f.simpan()
+                   If f.Visible Then f.SimpleButton1.PerformClick()
+               End Sub)
+        Assert.Equal("LAIN K8 50000.00;PINJAMAN K8 80000.00", TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', keterangan, total) ORDER BY keterangan SEPARATOR ';') FROM trhutangpihakketiga WHERE keterangan LIKE '% K8'"))
+        CloseAll()
+    End Sub
+
     ' TAMBAH of the payroll list, a worker picked and his wages fetched (the editor's lookups closed the
     ' connection): the worker's wage lines are listed and summed into the total.
     <Fact>
