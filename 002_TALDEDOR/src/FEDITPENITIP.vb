@@ -1,5 +1,7 @@
 Imports MySql.Data.MySqlClient
 Public Class FEDITPENITIP
+    ' The code kodeotomatis last gave; while TextEdit1 shows it, the depositor being saved is new.
+    Dim kodeBaru As String
 
     Sub bersihkan()
         ' Clearing fetches a fresh code, and the address box keeps its text.
@@ -41,6 +43,7 @@ Public Class FEDITPENITIP
             End If
             If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
         End If
+        kodeBaru = TextEdit1.Text
     End Sub
 
     Private Sub FEDITPENITIP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -110,16 +113,19 @@ Public Class FEDITPENITIP
 
 
     ''' <summary>
-    ''' Whether the code already exists in mspenitip decides between insert and update. Each path
-    ''' then writes its own history row.
+    ''' A new depositor takes the next code again and is always inserted, so one another user saved
+    ''' meanwhile under the shown code is kept; an existing code is updated. Each path then writes
+    ''' its own history row.
     ''' </summary>
     Private Sub BtnSimpanFix1_Click(sender As Object, e As EventArgs) Handles BtnSimpanFix1.Click
+        Dim baru As Boolean = TextEdit1.Text = kodeBaru
+        If baru Then kodeotomatis()
         bukaDB()
         sqlCommand = New MySqlCommand("Select * from mspenitip where kodepenitip = @kodepenitip", sqlConnection)
         sqlCommand.Parameters.AddWithValue("@kodepenitip", TextEdit1.Text)
         sqlReader = sqlCommand.ExecuteReader
         sqlReader.Read()
-        If sqlReader.HasRows = False Then
+        If sqlReader.HasRows = False OrElse baru Then
             If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             Try
                 sqlCommand = New MySqlCommand("insert into mspenitip(kodepenitip, namapenitip, alamat, tanggalcreated, tanggaledit) values(@kodepenitip, @namapenitip, @alamat,'" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')", sqlConnection)

@@ -58,10 +58,10 @@ Public Class FLISTPENITIP
         If GridView1.GetFocusedDataRow() Is Nothing Then Exit Sub
         FEDITPENITIP.Show()
         FEDITPENITIP.Focus()
-        ' Fields are read by position, so this depends on the column order of mspenitip returned
-        ' by select *.
+        ' The code is read by position, so it depends on kodepenitip being the first column of
+        ' mspenitip returned by select *; the name is read by its column name.
         FEDITPENITIP.TextEdit1.Text = GridView1.GetFocusedDataRow()(0)
-        FEDITPENITIP.TextEdit2.Text = GridView1.GetFocusedDataRow()(1)
+        FEDITPENITIP.TextEdit2.Text = GridView1.GetFocusedDataRow()("namapenitip")
         FEDITPENITIP.TextBox1.Text = GridView1.GetFocusedDataRow()("alamat").ToString
     End Sub
     Sub hapustrhistori()

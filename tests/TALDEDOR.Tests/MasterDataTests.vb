@@ -679,6 +679,37 @@ Public Class MasterDataTests
         End Try
     End Sub
 
+    ' PENITIP: a depositor another user saved under the code TAMBAH showed is kept; SIMPAN stores the new one
+    ' under a code of its own. EDIT of the kept one shows its name.
+    <Fact>
+    Public Sub NewDepositorKeepsOneSavedMeanwhileUnderItsCode()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim nama As String = Unique("PENITIP ")
+        Ui.Run(Sub() App.Main.BRPENITIP.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTPENITIP)()
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            Dim ed = Find(Of TALDEDOR.FEDITPENITIP)()
+            Dim kode As String = Ui.Get(Function() ed.TextEdit1.Text)
+            TestDb.Exec("INSERT INTO mspenitip (kodepenitip, namapenitip, alamat, dlt) VALUES (@p0, @p1, 'JL. LAIN', '0')", kode, nama & " LAIN")
+            Ui.Run(Sub()
+                       ed.TextEdit2.Text = nama
+                       ed.BtnSimpanFix1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(nama & " LAIN", TestDb.Scalar("SELECT namapenitip FROM mspenitip WHERE kodepenitip=@p0", kode))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM mspenitip WHERE namapenitip=@p0", nama))
+            Assert.True(Listed(list.GridView1, "kodepenitip", kode), String.Join(" | ", Ui.Messages))
+            Ui.Run(Sub() list.bredit.PerformClick())
+            Dim edit = Find(Of TALDEDOR.FEDITPENITIP)()
+            Assert.Equal(nama & " LAIN", Ui.Get(Function() edit.TextEdit2.Text))
+            CloseForm(edit)
+        Finally
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' PENGGUNA: EDIT of a CASHIER shows the role and saving keeps it.
     <Fact>
     Public Sub UserEditKeepsTheRole()
