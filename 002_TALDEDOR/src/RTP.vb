@@ -341,7 +341,7 @@ Public Class RTP
                 sqlCommand.Parameters.AddWithValue("@kodesales", sls)
                 sqlCommand.Parameters.AddWithValue("@jalursales", jlr)
                 sqlCommand.Parameters.AddWithValue("@kodedivisi", Form1.DIVISI.Caption)
-                sqlCommand.Parameters.AddWithValue("@sampaitanggal", Format(dttanggal.Value, "yyyy-MM-dd"))
+                sqlCommand.Parameters.AddWithValue("@sampaitanggal", Format(sdtanggal.Value, "yyyy-MM-dd"))
 
                 sqlReader = sqlCommand.ExecuteReader
                 sqlReader.Read()
@@ -454,7 +454,7 @@ Public Class RTP
                 sqlCommand.Parameters.AddWithValue("@kodesales", sls)
                 sqlCommand.Parameters.AddWithValue("@jalursales", jlr)
                 sqlCommand.Parameters.AddWithValue("@kodedivisi", Form1.DIVISI.Caption)
-                sqlCommand.Parameters.AddWithValue("@sampaitanggal", Format(dttanggal.Value, "yyyy-MM-dd"))
+                sqlCommand.Parameters.AddWithValue("@sampaitanggal", Format(sdtanggal.Value, "yyyy-MM-dd"))
                 sqlCommand.Parameters.AddWithValue("@kodertp", txtkodertp.Text)
 
                 sqlReader = sqlCommand.ExecuteReader

@@ -444,6 +444,8 @@ Public Class PaymentTests
         Assert.True(Ui.WaitUntil(Function() rtp.ListView1.Items.Count > 0 AndAlso Not rtp.BackgroundWorker1.IsBusy, 30), "no invoice found: " & String.Join(" | ", Ui.Messages))
         Ui.Run(Sub() rtp.Button1.PerformClick())
         Assert.Equal(Today.AddDays(-3), CDate(TestDb.Scalar("SELECT tanggal FROM trrtpdetail WHERE kodertp=@p0 AND kodesi='SIR6'", kode)))
+        ' The header's until-date is the search's upper bound, not its start.
+        Assert.Equal(Today, CDate(TestDb.Scalar("SELECT sampaitanggal FROM trrtpheader WHERE kodertp=@p0", kode)))
         CloseAll()
     End Sub
 
