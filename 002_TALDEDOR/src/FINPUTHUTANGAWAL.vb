@@ -40,6 +40,7 @@ Public Class FINPUTHUTANGAWAL
         Public Property TanggalCreated As Date
         Public Property KodeAkunBiaya As String
         Public Property KodeAkunTotal As String
+        Public Property KodePiDihapus As List(Of String)
     End Class
 
     ''' <summary>
@@ -794,6 +795,9 @@ Public Class FINPUTHUTANGAWAL
                 newRow("total") = Convert.ToDecimal(If(IsDBNull(r("total")), 0D, r("total")))
                 dtHutangAwal.Rows.Add(newRow)
             Next
+            ' Loaded rows count as unchanged, so a deleted row or a changed code keeps its saved
+            ' code for the save to remove.
+            dtHutangAwal.AcceptChanges()
         Catch ex As Exception
             XtraMessageBox.Show(ex.ToString())
         Finally
@@ -882,6 +886,16 @@ Public Class FINPUTHUTANGAWAL
             })
         Next
 
+        ' Loaded debts whose row was deleted or whose code was changed, and that no saved row
+        ' writes again.
+        Dim kodePiDihapus As New List(Of String)()
+        For Each r As DataRow In dtHutangAwal.Rows
+            If r.RowState = DataRowState.Deleted OrElse r.RowState = DataRowState.Modified Then
+                Dim kodeLama As String = Convert.ToString(r("kodepi", DataRowVersion.Original)).Trim()
+                If Not saveRows.Exists(Function(x) String.Equals(x.KodePi, kodeLama, StringComparison.OrdinalIgnoreCase)) Then kodePiDihapus.Add(kodeLama)
+            End If
+        Next
+
         SetSavingUiState(True, "Menyimpan 0 / " & saveRows.Count.ToString() & " ...")
         ' KodeAkunBiaya takes the account from LookUpAkunModal, and KodeAkunTotal takes the one
         ' from LookUpAkunPiutang. TanggalCreated is the picker Value, including its time part.
@@ -889,7 +903,8 @@ Public Class FINPUTHUTANGAWAL
             .Rows = saveRows,
             .TanggalCreated = DateTimePicker1.Value,
             .KodeAkunBiaya = Convert.ToString(LookUpAkunModal.EditValue),
-            .KodeAkunTotal = Convert.ToString(LookUpAkunPiutang.EditValue)
+            .KodeAkunTotal = Convert.ToString(LookUpAkunPiutang.EditValue),
+            .KodePiDihapus = kodePiDihapus
         })
     End Sub
 
@@ -926,6 +941,18 @@ Public Class FINPUTHUTANGAWAL
                     ' holds only the rows committed before the failure.
                     Using tx As MySqlTransaction = conn.BeginTransaction()
                         Try
+                            ' The first chunk also removes the opening debts the user deleted or
+                            ' gave another code, so they go only if it commits.
+                            If chunkStart = 0 Then
+                                For Each kodeLama As String In request.KodePiDihapus
+                                    Using cmdHapus As New MySqlCommand("delete h, d from trpiheader h left join trpidetail d on d.kodepi = h.kodepi where h.kodepi=@kodepi and coalesce(h.keterangan, '') = @keterangan", conn, tx)
+                                        cmdHapus.Parameters.AddWithValue("@kodepi", kodeLama)
+                                        cmdHapus.Parameters.AddWithValue("@keterangan", KETERANGAN_HUTANG_AWAL)
+                                        cmdHapus.ExecuteNonQuery()
+                                    End Using
+                                Next
+                            End If
+
                             For i As Integer = chunkStart To chunkEndExclusive - 1
                                 Dim row As HutangAwalSaveRow = request.Rows(i)
 
@@ -947,8 +974,8 @@ Public Class FINPUTHUTANGAWAL
                                 ' Each code is saved by delete-then-insert, detail before header.
                                 ' Saving a code that datarecord loaded therefore replaces its
                                 ' stored rows instead of adding a second copy. Only codes in the
-                                ' request are touched; rows removed from the grid are not deleted
-                                ' from the database here.
+                                ' request are touched; rows removed from the grid or recoded are
+                                ' deleted above, in the first chunk.
                                 Using cmdCekKode As New MySqlCommand("select count(*) from trpiheader where kodepi=@kodepi and coalesce(keterangan, '')<>@keterangan", conn, tx)
                                     cmdCekKode.Parameters.AddWithValue("@kodepi", row.KodePi)
                                     cmdCekKode.Parameters.AddWithValue("@keterangan", KETERANGAN_HUTANG_AWAL)

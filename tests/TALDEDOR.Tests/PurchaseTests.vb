@@ -782,6 +782,39 @@ Public Class PurchaseTests
         End Try
     End Sub
 
+    ' HUTANG AWAL reopened, one loaded row deleted and another given a new code: SIMPAN leaves neither old debt behind.
+    <Fact>
+    Public Sub OpeningPayableDeletedOrRecodedIsGoneAfterSave()
+        Start("PU")
+        For Each k In {"HAPU1", "HAPU2"}
+            TestDb.Exec("INSERT INTO trpiheader (kodepi, kodesupplier, status, keterangan, tanggalfaktur, tanggaljatuhtempo, DLT) VALUES (@p0, 'SPU', 'KREDIT', 'HUTANG AWAL', CURDATE(), CURDATE(), '0')", k)
+            TestDb.Exec("INSERT INTO trpidetail (kodepi, kodebarang, qty, satuan, hargasatuan, hargatotal, konversi) VALUES (@p0, '', 1, '', 50000, 50000, 1)", k)
+        Next
+        Ui.Run(Sub() App.Main.BeginInvoke(New Action(Sub() App.Main.BRHUTANGAWAL.PerformClick())))
+        Dim f As TALDEDOR.FINPUTHUTANGAWAL = Nothing
+        Assert.True(Ui.WaitUntil(Function()
+                                     f = Application.OpenForms.OfType(Of TALDEDOR.FINPUTHUTANGAWAL)().FirstOrDefault()
+                                     Return f IsNot Nothing AndAlso f.Visible
+                                 End Function, 30), "HUTANG AWAL did not open")
+        Try
+            Ui.Run(Sub()
+                       f.LookUpAkunModal.EditValue = "310101"
+                       f.LookUpAkunPiutang.EditValue = "210101"
+                       FocusRow(f.GridView1, "kodepi", "HAPU1")
+                       Raise(f, "RepositoryItemButtonEditDelete_ButtonClick", Nothing, Nothing)
+                       FocusRow(f.GridView1, "kodepi", "HAPU2")
+                       f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, f.colKodeHutang, "HAPU3")
+                       f.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Ui.WaitUntil(Function() f.IsDisposed OrElse Not f.Visible, 60), String.Join(" | ", Ui.Messages))
+            For Each t In {"trpiheader", "trpidetail"}
+                Assert.Equal("HAPU3", Convert.ToString(TestDb.Scalar("SELECT GROUP_CONCAT(kodepi) FROM " & t & " WHERE kodepi LIKE 'HAPU%'")))
+            Next
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
     ' Under regional settings whose short month names are not the English ones (French: "janv.", "oct."), the order list
     ' still opens on this month and lists today's order.
     <Fact>
