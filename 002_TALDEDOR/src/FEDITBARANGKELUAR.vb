@@ -471,9 +471,10 @@ Public Class FEDITBARANGKELUAR
         End If
     End Sub
     ''' <summary>
-    ''' Saves the header and the lines. Each statement runs and commits on its own. A failed step
-    ''' shows the exception text, and the remaining steps still run, except that a failed header
-    ''' write or line insert stops the save and leaves the form open.
+    ''' Saves the header and the lines in one transaction, committed before the history row. A failed
+    ''' step shows the exception text, and the remaining steps still run, except that a failed header
+    ''' write, line delete or line insert rolls the transaction back, stops the save and leaves the
+    ''' form open.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
@@ -490,6 +491,7 @@ Public Class FEDITBARANGKELUAR
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
+            Dim tx As MySqlTransaction = sqlConnection.BeginTransaction()
 
             Try
                 sqlCommand = New MySqlCommand("insert into trkeluarbarangheader(kodekeluar, tanggaledit, total, keterangan, kodeakun, kodepelanggan) values(@kodekeluar, @tanggaledit, @total, @keterangan, @kodeakun, @kodepelanggan)", sqlConnection)
@@ -505,6 +507,7 @@ Public Class FEDITBARANGKELUAR
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                tx.Rollback()
                 Exit Sub
             End Try
 
@@ -520,18 +523,20 @@ Public Class FEDITBARANGKELUAR
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                tx.Rollback()
+                Exit Sub
             End Try
 
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
-            ' Each pass closes any open reader and calls bukaDB before its lookup, because the
-            ' previous statement's reader may still be open.
+            ' Each pass closes any open reader before its lookup, because the previous statement's
+            ' reader may still be open. It stays on the open connection, as bukaDB would end the
+            ' transaction.
             For i As Integer = 0 To ListView1.Items.Count - 1
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
-                bukaDB()
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
@@ -563,6 +568,7 @@ Public Class FEDITBARANGKELUAR
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
@@ -596,6 +602,7 @@ Public Class FEDITBARANGKELUAR
                     End If
                 End If
             Next
+            tx.Commit()
             tambahtrhistori()
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -608,6 +615,7 @@ Public Class FEDITBARANGKELUAR
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
+            Dim tx As MySqlTransaction = sqlConnection.BeginTransaction()
 
             Try
                 sqlCommand = New MySqlCommand("update trkeluarbarangheader set keterangan=@keterangan, tanggaledit=@tanggaledit, total = @total, kodeakun=@kodeakun, kodepelanggan = @kodepelanggan where kodekeluar = @kodekeluar", sqlConnection)
@@ -622,6 +630,7 @@ Public Class FEDITBARANGKELUAR
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                tx.Rollback()
                 Exit Sub
             End Try
 
@@ -638,6 +647,8 @@ Public Class FEDITBARANGKELUAR
                 sqlReader.Read()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                tx.Rollback()
+                Exit Sub
             End Try
 
             If Not sqlReader Is Nothing Then
@@ -647,7 +658,6 @@ Public Class FEDITBARANGKELUAR
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
-                bukaDB()
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
@@ -683,6 +693,7 @@ Public Class FEDITBARANGKELUAR
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
@@ -717,6 +728,7 @@ Public Class FEDITBARANGKELUAR
                     End If
                 End If
             Next
+            tx.Commit()
 
             edittrhistori()
         End If

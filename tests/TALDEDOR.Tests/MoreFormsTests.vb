@@ -344,6 +344,55 @@ Public Class MoreFormsTests
         End Try
     End Sub
 
+    ' Goods out: a line whose quantity is mistyped stops SIMPAN with nothing written; an edit keeps the stored
+    ' header and lines, a new document leaves no header behind.
+    <Fact>
+    Public Sub GoodsOutSaveWithAMistypedQuantityWritesNothing()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim kode As String = Unique("BKQ")
+        Dim barang As String = Unique("QTY ")
+        TestDb.Exec("INSERT INTO msgudangpenampung (kodegudang, namagudang) VALUES (@p0, @p0)", kode)
+        TestDb.Exec("INSERT INTO mspelanggan (kodepelanggan, namapelanggan, alamat, aktif, kodetingkat, DLT) VALUES (@p0, @p0, '-', 'AKTIF', 'T00001', '0')", kode)
+        TestDb.Exec("INSERT INTO msbarangtitip (kodebarang, namabarang, hargasatuan, satuan, kodeakunpenghasilan) VALUES (@p0, @p0, 2000, 'PCS', '410101')", barang)
+        TestDb.Exec("INSERT INTO trkeluarbarangheader (kodekeluar, tanggaledit, total, keterangan, kodeakun, kodepelanggan) VALUES (@p0, NOW(), 10000, 'AMBIL', '110101', @p0)", kode)
+        TestDb.Exec("INSERT INTO trkeluarbarang (ID, kodekeluar, kodebarang, qty, satuan, harga, totalharga, konversi, kodelokasi, kodeakun) VALUES (CONCAT(@p0, '-1'), @p0, @p1, 2, 'PCS', 2000, 4000, 1, @p0, '410101'), (CONCAT(@p0, '-2'), @p0, @p1, 3, 'PCS', 2000, 6000, 1, @p0, '410101')", kode, barang)
+        Dim keluar As Form = Nothing
+        Ui.Run(Sub() keluar = App.Main.ShowMdi(Of TALDEDOR.FLISTBARANGKELUAR)())
+        Dim lk = DirectCast(keluar, TALDEDOR.FLISTBARANGKELUAR)
+        Try
+            Assert.True(Listed(lk.GridView1, "kodekeluar", kode), "goods out not listed")
+            Ui.Run(Sub() lk.bredit.PerformClick())
+            Dim ek = Find(Of TALDEDOR.FEDITBARANGKELUAR)()
+            Ui.Run(Sub()
+                       ek.txtketerangan.Text = "REVISI"
+                       ek.ListView1.Items(1).Selected = True
+                       GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ek.ListView1, {EventArgs.Empty})
+                       ek.txtqty.Text = "dua"
+                       PressEnter(ek.txtqty)
+                       ek.Button1.PerformClick()
+                   End Sub)
+            Assert.Equal("2|3", CStr(TestDb.Scalar("SELECT GROUP_CONCAT(ROUND(qty) ORDER BY qty SEPARATOR '|') FROM trkeluarbarang WHERE kodekeluar=@p0", kode)))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM trkeluarbarangheader WHERE kodekeluar=@p0 AND keterangan='AMBIL'", kode))
+            Assert.False(Ui.Get(Function() ek.IsDisposed OrElse Not ek.Visible))
+            CloseForm(ek)
+            Ui.Run(Sub() lk.brtambah.PerformClick())
+            ek = Find(Of TALDEDOR.FEDITBARANGKELUAR)()
+            Dim baru As String = Ui.Get(Function() ek.txtkodepo.Text)
+            PickRentalGoods(ek.txtnmbarang, barang, barang)
+            Ui.Run(Sub()
+                       ek.txtqty.Text = "dua"
+                       PressEnter(ek.txtqty)
+                       ek.Button1.PerformClick()
+                   End Sub)
+            Assert.Equal(0L, Count("SELECT COUNT(*) FROM trkeluarbarangheader WHERE kodekeluar=@p0", baru))
+            Assert.False(Ui.Get(Function() ek.IsDisposed OrElse Not ek.Visible))
+            CloseForm(ek)
+        Finally
+            CloseForm(keluar)
+        End Try
+    End Sub
+
     ' A tariff item's unit changed in its editor is stored with the rest of the edit.
     <Fact>
     Public Sub TariffEditSavesTheChangedUnit()
