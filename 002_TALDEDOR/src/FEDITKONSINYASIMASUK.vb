@@ -313,10 +313,13 @@ Public Class FEDITKONSINYASIMASUK
     ''' <summary>
     ''' Saves the form. A missing header row means insert, an existing one means update. In both
     ''' cases the detail rows are deleted and rewritten from the list, so the list is the full set.
+    ''' The header and the rows are written in one transaction: a failing header or row rolls it all
+    ''' back, the stored rows included, and leaves the form open.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Try
             bukaDB()
+            Dim tx As MySqlTransaction = sqlConnection.BeginTransaction()
             sqlCommand = New MySqlCommand("Select * from trkonsinyasiheader where kodekonsinyasi = @kodekonsinyasi", sqlConnection)
             sqlCommand.Parameters.AddWithValue("@kodekonsinyasi", txtkodepo.Text)
             sqlReader = sqlCommand.ExecuteReader
@@ -342,6 +345,7 @@ Public Class FEDITKONSINYASIMASUK
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    tx.Rollback()
                     Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
@@ -383,6 +387,7 @@ Public Class FEDITKONSINYASIMASUK
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
@@ -399,7 +404,8 @@ Public Class FEDITKONSINYASIMASUK
                 End If
 
                 ' A new record is logged as TAMBAH here and then also passes through edittrhistori
-                ' below.
+                ' below. The commit comes first, as tambahtrhistori reopens the connection.
+                tx.Commit()
                 tambahtrhistori()
             Else
                 'edit'
@@ -419,6 +425,7 @@ Public Class FEDITKONSINYASIMASUK
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    tx.Rollback()
                     Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
@@ -459,6 +466,7 @@ Public Class FEDITKONSINYASIMASUK
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
                     If Not sqlReader Is Nothing Then
@@ -473,6 +481,7 @@ Public Class FEDITKONSINYASIMASUK
                         sqlReader.Close()
                     End If
                 End If
+                tx.Commit()
                 'menambah trhistori'
             End If
             If Not sqlReader Is Nothing Then

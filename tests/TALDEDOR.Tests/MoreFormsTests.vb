@@ -166,7 +166,8 @@ Public Class MoreFormsTests
     End Sub
 
     ' Reopened from the list, each line keeps its location; a line taken back into the editor
-    ' leaves the total of the others, and the save keeps both lines where they were.
+    ' leaves the total of the others, and the save keeps both lines where they were. Reopened
+    ' again, a line whose quantity is typed in words stops the save with both stored lines kept.
     <Fact>
     Public Sub ConsignmentReopenedKeepsLineLocationsAndTotal()
         App.LoginAsOwner()
@@ -195,6 +196,19 @@ Public Class MoreFormsTests
             Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
             Assert.Equal(5000D, CDec(TestDb.Scalar("SELECT total FROM trkonsinyasiheader WHERE kodekonsinyasi=@p0", kode)))
             Assert.Equal(2L, Count("SELECT COUNT(*) FROM trkonsinyasidetail WHERE kodekonsinyasi=@p0 AND kodelokasi='L0001'", kode))
+            Assert.True(Listed(list.GridView1, "kodekonsinyasi", kode), "consignment not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITKONSINYASIMASUK)()
+            Ui.Run(Sub()
+                       ed.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = b).Selected = True
+                       GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ed.ListView1, {EventArgs.Empty})
+                       ed.txtqty.Text = "dua"
+                       PressEnter(ed.txtharga)
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.False(Ui.Get(Function() ed.IsDisposed OrElse Not ed.Visible))
+            Assert.Equal(2L, Count("SELECT COUNT(*) FROM trkonsinyasidetail WHERE kodekonsinyasi=@p0", kode))
+            CloseForm(ed)
         Finally
             CloseForm(list)
         End Try
