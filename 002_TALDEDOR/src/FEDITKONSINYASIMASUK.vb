@@ -159,7 +159,7 @@ Public Class FEDITKONSINYASIMASUK
 
     ''' <summary>
     ''' Both ValueMember and DisplayMember are namapenitip. The save reads kodepenitip with
-    ''' GetColumnValue, and the history status reads column 1 (the name).
+    ''' GetColumnValue, and the history status reads namapenitip (the name).
     ''' </summary>
     Public Sub isilookupsupplier()
         Dim dt As New DataTable
@@ -206,7 +206,7 @@ Public Class FEDITKONSINYASIMASUK
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "TAMBAH KONSINYASI-" & lookupsupplier.GetColumnValue(1).ToString)
+            sqlCommand.Parameters.AddWithValue("@status", "TAMBAH KONSINYASI-" & lookupsupplier.GetColumnValue("namapenitip").ToString)
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader
             sqlReader.Read()
@@ -246,7 +246,7 @@ Public Class FEDITKONSINYASIMASUK
             sqlCommand.Parameters.AddWithValue("@kodepengguna", Form1.KODE.Caption)
             sqlCommand.Parameters.AddWithValue("@namapengguna", Form1.NAMA.Caption)
             sqlCommand.Parameters.AddWithValue("@kodetransaksi", txtkodepo.Text)
-            sqlCommand.Parameters.AddWithValue("@status", "EDIT KONSINYASI-" & lookupsupplier.GetColumnValue(1).ToString)
+            sqlCommand.Parameters.AddWithValue("@status", "EDIT KONSINYASI-" & lookupsupplier.GetColumnValue("namapenitip").ToString)
             sqlCommand.Parameters.AddWithValue("@jumlahedit", editan)
             sqlCommand.Parameters.AddWithValue("@tanggal", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             sqlReader = sqlCommand.ExecuteReader

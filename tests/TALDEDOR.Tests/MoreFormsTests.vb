@@ -166,8 +166,9 @@ Public Class MoreFormsTests
     End Sub
 
     ' Reopened from the list, each line keeps its location; a line taken back into the editor
-    ' leaves the total of the others, and the save keeps both lines where they were. Reopened
-    ' again, a line whose quantity is typed in words stops the save with both stored lines kept.
+    ' leaves the total of the others, and the save keeps both lines where they were and logs the
+    ' edit under the depositor's name. Reopened again, a line whose quantity is typed in words
+    ' stops the save with both stored lines kept.
     <Fact>
     Public Sub ConsignmentReopenedKeepsLineLocationsAndTotal()
         App.LoginAsOwner()
@@ -196,6 +197,7 @@ Public Class MoreFormsTests
             Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
             Assert.Equal(5000D, CDec(TestDb.Scalar("SELECT total FROM trkonsinyasiheader WHERE kodekonsinyasi=@p0", kode)))
             Assert.Equal(2L, Count("SELECT COUNT(*) FROM trkonsinyasidetail WHERE kodekonsinyasi=@p0 AND kodelokasi='L0001'", kode))
+            Assert.Equal(1L, Count("SELECT COUNT(*) FROM xyz WHERE kodetransaksi=@p0 AND status=@p1", kode, "EDIT KONSINYASI-PENITIP " & pen))
             Assert.True(Listed(list.GridView1, "kodekonsinyasi", kode), "consignment not listed")
             Ui.Run(Sub() list.bredit.PerformClick())
             ed = Find(Of TALDEDOR.FEDITKONSINYASIMASUK)()
