@@ -13,6 +13,21 @@ Public Class FEDITRAKITAN
     Dim konversi As Decimal
     Dim hasil1, hasil2 As Decimal
     Dim id As String
+    ' The side ("1" or "2") that kodebarang and konversi now belong to, and the other side's pair.
+    Dim sisi, kodelain As String
+    Dim konversilain As Decimal
+
+    ''' <summary>
+    ''' kodebarang (which the item list writes) and konversi serve both sides. Before a side uses
+    ''' them they become that side's, and the other side's pair is kept aside until it is its turn.
+    ''' </summary>
+    Sub gantisisi(s As String)
+        If sisi = s Then Exit Sub
+        Dim k As String = kodebarang, kv As Decimal = konversi
+        kodebarang = kodelain : konversi = konversilain
+        kodelain = k : konversilain = kv
+        sisi = s
+    End Sub
 
     Sub kodeotomatis()
         Dim bulan As String
@@ -80,6 +95,7 @@ Public Class FEDITRAKITAN
             ' RK1 here and RK2 in txtnmbarang2_KeyPress record which side the item search was
             ' started from.
             transaksi = "RK1"
+            gantisisi("1")
             cari_barang1()
             FLISTBARANGINTERNAL.Show()
             FLISTBARANGINTERNAL.Focus()
@@ -319,6 +335,7 @@ Public Class FEDITRAKITAN
 
     Private Sub CBOSATUAN1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CBOSATUAN1.SelectedIndexChanged
         Try
+            gantisisi("1")
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
@@ -355,6 +372,7 @@ Public Class FEDITRAKITAN
     Private Sub txtnmbarang2_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtnmbarang2.KeyPress
         If e.KeyChar = Chr(13) Then
             transaksi = "RK2"
+            gantisisi("2")
             cari_barang2()
             FLISTBARANGINTERNAL.Show()
             FLISTBARANGINTERNAL.Focus()
@@ -393,11 +411,12 @@ Public Class FEDITRAKITAN
     ''' data_record1 loads.
     ''' </summary>
     Sub isitabel1()
+        gantisisi("1")
         ' Total is recomputed first, so column 5 matches the qty and price now shown.
         hitungtotal1()
         Dim lvi As New ListViewItem
-        ' kodebarang must already hold the code of the chosen item. bersihdetail1 and
-        ' bersihdetail2 clear it after each add.
+        ' kodebarang now holds the code of the item chosen on this side. bersihdetail1 clears it
+        ' after each add.
         lvi.Text = kodebarang
         lvi.SubItems.Add(txtnmbarang1.Text)
         lvi.SubItems.Add(txtqty1.Text)
@@ -406,7 +425,7 @@ Public Class FEDITRAKITAN
         lvi.SubItems.Add(hasil1)
         lvi.SubItems.Add(konversi)
         ' qtyk is qty in the base unit, for example konversi 12 times qty 3 gives 36. konversi is
-        ' whatever the last unit lookup on either side stored. It is not reset by bersihdetail1,
+        ' whatever the last unit lookup on this side stored. It is not reset by bersihdetail1,
         ' and a unit with no row in msbarangkonversi counts as 1.
         lvi.SubItems.Add(konversi * CDec(txtqty1.Text))
         lvi.SubItems.Add(LookUpEdit1.EditValue)
@@ -420,6 +439,7 @@ Public Class FEDITRAKITAN
     ''' data_record2 loads.
     ''' </summary>
     Sub isitabel2()
+        gantisisi("2")
         hitungtotal2()
         Dim lvi As New ListViewItem
         lvi.Text = kodebarang
@@ -437,6 +457,7 @@ Public Class FEDITRAKITAN
 
     Private Sub CBOSATUAN2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CBOSATUAN2.SelectedIndexChanged
         On Error Resume Next
+        gantisisi("2")
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
         End If
@@ -552,6 +573,7 @@ Public Class FEDITRAKITAN
         ' Nothing is written when the period of the chosen date is not open.
         If EnsureTransaksiPeriodeTerbuka(DateTimePicker1.Value, "Rakitan") Then
             Dim ada As Integer
+            Dim tx As MySqlTransaction
             If Not sqlReader Is Nothing Then
                 If Not sqlReader.IsClosed Then sqlReader.Close()
             End If
@@ -573,8 +595,9 @@ Public Class FEDITRAKITAN
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
-                ' Each statement runs alone with no transaction. A failing one shows its message;
-                ' a failed header or line write stops the save and leaves the form open.
+                ' The header and the lines are written in one transaction. A failing statement shows
+                ' its message, rolls it all back and stops the save, leaving the form open.
+                tx = sqlConnection.BeginTransaction()
                 Try
                     sqlCommand = New MySqlCommand("insert into trrakitanheader(koderakitan, tanggal, keterangan, subjek, total, kodedivisi) values(@koderakitan, @tanggal, @keterangan, @subjek, @total, @kodedivisi)", sqlConnection)
                     sqlCommand.Parameters.AddWithValue("@koderakitan", txtkodejurnal.Text)
@@ -590,6 +613,7 @@ Public Class FEDITRAKITAN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    tx.Rollback()
                     Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
@@ -602,6 +626,8 @@ Public Class FEDITRAKITAN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    tx.Rollback()
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -636,6 +662,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
 
@@ -666,6 +693,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
 
@@ -678,6 +706,7 @@ Public Class FEDITRAKITAN
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
 
+                tx.Commit()
                 tambahtrhistori()
             Else
 
@@ -690,6 +719,9 @@ Public Class FEDITRAKITAN
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
+                ' Begun after ambiledit, whose bukaDB would end it: the header update, the delete
+                ' and the lines stand or fall together, so a failed save keeps the stored lines.
+                tx = sqlConnection.BeginTransaction()
                 Try
                     ' dlt = '0' is written on every update, so saving a header that had dlt set
                     ' clears that flag again.
@@ -704,6 +736,7 @@ Public Class FEDITRAKITAN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    tx.Rollback()
                     Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
@@ -716,6 +749,8 @@ Public Class FEDITRAKITAN
                     sqlReader.Read()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    tx.Rollback()
+                    Exit Sub
                 End Try
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -741,6 +776,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
 
@@ -771,6 +807,7 @@ Public Class FEDITRAKITAN
                         sqlReader.Read()
                     Catch ex As Exception
                         MsgBox(ex.ToString)
+                        tx.Rollback()
                         Exit Sub
                     End Try
 
@@ -782,6 +819,8 @@ Public Class FEDITRAKITAN
                 If Not sqlReader Is Nothing Then
                     If Not sqlReader.IsClosed Then sqlReader.Close()
                 End If
+                ' Committed before edittrhistori, which reopens the connection.
+                tx.Commit()
                 edittrhistori()
             End If
 
@@ -802,6 +841,7 @@ Public Class FEDITRAKITAN
 
     Private Sub CBOSATUAN2_TextChanged(sender As System.Object, e As System.EventArgs) Handles CBOSATUAN2.TextChanged
         On Error Resume Next
+        gantisisi("2")
         konversi = 1
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -832,6 +872,7 @@ Public Class FEDITRAKITAN
 
     Private Sub CBOSATUAN1_TextChanged(sender As System.Object, e As System.EventArgs) Handles CBOSATUAN1.TextChanged
         On Error Resume Next
+        gantisisi("1")
         konversi = 1
         If Not sqlReader Is Nothing Then
             If Not sqlReader.IsClosed Then sqlReader.Close()
@@ -905,6 +946,7 @@ Public Class FEDITRAKITAN
         ' The row goes back into the editor and is taken out of the list. Pressing Enter again
         ' adds it back with the edited values, and an unsaved edit is lost if the row is not added
         ' back.
+        gantisisi("1")
         kodebarang = ListView1.SelectedItems(0).SubItems(0).Text
         txtnmbarang1.Text = ListView1.SelectedItems(0).SubItems(1).Text
         txtqty1.Text = CDec(ListView1.SelectedItems(0).SubItems(2).Text)
@@ -919,6 +961,7 @@ Public Class FEDITRAKITAN
 
     Private Sub ListView2_DoubleClick(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
         ' Same round trip as ListView1_DoubleClick, for the stock-in side.
+        gantisisi("2")
         kodebarang = ListView2.SelectedItems(0).SubItems(0).Text
         txtnmbarang2.Text = ListView2.SelectedItems(0).SubItems(1).Text
         txtqty2.Text = CDec(ListView2.SelectedItems(0).SubItems(2).Text)

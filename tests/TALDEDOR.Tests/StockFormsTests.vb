@@ -185,6 +185,79 @@ Public Class StockFormsTests
         End Try
     End Sub
 
+    ' A component chosen in DUS on side one keeps its item and conversion while a result line is
+    ' picked and added on side two before Enter on side one.
+    <Fact>
+    Public Sub AssemblySideOneLineKeepsItsItemWhenSideTwoIsAddedFirst()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim a As String = NewItem("RI"), b As String = NewItem("RJ")
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Dim ed As TALDEDOR.FEDITRAKITAN = Nothing
+        Try
+            Ui.Run(Sub() list.brtambah.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITRAKITAN)()
+            PickInternal(ed.txtnmbarang1, a)
+            Ui.Run(Sub()
+                       ed.CBOSATUAN1.Text = "DUS"
+                       ed.txtqty1.Text = "2"
+                   End Sub)
+            PickInternal(ed.txtnmbarang2, b)
+            Ui.Run(Sub()
+                       ed.txtqty2.Text = "1"
+                       PressEnter(ed.txtqty2)
+                   End Sub)
+            Dim kode As String = Ui.Get(Function() ed.txtkodejurnal.Text)
+            Ui.Run(Sub()
+                       PressEnter(ed.txtqty1)
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.True(Gone(ed), String.Join(" | ", Ui.Messages))
+            Assert.Equal(a & " DUS -24.000;" & b & " PCS 1.000",
+                         CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', kodebarang, satuan, qtyk) ORDER BY qty SEPARATOR ';') FROM trrakitandetail WHERE koderakitan=@p0", kode)))
+        Finally
+            CloseForm(ed)
+            CloseForm(list)
+        End Try
+    End Sub
+
+    ' A result line whose price is mistyped makes SIMPAN fail: the stored lines and header stay as
+    ' they were and the editor stays open.
+    <Fact>
+    Public Sub AssemblyEditWhoseLineFailsKeepsItsStoredLines()
+        App.LoginAsOwner()
+        Ui.ClearMessages()
+        Dim a As String = NewItem("RL"), c As String = NewItem("RM")
+        Dim kode As String = "RK" & a
+        TestDb.Exec("INSERT INTO trrakitanheader (koderakitan, tanggal, keterangan, subjek, total, kodedivisi, DLT) VALUES (@p0, NOW(), 'UJI', 'UJI', 18000, '000001', '0')", kode)
+        TestDb.Exec("INSERT INTO trrakitandetail (ID, koderakitan, kodebarang, qty, satuan, harga, total, konversi, qtyk, kodelokasi) VALUES " &
+                    "(CONCAT(@p0,'-10'), @p0, @p1, -1, 'DUS', 18000, -18000, 12, -12, 'L0001'), (CONCAT(@p0,'-20'), @p0, @p2, 1, 'PCS', 18000, 18000, 1, 1, 'L0001')", kode, a, c)
+        Ui.Run(Sub() App.Main.BRRAKITAN.PerformClick())
+        Dim list = Find(Of TALDEDOR.FLISTRAKITAN)()
+        Dim ed As TALDEDOR.FEDITRAKITAN = Nothing
+        Try
+            Assert.True(Listed(list.GridView1, "KodeRakitan", kode), "assembly not listed")
+            Ui.Run(Sub() list.bredit.PerformClick())
+            ed = Find(Of TALDEDOR.FEDITRAKITAN)()
+            Ui.Run(Sub()
+                       ed.ListView2.Items(0).Selected = True
+                       GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ed.ListView2, {EventArgs.Empty})
+                       ed.TXTHARGA2.Text = "20rb"
+                       PressEnter(ed.txtqty2)
+                       ed.txtketerangan.Text = "DIUBAH"
+                       ed.Button1.PerformClick()
+                   End Sub)
+            Assert.Equal(kode & "-10 " & a & ";" & kode & "-20 " & c,
+                         CStr(TestDb.Scalar("SELECT GROUP_CONCAT(CONCAT_WS(' ', ID, kodebarang) ORDER BY qty SEPARATOR ';') FROM trrakitandetail WHERE koderakitan=@p0", kode)))
+            Assert.Equal("UJI", CStr(TestDb.Scalar("SELECT keterangan FROM trrakitanheader WHERE koderakitan=@p0", kode)))
+            Assert.False(Ui.Get(Function() ed.IsDisposed OrElse Not ed.Visible), "the editor closed after a failed save")
+        Finally
+            CloseForm(ed)
+            CloseForm(list)
+        End Try
+    End Sub
+
     ' An assembly with no history, saved after one whose last logged edit is 5: its edit is logged as 1, not 7.
     <Fact>
     Public Sub AssemblyEditWithoutHistoryIsLoggedAsFirstEdit()
