@@ -298,7 +298,8 @@ Public Class PurchaseTests
                    f.Button1.PerformClick()
                End Sub)
         Dim layer = "SELECT CONCAT_WS(' ', layer_id, CAST(qty_sisa AS DOUBLE)) FROM trfifo_layer WHERE source_type='OPNAME-INIT' AND source_no=@p0"
-        Assert.True(Ui.WaitUntil(Function() TestDb.Scalar(layer, kode) IsNot Nothing AndAlso Not TALDEDOR.My.MyProject.Forms.FEDITOPNAME.BackgroundWorker1.IsBusy, 60), String.Join(" | ", Ui.Messages))
+        ' The save's closing message is answered first: while it is up the form cannot close.
+        Assert.True(Ui.WaitUntil(Function() TestDb.Scalar(layer, kode) IsNot Nothing AndAlso Not TALDEDOR.My.MyProject.Forms.FEDITOPNAME.BackgroundWorker1.IsBusy AndAlso Ui.Messages.Exists(Function(m) m.Contains("Item tersimpan")), 60), String.Join(" | ", Ui.Messages))
         Dim first = CStr(TestDb.Scalar(layer, kode))
         Ui.Run(Sub() TALDEDOR.My.MyProject.Forms.FEDITOPNAME.Close())
         Assert.True(Listed(lst.GridView1, "kodeopname", kode), kode & " not listed")
