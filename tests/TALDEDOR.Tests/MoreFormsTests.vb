@@ -406,6 +406,8 @@ Public Class MoreFormsTests
             CloseForm(ek)
         Finally
             CloseForm(keluar)
+            ' The tariff editor numbers a new code from the top stored code, so no test code is left behind.
+            TestDb.Exec("DELETE FROM msbarangtitip WHERE kodebarang=@p0", barang)
         End Try
     End Sub
 
